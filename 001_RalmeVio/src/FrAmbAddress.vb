@@ -1,0 +1,5 @@
+''' <summary>
+''' This declaration adds no members of its own.
+''' </summary>
+Public Class FrAmbAddress
+End Class

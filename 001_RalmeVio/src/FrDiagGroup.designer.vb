@@ -1,0 +1,255 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FrDiagGroup
+    Inherits RalmeVio.bsFormRf
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FrDiagGroup))
+        Me.CmbDiagGroup = New RalmeVio.spCmbDiagGroup()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.BxGrid = New RalmeVio.spBox()
+        Me.Grid1 = New RalmeVio.bsDataGrid()
+        Me.DataGridTableStyle9 = New System.Windows.Forms.DataGridTableStyle()
+        Me.DataGridTableStyle8 = New System.Windows.Forms.DataGridTableStyle()
+        Me.DataGridTableStyle7 = New System.Windows.Forms.DataGridTableStyle()
+        Me.DataGridTableStyle6 = New System.Windows.Forms.DataGridTableStyle()
+        Me.DataGridTableStyle5 = New System.Windows.Forms.DataGridTableStyle()
+        Me.DataGridTableStyle4 = New System.Windows.Forms.DataGridTableStyle()
+        Me.DataGridTableStyle3 = New System.Windows.Forms.DataGridTableStyle()
+        Me.DataGridTableStyle2 = New System.Windows.Forms.DataGridTableStyle()
+        Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle()
+        Me.BtEditGroup = New RalmeVio.bsBtEdit()
+        Me.BtDelete = New RalmeVio.bsBtDelete()
+        Me.BtAdd = New RalmeVio.bsBtAdd()
+        Me.BtClose = New RalmeVio.bsBtClose()
+        Me.BtDeleteGroup = New RalmeVio.bsBtDelete()
+        CType(Me.Grid1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'CmbDiagGroup
+        '
+        Me.CmbDiagGroup.AllowAddItem = True
+        Me.CmbDiagGroup.AllowAllProviders = False
+        Me.CmbDiagGroup.AllowDrop = True
+        Me.CmbDiagGroup.AllowEditItem = False
+        Me.CmbDiagGroup.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed
+        Me.CmbDiagGroup.FormattingEnabled = True
+        Me.CmbDiagGroup.IntegralHeight = False
+        Me.CmbDiagGroup.IsGreenEmptyAlways = False
+        Me.CmbDiagGroup.IsMandatory = False
+        Me.CmbDiagGroup.Location = New System.Drawing.Point(150, 21)
+        Me.CmbDiagGroup.Name = "CmbDiagGroup"
+        Me.CmbDiagGroup.Size = New System.Drawing.Size(395, 21)
+        Me.CmbDiagGroup.TabIndex = 0
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(15, 25)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(121, 15)
+        Me.Label2.TabIndex = 2
+        Me.Label2.Text = "Select Diagnose Group:"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'BxGrid
+        '
+        Me.BxGrid.Location = New System.Drawing.Point(12, 12)
+        Me.BxGrid.Name = "BxGrid"
+        Me.BxGrid.Size = New System.Drawing.Size(541, 482)
+        Me.BxGrid.TabIndex = 3
+        Me.BxGrid.TabStop = False
+        '
+        'Grid1
+        '
+        Me.Grid1.BackgroundColor = System.Drawing.SystemColors.Window
+        Me.Grid1.CaptionVisible = False
+        Me.Grid1.DataMember = ""
+        Me.Grid1.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.Grid1.Location = New System.Drawing.Point(18, 48)
+        Me.Grid1.Name = "Grid1"
+        Me.Grid1.ReadOnly = True
+        Me.Grid1.Size = New System.Drawing.Size(527, 436)
+        Me.Grid1.TabIndex = 4
+        Me.Grid1.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle9, Me.DataGridTableStyle8, Me.DataGridTableStyle7, Me.DataGridTableStyle6, Me.DataGridTableStyle5, Me.DataGridTableStyle4, Me.DataGridTableStyle3, Me.DataGridTableStyle2, Me.DataGridTableStyle1})
+        Me.Grid1.TopRowIndex = -1
+        '
+        'DataGridTableStyle9
+        '
+        Me.DataGridTableStyle9.DataGrid = Me.Grid1
+        Me.DataGridTableStyle9.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.DataGridTableStyle9.RowHeadersVisible = False
+        '
+        'DataGridTableStyle8
+        '
+        Me.DataGridTableStyle8.DataGrid = Me.Grid1
+        Me.DataGridTableStyle8.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.DataGridTableStyle8.RowHeadersVisible = False
+        '
+        'DataGridTableStyle7
+        '
+        Me.DataGridTableStyle7.DataGrid = Me.Grid1
+        Me.DataGridTableStyle7.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.DataGridTableStyle7.RowHeadersVisible = False
+        '
+        'DataGridTableStyle6
+        '
+        Me.DataGridTableStyle6.DataGrid = Me.Grid1
+        Me.DataGridTableStyle6.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.DataGridTableStyle6.RowHeadersVisible = False
+        '
+        'DataGridTableStyle5
+        '
+        Me.DataGridTableStyle5.DataGrid = Me.Grid1
+        Me.DataGridTableStyle5.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.DataGridTableStyle5.RowHeadersVisible = False
+        '
+        'DataGridTableStyle4
+        '
+        Me.DataGridTableStyle4.DataGrid = Me.Grid1
+        Me.DataGridTableStyle4.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.DataGridTableStyle4.RowHeadersVisible = False
+        '
+        'DataGridTableStyle3
+        '
+        Me.DataGridTableStyle3.DataGrid = Me.Grid1
+        Me.DataGridTableStyle3.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.DataGridTableStyle3.RowHeadersVisible = False
+        '
+        'DataGridTableStyle2
+        '
+        Me.DataGridTableStyle2.DataGrid = Me.Grid1
+        Me.DataGridTableStyle2.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.DataGridTableStyle2.RowHeadersVisible = False
+        '
+        'DataGridTableStyle1
+        '
+        Me.DataGridTableStyle1.DataGrid = Me.Grid1
+        Me.DataGridTableStyle1.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.DataGridTableStyle1.RowHeadersVisible = False
+        '
+        'BtEditGroup
+        '
+        Me.BtEditGroup.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
+        Me.BtEditGroup.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.BtEditGroup.Hint = ""
+        Me.BtEditGroup.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtEditGroup.Location = New System.Drawing.Point(204, 515)
+        Me.BtEditGroup.Name = "BtEditGroup"
+        Me.BtEditGroup.Size = New System.Drawing.Size(105, 25)
+        Me.BtEditGroup.TabIndex = 5
+        Me.BtEditGroup.Text = "&Edit Group"
+        Me.BtEditGroup.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'BtDelete
+        '
+        Me.BtDelete.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
+        Me.BtDelete.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.BtDelete.Hint = ""
+        Me.BtDelete.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtDelete.Location = New System.Drawing.Point(108, 515)
+        Me.BtDelete.Name = "BtDelete"
+        Me.BtDelete.Size = New System.Drawing.Size(90, 25)
+        Me.BtDelete.TabIndex = 7
+        Me.BtDelete.Text = "&Delete"
+        Me.BtDelete.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'BtAdd
+        '
+        Me.BtAdd.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
+        Me.BtAdd.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.BtAdd.Hint = ""
+        Me.BtAdd.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtAdd.Location = New System.Drawing.Point(12, 515)
+        Me.BtAdd.Name = "BtAdd"
+        Me.BtAdd.Size = New System.Drawing.Size(90, 25)
+        Me.BtAdd.TabIndex = 6
+        Me.BtAdd.Text = "&Add "
+        Me.BtAdd.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'BtClose
+        '
+        Me.BtClose.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
+        Me.BtClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.BtClose.Hint = ""
+        Me.BtClose.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtClose.Location = New System.Drawing.Point(463, 515)
+        Me.BtClose.Name = "BtClose"
+        Me.BtClose.Size = New System.Drawing.Size(90, 25)
+        Me.BtClose.TabIndex = 8
+        Me.BtClose.Text = "&Close"
+        Me.BtClose.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'BtDeleteGroup
+        '
+        Me.BtDeleteGroup.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
+        Me.BtDeleteGroup.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.BtDeleteGroup.Hint = ""
+        Me.BtDeleteGroup.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtDeleteGroup.Location = New System.Drawing.Point(315, 515)
+        Me.BtDeleteGroup.Name = "BtDeleteGroup"
+        Me.BtDeleteGroup.Size = New System.Drawing.Size(108, 25)
+        Me.BtDeleteGroup.TabIndex = 9
+        Me.BtDeleteGroup.Text = "Delete &Group"
+        Me.BtDeleteGroup.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'FrDiagGroup
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(561, 543)
+        Me.Controls.Add(Me.BtDeleteGroup)
+        Me.Controls.Add(Me.BtEditGroup)
+        Me.Controls.Add(Me.BtDelete)
+        Me.Controls.Add(Me.BtAdd)
+        Me.Controls.Add(Me.BtClose)
+        Me.Controls.Add(Me.Grid1)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.CmbDiagGroup)
+        Me.Controls.Add(Me.BxGrid)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "FrDiagGroup"
+        Me.Text = "Diagnose Groups"
+        CType(Me.Grid1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents CmbDiagGroup As RalmeVio.spCmbDiagGroup
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents BxGrid As RalmeVio.spBox
+    Friend WithEvents Grid1 As RalmeVio.bsDataGrid
+    Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
+    Friend WithEvents DataGridTableStyle2 As System.Windows.Forms.DataGridTableStyle
+    Friend WithEvents BtEditGroup As RalmeVio.bsBtEdit
+    Friend WithEvents BtDelete As RalmeVio.bsBtDelete
+    Friend WithEvents BtAdd As RalmeVio.bsBtAdd
+    Friend WithEvents BtClose As RalmeVio.bsBtClose
+    Friend WithEvents BtDeleteGroup As RalmeVio.bsBtDelete
+    Friend WithEvents DataGridTableStyle3 As System.Windows.Forms.DataGridTableStyle
+    Friend WithEvents DataGridTableStyle4 As System.Windows.Forms.DataGridTableStyle
+    Friend WithEvents DataGridTableStyle5 As System.Windows.Forms.DataGridTableStyle
+    Friend WithEvents DataGridTableStyle6 As System.Windows.Forms.DataGridTableStyle
+    Friend WithEvents DataGridTableStyle7 As System.Windows.Forms.DataGridTableStyle
+    Friend WithEvents DataGridTableStyle8 As System.Windows.Forms.DataGridTableStyle
+    Friend WithEvents DataGridTableStyle9 As System.Windows.Forms.DataGridTableStyle
+End Class

@@ -1,0 +1,5 @@
+Partial Public Class FrPatientEdit
+    Inherits bsFormRf
+
+
+End Class

@@ -1,0 +1,50 @@
+Partial Class FrPatientEdit
+    Inherits bsFormRf
+
+    Friend WithEvents LbMaritalStatus As BsLabel
+    Friend WithEvents LbSSN As BsLabel
+    Friend WithEvents LbSex As BsLabel
+    Friend WithEvents LBEmploymentStatus As BsLabel
+    Friend WithEvents ChSignature As BsCheckBox
+    Friend WithEvents RbCoPay2_ As BsRadioButton
+    Friend WithEvents LbInsurance2 As BsLabel
+    Friend WithEvents BtDelete As bsBtDelete
+    Friend WithEvents BtEdit As bsBtEdit
+    Friend WithEvents CmState As spCmbStates
+    Friend WithEvents GrInsurance As bsDataGrid
+    Friend WithEvents TxZipCode As spLookUpZipCodeControl
+    Friend WithEvents RbInsuranceYes As BsRadioButton
+    Friend WithEvents RbInsuranceNo As BsRadioButton
+    Friend WithEvents Label1 As BsLabel
+    Friend WithEvents Label2 As BsLabel
+    Friend WithEvents Label3 As BsLabel
+    Friend WithEvents Label4 As BsLabel
+    Friend WithEvents Label5 As BsLabel
+    Friend WithEvents Label6 As BsLabel
+    Friend WithEvents Label7 As BsLabel
+    Friend WithEvents TxGrLastName As bsTextbox
+    Friend WithEvents TxGrFirstName As bsTextbox
+    Friend WithEvents TxGrZipCode As spLookUpZipCodeControl
+    Friend WithEvents TxGrCity As bsTextbox
+    Friend WithEvents TxGrAddress1 As bsTextbox
+    Friend WithEvents TxGrAddress2 As bsTextbox
+    Friend WithEvents RbGrNo As BsRadioButton
+    Friend WithEvents RbGrYes As BsRadioButton
+    Friend WithEvents CmbGrState As spCmbStates
+    Friend WithEvents LbGuarantor As BsLabel
+    Friend WithEvents Label18 As BsLabel
+    Friend WithEvents CmProvider As spCmbProvider2
+    Friend WithEvents LbReferring As BsLabel
+    Friend WithEvents CmProvRef As spCmbReferring
+    Friend WithEvents BxTab31 As spBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents CmCondition As spCmbClaimsConditions
+    Friend WithEvents TxLastseen As RalmeVio.bsMask.bsDateTextBox
+    Friend WithEvents CmStates As spCmbStates
+    Friend WithEvents CmDiag4 As vsCmDiagnos
+    Friend WithEvents CmDiag3 As vsCmDiagnos
+    Friend WithEvents CmDiag2 As vsCmDiagnos
+    Friend WithEvents CmDiag1 As vsCmDiagnos
+End Class

@@ -1,0 +1,5 @@
+''' <summary>
+''' Co-pay received dialog; BtOK and BtCancel are inherited from bsFormOkCancel.
+''' </summary>
+Public Class FrReceivedClaimCopay
+End Class

@@ -1,0 +1,4 @@
+Partial Class FrRevenueCycle
+    Inherits bsFormRf
+
+End Class

@@ -1,0 +1,160 @@
+Imports System.ComponentModel
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FrRptCreditBalance
+    Inherits bsFormRf
+
+    'Form overrides dispose to clean up the component list.
+    <DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+    Friend WithEvents BtOk As bsBtOk
+
+    'Required by the Windows Form Designer
+    Private components As IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As Global.System.ComponentModel.ComponentResourceManager = New Global.System.ComponentModel.ComponentResourceManager(GetType(FrRptCreditBalance))
+        Me.BtOk = New RalmeVio.bsBtOk
+        Me.Grid1 = New RalmeVio.bsDataGrid
+        Me.DataGridTableStyle5 = New System.Windows.Forms.DataGridTableStyle
+        Me.DataGridTableStyle4 = New System.Windows.Forms.DataGridTableStyle
+        Me.DataGridTableStyle3 = New System.Windows.Forms.DataGridTableStyle
+        Me.DataGridTableStyle2 = New System.Windows.Forms.DataGridTableStyle
+        Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle
+        Me.BxGrid = New RalmeVio.spBox
+        Me.BtCheckAll = New RalmeVio.BtReProcess
+        Me.BtClose = New RalmeVio.bsBtClose
+        CType(Me.Grid1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'BtOk
+        '
+        Me.BtOk.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
+        Me.BtOk.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.BtOk.Hint = ""
+        Me.BtOk.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtOk.Location = New System.Drawing.Point(239, 306)
+        Me.BtOk.Name = "BtOk"
+        Me.BtOk.Size = New System.Drawing.Size(90, 25)
+        Me.BtOk.TabIndex = 109
+        Me.BtOk.Text = "&OK"
+        Me.BtOk.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Grid1
+        '
+        Me.Grid1.BackgroundColor = System.Drawing.SystemColors.Window
+        Me.Grid1.CaptionVisible = False
+        Me.Grid1.DataMember = ""
+        Me.Grid1.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.Grid1.Location = New System.Drawing.Point(12, 12)
+        Me.Grid1.Name = "Grid1"
+        Me.Grid1.ReadOnly = True
+        Me.Grid1.Size = New System.Drawing.Size(404, 283)
+        Me.Grid1.TabIndex = 108
+        Me.Grid1.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle5, Me.DataGridTableStyle4, Me.DataGridTableStyle3, Me.DataGridTableStyle2, Me.DataGridTableStyle1})
+        Me.Grid1.TopRowIndex = -1
+        '
+        'DataGridTableStyle5
+        '
+        Me.DataGridTableStyle5.DataGrid = Me.Grid1
+        Me.DataGridTableStyle5.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.DataGridTableStyle5.RowHeadersVisible = False
+        '
+        'DataGridTableStyle4
+        '
+        Me.DataGridTableStyle4.DataGrid = Me.Grid1
+        Me.DataGridTableStyle4.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.DataGridTableStyle4.RowHeadersVisible = False
+        '
+        'DataGridTableStyle3
+        '
+        Me.DataGridTableStyle3.DataGrid = Me.Grid1
+        Me.DataGridTableStyle3.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.DataGridTableStyle3.RowHeadersVisible = False
+        '
+        'DataGridTableStyle2
+        '
+        Me.DataGridTableStyle2.DataGrid = Me.Grid1
+        Me.DataGridTableStyle2.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.DataGridTableStyle2.RowHeadersVisible = False
+        '
+        'DataGridTableStyle1
+        '
+        Me.DataGridTableStyle1.DataGrid = Me.Grid1
+        Me.DataGridTableStyle1.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.DataGridTableStyle1.RowHeadersVisible = False
+        '
+        'BxGrid
+        '
+        Me.BxGrid.Location = New System.Drawing.Point(7, 7)
+        Me.BxGrid.Name = "BxGrid"
+        Me.BxGrid.Size = New System.Drawing.Size(417, 293)
+        Me.BxGrid.TabIndex = 107
+        Me.BxGrid.TabStop = False
+        '
+        'BtCheckAll
+        '
+        Me.BtCheckAll.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
+        Me.BtCheckAll.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.BtCheckAll.Hint = ""
+        Me.BtCheckAll.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtCheckAll.Location = New System.Drawing.Point(7, 306)
+        Me.BtCheckAll.Name = "BtCheckAll"
+        Me.BtCheckAll.Size = New System.Drawing.Size(96, 25)
+        Me.BtCheckAll.TabIndex = 111
+        Me.BtCheckAll.Text = "Check &All"
+        Me.BtCheckAll.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'BtClose
+        '
+        Me.BtClose.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
+        Me.BtClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.BtClose.Hint = ""
+        Me.BtClose.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtClose.Location = New System.Drawing.Point(334, 306)
+        Me.BtClose.Name = "BtClose"
+        Me.BtClose.Size = New System.Drawing.Size(90, 25)
+        Me.BtClose.TabIndex = 110
+        Me.BtClose.Text = "&Close"
+        Me.BtClose.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'FrRptCreditBalance
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(436, 338)
+        Me.Controls.Add(Me.BtOk)
+        Me.Controls.Add(Me.Grid1)
+        Me.Controls.Add(Me.BxGrid)
+        Me.Controls.Add(Me.BtCheckAll)
+        Me.Controls.Add(Me.BtClose)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "FrRptCreditBalance"
+        Me.Text = "FrRptCreditBalance"
+        CType(Me.Grid1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents Grid1 As bsDataGrid
+    Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
+    Friend WithEvents BxGrid As spBox
+    Friend WithEvents BtCheckAll As BtReProcess
+    Friend WithEvents BtClose As bsBtClose
+    Friend WithEvents DataGridTableStyle2 As System.Windows.Forms.DataGridTableStyle
+    Friend WithEvents DataGridTableStyle3 As System.Windows.Forms.DataGridTableStyle
+    Friend WithEvents DataGridTableStyle4 As System.Windows.Forms.DataGridTableStyle
+    Friend WithEvents DataGridTableStyle5 As System.Windows.Forms.DataGridTableStyle
+End Class

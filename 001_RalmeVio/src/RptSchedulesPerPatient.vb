@@ -1,0 +1,7 @@
+''' <summary>
+''' Declares the type with no members.
+''' </summary>
+Public Class RptSchedulesPerPatient
+
+
+End Class

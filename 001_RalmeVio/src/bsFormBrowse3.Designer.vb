@@ -1,0 +1,171 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class bsFormBrowse3
+    Inherits bsFormRf
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+    Friend WithEvents PcUgol As System.Windows.Forms.PictureBox
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Public WithEvents BtClose As RalmeVio.bsBtClose
+
+    Public WithEvents BtAdd As bsBtAdd
+    Public WithEvents BtDelete As bsBtDelete
+    Public WithEvents BtEdit As bsBtEdit
+    Public WithEvents BxGrid As System.Windows.Forms.GroupBox
+    Friend WithEvents Grid1 As RalmeVio.bsDataGrid
+    Friend WithEvents LbPatient As System.Windows.Forms.Label
+    Friend WithEvents LbPAN As System.Windows.Forms.Label
+    Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
+    Friend WithEvents DataGridTableStyle2 As System.Windows.Forms.DataGridTableStyle
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.BtClose = New RalmeVio.bsBtClose()
+        Me.PcUgol = New System.Windows.Forms.PictureBox()
+        Me.BtAdd = New RalmeVio.bsBtAdd()
+        Me.BtDelete = New RalmeVio.bsBtDelete()
+        Me.BtEdit = New RalmeVio.bsBtEdit()
+        Me.BxGrid = New System.Windows.Forms.GroupBox()
+        Me.LbPAN = New System.Windows.Forms.Label()
+        Me.LbPatient = New System.Windows.Forms.Label()
+        Me.DataGridTableStyle2 = New System.Windows.Forms.DataGridTableStyle()
+        Me.Grid1 = New RalmeVio.bsDataGrid()
+        Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle()
+        Me.BxGrid.SuspendLayout()
+        CType(Me.Grid1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'BtClose
+        '
+        Me.BtClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.BtClose.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtClose.Location = New System.Drawing.Point(425, 240)
+        Me.BtClose.Name = "BtClose"
+        Me.BtClose.Size = New System.Drawing.Size(90, 25)
+        Me.BtClose.TabIndex = 4
+        Me.BtClose.Text = "&Close"
+        '
+        'PcUgol
+        '
+        Me.PcUgol.Location = New System.Drawing.Point(845, 525)
+        Me.PcUgol.Name = "PcUgol"
+        Me.PcUgol.Size = New System.Drawing.Size(16, 16)
+        Me.PcUgol.TabIndex = 2
+        Me.PcUgol.TabStop = False
+        '
+        'BtAdd
+        '
+        Me.BtAdd.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtAdd.Location = New System.Drawing.Point(100, 240)
+        Me.BtAdd.Name = "BtAdd"
+        Me.BtAdd.Size = New System.Drawing.Size(90, 25)
+        Me.BtAdd.TabIndex = 2
+        Me.BtAdd.Text = "&Add"
+        '
+        'BtDelete
+        '
+        Me.BtDelete.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtDelete.Location = New System.Drawing.Point(195, 240)
+        Me.BtDelete.Name = "BtDelete"
+        Me.BtDelete.Size = New System.Drawing.Size(90, 25)
+        Me.BtDelete.TabIndex = 3
+        Me.BtDelete.Text = "&Delete"
+        '
+        'BtEdit
+        '
+        Me.BtEdit.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtEdit.Location = New System.Drawing.Point(5, 240)
+        Me.BtEdit.Name = "BtEdit"
+        Me.BtEdit.Size = New System.Drawing.Size(90, 25)
+        Me.BtEdit.TabIndex = 1
+        Me.BtEdit.Text = "&Edit"
+        '
+        'BxGrid
+        '
+        Me.BxGrid.Controls.Add(Me.LbPAN)
+        Me.BxGrid.Controls.Add(Me.LbPatient)
+        Me.BxGrid.Controls.Add(Me.Grid1)
+        Me.BxGrid.Location = New System.Drawing.Point(2, -2)
+        Me.BxGrid.Name = "BxGrid"
+        Me.BxGrid.Size = New System.Drawing.Size(513, 237)
+        Me.BxGrid.TabIndex = 0
+        Me.BxGrid.TabStop = False
+        '
+        'LbPAN
+        '
+        Me.LbPAN.Location = New System.Drawing.Point(50, 10)
+        Me.LbPAN.Name = "LbPAN"
+        Me.LbPAN.Size = New System.Drawing.Size(260, 15)
+        Me.LbPAN.TabIndex = 2
+        Me.LbPAN.Text = "LbPAN"
+        Me.LbPAN.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'LbPatient
+        '
+        Me.LbPatient.Location = New System.Drawing.Point(50, 30)
+        Me.LbPatient.Name = "LbPatient"
+        Me.LbPatient.Size = New System.Drawing.Size(265, 15)
+        Me.LbPatient.TabIndex = 1
+        Me.LbPatient.Text = "LbPatient"
+        Me.LbPatient.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'DataGridTableStyle2
+        '
+        Me.DataGridTableStyle2.DataGrid = Me.Grid1
+        Me.DataGridTableStyle2.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.DataGridTableStyle2.MappingName = ""
+        Me.DataGridTableStyle2.RowHeadersVisible = False
+        '
+        'Grid1
+        '
+        Me.Grid1.BackgroundColor = System.Drawing.SystemColors.Window
+        Me.Grid1.CaptionVisible = False
+        Me.Grid1.DataMember = ""
+        Me.Grid1.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.Grid1.Location = New System.Drawing.Point(5, 55)
+        Me.Grid1.Name = "Grid1"
+        Me.Grid1.ReadOnly = True
+        Me.Grid1.Size = New System.Drawing.Size(500, 175)
+        Me.Grid1.TabIndex = 0
+        Me.Grid1.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle2, Me.DataGridTableStyle1})
+        Me.Grid1.TopRowIndex = -1
+        '
+        'DataGridTableStyle1
+        '
+        Me.DataGridTableStyle1.DataGrid = Me.Grid1
+        Me.DataGridTableStyle1.HeaderForeColor = System.Drawing.SystemColors.ControlText
+        Me.DataGridTableStyle1.MappingName = ""
+        Me.DataGridTableStyle1.RowHeadersVisible = False
+        '
+        'bsFormBrowse3
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.BtClose
+        Me.ClientSize = New System.Drawing.Size(517, 268)
+        Me.Controls.Add(Me.BtEdit)
+        Me.Controls.Add(Me.BtDelete)
+        Me.Controls.Add(Me.BtAdd)
+        Me.Controls.Add(Me.BtClose)
+        Me.Controls.Add(Me.PcUgol)
+        Me.Controls.Add(Me.BxGrid)
+        Me.MinimumSize = New System.Drawing.Size(390, 115)
+        Me.Name = "bsFormBrowse3"
+        Me.BxGrid.ResumeLayout(False)
+        CType(Me.Grid1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

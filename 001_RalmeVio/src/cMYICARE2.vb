@@ -1,0 +1,6 @@
+Imports MySql.Data.MySqlClient
+
+#Region " cPATIENTMYICARE "
+#End Region
+#Region " cPatientMyICareCollection "
+#End Region

@@ -1,0 +1,9 @@
+Partial Class vsCombo
+
+    ''' <summary>
+    ''' TxCode object
+    ''' </summary>
+    ''' <remarks></remarks>
+    Public WithEvents TxCode As TextBox
+
+End Class

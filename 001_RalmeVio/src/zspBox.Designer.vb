@@ -1,0 +1,8 @@
+Partial Class zspBox
+    Inherits UserControl
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        RemoveHandler Paint, New PaintEventHandler(AddressOf OnPaint)
+        RemoveHandler Resize, AddressOf OnResize
+    End Sub
+End Class
