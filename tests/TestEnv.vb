@@ -1,0 +1,34 @@
+Imports System.IO
+
+''' <summary>What the tests share: temporary folders, the test database and the host process.</summary>
+Public Module TestEnv
+
+    ''' <summary>The MariaDB that .ci/run starts; TEST_MYSQL overrides it.</summary>
+    Public ReadOnly Property ServerConnectionString As String
+        Get
+            Dim cs = Environment.GetEnvironmentVariable("TEST_MYSQL")
+            Return If(String.IsNullOrEmpty(cs), "Server=127.0.0.1;Port=3306;Uid=ralmevio;Pwd=ralmevio;SslMode=None;", cs)
+        End Get
+    End Property
+
+    Public Function NewFolder(ByVal name As String) As String
+        Dim p = Path.Combine(Path.GetTempPath(), "ralmevio-tests", name & "-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(p)
+        Return p
+    End Function
+
+    ''' <summary>Runs "Tests.exe job args" under Mono and returns what it wrote.</summary>
+    Public Function RunHost(ByVal job As String, ByVal ParamArray args As String()) As String
+        Dim exe = GetType(TestEnv).Assembly.Location
+        Dim psi As New ProcessStartInfo("mono", """" & exe & """ " & job & " " & String.Join(" ", args.Select(Function(a) """" & a & """"))) With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True,
+            .WorkingDirectory = Path.GetDirectoryName(exe)}
+        Using p = Process.Start(psi)
+            Dim err = p.StandardError.ReadToEndAsync()
+            Dim out = p.StandardOutput.ReadToEnd()
+            If Not p.WaitForExit(120000) Then p.Kill()
+            Return out & err.Result
+        End Using
+    End Function
+
+End Module
