@@ -17,7 +17,8 @@ Public Module Host
     Private Sub CloseMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If f.GetType().Name.Contains("MessageBox") Then
-                Console.WriteLine("MSGBOX: " & String.Join(" ", f.Controls.Cast(Of Control)().Select(Function(c) c.Text)))
+                Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Console.WriteLine("MSGBOX: " & If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
                 f.Close()
             End If
         Next
