@@ -197,6 +197,10 @@ Namespace MySql.Data.MySqlClient
                             While rd.Read()
                                 If _cancelExport Then Return False
                                 rd.GetValues(values)
+                                ' Dates are read as they are stored, so zero dates stay zero.
+                                For c As Integer = 0 To rd.FieldCount - 1
+                                    If rd.GetFieldType(c) Is GetType(DateTime) AndAlso Not rd.IsDBNull(c) Then values(c) = rd.GetMySqlDateTime(c)
+                                Next
                                 Dim row As String = "(" & String.Join(",", values.Select(Function(v) SqlValue(v))) & ")"
                                 If sb.Length > 0 AndAlso sb.Length + row.Length + 2 > ExportInfo.MaxSqlLength Then
                                     w.WriteLine(sb.Append(";").ToString())
