@@ -1,9 +1,10 @@
-' Small working replacement for MySqlBackup.NET (MySqlBackup with its ExportInfo/ImportInfo and its
-' progress and complete event args), whose build for MySql.Data is not served. Written from
-' RalmeVio's caller (FrBackup). Export writes a plain SQL dump of the connection's database: for
-' each table DROP TABLE, its SHOW CREATE TABLE and INSERT statements with escaped values. Import
-' runs the statements of such a file. Either runs on the caller's thread or, with
-' AsynchronousMode, on a thread of its own; both raise their progress and complete events.
+' Small working replacement for MySqlBackup.NET (MySqlBackup with its ExportInfo and its progress
+' and complete event args), whose build for MySql.Data is not served. Written from RalmeVio's
+' caller (FrBackup), with the members it calls. Export writes a plain SQL dump of the connection's
+' database: for each table DROP TABLE, its SHOW CREATE TABLE and INSERT statements with escaped
+' values, on the caller's thread or, with AsynchronousMode, on a thread of its own, raising its
+' progress and complete events. FrBackup restores such a file with MySqlScript; it calls no import
+' here, so the import events are declared for its handlers and never raised.
 Imports System.Globalization
 Imports System.IO
 Imports System.Text
@@ -16,11 +17,6 @@ Namespace MySql.Data.MySqlClient
         Public Property AsynchronousMode As Boolean = False
         ' Longest INSERT statement written: rows are joined into one INSERT up to this length.
         Public Property MaxSqlLength As Integer = 1024 * 1024
-    End Class
-
-    Public Class ImportInformations
-        Public Property FileName As String = ""
-        Public Property AsynchronousMode As Boolean = False
     End Class
 
     Public Class ExportProgressArg
@@ -79,7 +75,6 @@ Namespace MySql.Data.MySqlClient
 
         Public Property Connection As MySqlConnection
         Public ReadOnly Property ExportInfo As New ExportInformations
-        Public ReadOnly Property ImportInfo As New ImportInformations
 
         Private _cancelExport As Boolean = False
         Private _cancelImport As Boolean = False
@@ -92,17 +87,6 @@ Namespace MySql.Data.MySqlClient
                 t.Start()
             Else
                 RunExport()
-            End If
-        End Sub
-
-        Public Sub Import()
-            _cancelImport = False
-            If ImportInfo.AsynchronousMode Then
-                Dim t As New Thread(AddressOf RunImport)
-                t.IsBackground = True
-                t.Start()
-            Else
-                RunImport()
             End If
         End Sub
 
@@ -229,69 +213,6 @@ Namespace MySql.Data.MySqlClient
             If p = lastPercent Then Return
             lastPercent = p
             RaiseEvent ExportProgressChanged(Me, New ExportProgressArg(p))
-        End Sub
-
-        Private Sub RunImport()
-            Dim result As ImportCompleteArg.CompleteType = ImportCompleteArg.CompleteType.Completed
-            Dim err As Exception = Nothing
-            Try
-                OpenConnection()
-                If Not RunDump(File.ReadAllText(ImportInfo.FileName, Encoding.UTF8)) Then result = ImportCompleteArg.CompleteType.Canceled
-            Catch ex As Exception
-                result = ImportCompleteArg.CompleteType.Exception
-                err = ex
-            End Try
-            RaiseEvent ImportCompleted(Me, New ImportCompleteArg(result, err))
-        End Sub
-
-        ' Runs each statement of the script in turn; False when it was canceled.
-        Private Function RunDump(ByVal script As String) As Boolean
-            Dim lastPercent As Integer = -1
-            Dim start As Integer = 0
-            Dim i As Integer = 0
-            Dim quote As Char = Nothing
-            While i < script.Length
-                Dim ch As Char = script(i)
-                If quote <> Nothing Then
-                    If ch = "\"c AndAlso quote <> "`"c Then
-                        i += 1
-                    ElseIf ch = quote Then
-                        quote = Nothing
-                    End If
-                ElseIf ch = "'"c OrElse ch = """"c OrElse ch = "`"c Then
-                    quote = ch
-                ElseIf ch = "-"c AndAlso i + 1 < script.Length AndAlso script(i + 1) = "-"c Then
-                    Dim eol As Integer = script.IndexOf(vbLf, i)
-                    i = If(eol < 0, script.Length, eol)
-                ElseIf ch = "#"c Then
-                    Dim eol As Integer = script.IndexOf(vbLf, i)
-                    i = If(eol < 0, script.Length, eol)
-                ElseIf ch = "/"c AndAlso i + 1 < script.Length AndAlso script(i + 1) = "*"c Then
-                    Dim [end] As Integer = script.IndexOf("*/", i + 2, StringComparison.Ordinal)
-                    i = If([end] < 0, script.Length, [end] + 1)
-                ElseIf ch = ";"c Then
-                    If _cancelImport Then Return False
-                    RunStatement(script.Substring(start, i - start))
-                    start = i + 1
-                    Dim p As Integer = CInt(CLng(start) * 100 \ script.Length)
-                    If p <> lastPercent Then
-                        lastPercent = p
-                        RaiseEvent ImportProgressChanged(Me, New ImportProgressArg(p))
-                    End If
-                End If
-                i += 1
-            End While
-            If start < script.Length Then RunStatement(script.Substring(start))
-            If lastPercent < 100 Then RaiseEvent ImportProgressChanged(Me, New ImportProgressArg(100))
-            Return True
-        End Function
-
-        Private Sub RunStatement(ByVal sql As String)
-            If sql.Trim().Length = 0 Then Return
-            Using cmd As New MySqlCommand(sql, Connection)
-                cmd.CommandTimeout = 0
-                cmd.ExecuteNonQuery()
-            End Using
         End Sub
 
         Private Shared Function QuoteName(ByVal name As String) As String
