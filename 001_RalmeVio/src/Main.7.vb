@@ -734,7 +734,7 @@ Partial Module Main
         End Try
 
         ' The service's message in ad is logged on both success and failure.
-        If sts = MDToolbox.Status.Failure Then
+        If sts = MDToolbox.Status.Error Then
             tr("Error in eRx upload: " & ad)
             Return False
         Else
