@@ -165,6 +165,12 @@ Partial Module Main
         CANCEL = 99
     End Enum
 
+    ''' <summary>
+    ''' Home of the card-payment service (MerchantWARE, named in its proxy's namespace), opened to sign
+    ''' up while its credentials are not set.
+    ''' </summary>
+    Friend Const C_MerchantWareHouseLink As String = "http://merchantwarehouse.com/"
+
 
 #End Region
 
