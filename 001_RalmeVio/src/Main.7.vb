@@ -165,6 +165,12 @@ Partial Module Main
         CANCEL = 99
     End Enum
 
+    ''' <summary>
+    ''' Home of the card-payment service (MerchantWARE, named in its proxy's namespace), opened to sign
+    ''' up while its credentials are not set.
+    ''' </summary>
+    Friend Const C_MerchantWareHouseLink As String = "http://merchantwarehouse.com/"
+
 
 #End Region
 
@@ -734,7 +740,7 @@ Partial Module Main
         End Try
 
         ' The service's message in ad is logged on both success and failure.
-        If sts = MDToolbox.Status.Failure Then
+        If sts = MDToolbox.Status.Error Then
             tr("Error in eRx upload: " & ad)
             Return False
         Else
