@@ -1,6 +1,22 @@
 Imports System.Drawing
 Imports System.Windows.Forms
 ''' <summary>
+''' The program's button, base of every bsBt* and Bt* button. Its icon sits at the left of the
+''' caption unless a subclass or the designer places it elsewhere.
+''' </summary>
+<System.ComponentModel.DesignerCategory("code")> _
+Public Class BtZentevel
+Inherits System.Windows.Forms.Button
+    ''' <summary>
+    ''' Set by the designer; nothing reads it.
+    ''' </summary>
+    Public Property Hint As String = ""
+
+    Public Sub New()
+        ImageAlign = ContentAlignment.MiddleLeft
+    End Sub
+End Class
+''' <summary>
 ''' The ampersand marks the mnemonic, so Alt+M presses this button. Toolbar buttons are 80x40 with
 ''' the icon at TopCenter.
 ''' </summary>

@@ -1,31 +1,30 @@
-Imports RalmeVio.backsteps
 
 Partial Class FrAutoCodes
-    Inherits RalmeVio.backsteps.bsFormCloseOnly
+    Inherits RalmeVio.bsFormCloseOnly
 
     Friend WithEvents GridCMS_ICD9 As bsGrid
-    Friend WithEvents BtAdd As RalmeVio.backsteps.bsBtAdd
-    Friend WithEvents BtEdit As RalmeVio.backsteps.bsBtEdit
-    Friend WithEvents BtDelete As RalmeVio.backsteps.bsBtDelete
+    Friend WithEvents BtAdd As RalmeVio.bsBtAdd
+    Friend WithEvents BtEdit As RalmeVio.bsBtEdit
+    Friend WithEvents BtDelete As RalmeVio.bsBtDelete
     Friend WithEvents BsTabControl1 As bsTabControl
     Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
     Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
-    Friend WithEvents GridCMS_ICD10 As RalmeVio.backsteps.bsGrid
+    Friend WithEvents GridCMS_ICD10 As RalmeVio.bsGrid
     Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
-    Friend WithEvents GridUB_ICD10 As RalmeVio.backsteps.bsGrid
+    Friend WithEvents GridUB_ICD10 As RalmeVio.bsGrid
 
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FrAutoCodes))
         Me.GridCMS_ICD9 = New bsGrid()
-        Me.BtAdd = New RalmeVio.backsteps.bsBtAdd()
-        Me.BtEdit = New RalmeVio.backsteps.bsBtEdit()
-        Me.BtDelete = New RalmeVio.backsteps.bsBtDelete()
+        Me.BtAdd = New RalmeVio.bsBtAdd()
+        Me.BtEdit = New RalmeVio.bsBtEdit()
+        Me.BtDelete = New RalmeVio.bsBtDelete()
         Me.BsTabControl1 = New bsTabControl()
         Me.TabPage1 = New System.Windows.Forms.TabPage()
         Me.TabPage2 = New System.Windows.Forms.TabPage()
-        Me.GridCMS_ICD10 = New RalmeVio.backsteps.bsGrid()
+        Me.GridCMS_ICD10 = New RalmeVio.bsGrid()
         Me.TabPage3 = New System.Windows.Forms.TabPage()
-        Me.GridUB_ICD10 = New RalmeVio.backsteps.bsGrid()
+        Me.GridUB_ICD10 = New RalmeVio.bsGrid()
         CType(Me.GridCMS_ICD9, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.BsTabControl1.SuspendLayout()
         Me.TabPage1.SuspendLayout()

@@ -1,7 +1,6 @@
-Imports RalmeVio.backsteps
 
 Partial Public Class FrAutoCodes
-    Inherits RalmeVio.backsteps.bsFormCloseOnly
+    Inherits RalmeVio.bsFormCloseOnly
 
     Private dv1 As DataView
     Private dv2 As DataView

@@ -1,3 +1,4 @@
+Imports bsControls = RalmeVio
 Partial Class FrProviderAlternateAddress
 	Inherits bsFormRf
 

@@ -1,8 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Imports bsControls.bsLookUpControl
-Imports bsControls
+Imports RalmeVio.bsLookUpControl
 
 Public Class FrProviderAlternateAddress
     Inherits bsFormRf
