@@ -12,6 +12,18 @@ Inherits System.Windows.Forms.Button
     ''' </summary>
     Public Property Hint As String = ""
 
+    ''' <summary>
+    ''' The caption's color, the same as ForeColor.
+    ''' </summary>
+    Public Property TextColor As Color
+        Get
+            Return ForeColor
+        End Get
+        Set(value As Color)
+            ForeColor = value
+        End Set
+    End Property
+
     Public Sub New()
         ImageAlign = ContentAlignment.MiddleLeft
     End Sub

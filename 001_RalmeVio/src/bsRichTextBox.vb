@@ -3,6 +3,15 @@ Imports System.Windows.Forms
 Public Class bsRichTextBox
     Inherits System.Windows.Forms.RichTextBox
 
+    ''' <summary>
+    ''' The kind of text the box is for. AnyChar, the only kind the forms set, takes every
+    ''' character.
+    ''' </summary>
+    Public Enum FieldDataType
+        AnyChar
+    End Enum
+    Public Property DataType As FieldDataType = FieldDataType.AnyChar
+
     Private IsBeginShortcut As Boolean = False
     Private Shortcut As String = ""
     Private StartPosition As Integer = 0

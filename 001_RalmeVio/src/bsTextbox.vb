@@ -10,6 +10,16 @@ Public Class bsTextbox
     Inherits System.Windows.Forms.TextBox
 
     Public Event ValueChanged()
+
+    ''' <summary>
+    ''' The kind of text the box is for. AnyChar, the only kind the forms set, takes every
+    ''' character.
+    ''' </summary>
+    Public Enum FieldDataType
+        AnyChar
+    End Enum
+    Public Property DataType As FieldDataType = FieldDataType.AnyChar
+
     Private __sOldValue As String
 
     Public IsCapitalizeFirstLetter As Boolean = False  ' each first letter should be big

@@ -46,6 +46,20 @@ Public Class spCmbOtherProvider
 
 	End Function
 
+	''' <summary>
+	''' Adds a physician through the referring physician editor, whose rows are neither providers
+	''' nor rooms, and selects it when the editor closes with OK.
+	''' </summary>
+	Public Sub AddNewLookupValue(ByVal sender As Object, ByVal e As EventArgs)
+		Dim fr As New FrPhysRefEdit(0)
+		If fr.ShowDialog() = DialogResult.OK Then
+			Dim nId As Integer = fr.GetPhysID
+			ReloadData()
+			Value = nId
+		End If
+		fr.Dispose()
+	End Sub
+
 
 	''' <summary>
 	''' Read-only shadows keep the designer from overriding the values set in Initialize.

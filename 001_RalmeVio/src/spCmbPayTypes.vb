@@ -41,7 +41,7 @@ Public Class spCmbPayTypes
 			oDR = oDT.NewRow()
 			oDR("ID") = oArSt.Item(I).Id
 			oDR("ORDER") = I.ToString("05")
-			oDR("NAME") = oArSt.Item(I).Name()
+			oDR("NAME") = oArSt.Item(I).Name
 			oDT.Rows.Add(oDR)
 		Next
 

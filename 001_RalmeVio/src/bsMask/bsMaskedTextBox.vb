@@ -161,11 +161,11 @@ Public Class bsMaskedTextBox : Inherits System.Windows.Forms.TextBox
              Control.ModifierKeys)
 
             ' process the key event stroke
-            Dim code As bsMaskedReturnCode = oMask.ProcessKey(oTextData, _
+            Dim code As bsMaskedResult = oMask.ProcessKey(oTextData, _
              oKeyData, IsTxDate)
 
             ' if the return code is 0, update and return
-            If code = bsMaskedReturnCode.Success Then
+            If code = bsMaskedResult.Handled Then
 
                 ' set the text
                 Me.SetText(oTextData.Text)
@@ -197,11 +197,11 @@ Public Class bsMaskedTextBox : Inherits System.Windows.Forms.TextBox
         Dim oKeyData As New bsMaskedKeyData(e, bsMaskedEvent.KeyDown)
 
         ' process the key event stroke
-        Dim code As bsMaskedReturnCode = oMask.ProcessKey(oTextData, _
+        Dim code As bsMaskedResult = oMask.ProcessKey(oTextData, _
          oKeyData, IsTxDate)
 
         ' if the return code is 0, update and return
-        If code = bsMaskedReturnCode.Success Then
+        If code = bsMaskedResult.Handled Then
             ' set the text
             Me.SetText(oTextData.Text)
 
@@ -228,11 +228,11 @@ Public Class bsMaskedTextBox : Inherits System.Windows.Forms.TextBox
         Dim oKeyData As New bsMaskedKeyData(e, bsMaskedEvent.KeyUp)
 
         ' process the key event stroke
-        Dim code As bsMaskedReturnCode = oMask.ProcessKey(oTextData, _
+        Dim code As bsMaskedResult = oMask.ProcessKey(oTextData, _
          oKeyData, IsTxDate)
 
         ' if the return code is 0, update and return
-        If code = bsMaskedReturnCode.Success Then
+        If code = bsMaskedResult.Handled Then
             ' set the text
             Me.SetText(oTextData.Text)
 
