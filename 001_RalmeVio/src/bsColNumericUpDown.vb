@@ -12,11 +12,12 @@ Public Class bsColNumericUpDown
 End Class
 
 ''' <summary>
-''' Shows its value as text and opens a bsEditNumericUpDown for editing. A value that is no number
-''' or lies outside the control's range starts the edit at the nearest allowed number.
+''' Paints its value as text and opens a bsEditNumericUpDown for editing. A value that is no number
+''' or lies outside the control's range starts the edit at the nearest allowed number. It is no
+''' text box cell, because Mono's text box cell always edits in a text box of its own.
 ''' </summary>
 Public Class bsCellNumericUpDown
-    Inherits DataGridViewTextBoxCell
+    Inherits DataGridViewCell
 
     Public Overrides ReadOnly Property EditType As Type
         Get
@@ -24,9 +25,13 @@ Public Class bsCellNumericUpDown
         End Get
     End Property
 
-    Public Overrides ReadOnly Property ValueType As Type
+    Sub New()
+        ValueType = GetType(Integer)
+    End Sub
+
+    Public Overrides ReadOnly Property FormattedValueType As Type
         Get
-            Return GetType(Integer)
+            Return GetType(String)
         End Get
     End Property
 
@@ -38,6 +43,28 @@ Public Class bsCellNumericUpDown
         If v IsNot Nothing AndAlso IsNumeric(v) Then n = Math.Max(ctl.Minimum, Math.Min(ctl.Maximum, CDec(v)))
         ctl.Value = n
         ctl.EditingControlValueChanged = False
+    End Sub
+
+    Protected Overrides Sub Paint(graphics As Graphics, clipBounds As Rectangle, cellBounds As Rectangle, rowIndex As Integer, cellState As DataGridViewElementStates, value As Object, formattedValue As Object, errorText As String, cellStyle As DataGridViewCellStyle, advancedBorderStyle As DataGridViewAdvancedBorderStyle, paintParts As DataGridViewPaintParts)
+        Dim isSelected As Boolean = (cellState And DataGridViewElementStates.Selected) <> 0
+        If (paintParts And DataGridViewPaintParts.Background) <> 0 Then
+            Using br As New SolidBrush(If(isSelected, cellStyle.SelectionBackColor, cellStyle.BackColor))
+                graphics.FillRectangle(br, cellBounds)
+            End Using
+        End If
+        If (paintParts And DataGridViewPaintParts.Border) <> 0 Then
+            PaintBorder(graphics, clipBounds, cellBounds, cellStyle, advancedBorderStyle)
+        End If
+        If (paintParts And DataGridViewPaintParts.ContentForeground) <> 0 AndAlso formattedValue IsNot Nothing Then
+            Dim flags As TextFormatFlags = TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine
+            Select Case cellStyle.Alignment
+                Case DataGridViewContentAlignment.TopCenter, DataGridViewContentAlignment.MiddleCenter, DataGridViewContentAlignment.BottomCenter
+                    flags = flags Or TextFormatFlags.HorizontalCenter
+                Case DataGridViewContentAlignment.TopRight, DataGridViewContentAlignment.MiddleRight, DataGridViewContentAlignment.BottomRight
+                    flags = flags Or TextFormatFlags.Right
+            End Select
+            TextRenderer.DrawText(graphics, formattedValue.ToString(), cellStyle.Font, cellBounds, If(isSelected, cellStyle.SelectionForeColor, cellStyle.ForeColor), flags)
+        End If
     End Sub
 End Class
 
