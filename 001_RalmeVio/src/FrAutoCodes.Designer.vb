@@ -1,4 +1,3 @@
-
 Partial Class FrAutoCodes
     Inherits RalmeVio.bsFormCloseOnly
 

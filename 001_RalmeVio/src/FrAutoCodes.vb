@@ -1,4 +1,3 @@
-
 Partial Public Class FrAutoCodes
     Inherits RalmeVio.bsFormCloseOnly
 
