@@ -14,6 +14,8 @@ Partial Class EStatementReport
     Friend WithEvents TextBox4 As Telerik.Reporting.TextBox
     Friend WithEvents TxProvider As Telerik.Reporting.TextBox
     Private Sub InitializeComponent()
+        Dim InstanceReportSource1 As Telerik.Reporting.InstanceReportSource = New Telerik.Reporting.InstanceReportSource()
+        Dim InstanceReportSource2 As Telerik.Reporting.InstanceReportSource = New Telerik.Reporting.InstanceReportSource()
         Me.pageHeaderSection1 = New Telerik.Reporting.PageHeaderSection()
         Me.TextBox1 = New Telerik.Reporting.TextBox()
         Me.TextBox3 = New Telerik.Reporting.TextBox()
@@ -106,6 +108,8 @@ Partial Class EStatementReport
         '
         Me.SubRepTransactions.Location = New Telerik.Reporting.Drawing.PointU(New Telerik.Reporting.Drawing.Unit(5.082021713256836R, Telerik.Reporting.Drawing.UnitType.Mm), New Telerik.Reporting.Drawing.Unit(15.24200439453125R, Telerik.Reporting.Drawing.UnitType.Mm))
         Me.SubRepTransactions.Name = "SubRepTransactions"
+        InstanceReportSource1.ReportDocument = Me.EStatementTransactionReport1
+        Me.SubRepTransactions.ReportSource = InstanceReportSource1
         Me.SubRepTransactions.Size = New Telerik.Reporting.Drawing.SizeU(New Telerik.Reporting.Drawing.Unit(172.7179718017578R, Telerik.Reporting.Drawing.UnitType.Mm), New Telerik.Reporting.Drawing.Unit(5.077994346618652R, Telerik.Reporting.Drawing.UnitType.Mm))
         '
         'EStatementTransactionReport1
@@ -116,6 +120,8 @@ Partial Class EStatementReport
         '
         Me.SubRepPaynadj.Location = New Telerik.Reporting.Drawing.PointU(New Telerik.Reporting.Drawing.Unit(5.082020282745361R, Telerik.Reporting.Drawing.UnitType.Mm), New Telerik.Reporting.Drawing.Unit(20.32200050354004R, Telerik.Reporting.Drawing.UnitType.Mm))
         Me.SubRepPaynadj.Name = "SubRepPaynadj"
+        InstanceReportSource2.ReportDocument = Me.EStatementPaynAdjReport1
+        Me.SubRepPaynadj.ReportSource = InstanceReportSource2
         Me.SubRepPaynadj.Size = New Telerik.Reporting.Drawing.SizeU(New Telerik.Reporting.Drawing.Unit(172.7179718017578R, Telerik.Reporting.Drawing.UnitType.Mm), New Telerik.Reporting.Drawing.Unit(5.078997611999512R, Telerik.Reporting.Drawing.UnitType.Mm))
         '
         'EStatementPaynAdjReport1

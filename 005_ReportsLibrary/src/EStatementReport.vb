@@ -82,6 +82,7 @@ Partial Public Class EStatementReport
         ' which reads it. If that handler ran first for a row, it would pass on the previous
         ' claim's total.
         ClaimTotal = dt.Compute("SUM(UNITSCHARG)", "")
+        Me.EStatementTransactionReport1.DataSource = dt
     End Sub
 
     Private Sub TxDiagnosis_ItemDataBinding(sender As Object, e As EventArgs) Handles TxDiagnosis.ItemDataBinding
@@ -150,5 +151,6 @@ Partial Public Class EStatementReport
         ' Hands the charge total from the transactions query to the payments subreport as
         ' CLAIMTOTAL.
         Me.EStatementPaynAdjReport1.ReportParameters("CLAIMTOTAL").Value = ClaimTotal
+        Me.EStatementPaynAdjReport1.DataSource = dt
     End Sub
 End Class
