@@ -85,6 +85,14 @@ Namespace Telerik.Reporting.Drawing
     End Structure
 
     Public Class MarginsU
+        Public Sub New()
+        End Sub
+        Public Sub New(left As Unit, right As Unit, top As Unit, bottom As Unit)
+            Me.Left = left
+            Me.Right = right
+            Me.Top = top
+            Me.Bottom = bottom
+        End Sub
         Public Property Top As Unit
         Public Property Bottom As Unit
         Public Property Left As Unit

@@ -167,7 +167,6 @@ Namespace Telerik.Reporting
 
     Public Class PageHeaderSection
         Inherits ReportSectionBase
-        Public Property PrintOnFirstPage As Boolean = True
     End Class
 
     Public Class PageFooterSection
@@ -176,12 +175,10 @@ Namespace Telerik.Reporting
 
     Public Class ReportHeaderSection
         Inherits ReportSectionBase
-        Public Property PageBreak As PageBreak
     End Class
 
     Public Class ReportFooterSection
         Inherits ReportSectionBase
-        Public Property PrintAtBottom As Boolean
     End Class
 
     Public Class GroupHeaderSection
@@ -191,6 +188,8 @@ Namespace Telerik.Reporting
 
     Public Class GroupFooterSection
         Inherits ReportSectionBase
+        Public Property PageBreak As PageBreak
+        Public Property PrintAtBottom As Boolean
     End Class
 
     ''' <summary>A grouping key: a field name or an expression starting with "=".</summary>
