@@ -1,0 +1,76 @@
+Imports System.Globalization
+Imports System.Text.RegularExpressions
+Imports MySql.Data.MySqlClient
+Imports Xunit
+
+Public Class ReportsTests
+    Implements IDisposable
+
+    Private ReadOnly DbName As String = "test_reports_" & Guid.NewGuid().ToString("N").Substring(0, 12)
+    Private ReadOnly Conn As MySqlConnection
+
+    Public Sub New()
+        Using c As New MySqlConnection(TestEnv.ServerConnectionString)
+            c.Open()
+            Call New MySqlCommand("CREATE DATABASE " & DbName, c).ExecuteNonQuery()
+        End Using
+        Conn = New MySqlConnection(TestEnv.ServerConnectionString & "Database=" & DbName & ";")
+        Conn.Open()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Conn.Dispose()
+        Using c As New MySqlConnection(TestEnv.ServerConnectionString)
+            c.Open()
+            Call New MySqlCommand("DROP DATABASE IF EXISTS " & DbName, c).ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Sub Exec(ByVal sql As String)
+        Call New MySqlCommand(sql, Conn).ExecuteNonQuery()
+    End Sub
+
+    ''' <summary>What the viewer shows after RefreshReport, as FrReportsViewer does it.</summary>
+    Private Shared Function Show(ByVal report As Telerik.Reporting.Report) As String()
+        Using viewer As New Telerik.ReportViewer.WinForms.ReportViewer()
+            viewer.ReportSource = New Telerik.Reporting.InstanceReportSource With {.ReportDocument = report}
+            viewer.RefreshReport()
+            Return viewer.Controls.OfType(Of System.Windows.Forms.TextBox).Single().Lines
+        End Using
+    End Function
+
+    ''' <summary>A row pattern: its label, then used, units and the four amounts as the report formats them.</summary>
+    Private Shared Function Row(ByVal label As String, ByVal used As Integer, ByVal units As Decimal, ByVal ParamArray amounts As Decimal()) As String
+        Dim parts As New List(Of String) From {Regex.Escape(label), used.ToString(), Regex.Escape(String.Format(CultureInfo.CurrentCulture, "{0:N2}", units))}
+        parts.AddRange(amounts.Select(Function(a) Regex.Escape(String.Format(CultureInfo.CurrentCulture, "{0:C2}", a))))
+        Return String.Join("\s+", parts) & "$"
+    End Function
+
+    <Fact>
+    Public Sub ProcedureReportSumsPaidAndAdjustedPerProcedure()
+        Exec("CREATE TABLE PROCCODE (ID INT PRIMARY KEY, CODE CHAR(10), NAME VARCHAR(60))")
+        Exec("CREATE TABLE TRANSACT (ID INT PRIMARY KEY, IDCLAIMS INT, IDPROCCODE INT, SERVFROM DATE, UNITSDAYS DECIMAL(10,2), UNITSCHARG DECIMAL(12,2))")
+        Exec("CREATE TABLE PAYNADJ (ID INT PRIMARY KEY, IDCLAIMS INT, PNBTYPE INT)")
+        Exec("CREATE TABLE PAYNADJDETAILS (ID INT PRIMARY KEY, IDPAYNADJ INT, IDTRANSACT INT, AMOUNT DECIMAL(12,2))")
+        Exec("INSERT INTO PROCCODE VALUES (1,'99213','Office visit'),(2,'99214','Long visit'),(3,'90000','Not chosen')")
+        Exec("INSERT INTO TRANSACT VALUES (1,1,1,'2026-03-02',1,100),(2,1,1,'2026-03-20',2,50),(3,2,2,'2026-03-05',1,200)," &
+             "(4,3,2,'2026-04-01',1,999),(5,2,3,'2026-03-05',1,70)")
+        ' Payment 1 and adjustment 3 count; refund 4 and billed 2 do not.
+        Exec("INSERT INTO PAYNADJ VALUES (1,1,1),(2,1,3),(3,2,4),(4,1,2),(5,2,1)")
+        Exec("INSERT INTO PAYNADJDETAILS VALUES (1,1,1,60),(2,5,3,120),(3,2,1,10),(4,3,3,5),(5,4,2,50)")
+
+        Dim params As New ReportsLibrary.ProcedureReport.ReportParams With {
+            .FromDate = #3/1/2026#, .ToDate = #3/31/2026#, .Ids = "1, 2"}
+        Dim lines = Show(New ReportsLibrary.ProcedureReport(params, Conn).RunReport())
+
+        Dim row1 = lines.Single(Function(l) l.TrimStart.StartsWith("99213"))
+        Dim row2 = lines.Single(Function(l) l.TrimStart.StartsWith("99214"))
+        Dim totals = lines.Single(Function(l) l.Contains("Grand Totals:"))
+        Assert.DoesNotContain(lines, Function(l) l.Contains("90000"))
+        ' Used, units, charges, paid, adjusted, balance.
+        Assert.Matches(Row("Office visit", 2, 3, 150, 60, 10, 80), row1)
+        Assert.Matches(Row("Long visit", 1, 1, 200, 120, 0, 80), row2)
+        Assert.Matches(Row("Grand Totals:", 3, 4, 350, 180, 10, 160), totals)
+    End Sub
+
+End Class
