@@ -30,13 +30,10 @@ Public Class ReportsTests
         Call New MySqlCommand(sql, Conn).ExecuteNonQuery()
     End Sub
 
-    ''' <summary>What the viewer shows after RefreshReport, as FrReportsViewer does it.</summary>
+    ''' <summary>The lines the report shows once processed, as the viewer shows them after RefreshReport
+    ''' (the viewer control itself is left out: WinForms controls made on parallel test threads crash Mono).</summary>
     Private Shared Function Show(ByVal report As Telerik.Reporting.Report) As String()
-        Using viewer As New Telerik.ReportViewer.WinForms.ReportViewer()
-            viewer.ReportSource = New Telerik.Reporting.InstanceReportSource With {.ReportDocument = report}
-            viewer.RefreshReport()
-            Return viewer.Controls.OfType(Of System.Windows.Forms.TextBox).Single().Lines
-        End Using
+        Return New Telerik.Reporting.Processing.Report(report).Lines.ToArray()
     End Function
 
     ''' <summary>A row pattern: its label, then used, units and the four amounts as the report formats them.</summary>
@@ -72,5 +69,41 @@ Public Class ReportsTests
         Assert.Matches(Row("Long visit", 1, 1, 200, 120, 0, 80), row2)
         Assert.Matches(Row("Grand Totals:", 3, 4, 350, 180, 10, 160), totals)
     End Sub
+
+    <Fact>
+    Public Sub EStatementHandsEachClaimItsDiagnosesLinesAndTotal()
+        Exec("CREATE TABLE CLAIMS (ID INT PRIMARY KEY, IDPATIENT INT, DOS DATE, IDRENDPROV INT, IDDIAGNOS1 INT, IDDIAGNOS2 INT, " &
+             "IDDIAGNOS3 INT, IDDIAGNOS4 INT, IDDIAGNOS5 INT, IDDIAGNOS6 INT)")
+        Exec("CREATE TABLE DIAGNOS (ID INT PRIMARY KEY, CODE CHAR(10))")
+        Exec("CREATE TABLE PHYS (ID INT PRIMARY KEY, CODE CHAR(10), LASTNAME CHAR(30), FIRSTNAME CHAR(30))")
+        Exec("CREATE TABLE PROCCODE (ID INT PRIMARY KEY, CODE CHAR(10), NAME VARCHAR(60))")
+        Exec("CREATE TABLE TRANSACT (ID INT PRIMARY KEY, IDCLAIMS INT, IDPROCCODE INT, SERVFROM DATE, SERVTO DATE, UNITSCHARG DECIMAL(12,2))")
+        Exec("CREATE TABLE PAYNADJ (ID INT PRIMARY KEY, IDCLAIMS INT, PNBTYPE INT, PNBDATE DATE, AMOUNT DECIMAL(12,2))")
+        Exec("INSERT INTO DIAGNOS VALUES (1,'J01'),(2,'R05')")
+        Exec("INSERT INTO PHYS VALUES (1,'DR1','House','Greg')")
+        Exec("INSERT INTO PROCCODE VALUES (1,'99213','Office visit'),(2,'87880','Strep test')")
+        Exec("INSERT INTO CLAIMS VALUES (2,1,'2026-03-02',1,1,NULL,2,NULL,NULL,NULL),(3,1,'2026-03-09',1,2,NULL,NULL,NULL,NULL,NULL)")
+        Exec("INSERT INTO TRANSACT VALUES (1,2,1,'2026-03-02','2026-03-02',100),(2,2,2,'2026-03-02','2026-03-02',40),(3,3,1,'2026-03-09','2026-03-09',75)")
+        Exec("INSERT INTO PAYNADJ VALUES (1,2,1,'2026-03-20',60),(2,2,3,'2026-03-20',20),(3,2,2,'2026-03-03',140)")
+
+        Dim lines = Show(New ReportsLibrary.EStatementReport(New ReportsLibrary.EStatementReport.ReportParams, Conn).RunReport())
+
+        ' Claims come newest first; each claim's lines, payments and total sit under it.
+        Dim text = String.Join(vbLf, lines)
+        Dim claim3 = text.IndexOf("Diagnosis: R05" & vbLf), claim2 = text.IndexOf("Diagnosis: J01, R05" & vbLf)
+        Assert.True(claim3 >= 0 AndAlso claim2 > claim3, text)
+        Dim second = lines.Skip(text.Substring(0, claim2).Count(Function(c) c = vbLf(0))).ToArray()
+        Dim first = lines.Take(text.Substring(0, claim2).Count(Function(c) c = vbLf(0))).ToArray()
+        Assert.Contains(first, Function(l) l.Contains("Claim Total:") AndAlso l.EndsWith(Money(75)))
+        Assert.Contains(second, Function(l) l.Contains("Strep test") AndAlso l.EndsWith(Money(40)))
+        Assert.Contains(second, Function(l) l.Contains("Payment") AndAlso l.EndsWith(Money(60)))
+        Assert.Contains(second, Function(l) l.Contains("Adjustment") AndAlso l.EndsWith(Money(20)))
+        Assert.DoesNotContain(second, Function(l) l.Contains("Billed"))
+        Assert.Contains(second, Function(l) l.Contains("Claim Total:") AndAlso l.EndsWith(Money(140)))
+    End Sub
+
+    Private Shared Function Money(ByVal d As Decimal) As String
+        Return String.Format(CultureInfo.CurrentCulture, "{0:C2}", d)
+    End Function
 
 End Class

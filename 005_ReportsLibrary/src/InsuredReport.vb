@@ -31,7 +31,8 @@ Partial Public Class InsuredReport
     Private Function LoadData() As DataTable
         Dim dt As New DataTable
         ' A patient matches when the insurance is active as primary, secondary, tertiary or
-        ' independent; IDNO is the primary coverage's member ID, blank when the match is elsewhere.
+        ' independent; IDNO is the member ID of the patient's active primary coverage, blank when
+        ' there is none.
         Dim sSQL As String = "SELECT P1.ID, P1.PAN, CONCAT(TRIM(P1.LASTNAME), ', ', TRIM(P1.FIRSTNAME)) AS PATIENTNAME, " &
             "P2.SSN, P2.HOMEPHONE, P2.WORKPHONE, IFNULL(PINS.IDNO, '') AS IDNO, P2.BALANCE " &
             "FROM PATIENT1 P1 INNER JOIN PATIENT2 P2 ON P2.ID = P1.ID " &

@@ -1,8 +1,9 @@
 ' Stand-in for the Telerik report viewer control (Telerik.ReportViewer.WinForms.dll), with only the
 ' members the project's forms use. Written from the project's callers, not a renderer: RefreshReport
 ' processes the report of its ReportSource through the Telerik.Reporting stand-in (NeedDataSource,
-' ItemDataBinding, the items' values) and shows it as plain text lines, one a section, with the data
-' source rows in a grid below. Print raises PrintBegin and prints those lines.
+' ItemDataBinding, the items' values) and shows it as plain text lines, a line for each row of items
+' in each section, with the data source rows in a grid below. Print raises PrintBegin and prints
+' those lines.
 Imports System.ComponentModel
 Imports System.Drawing.Printing
 
@@ -16,7 +17,7 @@ Namespace Telerik.ReportViewer.WinForms
     Public Class ReportViewer
         Inherits UserControl
 
-        Private ReadOnly TxReport As New System.Windows.Forms.TextBox
+        Private ReadOnly LbReport As New ListBox
         Private ReadOnly GrRows As New DataGridView
         Private ReadOnly TsTools As New ToolStrip
         Private mZoomPercent As Integer = 100
@@ -30,19 +31,18 @@ Namespace Telerik.ReportViewer.WinForms
         Public Event PrintBegin As CancelEventHandler
 
         Public Sub New()
-            TxReport.Multiline = True
-            TxReport.ReadOnly = True
-            TxReport.WordWrap = False
-            TxReport.ScrollBars = ScrollBars.Both
-            TxReport.Dock = DockStyle.Fill
-            TxReport.Font = New System.Drawing.Font(FontFamily.GenericMonospace, 9)
+            LbReport.IntegralHeight = False
+            LbReport.HorizontalScrollbar = True
+            LbReport.SelectionMode = SelectionMode.None
+            LbReport.Dock = DockStyle.Fill
+            LbReport.Font = New System.Drawing.Font(FontFamily.GenericMonospace, 9)
             GrRows.Dock = DockStyle.Bottom
             GrRows.Height = 160
             GrRows.ReadOnly = True
             GrRows.AllowUserToAddRows = False
             TsTools.Items.Add("Refresh", Nothing, Sub(s, e) RefreshReport())
             TsTools.Items.Add("Print", Nothing, Sub(s, e) PrintReport())
-            Controls.Add(TxReport)
+            Controls.Add(LbReport)
             Controls.Add(GrRows)
             Controls.Add(TsTools)
         End Sub
@@ -53,7 +53,7 @@ Namespace Telerik.ReportViewer.WinForms
             End Get
             Set(value As Integer)
                 mZoomPercent = value
-                TxReport.Font = New System.Drawing.Font(FontFamily.GenericMonospace, CSng(9 * value / 100))
+                LbReport.Font = New System.Drawing.Font(FontFamily.GenericMonospace, CSng(9 * value / 100))
             End Set
         End Property
 
@@ -76,7 +76,8 @@ Namespace Telerik.ReportViewer.WinForms
                     GrRows.DataSource = Nothing
                 End Try
             End If
-            TxReport.Text = String.Join(Environment.NewLine, mLines)
+            LbReport.Items.Clear()
+            LbReport.Items.AddRange(mLines.ToArray)
         End Sub
 
         ''' <summary>Prints the shown lines on the default printer, after PrintBegin.</summary>
@@ -94,9 +95,9 @@ Namespace Telerik.ReportViewer.WinForms
 
         Private Sub PrintPage(sender As Object, e As PrintPageEventArgs)
             Dim y As Single = e.MarginBounds.Top
-            Dim h As Single = TxReport.Font.GetHeight(e.Graphics)
+            Dim h As Single = LbReport.Font.GetHeight(e.Graphics)
             While mPrintLine < mLines.Count AndAlso y + h <= e.MarginBounds.Bottom
-                e.Graphics.DrawString(mLines(mPrintLine), TxReport.Font, Brushes.Black, e.MarginBounds.Left, y)
+                e.Graphics.DrawString(mLines(mPrintLine), LbReport.Font, Brushes.Black, e.MarginBounds.Left, y)
                 y += h
                 mPrintLine += 1
             End While

@@ -158,7 +158,9 @@ Namespace Telerik.Reporting.Drawing
 
     Public Class Style
         Private mVisible As Boolean = True
+        Private mColor As System.Drawing.Color
         Friend IsVisibleSet As Boolean
+        Friend IsColorSet As Boolean
 
         Public ReadOnly Property BorderStyle As New BorderStyle
         Public ReadOnly Property BorderWidth As New BorderWidth
@@ -166,6 +168,14 @@ Namespace Telerik.Reporting.Drawing
         Public ReadOnly Property Font As New Font
         Public Property BackgroundColor As System.Drawing.Color
         Public Property Color As System.Drawing.Color
+            Get
+                Return mColor
+            End Get
+            Set(value As System.Drawing.Color)
+                mColor = value
+                IsColorSet = True
+            End Set
+        End Property
         Public Property TextAlign As HorizontalAlign
         Public Property VerticalAlign As VerticalAlign
 

@@ -119,8 +119,6 @@ Namespace Telerik.Reporting.Processing
         End Class
 
         Friend ReadOnly Lines As New List(Of String)
-        ''' <summary>Each text item's name and shown text, in the order they were processed.</summary>
-        Friend ReadOnly Values As New List(Of KeyValuePair(Of String, String))
         Friend ReadOnly Rows As List(Of DataObject)
 
         Friend Sub New(definition As Telerik.Reporting.Report)
@@ -135,12 +133,6 @@ Namespace Telerik.Reporting.Processing
             RenderSections(Of ReportFooterSection)(definition, all)
             RenderSections(Of PageFooterSection)(definition, all)
         End Sub
-
-        Friend ReadOnly Property Text As String
-            Get
-                Return String.Join(Environment.NewLine, Lines)
-            End Get
-        End Property
 
         Private Sub RenderSections(Of T As ReportSectionBase)(definition As Telerik.Reporting.Report, scope As Scope)
             For Each s As Telerik.Reporting.ReportItemBase In definition.Items
@@ -203,7 +195,7 @@ Namespace Telerik.Reporting.Processing
             Dim current As Integer = Integer.MinValue
             For Each c As Cell In byTop.OrderBy(Function(k) lineOf(k)).ThenBy(Function(k) k.X)
                 If current <> Integer.MinValue AndAlso lineOf(c) <> current Then
-                    Lines.Add(line.ToString.TrimEnd)
+                    If line.ToString.Trim.Length > 0 Then Lines.Add(line.ToString.TrimEnd)
                     line.Clear()
                 End If
                 current = lineOf(c)
@@ -233,7 +225,6 @@ Namespace Telerik.Reporting.Processing
                 If TypeOf it Is TextItemBase Then
                     Dim tb = CType(it, TextItemBase)
                     Dim text As String = FormatValue(tb, scope)
-                    Values.Add(New KeyValuePair(Of String, String)(tb.Name, text))
                     cells.Add(New Cell With {.X = x, .Y = y, .Text = text})
                 ElseIf TypeOf it Is Table Then
                     Dim tbl = CType(it, Table)
@@ -254,7 +245,6 @@ Namespace Telerik.Reporting.Processing
                         For Each l As String In inner.Lines
                             subLines.Add("    " & l)
                         Next
-                        Values.AddRange(inner.Values)
                     End If
                 Else
                     CollectItems(it.Items, x, y, scope, cells, subLines)
@@ -262,10 +252,14 @@ Namespace Telerik.Reporting.Processing
             Next
         End Sub
 
-        ''' <summary>True when a formatting rule that hides the item has all its filters holding.</summary>
+        ''' <summary>True when a formatting rule that hides the item, or paints its text in its background
+        ''' colour (white when none is set), has all its filters holding.</summary>
         Private Shared Function IsHidden(item As ReportItem, scope As Scope) As Boolean
+            Dim back As Color = If(item.Style.BackgroundColor.IsEmpty, Color.White, item.Style.BackgroundColor)
             For Each rule As Drawing.FormattingRule In item.ConditionalFormatting
-                If rule.Style.IsVisibleSet AndAlso Not rule.Style.Visible AndAlso Matches(rule.Filters, scope) Then Return True
+                Dim hides As Boolean = (rule.Style.IsVisibleSet AndAlso Not rule.Style.Visible) OrElse
+                                       (rule.Style.IsColorSet AndAlso rule.Style.Color.ToArgb = back.ToArgb)
+                If hides AndAlso Matches(rule.Filters, scope) Then Return True
             Next
             Return False
         End Function
