@@ -10,7 +10,6 @@ Imports System.Drawing.Printing
 Namespace Telerik.ReportViewer.WinForms
 
     Public Enum ViewMode
-        Interactive
         PrintPreview
     End Enum
 
@@ -25,7 +24,7 @@ Namespace Telerik.ReportViewer.WinForms
         Private mPrintLine As Integer
 
         Public Property ReportSource As Telerik.Reporting.ReportSource
-        Public Property ViewMode As ViewMode = ViewMode.Interactive
+        Public Property ViewMode As ViewMode
 
         ''' <summary>Raised before printing; setting Cancel stops the print.</summary>
         Public Event PrintBegin As CancelEventHandler

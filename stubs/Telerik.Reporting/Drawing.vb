@@ -5,12 +5,10 @@
 Namespace Telerik.Reporting.Drawing
 
     Public Enum UnitType
-        Pixel
-        Point
-        Pica
         Inch
-        Mm
         Cm
+        Mm
+        Point
     End Enum
 
     ''' <summary>A length with its unit, as the report designer writes it.</summary>
@@ -22,18 +20,6 @@ Namespace Telerik.Reporting.Drawing
             mValue = value
             mType = type
         End Sub
-
-        Public ReadOnly Property Value As Double
-            Get
-                Return mValue
-            End Get
-        End Property
-
-        Public ReadOnly Property Type As UnitType
-            Get
-                Return mType
-            End Get
-        End Property
 
         Public Shared Function Inch(value As Double) As Unit
             Return New Unit(value, UnitType.Inch)
@@ -51,16 +37,14 @@ Namespace Telerik.Reporting.Drawing
             Return New Unit(value, UnitType.Point)
         End Function
 
-        ''' <summary>The length in inches (pixels at 96 per inch).</summary>
+        ''' <summary>The length in inches.</summary>
         Friend ReadOnly Property Inches As Double
             Get
                 Select Case mType
                     Case UnitType.Inch : Return mValue
                     Case UnitType.Cm : Return mValue / 2.54
                     Case UnitType.Mm : Return mValue / 25.4
-                    Case UnitType.Point : Return mValue / 72
-                    Case UnitType.Pica : Return mValue / 6
-                    Case Else : Return mValue / 96
+                    Case Else : Return mValue / 72
                 End Select
             End Get
         End Property
@@ -103,10 +87,8 @@ Namespace Telerik.Reporting.Drawing
         None
         Solid
         Dashed
-        Dotted
         [Double]
         Groove
-        Ridge
         Inset
         WindowInset
         Outset
@@ -116,13 +98,11 @@ Namespace Telerik.Reporting.Drawing
         Left
         Center
         Right
-        Justify
     End Enum
 
     Public Enum VerticalAlign
         Top
         Middle
-        Bottom
     End Enum
 
     Public Class BorderStyle
@@ -135,15 +115,9 @@ Namespace Telerik.Reporting.Drawing
 
     Public Class BorderWidth
         Public Property [Default] As Unit
-        Public Property Top As Unit
-        Public Property Bottom As Unit
-        Public Property Left As Unit
-        Public Property Right As Unit
     End Class
 
     Public Class Padding
-        Public Property Top As Unit
-        Public Property Bottom As Unit
         Public Property Left As Unit
         Public Property Right As Unit
     End Class
@@ -153,7 +127,6 @@ Namespace Telerik.Reporting.Drawing
         Public Property Size As Unit = Unit.Point(10)
         Public Property Bold As Boolean
         Public Property Italic As Boolean
-        Public Property Underline As Boolean
     End Class
 
     Public Class Style
@@ -201,9 +174,7 @@ Namespace Telerik.Reporting.Drawing
 
     Public Class TypeSelector
         Implements ISelector
-        Public ReadOnly Property Type As Type
         Public Sub New(type As Type)
-            Me.Type = type
         End Sub
     End Class
 
@@ -217,18 +188,11 @@ End Namespace
 Namespace Telerik.Reporting.Drawing.Shapes
 
     Public Enum LineDirection
-        NS
         EW
-        NE
-        NW
     End Enum
 
     Public Class LineShape
-        Public Property Direction As LineDirection
-        Public Sub New()
-        End Sub
         Public Sub New(direction As LineDirection)
-            Me.Direction = direction
         End Sub
     End Class
 

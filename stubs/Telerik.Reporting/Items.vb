@@ -17,18 +17,6 @@ Namespace Telerik.Reporting
         End Sub
     End Class
 
-    Public Class ReportItemCollection
-        Inherits ItemList(Of ReportItemBase)
-        Private ReadOnly mOwner As ReportItemBase
-        Friend Sub New(owner As ReportItemBase)
-            mOwner = owner
-        End Sub
-        Protected Overrides Sub InsertItem(index As Integer, item As ReportItemBase)
-            MyBase.InsertItem(index, item)
-            If item IsNot Nothing Then item.Parent = mOwner
-        End Sub
-    End Class
-
     <Flags>
     Public Enum AnchoringStyles
         None = 0
@@ -40,41 +28,25 @@ Namespace Telerik.Reporting
 
     Public Enum PageBreak
         None
-        Before
         After
-        BeforeAndAfter
     End Enum
 
     Public Enum GroupKeepTogether
         None
-        FirstDetail
         All
     End Enum
 
     Public Class ReportItemBase
-        Implements System.ComponentModel.IComponent
-
         Public Property Name As String = ""
         Public Property Visible As Boolean = True
         Public ReadOnly Property Style As New Style
-        Public ReadOnly Property Items As ReportItemCollection
-        Public Property Parent As ReportItemBase
+        Public ReadOnly Property Items As New ItemList(Of ReportItemBase)
 
         ''' <summary>Raised for each data row the item is processed for; sender is the Processing item.</summary>
         Public Event ItemDataBinding As EventHandler
 
-        Public Sub New()
-            Items = New ReportItemCollection(Me)
-        End Sub
-
         Friend Sub RaiseItemDataBinding(processingItem As Processing.ReportItemBase)
             RaiseEvent ItemDataBinding(processingItem, EventArgs.Empty)
-        End Sub
-
-        Public Property Site As System.ComponentModel.ISite Implements System.ComponentModel.IComponent.Site
-        Public Event Disposed As EventHandler Implements System.ComponentModel.IComponent.Disposed
-        Public Sub Dispose() Implements IDisposable.Dispose
-            RaiseEvent Disposed(Me, EventArgs.Empty)
         End Sub
     End Class
 
@@ -194,7 +166,7 @@ Namespace Telerik.Reporting
 
     ''' <summary>A grouping key: a field name or an expression starting with "=".</summary>
     Public Class Grouping
-        Public Property Expression As String
+        Friend ReadOnly Expression As String
         Public Sub New(expression As String)
             Me.Expression = expression
         End Sub
@@ -210,17 +182,14 @@ Namespace Telerik.Reporting
 
     Public Enum FilterOperator
         Equal
-        NotEqual
     End Enum
 
     ''' <summary>A condition: Expression compared with Value (either may be "=expression").</summary>
     Public Class Filter
-        Public Property Expression As String
-        Public Property [Operator] As FilterOperator
-        Public Property Value As String
+        Friend ReadOnly Expression As String
+        Friend ReadOnly Value As String
         Public Sub New(expression As String, op As FilterOperator, value As String)
             Me.Expression = expression
-            Me.Operator = op
             Me.Value = value
         End Sub
     End Class
@@ -230,11 +199,8 @@ Namespace Telerik.Reporting
     End Class
 
     Public Enum ReportParameterType
-        [String]
-        [Integer]
-        Float
-        [Boolean]
         DateTime
+        Float
     End Enum
 
     Public Class ReportParameter
@@ -242,7 +208,6 @@ Namespace Telerik.Reporting
         Public Property Text As String = ""
         Public Property Type As ReportParameterType
         Public Property Value As Object
-        Public Property Visible As Boolean
     End Class
 
     Public Class ReportParameterCollection

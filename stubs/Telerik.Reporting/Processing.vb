@@ -268,9 +268,7 @@ Namespace Telerik.Reporting.Processing
             For Each f As Filter In filters
                 Dim left As Object = Evaluate(f.Expression, scope, True)
                 Dim right As Object = Evaluate(f.Value, scope, False)
-                Dim eq As Boolean = Expression.AreEqual(left, right)
-                If f.Operator = FilterOperator.Equal AndAlso Not eq Then Return False
-                If f.Operator = FilterOperator.NotEqual AndAlso eq Then Return False
+                If Not Expression.AreEqual(left, right) Then Return False
             Next
             Return True
         End Function
