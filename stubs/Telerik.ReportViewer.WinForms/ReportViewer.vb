@@ -3,7 +3,7 @@
 ' processes the report of its ReportSource through the Telerik.Reporting stand-in (NeedDataSource,
 ' ItemDataBinding, the items' values) and shows it as plain text lines, a line for each row of items
 ' in each section, with the data source rows in a grid below. Print raises PrintBegin and prints
-' those lines.
+' those lines on the printer chosen in a print dialog.
 Imports System.ComponentModel
 Imports System.Drawing.Printing
 
@@ -79,13 +79,15 @@ Namespace Telerik.ReportViewer.WinForms
             LbReport.Items.AddRange(mLines.ToArray)
         End Sub
 
-        ''' <summary>Prints the shown lines on the default printer, after PrintBegin.</summary>
+        ''' <summary>After PrintBegin, prints the shown lines on the printer chosen in the print dialog.</summary>
         Private Sub PrintReport()
             Dim e As New CancelEventArgs
             RaiseEvent PrintBegin(Me, e)
             If e.Cancel Then Return
-            Using doc As New PrintDocument
+            Using doc As New PrintDocument, dlg As New PrintDialog With {.UseEXDialog = True}
                 doc.DocumentName = "Report"
+                dlg.Document = doc
+                If dlg.ShowDialog(Me) <> DialogResult.OK Then Return
                 mPrintLine = 0
                 AddHandler doc.PrintPage, AddressOf PrintPage
                 doc.Print()
