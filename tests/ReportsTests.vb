@@ -39,7 +39,7 @@ Public Class ReportsTests
     ''' <summary>A row pattern: its label, then used, units and the four amounts as the report formats them.</summary>
     Private Shared Function Row(ByVal label As String, ByVal used As Integer, ByVal units As Decimal, ByVal ParamArray amounts As Decimal()) As String
         Dim parts As New List(Of String) From {Regex.Escape(label), used.ToString(), Regex.Escape(String.Format(CultureInfo.CurrentCulture, "{0:N2}", units))}
-        parts.AddRange(amounts.Select(Function(a) Regex.Escape(String.Format(CultureInfo.CurrentCulture, "{0:C2}", a))))
+        parts.AddRange(amounts.Select(Function(a) Regex.Escape(Money(a))))
         Return String.Join("\s+", parts) & "$"
     End Function
 
@@ -89,11 +89,10 @@ Public Class ReportsTests
         Dim lines = Show(New ReportsLibrary.EStatementReport(New ReportsLibrary.EStatementReport.ReportParams, Conn).RunReport())
 
         ' Claims come newest first; each claim's lines, payments and total sit under it.
-        Dim text = String.Join(vbLf, lines)
-        Dim claim3 = text.IndexOf("Diagnosis: R05" & vbLf), claim2 = text.IndexOf("Diagnosis: J01, R05" & vbLf)
-        Assert.True(claim3 >= 0 AndAlso claim2 > claim3, text)
-        Dim second = lines.Skip(text.Substring(0, claim2).Count(Function(c) c = vbLf(0))).ToArray()
-        Dim first = lines.Take(text.Substring(0, claim2).Count(Function(c) c = vbLf(0))).ToArray()
+        Dim at3 = Array.FindIndex(lines, Function(l) l.Trim = "Diagnosis: R05")
+        Dim at2 = Array.FindIndex(lines, Function(l) l.Trim = "Diagnosis: J01, R05")
+        Assert.InRange(at3, 0, at2 - 1)
+        Dim first = lines.Take(at2).ToArray(), second = lines.Skip(at2).ToArray()
         Assert.Contains(first, Function(l) l.Contains("Claim Total:") AndAlso l.EndsWith(Money(75)))
         Assert.Contains(second, Function(l) l.Contains("Strep test") AndAlso l.EndsWith(Money(40)))
         Assert.Contains(second, Function(l) l.Contains("Payment") AndAlso l.EndsWith(Money(60)))

@@ -108,7 +108,7 @@ Namespace Telerik.Reporting.Processing
         End Function
     End Class
 
-    ''' <summary>A processed report: the lines of text it shows and the values of its items.</summary>
+    ''' <summary>A processed report: the lines of text it shows and its data rows.</summary>
     Public Class Report
         Inherits ReportItemBase
 
