@@ -30,7 +30,7 @@ Partial Module Main
     Friend LicenseMachineCode As String
     Friend LC_UB04 As Boolean
     Friend CRetVal As String
-    Friend C_OK As String
+    Friend C_OK As String = "OK"
     Friend LsIsClaimUB04 As Boolean
 
     Friend C_ZENTEVEL As String
@@ -38,7 +38,7 @@ Partial Module Main
     Friend RF As RunnedForms
     Friend DemoModeDays As Integer
     Private EvaluationLoginDatabaseName As String
-    Private EvaluationLoginPersistSelection As Boolean
+    Friend EvaluationLoginPersistSelection As Boolean
     Private EvaluationStartupMode As EvaluationStartupIntent
 
     ''' <summary>
@@ -436,7 +436,7 @@ Partial Module Main
     ''' against the new connection. After reconnecting, SysInfo and the identity are reloaded in
     ''' that order.
     ''' </summary>
-    Private Function SwitchToEvaluationDatabase(ByVal databaseName As String, ByVal persistSelection As Boolean) As Boolean
+    Friend Function SwitchToEvaluationDatabase(ByVal databaseName As String, ByVal persistSelection As Boolean) As Boolean
         Try
             If String.Compare(DbName.Trim, databaseName.Trim, True) <> 0 Then
                 SamplePracticeGuard.Clear()
