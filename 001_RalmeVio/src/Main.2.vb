@@ -938,6 +938,6 @@ Partial Module Main
     ''' <summary>
     ''' Caption for the file copy and delete error dialogs.
     ''' </summary>
-    Friend C_MED As String
+    Friend C_MED As String = "RalmeVio PM"
 
 End Module

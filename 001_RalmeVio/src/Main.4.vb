@@ -24,7 +24,7 @@ Partial Module Main
     Friend SI As SysInfo
 
     Friend DbName As String
-    Friend pcFullVersion As String
+    Friend pcFullVersion As String = My.Application.Info.Version.ToString
 
     Friend IsDemoMode As Boolean
     Friend LicenseMachineCode As String
@@ -33,7 +33,7 @@ Partial Module Main
     Friend C_OK As String = "OK"
     Friend LsIsClaimUB04 As Boolean
 
-    Friend C_ZENTEVEL As String
+    Friend C_ZENTEVEL As String = "RalmeVio PM"
 
     Friend RF As RunnedForms
     Friend DemoModeDays As Integer

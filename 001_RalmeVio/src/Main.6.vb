@@ -25,7 +25,7 @@ Partial Module Main
 
 	Friend EMPTYDATE2 As Date
 	Friend ScrDpi As Double
-	Friend MonthsShort() As String
+	Friend MonthsShort() As String = {"", "Jan", "Feb", "Mar", "Apr", "May", "Jun", "Jul", "Aug", "Sep", "Oct", "Nov", "Dec"}
 
 #End Region
 
@@ -202,7 +202,7 @@ Partial Module Main
 	''' <summary>
 	''' For example "Mon 03/04/2024".
 	''' </summary>
-	Friend Function GetDateAsDdd_224(ByVal dDate As Date) As String
+	Friend Function GetDateAsDdd(ByVal dDate As Date) As String
 		Return GetShortDayOfWeek(dDate) + " " + GetDateAsString224(dDate)
 	End Function
 

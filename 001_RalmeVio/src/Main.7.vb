@@ -170,10 +170,10 @@ Partial Module Main
 
 #Region "VARIABLES"
 
-    Friend CN_PRIMARY_1 As Integer
-    Friend CN_SECONDARY_2 As Integer
-    Friend CN_TERTIARY_6 As Integer
-    Friend CN_INDEPENDENT_7 As Integer
+    Friend Const CN_PRIMARY_1 As Integer = 1
+    Friend Const CN_SECONDARY_2 As Integer = 2
+    Friend Const CN_TERTIARY_6 As Integer = 6
+    Friend Const CN_INDEPENDENT_7 As Integer = 7
 
     Friend Enum SchTypes
         Day = 1

@@ -385,7 +385,7 @@ Class Menu : Implements IDisposable
             Case Mn_Holiday
                 Main.WaitShow() : Dim FrHD As New FrHolidays : Main.RF.Run(FrHD)
             Case Mn_VisitTemplate
-                Dim FrVT As New FrVisitTemplates : Main.RF.Run(FrVT)
+                Dim FrVT As New FrAutoCodes : Main.RF.Run(FrVT)
 
                 'Reports
             Case Mn_RptAdjust
