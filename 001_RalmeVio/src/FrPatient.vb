@@ -344,6 +344,14 @@ Public Class FrPatient
 
     If Not System.IO.File.Exists(filePath) Then Return Nothing
 
+    Return RenderSvgButtonImage(filePath, iconSize, overrideColor)
+  End Function
+
+  ''' <summary>
+  ''' Draws the SVG through WPF. Kept out of LoadSvgButtonImage so the PNG path above never loads
+  ''' WPF, which is only compiled in when this runs.
+  ''' </summary>
+  Private Function RenderSvgButtonImage(filePath As String, iconSize As Integer, overrideColor As Color?) As Image
     Dim document As New Xml.XmlDocument()
     document.Load(filePath)
 
