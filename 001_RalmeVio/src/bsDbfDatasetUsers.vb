@@ -391,7 +391,7 @@ Public Class bsDbfDatasetUsers
     Private Function processUserCrypto(ByRef data() As Byte, ByRef processor As System.Security.Cryptography.ICryptoTransform) As Byte()
 
         Dim ms As New IO.MemoryStream
-        Dim cryptoStream As New Security.Cryptography.CryptoStream(ms, processor, System.Security.Cryptography.CryptoStreamMode.Write)
+        Dim cryptoStream As New System.Security.Cryptography.CryptoStream(ms, processor, System.Security.Cryptography.CryptoStreamMode.Write)
         cryptoStream.Write(data, 0, data.Length)
         cryptoStream.FlushFinalBlock()
         Return ms.ToArray
