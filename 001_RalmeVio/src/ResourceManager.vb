@@ -27,18 +27,23 @@ Friend Class ResourceManager
     Friend Function GetImage(ByVal sName As String) As Image
         Dim oStream As Stream = GetFileAsStream(sName)
         If oStream Is Nothing Then Return Nothing
+        ' GDI+ reads the picture from its stream while it lives, so it gets a stream of its own.
+        Dim oMemory As New MemoryStream()
         Using oStream
-            If sName.EndsWith(".ICO", StringComparison.OrdinalIgnoreCase) Then
-                Using oIcon As New Icon(oStream)
+            oStream.CopyTo(oMemory)
+        End Using
+        oMemory.Position = 0
+        If sName.EndsWith(".ICO", StringComparison.OrdinalIgnoreCase) Then
+            ' An icon whose frames GDI+'s Icon cannot read (e.g. PNG frames) is read as an image.
+            Try
+                Using oIcon As New Icon(oMemory)
                     Return oIcon.ToBitmap()
                 End Using
-            End If
-            ' GDI+ reads the picture from its stream while it lives, so it gets a stream of its own.
-            Dim oMemory As New MemoryStream()
-            oStream.CopyTo(oMemory)
-            oMemory.Position = 0
-            Return Image.FromStream(oMemory)
-        End Using
+            Catch ex As ArgumentException
+                oMemory.Position = 0
+            End Try
+        End If
+        Return Image.FromStream(oMemory)
     End Function
 
 End Class
