@@ -681,10 +681,10 @@ Partial Class FrMain
 
         Me.SuspendLayout()
 
-        If oCurScreenOptions.IsMedEffectLogoImage Then
-            oCurScreenOptions.MedEffectLogoX = 8
+        If oCurScreenOptions.IsSelleRexLogoImage Then
+            oCurScreenOptions.SelleRexLogoX = 8
             ' Example: client height 600 and a 50 px logo give Y = 600 - 50 - 10 = 540.
-            oCurScreenOptions.MedEffectLogoY = GetClientHeight() - oCurScreenOptions.MedEffectLogoImage.Height - 10
+            oCurScreenOptions.SelleRexLogoY = GetClientHeight() - oCurScreenOptions.SelleRexLogoImage.Height - 10
         End If
         If Main.IsDemoTutorial Then
         End If

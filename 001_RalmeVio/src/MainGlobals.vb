@@ -42,8 +42,6 @@ Partial Module Main
     Friend IsNotDesign As Boolean = True
     Friend IsDiagLock As Boolean
     Friend IsIgnoreWarning As Boolean
-    Friend IsNeedMoveDataPatients As Boolean
-    Friend IsNeedFillEmptyReferring As Boolean
     Friend IsTableInsurDetailsExist As Boolean
     Friend IsTablePatient2Exist As Boolean
     Friend Is15MinIncToDo As Boolean
