@@ -582,19 +582,19 @@ Partial Class FrMain
     Friend Sub RunFormExtAPI(nModule As ExtAPI.ZENTEVEL.IExtAPI.ModuleCode)
 
         Select Case nModule
-            Case ExtAPI.ZENTEVEL.IExtAPI.ModuleCode.Patient ' ("Patients")
+            Case ExtAPI.ZENTEVEL.IExtAPI.ModuleCode.Patients ' ("Patients")
                 MenuMain.Add0ItemAtPos(E_MN.Patient, "&Patients Data", Shortcut.None, Nothing, 1)
                 Main.WaitShow()
                 Dim F3 As FrPatient = New FrPatient
                 HideRcmAlertForWorkForm()
                 Main.RF.Run(F3)
-            Case ExtAPI.ZENTEVEL.IExtAPI.ModuleCode.Provider ' ("Providers")
+            Case ExtAPI.ZENTEVEL.IExtAPI.ModuleCode.Providers ' ("Providers")
                 MenuMain.Add0ItemAtPos(E_MN.Provider, "&Providers", Shortcut.None, Nothing, 1)
                 Main.WaitShow()
                 Dim F18 As FrProviders = New FrProviders
                 HideRcmAlertForWorkForm()
                 Main.RF.Run(F18)
-            Case ExtAPI.ZENTEVEL.IExtAPI.ModuleCode.RebuildData 'When "Reindex"
+            Case ExtAPI.ZENTEVEL.IExtAPI.ModuleCode.Reindex 'When "Reindex"
                 ' A reindex asked for while the alert scan runs or is queued is deferred.
                 ' RcmAlertWorker_RunWorkerCompleted starts it once no further alert load is
                 ' pending.
