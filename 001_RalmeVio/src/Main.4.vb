@@ -24,7 +24,7 @@ Partial Module Main
     Friend SI As SysInfo
 
     Friend DbName As String
-    Friend pcFullVersion As String = My.Application.Info.Version.ToString
+    Friend pcFullVersion As String = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString
 
     Friend IsDemoMode As Boolean
     Friend LicenseMachineCode As String

@@ -75,8 +75,9 @@ Partial Module Main
     Friend MySQLDatabases As New ArrayList
 
     ' The version of the program, from its assembly: Major.Minor.Build.
-    Friend ReadOnly pcBuild As Integer = My.Application.Info.Version.Build
-    Friend ReadOnly pcVersionShort As String = My.Application.Info.Version.Major.ToString & "." & My.Application.Info.Version.Minor.ToString
+    Private ReadOnly oVersion As Version = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version
+    Friend ReadOnly pcBuild As Integer = oVersion.Build
+    Friend ReadOnly pcVersionShort As String = oVersion.Major.ToString & "." & oVersion.Minor.ToString
     Friend ReadOnly pcVersion As String = pcVersionShort & "." & pcBuild.ToString
     Friend ReadOnly pcFullVersionShort As String = pcVersion
 
