@@ -117,7 +117,6 @@ Partial Module Main
 
     Friend Const C_MEDSUPPORTLINK As String = "https://support.example/"
     Friend Const C_MEDMANUAL_ONLINE As String = "https://support.example/manual/"
-    Friend Const C_MerchantWareHouseLink As String = "http://merchantwarehouse.com/"
 #End Region
 
 #Region "Last used values"
