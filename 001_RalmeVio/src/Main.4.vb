@@ -24,21 +24,21 @@ Partial Module Main
     Friend SI As SysInfo
 
     Friend DbName As String
-    Friend pcFullVersion As String
+    Friend pcFullVersion As String = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString
 
     Friend IsDemoMode As Boolean
     Friend LicenseMachineCode As String
     Friend LC_UB04 As Boolean
     Friend CRetVal As String
-    Friend C_OK As String
+    Friend C_OK As String = "OK"
     Friend LsIsClaimUB04 As Boolean
 
-    Friend C_ZENTEVEL As String
+    Friend C_ZENTEVEL As String = "RalmeVio PM"
 
     Friend RF As RunnedForms
     Friend DemoModeDays As Integer
     Private EvaluationLoginDatabaseName As String
-    Private EvaluationLoginPersistSelection As Boolean
+    Friend EvaluationLoginPersistSelection As Boolean
     Private EvaluationStartupMode As EvaluationStartupIntent
 
     ''' <summary>
@@ -436,7 +436,7 @@ Partial Module Main
     ''' against the new connection. After reconnecting, SysInfo and the identity are reloaded in
     ''' that order.
     ''' </summary>
-    Private Function SwitchToEvaluationDatabase(ByVal databaseName As String, ByVal persistSelection As Boolean) As Boolean
+    Friend Function SwitchToEvaluationDatabase(ByVal databaseName As String, ByVal persistSelection As Boolean) As Boolean
         Try
             If String.Compare(DbName.Trim, databaseName.Trim, True) <> 0 Then
                 SamplePracticeGuard.Clear()
