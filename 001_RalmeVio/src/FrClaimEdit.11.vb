@@ -7,9 +7,6 @@ Partial Public Class FrClaimEdit
 
 #Region "Properties"
 
-    Private Property BtSaveNextClaim As Button
-    Public Property IsFromActionCenter As Boolean
-
 #End Region
 
     Private Function IsSimilarClaimBillingPattern(sourcePattern As ClaimBillingPattern, targetPattern As ClaimBillingPattern, Optional changes As List(Of ClaimBillingChange) = Nothing) As Boolean

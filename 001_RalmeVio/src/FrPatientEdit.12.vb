@@ -6,16 +6,7 @@ Partial Public Class FrPatientEdit
 #End Region
 
 #Region "Variables for Internal Use"
-    Private tbInsurance As DataTable,
-        IsDataChanged As Boolean,
-        IsLoadedTabSummary As Boolean,
-        RecallDate As Date,
-        LocDate As Date,
-        LastSeen As Date,
-        CurIllness As Date,
-        IsInsTableChanged As Boolean,
-        dr As DialogResult,
-        IsInsuranceChanged As Boolean
+    Private tbInsurance As DataTable
 
 #End Region
 
