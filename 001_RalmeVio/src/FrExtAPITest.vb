@@ -19,7 +19,7 @@ Public Class FrExtAPITest
 
     Private Sub BtAddClaim_Click(sender As System.Object, e As System.EventArgs) Handles BtAddClaim.Click
         Dim pan As String
-        Dim drClaim As blClaims.drClaim
+        Dim drClaim As ExtAPI.blClaims.drClaim
 
         pan = "1000"
 
@@ -34,7 +34,7 @@ Public Class FrExtAPITest
         End If
 
 
-        drClaim = New blClaims.drClaim
+        drClaim = New ExtAPI.blClaims.drClaim
         drClaim.IdPatient = drPatient.Id
         drClaim.DOS = Today
         drClaim.Units = 100
@@ -45,7 +45,7 @@ Public Class FrExtAPITest
         drClaim.AdmissionDate = CDate("07/21/10")
         drClaim.DischargeDate = CDate("07/21/10")
         drClaim.InsurCode = "100"
-        drClaim.InsurType = blClaims.drClaim.InsurTypeNum.ltMC
+        drClaim.InsurType = ExtAPI.blClaims.drClaim.InsurTypeNum.ltMC
         drClaim.IsUB04 = False
         drClaim.IsICD10Claim = True
         drClaim.Diagnosis1 = "001"
@@ -91,7 +91,7 @@ Public Class FrExtAPITest
     End Sub
 
     Private Sub BtAddPatient_Click(sender As System.Object, e As System.EventArgs) Handles BtAddPatient.Click
-        Dim drPatient As New blPatients.drPatient
+        Dim drPatient As New ExtAPI.blPatients.drPatient
         drPatient.PAN = "1009"
         drPatient.FirstName = "222222"
         drPatient.LastName = "2222222"
@@ -126,7 +126,7 @@ Public Class FrExtAPITest
     End Sub
 
     Private Sub BtAddPatientGetPAN_Click(sender As System.Object, e As System.EventArgs) Handles BtAddPatientGetPAN.Click
-        Dim drPatient As New blPatients.drPatient
+        Dim drPatient As New ExtAPI.blPatients.drPatient
 
         drPatient.FirstName = "1111111"
         drPatient.LastName = "2222222"
@@ -162,7 +162,7 @@ Public Class FrExtAPITest
     End Sub
 
     Private Sub BtUpdatePatient_Click(sender As System.Object, e As System.EventArgs) Handles BtUpdatePatient.Click
-        Dim drPatient As New blPatients.drPatient
+        Dim drPatient As New ExtAPI.blPatients.drPatient
 
         drPatient = oZENTEVEL.GetPatient("6921")
 

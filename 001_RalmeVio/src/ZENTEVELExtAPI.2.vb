@@ -12,7 +12,7 @@ Partial Public Class ZENTEVELExtAPI
     '----------------------------------------------------------
 
     <CLSCompliant(False)>
-    Public Sub Logout()
+    Public Sub Logout() Implements ExtAPI.ZENTEVEL.IExtAPI.Logout
         ' The flag is set first, so any LaunchZENTEVEL call made after this point fails with code 2
         ' even if the teardown below throws.
         _IsNotLogined = True
@@ -146,7 +146,7 @@ Partial Public Class ZENTEVELExtAPI
         Return oCode
     End Function
     '===================================================================
-    Public Function GetErrorCodes() As ExtAPI.blErrorCodes
+    Public Function GetErrorCodes() As ExtAPI.blErrorCodes Implements ExtAPI.ZENTEVEL.IExtAPI.GetErrorCodes
         ' Rebuilds the list, which replaces any list returned by an earlier call.
         FillErrorCodes()
         Return ErrorCodes

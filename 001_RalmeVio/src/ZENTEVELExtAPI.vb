@@ -104,7 +104,7 @@ Partial Public Class ZENTEVELExtAPI
     End Property
 
     ' Return true if use loginned
-    ReadOnly Property IsLoginned() As Boolean
+    ReadOnly Property IsLoginned() As Boolean Implements ExtAPI.ZENTEVEL.IExtAPI.IsLoginned
         Get
             Return Not _IsNotLogined
         End Get
@@ -159,14 +159,14 @@ Partial Public Class ZENTEVELExtAPI
     ' Parameters..:
 
     <CLSCompliant(False)>
-    Public Function GetInsurances() As blInsurances Implements IExtAPI.GetInsurances
+    Public Function GetInsurances() As ExtAPI.blInsurances Implements IExtAPI.GetInsurances
 
 
         ClearErrors()
 
         If _IsNotLogined Then
             SetError(E_NOTLOGINNED)
-            Return New blInsurances
+            Return New ExtAPI.blInsurances
         End If
 
         SetError(E_SYSTEMERROR)
@@ -175,7 +175,7 @@ Partial Public Class ZENTEVELExtAPI
 
         ds = DM.GetData("select * from INSUR order by NAME")
 
-        Dim oInss As New blInsurances
+        Dim oInss As New ExtAPI.blInsurances
         For ind As Integer = 0 To ds.Count - 1
             Dim dr As DataRowView = ds.Item(ind)
 
@@ -504,7 +504,7 @@ Partial Public Class ZENTEVELExtAPI
     End Function
 
     <CLSCompliant(False)>
-    Public Function GetPatient(ByVal sPAN As String) As blPatients.drPatient Implements IExtAPI.GetPatient
+    Public Function GetPatient(ByVal sPAN As String) As ExtAPI.blPatients.drPatient Implements IExtAPI.GetPatient
         ClearErrors()
 
         If _IsNotLogined Then
@@ -518,7 +518,7 @@ Partial Public Class ZENTEVELExtAPI
 
     ' Patients; add new patient
     <CLSCompliant(False)>
-    Public Function AddPatient(ByVal oPatient As blPatients.drPatient) As Boolean Implements IExtAPI.AddPatient
+    Public Function AddPatient(ByVal oPatient As ExtAPI.blPatients.drPatient) As Boolean Implements IExtAPI.AddPatient
         ClearErrors()
 
         If _IsNotLogined Then
@@ -535,7 +535,7 @@ Partial Public Class ZENTEVELExtAPI
 
     ' Patients; add new patient
     <CLSCompliant(False)>
-    Public Function AddPatientGetPAN(ByVal oPatient As blPatients.drPatient) As Boolean Implements IExtAPI.AddPatientGetPAN
+    Public Function AddPatientGetPAN(ByVal oPatient As ExtAPI.blPatients.drPatient) As Boolean Implements IExtAPI.AddPatientGetPAN
         ClearErrors()
 
         If _IsNotLogined Then
@@ -576,7 +576,7 @@ Partial Public Class ZENTEVELExtAPI
     ' if Patient id is empty and Patient PAN is empty than check with Patient data
     ' To check for empty PAN field, set this field as ""
     <CLSCompliant(False)>
-    Public Function CheckClaim(ByVal oClaim As blClaims.drClaim) As Boolean Implements IExtAPI.CheckClaim
+    Public Function CheckClaim(ByVal oClaim As ExtAPI.blClaims.drClaim) As Boolean Implements IExtAPI.CheckClaim
         ClearErrors()
 
         If _IsNotLogined Then
@@ -664,7 +664,7 @@ Partial Public Class ZENTEVELExtAPI
     End Function
 
     <CLSCompliant(False)>
-    Public Function AddClaim(ByVal oClaim As blClaims.drClaim) As Boolean Implements IExtAPI.AddClaim
+    Public Function AddClaim(ByVal oClaim As ExtAPI.blClaims.drClaim) As Boolean Implements IExtAPI.AddClaim
         ClearErrors()
 
         If _IsNotLogined Then
@@ -682,7 +682,7 @@ Partial Public Class ZENTEVELExtAPI
     ' Claims; add new claim, patient Pan is used insted of Patient ID if they both filled
     ' if Patient id is empty and Patient PAN is empty than add with Patient data
     <CLSCompliant(False)>
-    Public Function AddClaimWithPAN(ByVal oClaim As blClaims.drClaim) As Boolean Implements IExtAPI.AddClaimWithPAN
+    Public Function AddClaimWithPAN(ByVal oClaim As ExtAPI.blClaims.drClaim) As Boolean Implements IExtAPI.AddClaimWithPAN
         ClearErrors()
 
         If _IsNotLogined Then
@@ -700,7 +700,7 @@ Partial Public Class ZENTEVELExtAPI
 
     ' Claims; update claim data
     <CLSCompliant(False)>
-    Public Function UpdateClaim(ByVal oClaim As blClaims.drClaim) As Boolean Implements IExtAPI.UpdateClaim
+    Public Function UpdateClaim(ByVal oClaim As ExtAPI.blClaims.drClaim) As Boolean Implements IExtAPI.UpdateClaim
         ClearErrors()
 
         If _IsNotLogined Then
@@ -718,7 +718,7 @@ Partial Public Class ZENTEVELExtAPI
 
     ' delete claim
     <CLSCompliant(False)>
-    Public Function DeleteClaim(ByVal oClaim As blClaims.drClaim) As Boolean Implements IExtAPI.DeleteClaim
+    Public Function DeleteClaim(ByVal oClaim As ExtAPI.blClaims.drClaim) As Boolean Implements IExtAPI.DeleteClaim
         ClearErrors()
 
         If _IsNotLogined Then
@@ -913,7 +913,7 @@ Partial Public Class ZENTEVELExtAPI
 
     ' Dictionary; add new insurance
     <CLSCompliant(False)>
-    Public Function AddInsurance(ByVal oInsurance As blInsurances.drInsurance) As Boolean Implements IExtAPI.AddInsurance
+    Public Function AddInsurance(ByVal oInsurance As ExtAPI.blInsurances.drInsurance) As Boolean Implements IExtAPI.AddInsurance
         ClearErrors()
 
         If _IsNotLogined Then
@@ -927,7 +927,7 @@ Partial Public Class ZENTEVELExtAPI
 
     ' Dictionary; update insurance
     <CLSCompliant(False)>
-    Public Function UpdateInsurance(ByVal oInsurance As blInsurances.drInsurance) As Boolean Implements IExtAPI.UpdateInsurance
+    Public Function UpdateInsurance(ByVal oInsurance As ExtAPI.blInsurances.drInsurance) As Boolean Implements IExtAPI.UpdateInsurance
         ClearErrors()
 
         If _IsNotLogined Then
@@ -1104,7 +1104,7 @@ Partial Public Class ZENTEVELExtAPI
 
     ' Returns current folder full name 
     ' return "" if error
-    Public Function GetCurrentFolder() As String
+    Public Function GetCurrentFolder() As String Implements IExtAPI.GetCurrentFolder
         Try
             Return System.IO.Directory.GetCurrentDirectory()
         Catch ex As Exception
@@ -1114,7 +1114,7 @@ Partial Public Class ZENTEVELExtAPI
     End Function
 
     ' Returns current ZENTEVEL Office version
-    Public Function GetZENTEVELOfficeVersion() As String
+    Public Function GetZENTEVELOfficeVersion() As String Implements IExtAPI.GetZENTEVELOfficeVersion
         Return Main.pcFullVersion
     End Function
 
