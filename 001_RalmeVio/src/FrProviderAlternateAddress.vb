@@ -164,7 +164,7 @@ Public Class FrProviderAlternateAddress
         Me.Close()
     End Sub
 
-    Private Sub TxZip_ValueChanged(ByRef data As bsLookUpResultData) Handles TxZip.ValueChanged
+    Private Sub TxZip_ValueChanged(ByRef data As bsLookUpControl.bsLookUpResultData) Handles TxZip.ValueChanged
         Dim rw As DataRow = DM.ZipCodes.GetRowById2(data.Value)
         ' City and state are only overwritten when the zip is found. Otherwise the typed values
         ' stay.

@@ -2,7 +2,7 @@ Imports System.Threading
 Imports RalmeVio.Utilities.SharedClasses
 
 Partial Public Class FrRevenueCycle
-    Inherits RalmeVio.Utilities.Forms.bsFormRf
+    Inherits bsFormRf
 
 #Region " Definitions"
 

@@ -4,7 +4,7 @@ Public Class UserSet
 
     Public MACaddress$ = ""
 
-    Public IdUser%, LsPaynAdjDetails As Boolean = False, LsProceduresOpt1$ = " "
+    Public IdUser As Integer, LsPaynAdjDetails As Boolean = False, LsProceduresOpt1$ = " "
     Public LsTodoListShow As Boolean = False, LsTodoListHeight% = -1, LsTodoListWidth% = -1, LsTodoListLeft% = -1, LsTodoListTop% = -1
     Public LsIsInvoice As Boolean = True
     Public LsStatIsAdjustments As Boolean = True
@@ -67,7 +67,7 @@ Public Class UserSet
         MACaddress = Trim(lnMacAddress)
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overloads Sub Dispose() Implements IDisposable.Dispose
         Dispose(True)
         GC.SuppressFinalize(Me)
     End Sub
