@@ -619,3 +619,38 @@ Public Enum yesnotype
     '''<remarks/>
     N = 2
 End Enum
+
+'''<remarks/>
+<System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.3038"),  _
+ System.SerializableAttribute(),  _
+ System.FlagsAttribute()>  _
+Public Enum billpaytotype
+    
+    '''<remarks/>
+    BI = 1
+    
+    '''<remarks/>
+    PT = 2
+End Enum
+
+'''<remarks/>
+<System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.3038"),  _
+ System.SerializableAttribute(),  _
+ System.FlagsAttribute()>  _
+Public Enum adjustmentcodetype
+    
+    '''<remarks/>
+    CO = 1
+    
+    '''<remarks/>
+    CR = 2
+    
+    '''<remarks/>
+    OA = 4
+    
+    '''<remarks/>
+    PI = 8
+    
+    '''<remarks/>
+    PR = 16
+End Enum
