@@ -354,6 +354,41 @@ Partial Public Class DataStructure
         End Select
 
     End Function
+
+    ''' <summary>
+    ''' Naming a table starts its column list: the _Add and _AddField calls that follow register
+    ''' their columns under it.
+    ''' </summary>
+    Private Property CurTable As String
+        Get
+            Return _CurTable
+        End Get
+        Set(value As String)
+            _CurTable = value
+            _oCurTable = New TableInfo(value)
+            oTables(value) = _oCurTable
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' One column in the fixed layout: name in the first 21 characters, then type letter, length
+    ''' and decimals.
+    ''' </summary>
+    Private Sub _Add(ByVal FieldDef As String)
+        Dim parts() As String = FieldDef.Substring(21).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+        _AddField(FieldDef.Substring(0, 21).Trim, CChar(parts(0)), CInt(parts(1)), CInt(parts(2)))
+    End Sub
+
+    Private Sub _AddField(ByVal FieldName As String, ByVal FieldType As Char, ByVal FieldLen As Integer, ByVal FieldDec As Integer)
+        Dim aRow As DataRow = TablesStructure.Tables(0).NewRow
+        aRow("TABLENAME") = _CurTable
+        aRow("FIELDNAME") = FieldName
+        aRow("FIELDTYPE") = GetMySQLTableType(FieldType)
+        aRow("FIELDLEN") = FieldLen
+        aRow("FIELDDEC") = FieldDec
+        TablesStructure.Tables(0).Rows.Add(aRow)
+        _oCurTable.AddField(New FieldInfo(FieldName, FieldType, FieldLen, FieldDec))
+    End Sub
     Public Function _GetNewTableStructure(TableName As String) As DataSet
         Dim dsNew As DataSet
         Dim i As Integer

@@ -30,6 +30,8 @@ Partial Public Class DataStructure
     Public Box11Branches As Boolean = False
     Public IsBox11New As Boolean = False
     Public IsPatResp As Boolean = False
+    Public IsNeedMoveDataPatients As Boolean = False
+    Public IsNeedFillEmptyReferring As Boolean = False
 
     ''' <summary>
     ''' IsLoaded becomes True only when Init succeeds.
