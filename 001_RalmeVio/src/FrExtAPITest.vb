@@ -45,7 +45,7 @@ Public Class FrExtAPITest
         drClaim.AdmissionDate = CDate("07/21/10")
         drClaim.DischargeDate = CDate("07/21/10")
         drClaim.InsurCode = "100"
-        drClaim.InsurType = ExtAPI.blClaims.drClaim.InsurTypeNum.ltMC
+        drClaim.InsurType = ExtAPI.blClaims.drClaim.InsurTypeNum.Primary
         drClaim.IsUB04 = False
         drClaim.IsICD10Claim = True
         drClaim.Diagnosis1 = "001"
@@ -188,7 +188,7 @@ Public Class FrExtAPITest
         dr.Amount = 100
         dr.CheckNo = "11111"
         dr.DateOfCredit = Today
-        dr.PayType = blCredit.PayType.ltCheck
+        dr.PayType = blCredit.PayType.Check
         oZENTEVEL.AddCredit(dr)
     End Sub
 End Class

@@ -33,8 +33,8 @@ Partial Public Class ZENTEVELExtAPI
     End Sub
 
     ''' <summary>
-    ''' Opens one screen either through the main form (FORM mode) or as its own modal dialog.
-    ''' Returns True for F_MAIN without opening anything.
+    ''' Opens one screen either through the main form (MDI mode) or as its own modal dialog.
+    ''' Returns True for None without opening anything.
     ''' </summary>
     <CLSCompliant(False)>
     Public Function LaunchZENTEVEL(ByVal nModule As ExtAPI.ZENTEVEL.IExtAPI.ModuleCode, ByVal nRunMode As ExtAPI.ZENTEVEL.IExtAPI.RunMode) As Boolean Implements ExtAPI.ZENTEVEL.IExtAPI.LaunchZENTEVEL
@@ -51,9 +51,9 @@ Partial Public Class ZENTEVELExtAPI
             Return False
         End If
         Select Case nModule
-            Case ExtAPI.ZENTEVEL.IExtAPI.ModuleCode.F_PATIENTS
-                If nRunMode = ExtAPI.ZENTEVEL.IExtAPI.RunMode.FORM Then
-                    ' FORM mode needs oFrMain, which LoginToZENTEVEL creates only when SC.IsLogged is
+            Case ExtAPI.ZENTEVEL.IExtAPI.ModuleCode.Patients
+                If nRunMode = ExtAPI.ZENTEVEL.IExtAPI.RunMode.MDI Then
+                    ' MDI mode needs oFrMain, which LoginToZENTEVEL creates only when SC.IsLogged is
                     ' True.
                     oFrMain.RunFormExtAPI(nModule)
                     oFrMain.ShowDialog()
@@ -61,16 +61,16 @@ Partial Public Class ZENTEVELExtAPI
                     fr = New FrPatient()
                     RF.RunModal(fr)
                 End If
-            Case ExtAPI.ZENTEVEL.IExtAPI.ModuleCode.F_PROVIDERS
-                If nRunMode = ExtAPI.ZENTEVEL.IExtAPI.RunMode.FORM Then
+            Case ExtAPI.ZENTEVEL.IExtAPI.ModuleCode.Providers
+                If nRunMode = ExtAPI.ZENTEVEL.IExtAPI.RunMode.MDI Then
                     oFrMain.RunFormExtAPI(nModule)
                     oFrMain.ShowDialog()
                 Else
                     frProv = New FrProviders()
                     RF.RunModal(frProv)
                 End If
-            Case ExtAPI.ZENTEVEL.IExtAPI.ModuleCode.F_REINDEXINGTOOL
-                If nRunMode = ExtAPI.ZENTEVEL.IExtAPI.RunMode.FORM Then
+            Case ExtAPI.ZENTEVEL.IExtAPI.ModuleCode.Reindex
+                If nRunMode = ExtAPI.ZENTEVEL.IExtAPI.RunMode.MDI Then
                     oFrMain.RunFormExtAPI(nModule)
                     oFrMain.ShowDialog()
                 Else
@@ -92,7 +92,7 @@ Partial Public Class ZENTEVELExtAPI
                     SI = New SysInfo
                     SH = New Schedules
                 End If
-            Case ExtAPI.ZENTEVEL.IExtAPI.ModuleCode.F_MAIN
+            Case ExtAPI.ZENTEVEL.IExtAPI.ModuleCode.None
             Case Else
                 SetError(9)
                 Return False
@@ -496,7 +496,7 @@ Partial Public Class ZENTEVELExtAPI
         End If
 
         C_MEDICARE = "Clearinghouse"
-        ' oFrMain is created only here. Without it, LaunchZENTEVEL's FORM mode has no form to run.
+        ' oFrMain is created only here. Without it, LaunchZENTEVEL's MDI mode has no form to run.
         If SC.IsLogged Then
             US.SetUser(IdUser)
             US.LoadSettings()

@@ -139,7 +139,7 @@ Partial Public Class ZENTEVELExtAPI
                     drCoPay("IDPMTYPE") = Main.CN_CHECK_2
                     ' The check number is stored only for check payments.
                     drCoPay("CHECKNO") = oCredit.CheckNo
-                Case ExtAPI.blCredit.PayType.CreditCard
+                Case ExtAPI.blCredit.PayType.Credit
                     drCoPay("IDPMTYPE") = Main.CN_CREDITCARD_3
                 Case ExtAPI.blCredit.PayType.EFT
                     drCoPay("IDPMTYPE") = Main.CN_EFT_4
@@ -216,7 +216,7 @@ Partial Public Class ZENTEVELExtAPI
     Private Function _AddProcedureLine(PAN As String, oProcLine As ExtAPI.blProcedureLines.drProcedureLine, ClaimType As ExtAPI.ZENTEVEL.IExtAPI.ClaimType) As Boolean
         Dim IdClaim As Integer = 0, IdPatient As Integer = 0
         Dim IsProfessional = False
-        If ClaimType = ExtAPI.ZENTEVEL.IExtAPI.ClaimType.Professional Then
+        If ClaimType = ExtAPI.ZENTEVEL.IExtAPI.ClaimType.CMS1500 Then
             IsProfessional = True
         End If
         ''PROCEDURE CHECK
@@ -286,21 +286,21 @@ Partial Public Class ZENTEVELExtAPI
     Private Function _AddSchedulePatient(oSchedulePat As ExtAPI.blSchedulePatients.drSchedulePatient) As ExtAPI.AddSchedulePatienFlag
         Dim ProviderId As Integer = 0
         Dim IdPat As Integer = 0
-        Dim retFlag As ExtAPI.AddSchedulePatienFlag = ExtAPI.AddSchedulePatienFlag.UnknownError
+        Dim retFlag As ExtAPI.AddSchedulePatienFlag = ExtAPI.AddSchedulePatienFlag.Failure_Unkown
 
 
         ''PATIENTCHECK
         IdPat = Main.DM.GetDataFieldInt("SELECT ID FROM PATIENT1 WHERE TRIM(UPPER(PAN)) = '" & MySqlHelper.EscapeString(oSchedulePat.PatientPAN.Trim.ToUpper) & "'")
         If IdPat = 0 Then
             SetError(E_DATANOTFOUND, " Patient PAN : " & oSchedulePat.PatientPAN.Trim & " does not exist.")
-            retFlag = ExtAPI.AddSchedulePatienFlag.PatientNotFound
+            retFlag = ExtAPI.AddSchedulePatienFlag.FAILURE_PATIENT_PAN_INCORRECT
             Return retFlag
         End If
         ' PROVIDERCHECK
         ProviderId = Main.DM.GetDataFieldInt("SELECT ID FROM PHYS WHERE TRIM(UPPER(CODE)) = '" & MySqlHelper.EscapeString(oSchedulePat.ProviderCode.Trim.ToUpper) & "'")
         If ProviderId = 0 Then
             SetError(E_DATANOTFOUND, " Provider code : " & oSchedulePat.ProviderCode.Trim)
-            retFlag = ExtAPI.AddSchedulePatienFlag.ProviderNotFound
+            retFlag = ExtAPI.AddSchedulePatienFlag.FAILURE_PROVIDER_CODE_INCORRECT
             Return retFlag
         End If
 
@@ -312,7 +312,7 @@ Partial Public Class ZENTEVELExtAPI
         Dim durationInMinutes = oSchedulePat.ScheduleTo.Subtract(oSchedulePat.ScheduleFrom).Minutes
         Dim curProviderId = 0
         ' Only the provider whose id matched the code is handled. If that provider is not in the
-        ' loaded list, nothing is booked and UnknownError is returned.
+        ' loaded list, nothing is booked and Failure_Unkown is returned.
         For proindex = 0 To oSched.Providers.Count - 1
             curProviderId = oSched.Providers(proindex).Id
             If curProviderId = ProviderId Then
@@ -325,7 +325,7 @@ Partial Public Class ZENTEVELExtAPI
                     ' Callers tell them apart by the returned flag.
                     SetError(E_DATAEXISTALREADY, "According to the provider's time table, the schedule time occurs in a holiday day")
                     timeAvailable = False
-                    retFlag = ExtAPI.AddSchedulePatienFlag.HolidayConflict
+                    retFlag = ExtAPI.AddSchedulePatienFlag.FAILURE_Schedule_Reserved_On_Holiday_Or_Not_Working_Day
 
                 ElseIf ProvDayInfo.IsWorkDay Then
                     Dim scheduleTimeFr = 0
@@ -358,17 +358,17 @@ Partial Public Class ZENTEVELExtAPI
                             If curCell.IsBreak Then
                                 SetError(E_DATAEXISTALREADY, "According to the provider's time table, the schedule time conflicts with the provider break ")
                                 timeAvailable = False
-                                retFlag = ExtAPI.AddSchedulePatienFlag.BreakConflict
+                                retFlag = ExtAPI.AddSchedulePatienFlag.Failure_Schedule_Time_Conflict_With_Provider_Break
                                 Exit For
                             ElseIf curCell.IsAssigned Then
                                 SetError(E_DATAEXISTALREADY, "According to the provider's time table, the schedule time conflicts with a previous appointment")
                                 timeAvailable = False
-                                retFlag = ExtAPI.AddSchedulePatienFlag.AppointmentConflict
+                                retFlag = ExtAPI.AddSchedulePatienFlag.Failure_Schedule_Time_Conflict_With_Previous_Schedule
                                 Exit For
                             Else
                                 ' This flag becomes true only once a free cell lies inside the
                                 ' window. If no cell falls inside it, the booking is refused and
-                                ' retFlag stays UnknownError.
+                                ' retFlag stays Failure_Unkown.
                                 timeAvailable = True
                             End If
                         End If
