@@ -400,10 +400,10 @@ Partial Public Class UB04
                     ' Transport, reason, condition and ambulance condition IDs are 1-based indexes
                     ' into their code arrays, and 0 means none. For example, IDTRNSCODE 3 reads
                     ' arTrnsCodes(2).
-                    oAmbulanceCertification_CR1.TransportCode = arTrnsCodes(rw("IDTRNSCODE") - 1).Code
+                    oAmbulanceCertification_CR1.TransportCode = (New arTrnsCodes)(rw("IDTRNSCODE") - 1).Code
                 End If
                 If rw("IDTRNSRSN") > 0 Then
-                    oAmbulanceCertification_CR1.TransportCodeReason = arTrnsReCodes(rw("IDTRNSRSN") - 1).Code
+                    oAmbulanceCertification_CR1.TransportCodeReason = (New arTrnsReCodes)(rw("IDTRNSRSN") - 1).Code
                 End If
                 oAmbulanceCertification_CR1.Miles = rw("MILES")
                 oAmbulanceCertification_CR1.RoundTripDesc = rw("ROUNDDESC").ToString.Trim
@@ -412,7 +412,7 @@ Partial Public Class UB04
 
                 oChiropracticCertification_CR2 = New Section_CR2(MyParent, "oChiropracticCertification_CR2")
                 If rw("IDNATCOND") > 0 Then
-                    oChiropracticCertification_CR2.NatureOfCondition = arNatCondCodes(rw("IDNATCOND") - 1).Code
+                    oChiropracticCertification_CR2.NatureOfCondition = (New arNatCondCodes)(rw("IDNATCOND") - 1).Code
                 End If
                 oChiropracticCertification_CR2.PatientCondition = rw("PATCOND").ToString.Trim
                 oChiropracticCertification_CR2.IsXRay = rw("ISXRAY")
@@ -421,19 +421,19 @@ Partial Public Class UB04
                 oConditionsIndicator_CRC = New Section_CRC(MyParent, "oConditionsIndicator_CRC")
                 oConditionsIndicator_CRC.IsCertification = rw("ISCERT")
                 If rw("IDAMBCOND1") > 0 Then
-                    oConditionsIndicator_CRC.Cond1Code = arAmbCondCodes(rw("IDAMBCOND1") - 1).Code.ToString
+                    oConditionsIndicator_CRC.Cond1Code = (New arAmbCondCodes)(rw("IDAMBCOND1") - 1).Code.ToString
                 End If
                 If rw("IDAMBCOND2") > 0 Then
-                    oConditionsIndicator_CRC.Cond2Code = arAmbCondCodes(rw("IDAMBCOND2") - 1).Code.ToString
+                    oConditionsIndicator_CRC.Cond2Code = (New arAmbCondCodes)(rw("IDAMBCOND2") - 1).Code.ToString
                 End If
                 If rw("IDAMBCOND3") > 0 Then
-                    oConditionsIndicator_CRC.Cond3Code = arAmbCondCodes(rw("IDAMBCOND3") - 1).Code.ToString
+                    oConditionsIndicator_CRC.Cond3Code = (New arAmbCondCodes)(rw("IDAMBCOND3") - 1).Code.ToString
                 End If
                 If rw("IDAMBCOND4") > 0 Then
-                    oConditionsIndicator_CRC.Cond4Code = arAmbCondCodes(rw("IDAMBCOND4") - 1).Code.ToString
+                    oConditionsIndicator_CRC.Cond4Code = (New arAmbCondCodes)(rw("IDAMBCOND4") - 1).Code.ToString
                 End If
                 If rw("IDAMBCOND5") > 0 Then
-                    oConditionsIndicator_CRC.Cond5Code = arAmbCondCodes(rw("IDAMBCOND5") - 1).Code.ToString
+                    oConditionsIndicator_CRC.Cond5Code = (New arAmbCondCodes)(rw("IDAMBCOND5") - 1).Code.ToString
                 End If
                 oConditionsIndicator_CRC.IsCompany = rwphysRend("ISCOMPANY")
 

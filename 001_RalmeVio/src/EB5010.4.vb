@@ -80,7 +80,7 @@ Partial Public Class EB5010
                 End If
             End If
 
-            Dim rwPatDef As DataRow = DM.GetPatientDefData(idServiceLocation)
+            Dim rwPatDef As arPatDefaults.drPatDefault = DM.GetPatientDefData(idServiceLocation)
             rwPhys2 = DM.Phys.GetRowById2(idReferProv)
             rwPhys3 = DM.Phys.GetRowById2(idRenderProv)
             rwPhys4 = DM.Phys.GetRowById2(idSupervProv)
@@ -346,10 +346,10 @@ Partial Public Class EB5010
                 If CInt(rwClaimAmb("IDTRNSCODE")) > 0 Then
                     ' Ambulance code IDs are 1-based positions in the code arrays, and 0 means
                     ' none. IDTRNSCODE 3 reads arTrnsCodes(2).
-                    oAmbulanceCertification_CR1.TransportCode = arTrnsCodes(CInt(rwClaimAmb("IDTRNSCODE")) - 1).Code
+                    oAmbulanceCertification_CR1.TransportCode = (New arTrnsCodes)(CInt(rwClaimAmb("IDTRNSCODE")) - 1).Code
                 End If
                 If CInt(rwClaimAmb("IDTRNSRSN")) > 0 Then
-                    oAmbulanceCertification_CR1.TransportCodeReason = arTrnsReCodes(CInt(rwClaimAmb("IDTRNSRSN")) - 1).Code
+                    oAmbulanceCertification_CR1.TransportCodeReason = (New arTrnsReCodes)(CInt(rwClaimAmb("IDTRNSRSN")) - 1).Code
                 End If
                 oAmbulanceCertification_CR1.Miles = CDec(rwClaimAmb("MILES"))
                 oAmbulanceCertification_CR1.RoundTripDesc = rwClaimAmb("ROUNDDESC").ToString.Trim
@@ -358,26 +358,26 @@ Partial Public Class EB5010
 
                 oChiropracticCertification_CR2 = New Section_CR2(MyParent, "oChiropracticCertification_CR2")
                 If CInt(rwClaimAmb("IDNATCOND")) > 0 Then
-                    oChiropracticCertification_CR2.NatureOfCondition = arNatCondCodes(CInt(rwClaimAmb("IDNATCOND")) - 1).Code
+                    oChiropracticCertification_CR2.NatureOfCondition = (New arNatCondCodes)(CInt(rwClaimAmb("IDNATCOND")) - 1).Code
                 End If
                 oChiropracticCertification_CR2.PatientCondition = rwClaimAmb("PATCOND").ToString.Trim
                 oChiropracticCertification_CR2.IsXRay = CBool(rwClaimAmb("ISXRAY"))
 
                 oConditionsIndicator_CRC = New Section_CRC(MyParent, "oConditionsIndicator_CRC")
                 If CInt(rwClaimAmb("IDAMBCOND1")) > 0 Then
-                    oConditionsIndicator_CRC.Cond1Code = arAmbCondCodes(CInt(rwClaimAmb("IDAMBCOND1")) - 1).Code.ToString
+                    oConditionsIndicator_CRC.Cond1Code = (New arAmbCondCodes)(CInt(rwClaimAmb("IDAMBCOND1")) - 1).Code.ToString
                 End If
                 If CInt(rwClaimAmb("IDAMBCOND2")) > 0 Then
-                    oConditionsIndicator_CRC.Cond2Code = arAmbCondCodes(CInt(rwClaimAmb("IDAMBCOND2")) - 1).Code.ToString
+                    oConditionsIndicator_CRC.Cond2Code = (New arAmbCondCodes)(CInt(rwClaimAmb("IDAMBCOND2")) - 1).Code.ToString
                 End If
                 If CInt(rwClaimAmb("IDAMBCOND3")) > 0 Then
-                    oConditionsIndicator_CRC.Cond3Code = arAmbCondCodes(CInt(rwClaimAmb("IDAMBCOND3")) - 1).Code.ToString
+                    oConditionsIndicator_CRC.Cond3Code = (New arAmbCondCodes)(CInt(rwClaimAmb("IDAMBCOND3")) - 1).Code.ToString
                 End If
                 If CInt(rwClaimAmb("IDAMBCOND4")) > 0 Then
-                    oConditionsIndicator_CRC.Cond4Code = arAmbCondCodes(CInt(rwClaimAmb("IDAMBCOND4")) - 1).Code.ToString
+                    oConditionsIndicator_CRC.Cond4Code = (New arAmbCondCodes)(CInt(rwClaimAmb("IDAMBCOND4")) - 1).Code.ToString
                 End If
                 If CInt(rwClaimAmb("IDAMBCOND5")) > 0 Then
-                    oConditionsIndicator_CRC.Cond5Code = arAmbCondCodes(CInt(rwClaimAmb("IDAMBCOND5")) - 1).Code.ToString
+                    oConditionsIndicator_CRC.Cond5Code = (New arAmbCondCodes)(CInt(rwClaimAmb("IDAMBCOND5")) - 1).Code.ToString
                 End If
                 oConditionsIndicator_CRC.IsCompany = CBool(rwPhys3("ISCOMPANY"))
 

@@ -578,9 +578,9 @@ Partial Public Class EB5010
 
             Dim Counter As Integer = 0
 
-            ' The IncreaseIndent here is paired with the DecreaseIndent after the loop, so the two
+            ' The indent level 1 set here is paired with the 0 set after the loop, so the two
             ' must stay balanced.
-            EW.WriteSec("--- Cycle1 Start aBillingProvider ---", ExportDataWriter.AddInstruction.IncreaseIndent)
+            EW.WriteSec("--- Cycle1 Start aBillingProvider ---", 1)
             For Each oProvider As BillingProvider In aBillingProvider
                 Counter += 1
                 EW.WriteSec("--- Cycle1 Item: " & Counter.ToString & " of " & aBillingProvider.Length.ToString & " aBillingProvider " & "---")
@@ -590,7 +590,7 @@ Partial Public Class EB5010
                 oProvider.Write(EW)
                 CurBillingProvider = Nothing
             Next
-            EW.WriteSec("--- Cycle1 End aBillingProvider ---", ExportDataWriter.AddInstruction.DecreaseIndent)
+            EW.WriteSec("--- Cycle1 End aBillingProvider ---", 0)
 
             oTransactionSetTrailer_SE.Write(EW)
             oFunctionalGroupTrailer_GE.Write(EW)

@@ -375,19 +375,19 @@ Partial Public Class EB_Clearinghouse
             ' unmatched nCondIndex leaves the eighth element empty.
             EW.Write("CR2********")
             Select Case nCondIndex
-                Case ACUTE_COND_A_1
+                Case C_ID_Spinal_Manipulation_A_1
                     EW.Write("A")
-                Case CHRONIC_COND_C_2
+                Case C_ID_Spinal_Manipulation_C_2
                     EW.Write("C")
-                Case NON_ACUTE_D_3
+                Case C_ID_Spinal_Manipulation_D_3
                     EW.Write("D")
-                Case NON_LIFE_THREATENING_E_4
+                Case C_ID_Spinal_Manipulation_E_4
                     EW.Write("E")
-                Case ROUTINE_F_5
+                Case C_ID_Spinal_Manipulation_F_5
                     EW.Write("F")
-                Case SYMPTOMATIC_G_6
+                Case C_ID_Spinal_Manipulation_G_6
                     EW.Write("G")
-                Case ACUTE_MANIFEST_M_7
+                Case C_ID_Spinal_Manipulation_M_7
                     EW.Write("M")
             End Select
             If lXRay Then

@@ -7,7 +7,7 @@ Partial Public Class EB_Clearinghouse
         Public Sub Write(ByRef EW As ExportDataWriter)
             ' This exits before the count is raised, so a skipped section leaves no gap in the
             ' header numbering.
-            If nType = EntityIdentifierCode.none Then Exit Sub
+            If nType = EntityIdentifierCode.NoValue Then Exit Sub
             ' SectionCount numbers the header lines that WriteSec emits across all sections of the
             ' same parent.
             MyParent.SectionCount = MyParent.SectionCount + 1
@@ -441,7 +441,7 @@ Partial Public Class EB_Clearinghouse
         Public Sub Write(ByRef EW As ExportDataWriter)
             Dim str As String = ""
 
-            If nType = EntityIdentifierCode.none Then Exit Sub
+            If nType = EntityIdentifierCode.NoValue Then Exit Sub
             MyParent.SectionCount = MyParent.SectionCount + 1
             EW.WriteSec("--- " & MyParent.SectionCount.ToString() & ". Section PRV:" & NameObj & " ---")
             Select Case nType
@@ -487,7 +487,7 @@ Partial Public Class EB_Clearinghouse
             NameObj = sNameObj
         End Sub
         Public Sub Write(ByRef EW As ExportDataWriter)
-            If nType = REF_Type.none Then Exit Sub
+            If nType = REF_Type.NoValue Then Exit Sub
             MyParent.SectionCount = MyParent.SectionCount + 1
             EW.WriteSec("--- " & MyParent.SectionCount.ToString() & ". Section REF: " & NameObj & " ---")
             EW.Write("REF*")
@@ -606,7 +606,7 @@ Partial Public Class EB_Clearinghouse
             NameObj = sNameObj
         End Sub
         Public Sub Write(ByRef EW As ExportDataWriter)
-            If nType = REF_Type.none Then Exit Sub
+            If nType = REF_Type.NoValue Then Exit Sub
             MyParent.SectionCount = MyParent.SectionCount + 1
             EW.WriteSec("--- " & MyParent.SectionCount.ToString() & ". Section REFNPI: " & NameObj & " ---")
             EW.Write("REF*")

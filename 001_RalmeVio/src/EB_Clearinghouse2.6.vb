@@ -333,7 +333,7 @@ Partial Public Class EB_Clearinghouse2
 
             ' The service lines are written between the start and end markers. aServiceData must
             ' not be Nothing, since both For Each and Length need it.
-            EW.WriteSec("--- Cycle4 Start ArrayServiceData ---", AMEDI_Cycle.WriteToService)
+            EW.WriteSec("--- Cycle4 Start ArrayServiceData ---", 4)
             Dim CycleCount As Integer = 0
             Dim rw As ServiceData
 
@@ -346,7 +346,7 @@ Partial Public Class EB_Clearinghouse2
                 EW.WriteSec("--- Cycle4 Item: " & CycleCount.ToString & " of " & aServiceData.Length.ToString & " ServiceData ---")
                 rw.Write(EW)
             Next
-            EW.WriteSec("--- Cycle4 End ArrayServiceData ---", AMEDI_Cycle.ServiceNextNotUse)
+            EW.WriteSec("--- Cycle4 End ArrayServiceData ---", 3)
 
             ' Written after the service lines, and only when the insurer row on oProvCodeId has
             ' ISUSECHAR set.
