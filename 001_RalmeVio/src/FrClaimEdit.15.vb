@@ -380,7 +380,7 @@ Partial Public Class FrClaimEdit
    ''' </summary>
    Private Function AddCurrentVisitTemplateFromDropdown() As Integer
       Try
-         Dim frm = New FrVisitTemplates With {.StartPosition = FormStartPosition.CenterScreen}
+         Dim frm = New FrAutoCodes With {.StartPosition = FormStartPosition.CenterScreen}
          frm.ShowDialog(Me)
       Catch ex As Exception
          MsgBox("Could not open Visit Template editor: " & ex.Message, MsgBoxStyle.Critical)

@@ -321,12 +321,12 @@ Inherits bsFormRf
                         Return
                     End If
                     Dim target As SimilarModifierTarget = TryCast(grid.Rows(e.RowIndex).Tag, SimilarModifierTarget)
-                    If target Is Nothing OrElse target.IdClaim <= 0 Then
+                    If target Is Nothing OrElse target.ClaimId <= 0 Then
                         Return
                     End If
                     ' Opens the claim in its own tab while the dialog stays open. Rows without a
                     ' target or without a claim ID do nothing.
-                    OpenClaimTab(target.IdClaim, True)
+                    Main.RF.Run(New FrClaimEdit(target.ClaimId, target.PatientId, False, 0))
                 End Sub
             AddHandler btnSelectAll.Click,
                 Sub(sender As Object, e As EventArgs)

@@ -48,6 +48,19 @@ Public Class spCmbOtherProvider
 
 
 	''' <summary>
+	''' Click handler for an add button beside the combo: the new provider is entered in
+	''' FrPhysRefEdit, as from the Other Providers list, and selected here once saved.
+	''' </summary>
+	Public Sub AddNewLookupValue(sender As Object, e As EventArgs)
+		Dim frPhysRefEdit As New FrPhysRefEdit(0)
+		If frPhysRefEdit.ShowDialog() = DialogResult.OK Then
+			ReloadData()
+			Value = frPhysRefEdit.GetPhysID
+		End If
+		frPhysRefEdit.Dispose()
+	End Sub
+
+	''' <summary>
 	''' Read-only shadows keep the designer from overriding the values set in Initialize.
 	''' </summary>
 	<Browsable(True), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
