@@ -831,6 +831,13 @@ Partial Public Class UB04
     End Class
 
     Partial Class ExportDataWriter
+        ''' <summary>
+        ''' Indent levels that WriteSec sets for the lines after a section header.
+        ''' </summary>
+        Public Enum SectionLevel
+            Level_2 = 2
+            Level_3 = 3
+        End Enum
     End Class
 
 #End Region
