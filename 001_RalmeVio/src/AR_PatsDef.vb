@@ -132,7 +132,7 @@ Public Class arPatGroups
       m_SortDirection = direction
       m_SortProperty = prop
 
-      Dim listComparer = New DatarowsComparer(Of drPatGroup)(prop, direction)
+      Dim listComparer = New ExtAPI.drComparer(Of drPatGroup)(prop, direction)
       listRef.Sort(listComparer)
 
       m_Sorted = True
@@ -472,7 +472,7 @@ Public Class arPatients
       m_SortProperty = prop
 
       ' Same sort-and-Reset flow as arPatGroups.ApplySortCore.
-      Dim listComparer = New DatarowsComparer(Of drPatient)(prop, direction)
+      Dim listComparer = New ExtAPI.drComparer(Of drPatient)(prop, direction)
       listRef.Sort(listComparer)
 
       m_Sorted = True

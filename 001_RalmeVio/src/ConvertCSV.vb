@@ -429,7 +429,7 @@ Public Class ConvertCSV
 
 		If IsConvertPatients Then
 			For i = 1 To nCount
-				Dim drClaim As New blClaims.drClaim
+				Dim drClaim As New ExtAPI.blClaims.drClaim
 				Dim drlPrim As blProcedureLines.drProcedureLine = Nothing
 				Dim drlSec As blProcedureLines.drProcedureLine = Nothing
 				sNotes = ""
@@ -647,7 +647,7 @@ Public Class ConvertCSV
 	''' Returns the ID of an existing claim with the same patient, service date and
 	''' prior-authorization ID. Otherwise inserts a claim and returns oClaim.Id.
 	''' </summary>
-	Private Function SaveClaim(ByVal oClaim As blClaims.drClaim, ByVal Pat As arPatients.drPatient) As Integer
+	Private Function SaveClaim(ByVal oClaim As ExtAPI.blClaims.drClaim, ByVal Pat As arPatients.drPatient) As Integer
 		Dim nId As Integer
 		Dim sSQL As String
 		Dim dvClaim As DataView
@@ -767,7 +767,7 @@ Public Class ConvertCSV
 	''' Inserts one service line for the claim, using the claim's DOS for both the start and the end
 	''' of the service period.
 	''' </summary>
-	Private Function SaveTransact(ByVal oClaim As blClaims.drClaim, ByVal Line As blProcedureLines.drProcedureLine) As Integer
+	Private Function SaveTransact(ByVal oClaim As ExtAPI.blClaims.drClaim, ByVal Line As blProcedureLines.drProcedureLine) As Integer
 		Dim sSQL As String = "insert into TRANSACT " &
 		"(EMG,FAMILYPLAN,ID,IDCLAIMS,IDPATIENT,IDDIAGNOS,IDDIAGNOS2,IDDIAGNOS3,IDDIAGNOS4,IDDIAGNOS5,IDDIAGNOS6, " &
 		"IDMODIF1,IDMODIF2,IDMODIF3,IDMODIF4,IDPROCCODE,IDSERVPL,IDSERVTP, " &

@@ -45,7 +45,7 @@ Public Class FrDiagnosReportSetup
 			If (TxTo.Value = #12/30/1899#) Or (TxFrom.Value = #12/30/1899#) Then
 				MsgBox("Please fill in dates")
 			Else
-				Dim RepPrms As New ReportParams
+				Dim RepPrms As New ReportsLibrary.DiagnosisReport.ReportParams
                 With RepPrms
                     .IsAllInsurs = IIf(CmInsurances.Value = Main.C_ID_ALLPROVIDERS, True, False)
                     .IdInsur = CmInsurances.Value

@@ -114,7 +114,7 @@ Public Class FrPatGroup
     Public Sub EditItem()
         Dim ThisId As Integer = Grid1.GetSelectedId
         If ThisId <= 0 Then Exit Sub
-        Dim ChildForm As New FrPatGroupEdit(ThisId, mEdit)
+        Dim ChildForm As New FrPatGroupEdit(ThisId, 4)
         If ChildForm.ShowDialog() = DialogResult.OK Then ReLoadData()
     End Sub
     Public Sub AddItem()

@@ -100,7 +100,7 @@ Public Class FrRptAging
 
         Params.Providers = Main.DM.GetProviders(arProviders.SortFields.CODE)
 
-        Dim myTmpTable As DataTable = Params.Providers
+        Dim myTmpTable As arProviders = Params.Providers
 
     End Sub
 

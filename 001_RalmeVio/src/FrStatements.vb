@@ -16,6 +16,11 @@ Partial Public Class FrStatements
     Private startrowindex As Integer = -1
     Private IsLastCheckAsSelectAll As Boolean = False
 
+    ''' <summary>Column positions in the browse Statements.Run builds: PAN follows the check box.</summary>
+    Private Enum BrowsePos
+        BrowsePosPAN = 1
+    End Enum
+
     ''' <summary>
     ''' The view and browse style are stored as references, so row edits, added rows and row filters
     ''' made here are seen by the caller after the form closes.

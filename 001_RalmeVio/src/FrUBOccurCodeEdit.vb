@@ -66,10 +66,8 @@ Public Class FrUBOccurCodeEdit
 				rw = Main.DM.UBValueCodes.GetRowById(_idOccur)
 			End If
 		End If
-		With Main
-			.FillTxText(TxCode, rw.Item("CODE"))
-			.FillTxText(TxName, rw.Item("NAME"))
-		End With
+		Main.FillTxText(TxCode, rw.Item("CODE"))
+		Main.FillTxText(TxName, rw.Item("NAME"))
 		IsLoaded = True
 		Return True
 	End Function

@@ -3,6 +3,15 @@
 ''' </summary>
 Public Class FrUB04
 
+    ''' <summary>The five code families the form lists, as CmType holds them.</summary>
+    Private Enum Obj
+        UBCode = 1
+        UBRev
+        UBCodeQualifier
+        UBOccurCode
+        UBValueCode
+    End Enum
+
     Private IsGridFilled As Boolean
     Private UBCodes As arUbCodes
     Private UBRevs As arUbRevs

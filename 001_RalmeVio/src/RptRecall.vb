@@ -248,7 +248,7 @@ Public Class RptRecall
       Print_PageHeader()
       Print_TableHeader()
       For i = 0 To Params.Patients.Count - 1
-        Print_TableDetails(Params.Patients.Items(i))
+        Print_TableDetails(Params.Patients(i))
       Next i
 
     End If
@@ -270,7 +270,7 @@ Public Class RptRecall
       End If
 
       For i = 0 To Params.Patients.Count - 1
-        Print_OnePatientLetter(Params.Patients.Items(i))
+        Print_OnePatientLetter(Params.Patients(i))
 
       Next i
       ' This clears only the local reference; Params.ImLogo still holds the bitmap until Dispose.
@@ -307,7 +307,7 @@ Public Class RptRecall
                           MsgBoxStyle.YesNo, Main.C_ZENTEVEL)
       If Answ = vbNo Then Exit Sub
       For i = 0 To Params.Patients.Count - 1
-        Save_OnePatientLetter(Params.Patients.Items(i))
+        Save_OnePatientLetter(Params.Patients(i))
       Next i
     End If
 

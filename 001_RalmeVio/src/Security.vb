@@ -11,7 +11,7 @@ Friend Class Security
     ''' and DELETE flags. The EnRpt* flags belong to the ENREPORT group.
     ''' </summary>
     Friend Class Right
-        Friend CanAccess As Boolean
+        Friend Property CanAccess As Boolean
         Friend CanEdit As Boolean
         Friend CanDelete As Boolean
         Friend EnRptClaim As Boolean

@@ -597,7 +597,7 @@ Public Class arDiagGroups
         If lstItems IsNot Nothing Then
             Me.m_SortDirection = direction
             Me.m_SortProperty = prop
-            Dim pc As New DatarowsComparer(Of drDiagGroup)(prop, direction)
+            Dim pc As New ExtAPI.drComparer(Of drDiagGroup)(prop, direction)
             lstItems.Sort(pc)
             Me.m_Sorted = True
         Else
@@ -854,7 +854,7 @@ Public Class arFacs
         If lstItems IsNot Nothing Then
             Me.m_SortDirection = direction
             Me.m_SortProperty = prop
-            Dim pc As New DatarowsComparer(Of drFac)(prop, direction)
+            Dim pc As New ExtAPI.drComparer(Of drFac)(prop, direction)
             lstItems.Sort(pc)
             Me.m_Sorted = True
         Else

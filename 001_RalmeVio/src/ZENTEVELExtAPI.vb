@@ -80,6 +80,7 @@ Partial Public Class ZENTEVELExtAPI
     Private _UserLoginId As String = ""
     Private _UserPassword As String = ""
     Private _IsNotLogined As Boolean = True
+    Private ExpAPIRunMode As ExtAPI.ZENTEVEL.IExtAPI.RunMode
     Private _IsOk As Boolean = False
     Private _IsError As Boolean = True
     Private _ErrorMessage As String = ""

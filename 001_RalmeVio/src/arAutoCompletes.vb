@@ -28,7 +28,7 @@ Public Class arAutoCompletes : Inherits BindingList(Of arAutoCompletes.drAutoCom
         If items IsNot Nothing Then
             m_SortDirection = direction
             m_SortProperty = prop
-            Dim comparer As DatarowsComparer(Of drAutoComplete) = New DatarowsComparer(Of drAutoComplete)(prop, direction)
+            Dim comparer As ExtAPI.drComparer(Of drAutoComplete) = New ExtAPI.drComparer(Of drAutoComplete)(prop, direction)
             items.Sort(comparer)
             m_Sorted = True
         Else

@@ -23,7 +23,7 @@ Public Class arChecks : Inherits BindingList(Of arChecks.drCheck)
         If items IsNot Nothing Then
             m_SortDirection = direction
             m_SortProperty = prop
-            Dim comparer As DatarowsComparer(Of arChecks.drCheck) = New DatarowsComparer(Of arChecks.drCheck)(prop, direction)
+            Dim comparer As ExtAPI.drComparer(Of arChecks.drCheck) = New ExtAPI.drComparer(Of arChecks.drCheck)(prop, direction)
             items.Sort(comparer)
             m_Sorted = True
         Else

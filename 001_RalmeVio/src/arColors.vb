@@ -26,7 +26,7 @@ Public Class arColors : Inherits BindingList(Of arColors.drColor)
         If items IsNot Nothing Then
             m_SortDirection = direction
             m_SortProperty = prop
-            Dim comparer As DatarowsComparer(Of arColors.drColor) = New DatarowsComparer(Of arColors.drColor)(prop, direction)
+            Dim comparer As ExtAPI.drComparer(Of arColors.drColor) = New ExtAPI.drComparer(Of arColors.drColor)(prop, direction)
             items.Sort(comparer)
             m_Sorted = True
         Else

@@ -28,7 +28,7 @@ Public Class arFiles
             Me.m_SortDirection = direction
             Me.m_SortProperty = prop
 
-            Dim comparer As New DatarowsComparer(Of drFile)(prop, direction)
+            Dim comparer As New ExtAPI.drComparer(Of drFile)(prop, direction)
 
             items.Sort(comparer)
             Me.m_Sorted = True

@@ -41,7 +41,7 @@ Public Class arIds : Inherits BindingList(Of arIds.drId)
         If items IsNot Nothing Then
             m_SortDirection = direction
             m_SortProperty = prop
-            Dim comparer As DatarowsComparer(Of arIds.drId) = New DatarowsComparer(Of arIds.drId)(prop, direction)
+            Dim comparer As ExtAPI.drComparer(Of arIds.drId) = New ExtAPI.drComparer(Of arIds.drId)(prop, direction)
             items.Sort(comparer)
             m_Sorted = True
         Else

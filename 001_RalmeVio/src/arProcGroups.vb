@@ -28,7 +28,7 @@ Public Class arProcGroups
             Me.m_SortDirection = direction
             Me.m_SortProperty = prop
 
-            Dim comparer As New DatarowsComparer(Of drProcGroup)(prop, direction)
+            Dim comparer As New ExtAPI.drComparer(Of drProcGroup)(prop, direction)
 
             items.Sort(comparer)
             Me.m_Sorted = True

@@ -28,12 +28,12 @@ Public Class arProcs
 
     Protected Overrides Sub ApplySortCore(ByVal prop As System.ComponentModel.PropertyDescriptor, ByVal direction As System.ComponentModel.ListSortDirection)
         ' The default BindingList holds a List(Of drProc), so this cast succeeds and the rows are
-        ' sorted in place by DatarowsComparer.
+        ' sorted in place by ExtAPI.drComparer.
         Dim rowlist As List(Of drProc) = TryCast(Items, List(Of drProc))
         If rowlist IsNot Nothing Then
             m_SortDirection = direction
             m_SortProperty = prop
-            Dim comparer As New DatarowsComparer(Of drProc)(prop, direction)
+            Dim comparer As New ExtAPI.drComparer(Of drProc)(prop, direction)
             rowlist.Sort(comparer)
             m_Sorted = True
         Else

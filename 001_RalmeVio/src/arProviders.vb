@@ -107,7 +107,7 @@ Public Class arProviders
         If items IsNot Nothing Then
             m_SortDirection = direction
             m_SortProperty = prop
-            Dim pc As New DatarowsComparer(Of drProvider)(prop, direction)
+            Dim pc As New ExtAPI.drComparer(Of drProvider)(prop, direction)
             items.Sort(pc)
             m_Sorted = True
         Else

@@ -32,7 +32,7 @@ Public Class arRooms
         If rowlist IsNot Nothing Then
             m_SortDirection = direction
             m_SortProperty = prop
-            Dim comparer As New DatarowsComparer(Of drRoom)(prop, direction)
+            Dim comparer As New ExtAPI.drComparer(Of drRoom)(prop, direction)
             rowlist.Sort(comparer)
             m_Sorted = True
         Else

@@ -29,7 +29,7 @@ Public Class arUbCodes
         If rowlist IsNot Nothing Then
             m_SortDirection = direction
             m_SortProperty = prop
-            Dim comparer As New DatarowsComparer(Of drUBCode)(prop, direction)
+            Dim comparer As New ExtAPI.drComparer(Of drUBCode)(prop, direction)
             rowlist.Sort(comparer)
             m_Sorted = True
         Else

@@ -29,7 +29,7 @@ Public Class arUbRevs
         If rowlist IsNot Nothing Then
             m_SortDirection = direction
             m_SortProperty = prop
-            Dim comparer As New DatarowsComparer(Of drUBRev)(prop, direction)
+            Dim comparer As New ExtAPI.drComparer(Of drUBRev)(prop, direction)
             rowlist.Sort(comparer)
             m_Sorted = True
         Else

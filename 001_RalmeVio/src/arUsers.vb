@@ -32,7 +32,7 @@ Public Class arUsers
 		If items IsNot Nothing Then
 			m_SortDirection = direction
 			m_SortProperty = prop
-			Dim comparer As New DatarowsComparer(Of drUser)(prop, direction)
+			Dim comparer As New ExtAPI.drComparer(Of drUser)(prop, direction)
 			items.Sort(comparer)
 			m_Sorted = True
 		Else

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 
 ''' <summary>
-''' This is a bindable list of insurance ID types. Sorting by a grid column uses DatarowsComparer
+''' This is a bindable list of insurance ID types. Sorting by a grid column uses ExtAPI.drComparer
 ''' with the chosen property and direction.
 ''' </summary>
 Public Class arInsIdTypes
@@ -35,7 +35,7 @@ Public Class arInsIdTypes
             m_SortDirection = direction
             m_SortProperty = prop
 
-            Dim pc As New DatarowsComparer(Of drIdType)(prop, direction)
+            Dim pc As New ExtAPI.drComparer(Of drIdType)(prop, direction)
             items.Sort(pc)
             m_Sorted = True
         Else
@@ -239,7 +239,7 @@ Public Class arInsurs
             m_SortDirection = direction
             m_SortProperty = prop
 
-            Dim pc As New DatarowsComparer(Of drInsur)(prop, direction)
+            Dim pc As New ExtAPI.drComparer(Of drInsur)(prop, direction)
             items.Sort(pc)
             m_Sorted = True
         Else
@@ -719,7 +719,7 @@ Public Class arNotes
             m_SortDirection = direction
             m_SortProperty = prop
 
-            Dim pc As New DatarowsComparer(Of drNote)(prop, direction)
+            Dim pc As New ExtAPI.drComparer(Of drNote)(prop, direction)
             items.Sort(pc)
             m_Sorted = True
         Else

@@ -31,7 +31,7 @@ Public Class arDiagCodes
         Else
             m_SortDirection = direction
             m_SortProperty = prop
-            Dim pc As DatarowsComparer(Of drDiagCode) = New DatarowsComparer(Of drDiagCode)(prop, direction)
+            Dim pc As ExtAPI.drComparer(Of drDiagCode) = New ExtAPI.drComparer(Of drDiagCode)(prop, direction)
             lst.Sort(pc)
             m_Sorted = True
         End If
@@ -407,7 +407,7 @@ Public Class arUniRecs
         Else
             m_SortDirection = direction
             m_SortProperty = prop
-            Dim pc As DatarowsComparer(Of drUniRec) = New DatarowsComparer(Of drUniRec)(prop, direction)
+            Dim pc As ExtAPI.drComparer(Of drUniRec) = New ExtAPI.drComparer(Of drUniRec)(prop, direction)
             lst.Sort(pc)
             m_Sorted = True
         End If

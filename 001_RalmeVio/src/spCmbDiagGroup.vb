@@ -71,7 +71,7 @@ Public Class spCmbDiagGroup
     ''' </summary>
     Protected Overrides Function OnAddItemSelected() As Integer
 
-        Dim frm As New FrPatGroupEdit(0, PatientGroup.TYPE.DIAGNOS)
+        Dim frm As New FrPatGroupEdit(0, 5)
         Dim rc As Integer
 
         If frm.ShowDialog() = DialogResult.OK Then
