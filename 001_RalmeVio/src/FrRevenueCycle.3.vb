@@ -531,4 +531,37 @@ Partial Public Class FrRevenueCycle
         End Select
     End Function
 
+    ''' <summary>
+    ''' Corner arcs run clockwise from top-left; a radius above half the smaller side overlaps.
+    ''' </summary>
+    Private Function GetRoundedRectPath(ByVal rect As Rectangle, ByVal radius As Integer) As Drawing2D.GraphicsPath
+        Dim path As New Drawing2D.GraphicsPath()
+        Dim diameter As Integer = radius * 2
+        path.AddArc(rect.Left, rect.Top, diameter, diameter, 180, 90)
+        path.AddArc(rect.Right - diameter, rect.Top, diameter, diameter, 270, 90)
+        path.AddArc(rect.Right - diameter, rect.Bottom - diameter, diameter, diameter, 0, 90)
+        path.AddArc(rect.Left, rect.Bottom - diameter, diameter, diameter, 90, 90)
+        path.CloseFigure()
+        Return path
+    End Function
+
+    ''' <summary>
+    ''' Clips the control to rounded corners; called again on Resize, as the region keeps its old size.
+    ''' </summary>
+    Private Sub SetRoundedRegion(ByVal ctrl As Control, ByVal radius As Integer)
+        If ctrl Is Nothing OrElse ctrl.Width <= 0 OrElse ctrl.Height <= 0 Then Exit Sub
+        Using path As Drawing2D.GraphicsPath = GetRoundedRectPath(New Rectangle(0, 0, ctrl.Width, ctrl.Height), radius)
+            ctrl.Region = New Region(path)
+        End Using
+    End Sub
+
+    Private Sub PaintRoundedPanel(ByVal ctrl As Control, ByVal g As Graphics, ByVal borderColor As Color, ByVal radius As Integer)
+        g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+        Using path As Drawing2D.GraphicsPath = GetRoundedRectPath(New Rectangle(0, 0, ctrl.Width - 1, ctrl.Height - 1), radius)
+            Using borderPen As New Pen(borderColor)
+                g.DrawPath(borderPen, path)
+            End Using
+        End Using
+    End Sub
+
 End Class

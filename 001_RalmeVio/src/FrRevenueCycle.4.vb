@@ -37,7 +37,7 @@ Partial Public Class FrRevenueCycle
                                   g.SmoothingMode = SmoothingMode.AntiAlias
                                   Using shellPen As New Pen(Color.FromArgb(228, 233, 241))
                                       Dim rect As New Rectangle(0, 0, ctrl.Width - 1, ctrl.Height - 1)
-                                      Dim path As GraphicsPath = BuildRoundedPath(rect, 8)
+                                      Dim path As GraphicsPath = GetRoundedRectPath(rect, 8)
                                       g.DrawPath(shellPen, path)
 
                                       ' The first card is the highlighted one. Its top 16-pixel
