@@ -642,4 +642,15 @@ Partial Public Class FrRevenueCycle
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' Keeps the stage times of the last ApplyFilter run, in milliseconds, in LastApplyFilterDetail.
+    ''' </summary>
+    Private Sub RecordApplyFilterTiming(totalRows As Integer, visibleRows As Integer, filterMs As Long, gridBindMs As Long, groupBindMs As Long, gridConfigMs As Long,
+                                        summaryMs As Long, metricsMs As Long, cleanupMs As Long, contextMs As Long, subTotalMs As Long, totalMs As Long)
+        LastApplyFilterDetail = "rows=" & totalRows.ToString & " visible=" & visibleRows.ToString & " filter=" & filterMs.ToString &
+            " gridBind=" & gridBindMs.ToString & " groupBind=" & groupBindMs.ToString & " gridConfig=" & gridConfigMs.ToString &
+            " summary=" & summaryMs.ToString & " metrics=" & metricsMs.ToString & " cleanup=" & cleanupMs.ToString &
+            " context=" & contextMs.ToString & " subTotals=" & subTotalMs.ToString & " total=" & totalMs.ToString
+    End Sub
+
 End Class

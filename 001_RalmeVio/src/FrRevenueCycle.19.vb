@@ -388,4 +388,35 @@ Partial Public Class FrRevenueCycle
         End Select
     End Sub
 
+    ''' <summary>
+    ''' Saves the selected claim and the grid's scroll row before an action that reloads the grid.
+    ''' </summary>
+    Private Sub CaptureGridRestorePosition()
+        PendingRestoreSelectedClaimId = 0
+        PendingRestoreFirstDisplayedRowIndex = -1
+        If GridClaims Is Nothing Then Exit Sub
+        Dim rowView As DataRowView = GetSelectedClaimView()
+        If rowView IsNot Nothing AndAlso rowView.Row.Table.Columns.Contains("ID") AndAlso Not IsDBNull(rowView("ID")) Then
+            PendingRestoreSelectedClaimId = CInt(rowView("ID"))
+        End If
+        PendingRestoreFirstDisplayedRowIndex = GridClaims.FirstDisplayedScrollingRowIndex
+    End Sub
+
+    ''' <summary>
+    ''' Reselects the saved claim, if the filter still shows it, then puts back the saved scroll
+    ''' row. Both saved values are cleared, so a later refresh keeps its own position.
+    ''' </summary>
+    Private Sub RestoreGridPositionAfterRefresh()
+        If GridClaims Is Nothing Then Exit Sub
+        If PendingRestoreSelectedClaimId > 0 Then SelectActionCenterClaimRow(PendingRestoreSelectedClaimId)
+        If PendingRestoreFirstDisplayedRowIndex >= 0 AndAlso PendingRestoreFirstDisplayedRowIndex < GridClaims.RowCount Then
+            Try
+                GridClaims.FirstDisplayedScrollingRowIndex = PendingRestoreFirstDisplayedRowIndex
+            Catch
+            End Try
+        End If
+        PendingRestoreSelectedClaimId = 0
+        PendingRestoreFirstDisplayedRowIndex = -1
+    End Sub
+
 End Class
