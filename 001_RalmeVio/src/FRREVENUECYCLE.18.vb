@@ -635,4 +635,27 @@ Partial Public Class FrRevenueCycle
         End If
     End Sub
 
+    ''' <summary>
+    ''' Reloads the claims through the background worker; its completion reapplies the filter and
+    ''' the saved grid position. A request while the worker runs is kept for its completion.
+    ''' </summary>
+    Private Sub RefreshData()
+        If bgw.IsBusy Then
+            PendingActionCenterRefreshAfterBackground = True
+            Exit Sub
+        End If
+        PendingActionCenterRefreshAfterBackground = False
+        LbStatus.Text = "Loading claims ..."
+        bgw.RunWorkerAsync()
+    End Sub
+
+    ''' <summary>
+    ''' After an action changed claims: keeps the grid position already saved for it, or saves the
+    ''' current one, and reloads.
+    ''' </summary>
+    Private Sub RefreshAfterCompletedAction()
+        If PendingRestoreSelectedClaimId <= 0 AndAlso PendingRestoreFirstDisplayedRowIndex < 0 Then CaptureGridRestorePosition()
+        RefreshData()
+    End Sub
+
 End Class
