@@ -419,4 +419,38 @@ Partial Public Class FrRevenueCycle
         PendingRestoreFirstDisplayedRowIndex = -1
     End Sub
 
+    ''' <summary>
+    ''' Opens the selected claim in its own editor, UB-04 or CMS-1500, marked as opened from here.
+    ''' </summary>
+    Private Sub BtOpenClaim_Click(sender As Object, e As EventArgs) Handles BtOpenClaim.Click
+        Dim idClaim, idPatient As Integer
+        If Not TryGetSelectedClaimAndPatient(idClaim, idPatient) Then Exit Sub
+        If Main.DM.GetDataFieldBool("SELECT ISUB04 FROM CLAIMS WHERE ID = " & idClaim.ToString) Then
+            Main.RF.Run(New FrClaimUB04Edit(idClaim, idPatient, Main.DM.GetDataFieldBool("SELECT ISICD10 FROM CLAIMS WHERE ID = " & idClaim.ToString)))
+        Else
+            Dim frClaim As New FrClaimEdit(idClaim, idPatient, False, 0)
+            frClaim.IsFromActionCenter = True
+            Main.RF.Run(frClaim)
+        End If
+    End Sub
+
+    Private Sub BtPatient_Click(sender As Object, e As EventArgs) Handles BtPatient.Click
+        Dim idClaim, idPatient As Integer
+        If Not TryGetSelectedClaimAndPatient(idClaim, idPatient) Then Exit Sub
+        Main.RF.Run(New FrPatientEdit(Main.C_EDIT, idPatient))
+    End Sub
+
+    Private Sub BtPaynAdj_Click(sender As Object, e As EventArgs) Handles BtPaynAdj.Click
+        Dim idClaim, idPatient As Integer
+        If Not TryGetSelectedClaimAndPatient(idClaim, idPatient) Then Exit Sub
+        Main.RF.Run(New FrPatPaynAdj(idClaim, idPatient))
+    End Sub
+
+    ''' <summary>
+    ''' Called by FrClaimEdit after it changed similar claims, so the open queues show the change.
+    ''' </summary>
+    Public Sub RefreshAfterSimilarClaimWorkflow()
+        RefreshAfterCompletedAction()
+    End Sub
+
 End Class
