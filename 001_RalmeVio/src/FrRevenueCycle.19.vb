@@ -388,4 +388,69 @@ Partial Public Class FrRevenueCycle
         End Select
     End Sub
 
+    ''' <summary>
+    ''' Saves the selected claim and the grid's scroll row before an action that reloads the grid.
+    ''' </summary>
+    Private Sub CaptureGridRestorePosition()
+        PendingRestoreSelectedClaimId = 0
+        PendingRestoreFirstDisplayedRowIndex = -1
+        If GridClaims Is Nothing Then Exit Sub
+        Dim rowView As DataRowView = GetSelectedClaimView()
+        If rowView IsNot Nothing AndAlso rowView.Row.Table.Columns.Contains("ID") AndAlso Not IsDBNull(rowView("ID")) Then
+            PendingRestoreSelectedClaimId = CInt(rowView("ID"))
+        End If
+        PendingRestoreFirstDisplayedRowIndex = GridClaims.FirstDisplayedScrollingRowIndex
+    End Sub
+
+    ''' <summary>
+    ''' Reselects the saved claim, if the filter still shows it, then puts back the saved scroll
+    ''' row. Both saved values are cleared, so a later refresh keeps its own position.
+    ''' </summary>
+    Private Sub RestoreGridPositionAfterRefresh()
+        If GridClaims Is Nothing Then Exit Sub
+        If PendingRestoreSelectedClaimId > 0 Then SelectActionCenterClaimRow(PendingRestoreSelectedClaimId)
+        If PendingRestoreFirstDisplayedRowIndex >= 0 AndAlso PendingRestoreFirstDisplayedRowIndex < GridClaims.RowCount Then
+            Try
+                GridClaims.FirstDisplayedScrollingRowIndex = PendingRestoreFirstDisplayedRowIndex
+            Catch
+            End Try
+        End If
+        PendingRestoreSelectedClaimId = 0
+        PendingRestoreFirstDisplayedRowIndex = -1
+    End Sub
+
+    ''' <summary>
+    ''' Opens the selected claim in its own editor, UB-04 or CMS-1500, marked as opened from here.
+    ''' </summary>
+    Private Sub BtOpenClaim_Click(sender As Object, e As EventArgs) Handles BtOpenClaim.Click
+        Dim idClaim, idPatient As Integer
+        If Not TryGetSelectedClaimAndPatient(idClaim, idPatient) Then Exit Sub
+        If Main.DM.GetDataFieldBool("SELECT ISUB04 FROM CLAIMS WHERE ID = " & idClaim.ToString) Then
+            Main.RF.Run(New FrClaimUB04Edit(idClaim, idPatient, Main.DM.GetDataFieldBool("SELECT ISICD10 FROM CLAIMS WHERE ID = " & idClaim.ToString)))
+        Else
+            Dim frClaim As New FrClaimEdit(idClaim, idPatient, False, 0)
+            frClaim.IsFromActionCenter = True
+            Main.RF.Run(frClaim)
+        End If
+    End Sub
+
+    Private Sub BtPatient_Click(sender As Object, e As EventArgs) Handles BtPatient.Click
+        Dim idClaim, idPatient As Integer
+        If Not TryGetSelectedClaimAndPatient(idClaim, idPatient) Then Exit Sub
+        Main.RF.Run(New FrPatientEdit(Main.C_EDIT, idPatient))
+    End Sub
+
+    Private Sub BtPaynAdj_Click(sender As Object, e As EventArgs) Handles BtPaynAdj.Click
+        Dim idClaim, idPatient As Integer
+        If Not TryGetSelectedClaimAndPatient(idClaim, idPatient) Then Exit Sub
+        Main.RF.Run(New FrPatPaynAdj(idClaim, idPatient))
+    End Sub
+
+    ''' <summary>
+    ''' Called by FrClaimEdit after it changed similar claims, so the open queues show the change.
+    ''' </summary>
+    Public Sub RefreshAfterSimilarClaimWorkflow()
+        RefreshAfterCompletedAction()
+    End Sub
+
 End Class
