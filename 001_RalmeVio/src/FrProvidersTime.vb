@@ -74,7 +74,7 @@ Public Class FrProvidersTime
     End Sub
     Private Sub BtAdd_Click(sender As Object, e As EventArgs) Handles BtAdd.Click
         Cursor = Cursors.WaitCursor
-        Dim rw As DataRow = Main.DM.Rooms.GetNewRoom
+        Dim rw As arRooms.drRoom = Main.DM.Rooms.GetNewRoom
         Dim Fr As New FrRoomEdit(rw)
         Main.RF.Run(Fr)
         Cursor = Cursors.Default
