@@ -84,8 +84,4 @@ Partial Public Class FrCheckEdit
         DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
-
-    Private Sub FormHandleDestroyed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.HandleDestroyed
-        Main.RF.Close(Me)
-    End Sub
 End Class
