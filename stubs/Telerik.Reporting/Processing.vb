@@ -3,9 +3,9 @@
 ' project's callers, not a renderer: it raises NeedDataSource (when no DataSource is set) and each
 ' item's ItemDataBinding, walks the data rows through the groups and sections, evaluates the items'
 ' values (literals, Fields, Parameters, Sum/Count/Avg/Min/Max, Trim, CDate, Now, RowNumber,
-' PageNumber/PageCount, + - * / Mod & and comparisons), applies the formats and the conditional
-' formatting rules that hide items, and lays each section out as lines of text by the items'
-' positions. A subreport's report is processed in place, under the row that holds it.
+' PageNumber/PageCount, the report class's Public Shared functions, + - * / Mod & and
+' comparisons), applies the formats and the conditional formatting rules that hide items, and lays
+' each section out as lines of text by the items' positions. A subreport's report is processed in place, under the row that holds it.
 Imports System.Globalization
 Imports System.Text
 
@@ -530,7 +530,19 @@ Namespace Telerik.Reporting.Processing
                 Case "ROWNUMBER"
                     Return Function(s) s.RowNumber
             End Select
-            Throw New NotSupportedException("Function " & name)
+            ' A user function: a Public Shared function of the report's class, called by its name.
+            Return Function(s)
+                       Dim values As Object() = args.Select(Function(a) a(s)).ToArray
+                       For Each m As Reflection.MethodInfo In s.Definition.GetType().GetMethods(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.FlattenHierarchy)
+                           Dim ps = m.GetParameters
+                           If Not String.Equals(m.Name, name, StringComparison.OrdinalIgnoreCase) OrElse ps.Length <> values.Length Then Continue For
+                           For i As Integer = 0 To values.Length - 1
+                               values(i) = If(IsNull(values(i)), Nothing, Convert.ChangeType(values(i), ps(i).ParameterType, CultureInfo.InvariantCulture))
+                           Next
+                           Return m.Invoke(Nothing, values)
+                       Next
+                       Throw New NotSupportedException("Function " & name)
+                   End Function
         End Function
 
         Private Shared Function IsNull(v As Object) As Boolean
