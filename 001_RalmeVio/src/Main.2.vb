@@ -924,10 +924,10 @@ Partial Module Main
 
 #End Region
 
-    Friend CN_CASH_1 As Integer
-    Friend CN_CHECK_2 As Integer
-    Friend CN_CREDITCARD_3 As Integer
-    Friend CN_EFT_4 As Integer
+    Friend CN_CASH_1 As Integer = 1
+    Friend CN_CHECK_2 As Integer = 2
+    Friend CN_CREDITCARD_3 As Integer = 3
+    Friend CN_EFT_4 As Integer = 4
 
 
     ''' <summary>

@@ -40,6 +40,12 @@ Partial Class RptTransactions
         Dim FormattingRule29 As Telerik.Reporting.Drawing.FormattingRule = New Telerik.Reporting.Drawing.FormattingRule()
         Dim FormattingRule30 As Telerik.Reporting.Drawing.FormattingRule = New Telerik.Reporting.Drawing.FormattingRule()
         Dim FormattingRule31 As Telerik.Reporting.Drawing.FormattingRule = New Telerik.Reporting.Drawing.FormattingRule()
+        Dim FormattingRule32 As Telerik.Reporting.Drawing.FormattingRule = New Telerik.Reporting.Drawing.FormattingRule()
+        Dim FormattingRule33 As Telerik.Reporting.Drawing.FormattingRule = New Telerik.Reporting.Drawing.FormattingRule()
+        Dim FormattingRule34 As Telerik.Reporting.Drawing.FormattingRule = New Telerik.Reporting.Drawing.FormattingRule()
+        Dim FormattingRule35 As Telerik.Reporting.Drawing.FormattingRule = New Telerik.Reporting.Drawing.FormattingRule()
+        Dim FormattingRule36 As Telerik.Reporting.Drawing.FormattingRule = New Telerik.Reporting.Drawing.FormattingRule()
+        Dim FormattingRule37 As Telerik.Reporting.Drawing.FormattingRule = New Telerik.Reporting.Drawing.FormattingRule()
         Dim Group1 As Telerik.Reporting.Group = New Telerik.Reporting.Group()
         Dim Group2 As Telerik.Reporting.Group = New Telerik.Reporting.Group()
         Dim Group3 As Telerik.Reporting.Group = New Telerik.Reporting.Group()
@@ -1110,6 +1116,9 @@ Partial Class RptTransactions
         Me.TextBox2.Style.Font.Bold = True
         Me.TextBox2.Style.VerticalAlign = Telerik.Reporting.Drawing.VerticalAlign.Middle
         Me.TextBox2.Value = "Date"
+        FormattingRule26.Filters.AddRange(New Telerik.Reporting.Filter() {New Telerik.Reporting.Filter("=Parameters.ISDETAIL", Telerik.Reporting.FilterOperator.Equal, "False")})
+        FormattingRule26.Style.Visible = False
+        Me.TextBox2.ConditionalFormatting.AddRange(New Telerik.Reporting.Drawing.FormattingRule() {FormattingRule26})
         '
         'TextBox4
         '
@@ -1119,6 +1128,9 @@ Partial Class RptTransactions
         Me.TextBox4.Style.Font.Bold = True
         Me.TextBox4.Style.VerticalAlign = Telerik.Reporting.Drawing.VerticalAlign.Middle
         Me.TextBox4.Value = "Transaction"
+        FormattingRule27.Filters.AddRange(New Telerik.Reporting.Filter() {New Telerik.Reporting.Filter("=Parameters.ISDETAIL", Telerik.Reporting.FilterOperator.Equal, "False")})
+        FormattingRule27.Style.Visible = False
+        Me.TextBox4.ConditionalFormatting.AddRange(New Telerik.Reporting.Drawing.FormattingRule() {FormattingRule27})
         '
         'TextBox5
         '
@@ -1128,6 +1140,9 @@ Partial Class RptTransactions
         Me.TextBox5.Style.Font.Bold = True
         Me.TextBox5.Style.VerticalAlign = Telerik.Reporting.Drawing.VerticalAlign.Middle
         Me.TextBox5.Value = "Payer"
+        FormattingRule28.Filters.AddRange(New Telerik.Reporting.Filter() {New Telerik.Reporting.Filter("=Parameters.ISDETAIL", Telerik.Reporting.FilterOperator.Equal, "False")})
+        FormattingRule28.Style.Visible = False
+        Me.TextBox5.ConditionalFormatting.AddRange(New Telerik.Reporting.Drawing.FormattingRule() {FormattingRule28})
         '
         'TextBox6
         '
@@ -1137,6 +1152,9 @@ Partial Class RptTransactions
         Me.TextBox6.Style.Font.Bold = True
         Me.TextBox6.Style.VerticalAlign = Telerik.Reporting.Drawing.VerticalAlign.Middle
         Me.TextBox6.Value = "Insurance"
+        FormattingRule29.Filters.AddRange(New Telerik.Reporting.Filter() {New Telerik.Reporting.Filter("=Parameters.ISDETAIL", Telerik.Reporting.FilterOperator.Equal, "False")})
+        FormattingRule29.Style.Visible = False
+        Me.TextBox6.ConditionalFormatting.AddRange(New Telerik.Reporting.Drawing.FormattingRule() {FormattingRule29})
         '
         'TextBox12
         '
@@ -1146,6 +1164,9 @@ Partial Class RptTransactions
         Me.TextBox12.Style.Font.Bold = True
         Me.TextBox12.Style.VerticalAlign = Telerik.Reporting.Drawing.VerticalAlign.Middle
         Me.TextBox12.Value = "Payment Type"
+        FormattingRule30.Filters.AddRange(New Telerik.Reporting.Filter() {New Telerik.Reporting.Filter("=Parameters.ISDETAIL", Telerik.Reporting.FilterOperator.Equal, "False")})
+        FormattingRule30.Style.Visible = False
+        Me.TextBox12.ConditionalFormatting.AddRange(New Telerik.Reporting.Drawing.FormattingRule() {FormattingRule30})
         '
         'TextBox13
         '
@@ -1156,6 +1177,9 @@ Partial Class RptTransactions
         Me.TextBox13.Style.TextAlign = Telerik.Reporting.Drawing.HorizontalAlign.Right
         Me.TextBox13.Style.VerticalAlign = Telerik.Reporting.Drawing.VerticalAlign.Middle
         Me.TextBox13.Value = "Amount"
+        FormattingRule31.Filters.AddRange(New Telerik.Reporting.Filter() {New Telerik.Reporting.Filter("=Parameters.ISDETAIL", Telerik.Reporting.FilterOperator.Equal, "False")})
+        FormattingRule31.Style.Visible = False
+        Me.TextBox13.ConditionalFormatting.AddRange(New Telerik.Reporting.Drawing.FormattingRule() {FormattingRule31})
         '
         'ReportHeaderSection1
         '
@@ -1279,9 +1303,9 @@ Partial Class RptTransactions
         Me.TextBox58.Size = New Telerik.Reporting.Drawing.SizeU(Telerik.Reporting.Drawing.Unit.Inch(0.9R), Telerik.Reporting.Drawing.Unit.Inch(0.2R))
         Me.TextBox58.Style.VerticalAlign = Telerik.Reporting.Drawing.VerticalAlign.Middle
         Me.TextBox58.Value = "=Fields.PNBDATE"
-        FormattingRule26.Filters.AddRange(New Telerik.Reporting.Filter() {New Telerik.Reporting.Filter("=Parameters.ISDETAIL", Telerik.Reporting.FilterOperator.Equal, "False")})
-        FormattingRule26.Style.Visible = False
-        Me.TextBox58.ConditionalFormatting.AddRange(New Telerik.Reporting.Drawing.FormattingRule() {FormattingRule26})
+        FormattingRule32.Filters.AddRange(New Telerik.Reporting.Filter() {New Telerik.Reporting.Filter("=Parameters.ISDETAIL", Telerik.Reporting.FilterOperator.Equal, "False")})
+        FormattingRule32.Style.Visible = False
+        Me.TextBox58.ConditionalFormatting.AddRange(New Telerik.Reporting.Drawing.FormattingRule() {FormattingRule32})
         '
         'TextBox59
         '
@@ -1290,9 +1314,9 @@ Partial Class RptTransactions
         Me.TextBox59.Size = New Telerik.Reporting.Drawing.SizeU(Telerik.Reporting.Drawing.Unit.Inch(1.2R), Telerik.Reporting.Drawing.Unit.Inch(0.2R))
         Me.TextBox59.Style.VerticalAlign = Telerik.Reporting.Drawing.VerticalAlign.Middle
         Me.TextBox59.Value = "=Fields.TRANSACTION"
-        FormattingRule27.Filters.AddRange(New Telerik.Reporting.Filter() {New Telerik.Reporting.Filter("=Parameters.ISDETAIL", Telerik.Reporting.FilterOperator.Equal, "False")})
-        FormattingRule27.Style.Visible = False
-        Me.TextBox59.ConditionalFormatting.AddRange(New Telerik.Reporting.Drawing.FormattingRule() {FormattingRule27})
+        FormattingRule33.Filters.AddRange(New Telerik.Reporting.Filter() {New Telerik.Reporting.Filter("=Parameters.ISDETAIL", Telerik.Reporting.FilterOperator.Equal, "False")})
+        FormattingRule33.Style.Visible = False
+        Me.TextBox59.ConditionalFormatting.AddRange(New Telerik.Reporting.Drawing.FormattingRule() {FormattingRule33})
         '
         'TextBox60
         '
@@ -1301,9 +1325,9 @@ Partial Class RptTransactions
         Me.TextBox60.Size = New Telerik.Reporting.Drawing.SizeU(Telerik.Reporting.Drawing.Unit.Inch(0.5R), Telerik.Reporting.Drawing.Unit.Inch(0.2R))
         Me.TextBox60.Style.VerticalAlign = Telerik.Reporting.Drawing.VerticalAlign.Middle
         Me.TextBox60.Value = "=Fields.PAYERTYPE"
-        FormattingRule28.Filters.AddRange(New Telerik.Reporting.Filter() {New Telerik.Reporting.Filter("=Parameters.ISDETAIL", Telerik.Reporting.FilterOperator.Equal, "False")})
-        FormattingRule28.Style.Visible = False
-        Me.TextBox60.ConditionalFormatting.AddRange(New Telerik.Reporting.Drawing.FormattingRule() {FormattingRule28})
+        FormattingRule34.Filters.AddRange(New Telerik.Reporting.Filter() {New Telerik.Reporting.Filter("=Parameters.ISDETAIL", Telerik.Reporting.FilterOperator.Equal, "False")})
+        FormattingRule34.Style.Visible = False
+        Me.TextBox60.ConditionalFormatting.AddRange(New Telerik.Reporting.Drawing.FormattingRule() {FormattingRule34})
         '
         'TextBox61
         '
@@ -1312,9 +1336,9 @@ Partial Class RptTransactions
         Me.TextBox61.Size = New Telerik.Reporting.Drawing.SizeU(Telerik.Reporting.Drawing.Unit.Inch(2R), Telerik.Reporting.Drawing.Unit.Inch(0.2R))
         Me.TextBox61.Style.VerticalAlign = Telerik.Reporting.Drawing.VerticalAlign.Middle
         Me.TextBox61.Value = "=Fields.INSURNAME"
-        FormattingRule29.Filters.AddRange(New Telerik.Reporting.Filter() {New Telerik.Reporting.Filter("=Parameters.ISDETAIL", Telerik.Reporting.FilterOperator.Equal, "False")})
-        FormattingRule29.Style.Visible = False
-        Me.TextBox61.ConditionalFormatting.AddRange(New Telerik.Reporting.Drawing.FormattingRule() {FormattingRule29})
+        FormattingRule35.Filters.AddRange(New Telerik.Reporting.Filter() {New Telerik.Reporting.Filter("=Parameters.ISDETAIL", Telerik.Reporting.FilterOperator.Equal, "False")})
+        FormattingRule35.Style.Visible = False
+        Me.TextBox61.ConditionalFormatting.AddRange(New Telerik.Reporting.Drawing.FormattingRule() {FormattingRule35})
         '
         'TextBox62
         '
@@ -1323,9 +1347,9 @@ Partial Class RptTransactions
         Me.TextBox62.Size = New Telerik.Reporting.Drawing.SizeU(Telerik.Reporting.Drawing.Unit.Inch(1.6R), Telerik.Reporting.Drawing.Unit.Inch(0.2R))
         Me.TextBox62.Style.VerticalAlign = Telerik.Reporting.Drawing.VerticalAlign.Middle
         Me.TextBox62.Value = "=Fields.PAYMENTTYPE"
-        FormattingRule30.Filters.AddRange(New Telerik.Reporting.Filter() {New Telerik.Reporting.Filter("=Parameters.ISDETAIL", Telerik.Reporting.FilterOperator.Equal, "False")})
-        FormattingRule30.Style.Visible = False
-        Me.TextBox62.ConditionalFormatting.AddRange(New Telerik.Reporting.Drawing.FormattingRule() {FormattingRule30})
+        FormattingRule36.Filters.AddRange(New Telerik.Reporting.Filter() {New Telerik.Reporting.Filter("=Parameters.ISDETAIL", Telerik.Reporting.FilterOperator.Equal, "False")})
+        FormattingRule36.Style.Visible = False
+        Me.TextBox62.ConditionalFormatting.AddRange(New Telerik.Reporting.Drawing.FormattingRule() {FormattingRule36})
         '
         'TextBox63
         '
@@ -1336,9 +1360,9 @@ Partial Class RptTransactions
         Me.TextBox63.Style.TextAlign = Telerik.Reporting.Drawing.HorizontalAlign.Right
         Me.TextBox63.Style.VerticalAlign = Telerik.Reporting.Drawing.VerticalAlign.Middle
         Me.TextBox63.Value = "=Fields.AMOUNT"
-        FormattingRule31.Filters.AddRange(New Telerik.Reporting.Filter() {New Telerik.Reporting.Filter("=Parameters.ISDETAIL", Telerik.Reporting.FilterOperator.Equal, "False")})
-        FormattingRule31.Style.Visible = False
-        Me.TextBox63.ConditionalFormatting.AddRange(New Telerik.Reporting.Drawing.FormattingRule() {FormattingRule31})
+        FormattingRule37.Filters.AddRange(New Telerik.Reporting.Filter() {New Telerik.Reporting.Filter("=Parameters.ISDETAIL", Telerik.Reporting.FilterOperator.Equal, "False")})
+        FormattingRule37.Style.Visible = False
+        Me.TextBox63.ConditionalFormatting.AddRange(New Telerik.Reporting.Drawing.FormattingRule() {FormattingRule37})
         '
         'pageFooterSection1
         '
