@@ -421,17 +421,10 @@ Partial Public Class FrRevenueCycle
             }
             AddHandler lbEdit.Click,
                 Sub(sender, e)
-                    ' The row is read again by ID so the dialog sees stored values rather than the
-                    ' ones shown when the timeline was built.
-                    Dim dv = Main.DM.GetData("SELECT ID, IDCLAIMS, PNBDATE, PNBTYPE, PNBTYPE2, AMOUNT, NOTE FROM PAYNADJ WHERE ID = " & paynAdjId.ToString(), True)
-                    If dv Is Nothing OrElse dv.Count = 0 Then Return
-                    Dim result = ShowFollowUpUpdateDialog(dv(0).Row)
-                    If result IsNot Nothing Then
-                        UpdateFollowUpTimelineEntry(paynAdjId, result)
-                        ' Reloading clears the panel, which removes this Edit label along with
-                        ' every other row control.
-                        LoadFollowUpClaimTimeline(parent, idClaim, lbHistorySummary, lbTimelineInsight)
-                    End If
+                    ' The entry is read again by ID so the dialog sees stored values; on save the
+                    ' timeline reloads, which removes this Edit label along with every other row
+                    ' control.
+                    EditFollowUpTimelineEntry(paynAdjId, idClaim, parent, lbHistorySummary, lbTimelineInsight)
                 End Sub
             parent.Controls.Add(lbEdit)
 
@@ -447,7 +440,7 @@ Partial Public Class FrRevenueCycle
             }
             AddHandler lbDel.Click,
                 Sub(sender, e)
-                    DeleteFollowUpTimelineEntry(paynAdjId)
+                    DeleteFollowUpTimelineEntry(paynAdjId, idClaim, parent, lbHistorySummary, lbTimelineInsight)
                     ' Reloading clears the panel, which removes this Delete label along with every
                     ' other row control.
                     LoadFollowUpClaimTimeline(parent, idClaim, lbHistorySummary, lbTimelineInsight)

@@ -113,6 +113,29 @@ Partial Public Class FrRevenueCycle : Inherits bsFormRf
         ShowSummaryMode()
     End Sub
 
+    ''' <summary>
+    ''' Any filter change re-runs the claim list. Changes before the first load completes (the
+    ''' combos are filled while the form is built) are left to that load.
+    ''' </summary>
+    Private Sub Filter_Changed(sender As Object, e As EventArgs) Handles ChPatientPay.CheckedChanged, CmFacility.SelectedIndexChanged, CmInsur.SelectedIndexChanged, CmOwes.SelectedIndexChanged, CmProvider.SelectedIndexChanged, CmStatus.SelectedIndexChanged, CmTypeOfClaim.SelectedIndexChanged
+        If Not Me.IsLoaded Then Exit Sub
+        ApplyFilter()
+    End Sub
+
+    ''' <summary>
+    ''' Moving through the claims with the keyboard loads the claim's payments and contacts, as a
+    ''' click on a row does.
+    ''' </summary>
+    Private Sub GridClaims_KeyUp(sender As Object, e As KeyEventArgs) Handles GridClaims.KeyUp
+        Select Case e.KeyCode
+            Case Keys.Up, Keys.Down, Keys.PageUp, Keys.PageDown, Keys.Home, Keys.End
+                If IsBulkModeActive OrElse GridClaims.SelectedRows.Count <> 1 OrElse GetSelectedClaimView() Is Nothing Then Exit Sub
+                LoadDataGridPaynadj(GridClaims.GetSelectedId())
+                GetClaimContactInfo(GridClaims.GetSelectedId())
+                UpdateSelectedClaimContext()
+        End Select
+    End Sub
+
     Private Sub BtReset_Click(sender As Object, e As EventArgs) Handles BtReset.Click
         CmFacility.Value = 0
         CmInsur.Value = 0

@@ -324,7 +324,7 @@ Partial Public Class FrRevenueCycle
         UpdateWorkBanner()
     End Sub
 
-    Private Sub BtRefreshShell_Click(sender As Object, e As EventArgs)
+    Private Sub BtRefreshShell_Click(sender As Object, e As EventArgs) Handles BtRefresh.Click
         ' The scan time is stamped with local time before the data is reloaded.
         LastScanTime = DateTime.Now
         RefreshData()
