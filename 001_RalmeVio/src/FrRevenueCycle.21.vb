@@ -37,7 +37,7 @@ Partial Public Class FrRevenueCycle
         GridPaynadj.DataSource = Nothing
         If idClaim <= 0 Then Exit Sub
 
-        Dim dvPaynAdj As DataView = Main.DM.GetData("SELECT ID, PNBDATE, PNBTYPE, PNBTYPE2, AMOUNT, IFNULL(NOTE,'') AS NOTE FROM PAYNADJ WHERE IDCLAIMS = " & idClaim.ToString & " ORDER BY PNBDATE DESC, ID DESC", True)
+        Dim dvPaynAdj As DataView = GetRcmClaimData("SELECT ID, PNBDATE, PNBTYPE, PNBTYPE2, AMOUNT, IFNULL(NOTE,'') AS NOTE FROM PAYNADJ WHERE IDCLAIMS = @IDCLAIM ORDER BY PNBDATE DESC, ID DESC", idClaim)
         If dvPaynAdj Is Nothing Then Exit Sub
 
         dvPaynAdj.Table.Columns.Add("_PNBDATE")
@@ -65,7 +65,7 @@ Partial Public Class FrRevenueCycle
     Private Sub GetClaimContactInfo(idClaim As Integer)
         Dim row As DataRow = Nothing
         If idClaim > 0 Then
-            row = Main.DM.GetDataRow("SELECT TRIM(P1.LASTNAME) AS LASTNAME, TRIM(P1.FIRSTNAME) AS FIRSTNAME, " &
+            row = GetRcmClaimRow("SELECT TRIM(P1.LASTNAME) AS LASTNAME, TRIM(P1.FIRSTNAME) AS FIRSTNAME, " &
                                      "IFNULL(P2.HOMEPHONE,'') AS HOMEPHONE, P2.DOB, " &
                                      "IFNULL(TRIM(I.NAME),'') AS INSURNAME, IFNULL(TRIM(I.PHONE),'') AS INSURPHONE, " &
                                      "IFNULL(TRIM(IDET.IDNO),'') AS IDNO " &
@@ -74,7 +74,7 @@ Partial Public Class FrRevenueCycle
                                      "LEFT JOIN PATIENT2 P2 ON P2.ID = C.IDPATIENT " &
                                      "LEFT JOIN INSURDETAILS IDET ON IDET.ID = C.IDINSURDET " &
                                      "LEFT JOIN INSUR I ON I.ID = C.IDINSUR " &
-                                     "WHERE C.ID = " & idClaim.ToString)
+                                     "WHERE C.ID = @IDCLAIM", idClaim)
         End If
 
         If row Is Nothing Then
@@ -94,6 +94,30 @@ Partial Public Class FrRevenueCycle
         TxInsurPhone.Text = row("INSURPHONE").ToString
         TxInsurId.Text = row("IDNO").ToString
     End Sub
+
+    ''' <summary>
+    ''' Runs a query whose claim id is the parameter @IDCLAIM; Nothing when it fails.
+    ''' </summary>
+    Private Function GetRcmClaimData(sql As String, idClaim As Integer) As DataView
+        Try
+            Dim table As New DataTable
+            Using command As New MySql.Data.MySqlClient.MySqlCommand(sql, Main.DM.GetConnection())
+                command.Parameters.AddWithValue("@IDCLAIM", idClaim)
+                Using adapter As New MySql.Data.MySqlClient.MySqlDataAdapter(command)
+                    adapter.Fill(table)
+                End Using
+            End Using
+            Return table.DefaultView
+        Catch
+            Return Nothing
+        End Try
+    End Function
+
+    Private Function GetRcmClaimRow(sql As String, idClaim As Integer) As DataRow
+        Dim data As DataView = GetRcmClaimData(sql, idClaim)
+        If data Is Nothing OrElse data.Count = 0 Then Return Nothing
+        Return data(0).Row
+    End Function
 
 #End Region
 
@@ -299,11 +323,12 @@ Partial Public Class FrRevenueCycle
         Dim idPatient As Integer = GetRcmInt(rowView.Row, "IDPATIENT")
         If idPatient <= 0 Then idPatient = GetClaimPatientId(idClaim)
 
+        LoadFollowUpCustomResults()
         Dim info = GetFollowUpExtraInfo(idClaim)
-        Dim claimRow As DataRow = Main.DM.GetDataRow("SELECT C.DOS, C.BALANCE, IFNULL(TRIM(P1.LASTNAME),'') AS LASTNAME, IFNULL(TRIM(P1.FIRSTNAME),'') AS FIRSTNAME, " &
+        Dim claimRow As DataRow = GetRcmClaimRow("SELECT C.DOS, C.BALANCE, IFNULL(TRIM(P1.LASTNAME),'') AS LASTNAME, IFNULL(TRIM(P1.FIRSTNAME),'') AS FIRSTNAME, " &
                                                      "IFNULL(TRIM(I.NAME),'') AS INSURNAME, IFNULL(TRIM(I.PHONE),'') AS INSURPHONE " &
                                                      "FROM CLAIMS C LEFT JOIN PATIENT1 P1 ON P1.ID = C.IDPATIENT LEFT JOIN INSUR I ON I.ID = C.IDINSUR " &
-                                                     "WHERE C.ID = " & idClaim.ToString)
+                                                     "WHERE C.ID = @IDCLAIM", idClaim)
         If claimRow Is Nothing Then Exit Sub
 
         Dim patientName As String = (claimRow("LASTNAME").ToString & ", " & claimRow("FIRSTNAME").ToString).Trim.Trim(","c).Trim
@@ -375,11 +400,14 @@ Partial Public Class FrRevenueCycle
                     ' Index 0 is "+ Add New Result...": the dialog adds the result and the list is
                     ' reloaded so it shows.
                     If cmResult.SelectedIndex = 0 Then
+                        Dim countBefore As Integer = FollowUpCustomResults.Count
                         ShowAddFollowUpResultDialog(cmResult)
-                        Dim lastText = If(FollowUpCustomResults.Count > 0, FollowUpCustomResults(FollowUpCustomResults.Count - 1), "")
-                        LoadFollowUpResultItems(cmResult)
-                        Dim idx = cmResult.FindStringExact(lastText)
-                        cmResult.SelectedIndex = If(idx > 0, idx, -1)
+                        If FollowUpCustomResults.Count > countBefore Then
+                            LoadFollowUpResultItems(cmResult)
+                            cmResult.SelectedIndex = cmResult.Items.Count - 1
+                        ElseIf cmResult.SelectedIndex = 0 Then
+                            cmResult.SelectedIndex = -1
+                        End If
                     ElseIf cmResult.SelectedIndex > 0 Then
                         cmResult.Tag = cmResult.SelectedIndex
                     End If
@@ -471,6 +499,24 @@ Partial Public Class FrRevenueCycle
 
         If isSaved Then RefreshAfterCompletedAction()
         RestoreFocusAfterFollowUpHelper(idClaim)
+    End Sub
+
+    ''' <summary>
+    ''' Results added through "+ Add New Result..." are kept in FOLLOWUP_TYPES (ShowAddFollowUpResultDialog
+    ''' inserts them with ACTION 'add'); the table is created on first use.
+    ''' </summary>
+    Private Sub LoadFollowUpCustomResults()
+        FollowUpCustomResults.Clear()
+        Try
+            Main.DM.Execute("CREATE TABLE IF NOT EXISTS FOLLOWUP_TYPES (ID INT NOT NULL AUTO_INCREMENT PRIMARY KEY, FOLLOWUP_TYPE VARCHAR(100) NOT NULL, ACTION VARCHAR(20) NOT NULL)")
+            Dim dvTypes As DataView = Main.DM.GetData("SELECT FOLLOWUP_TYPE FROM FOLLOWUP_TYPES WHERE ACTION = 'add' ORDER BY ID", True)
+            If dvTypes Is Nothing Then Exit Sub
+            For Each typeRow As DataRowView In dvTypes
+                Dim typeText As String = typeRow("FOLLOWUP_TYPE").ToString.Trim
+                If typeText.Length > 0 AndAlso Not FollowUpCustomResults.Contains(typeText) Then FollowUpCustomResults.Add(typeText)
+            Next
+        Catch
+        End Try
     End Sub
 
 #End Region
