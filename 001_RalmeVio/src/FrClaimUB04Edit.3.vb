@@ -440,37 +440,37 @@ Partial Public Class FrClaimUB04Edit
     ''' Leaving a procedure date at the blank date fills in today. The other procedure date fields
     ''' below follow the same rule.
     ''' </summary>
-    Private Sub TxPrincipalProcDate_LostFocus(sender As Object, e As EventArgs)
+    Private Sub TxPrincipalProcDate_LostFocus(sender As Object, e As EventArgs) Handles TxPrincipalProcDate.LostFocus
         If (TxPrincipalProcDate.Value = #12/30/1899#) Then
             TxPrincipalProcDate.Value = Date.Today
         End If
     End Sub
 
-    Private Sub TxOtherProc1_LostFocus(sender As Object, e As EventArgs)
+    Private Sub TxOtherProc1_LostFocus(sender As Object, e As EventArgs) Handles TxOtherProc1.LostFocus
         If (TxOtherProc1.Value = #12/30/1899#) Then
             TxOtherProc1.Value = Date.Today
         End If
     End Sub
 
-    Private Sub TxOtherProc2_LostFocus(sender As Object, e As EventArgs)
+    Private Sub TxOtherProc2_LostFocus(sender As Object, e As EventArgs) Handles TxOtherProc2.LostFocus
         If (TxOtherProc2.Value = #12/30/1899#) Then
             TxOtherProc2.Value = Date.Today
         End If
     End Sub
 
-    Private Sub TxOtherProc3_LostFocus(sender As Object, e As EventArgs)
+    Private Sub TxOtherProc3_LostFocus(sender As Object, e As EventArgs) Handles TxOtherProc3.LostFocus
         If (TxOtherProc3.Value = #12/30/1899#) Then
             TxOtherProc3.Value = Date.Today
         End If
     End Sub
 
-    Private Sub TxOtherProc4_LostFocus(sender As Object, e As EventArgs)
+    Private Sub TxOtherProc4_LostFocus(sender As Object, e As EventArgs) Handles TxOtherProc4.LostFocus
         If (TxOtherProc4.Value = #12/30/1899#) Then
             TxOtherProc4.Value = Date.Today
         End If
     End Sub
 
-    Private Sub TxOtherProc5_LostFocus(sender As Object, e As EventArgs)
+    Private Sub TxOtherProc5_LostFocus(sender As Object, e As EventArgs) Handles TxOtherProc5.LostFocus
         If (TxOtherProc5.Value = #12/30/1899#) Then
             TxOtherProc5.Value = Date.Today
         End If

@@ -79,7 +79,7 @@ Partial Public Class FrClaimUB04Edit
         If Not rw Is Nothing Then
             ' The template also overwrites both diagnoses before any line is added.
             Me.CmPrincipalDiagnos.Value = rw("IDPRINCIPLEDIAG")
-            Me.CmAdmCodes.Value = rw("IDADMITDIAG")
+            Me.CmAdmitDXDiagnos.Value = rw("IDADMITDIAG")
             Dim dv As DataView = Main.DM.GetData("SELECT * FROM claimsautocodestransact where idclaimsautocodes = " & id.ToString)
             If Not dv Is Nothing Then
                 If replaceExistingLines Then
