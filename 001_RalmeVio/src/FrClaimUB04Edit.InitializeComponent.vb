@@ -1637,7 +1637,6 @@ Partial Public Class FrClaimUB04Edit
         Me.GridTransact.ReadOnly = True
         Me.GridTransact.Size = New System.Drawing.Size(948, 228)
         Me.GridTransact.TabIndex = 0
-        Me.GridTransact.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle1})
         Me.GridTransact.TopRowIndex = -1
         Me.DataGridTableStyle45.DataGrid = Nothing
         Me.DataGridTableStyle45.HeaderForeColor = System.Drawing.SystemColors.ControlText
@@ -1771,7 +1770,7 @@ Partial Public Class FrClaimUB04Edit
         Me.DataGridTableStyle2.DataGrid = Nothing
         Me.DataGridTableStyle2.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle2.RowHeadersVisible = False
-        Me.DataGridTableStyle1.DataGrid = Me.GridTransact
+        Me.DataGridTableStyle1.DataGrid = Nothing
         Me.DataGridTableStyle1.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle1.RowHeadersVisible = False
         'BtAddProcLine
