@@ -26,6 +26,9 @@ Public Module Host
 
     Private Function RunJob(ByVal job As String, ByVal args As String()) As Integer
         Select Case job
+            Case "program"
+                RalmeVio.Program.Main(args)
+                Return 0
             Case "migrate"
                 MigrateTests.RunMigrate(args(0), args(1))
                 Return 0

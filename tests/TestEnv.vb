@@ -11,6 +11,16 @@ Public Module TestEnv
         End Get
     End Property
 
+    ''' <summary>Runs a statement on the server and returns the first column of the first row.</summary>
+    Public Function Scalar(ByVal sql As String) As Object
+        Using cn As New MySql.Data.MySqlClient.MySqlConnection(ServerConnectionString)
+            cn.Open()
+            Using cmd As New MySql.Data.MySqlClient.MySqlCommand(sql, cn)
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
     Public Function NewFolder(ByVal name As String) As String
         Dim p = Path.Combine(Path.GetTempPath(), "ralmevio-tests", name & "-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(p)

@@ -9,7 +9,7 @@ End Interface
 ''' <summary>
 ''' Hooks the MDI client area of the form whose handle is given, and passes each of its messages
 ''' to the notify target first. A form that is no MDI container has no client, and nothing is
-''' hooked.
+''' hooked; nor is anything off Windows, where the window paints itself.
 ''' </summary>
 Public Class MDIClientWindow
     Inherits NativeWindow
@@ -19,7 +19,8 @@ Public Class MDIClientWindow
     Public Sub New(ByVal notify As IMDIClientNotify, ByVal parentHandle As IntPtr)
         Me.Notify = notify
         Dim parent As Control = Control.FromHandle(parentHandle)
-        If Not parent Is Nothing Then
+        ' The notify target paints through Win32 (BeginPaint/EndPaint): only Windows has it.
+        If Not parent Is Nothing AndAlso Environment.OSVersion.Platform = PlatformID.Win32NT Then
             For Each ctl As Control In parent.Controls
                 If TypeOf ctl Is MdiClient Then
                     AssignHandle(ctl.Handle)

@@ -68,8 +68,8 @@ Friend Class RunnedForms
     End Function
 
     Friend Sub Close(ByVal oForm As Form)
-        aForms.Remove(oForm)
-        oForm.Close()
+        ' A form already gone from the list is closing or closed (its HandleDestroyed calls here).
+        If aForms.Remove(oForm) Then oForm.Close()
     End Sub
 
     Private Sub FormClosed(ByVal sender As Object, ByVal e As EventArgs)

@@ -339,7 +339,7 @@ Public Class bsGrid
         Dim colEmpty As bsColumnText = New bsColumnText
 
         colEmpty.DataPropertyName = sFldName
-        colEmpty.Width = 0
+        colEmpty.Width = colEmpty.MinimumWidth
         colEmpty.ReadOnly = True
         colEmpty.Visible = False
         colEmpty.IsHidden = True
