@@ -84,6 +84,7 @@ Friend Module App
         Start()
         If RalmeVio.Main.oFrMain IsNot Nothing AndAlso Not RalmeVio.Main.oFrMain.IsDisposed Then Return RalmeVio.Main.oFrMain
         Assert(Login("demo", "demo"), "Login")
+        StartAnswering()
         RalmeVio.Main.oFrMain = New FrMain
         RalmeVio.Main.oFrMain.Show()
         Application.DoEvents()
@@ -118,6 +119,49 @@ Friend Module App
     Public Function OpenForm(Of T As Form)() As T
         Return Application.OpenForms.OfType(Of T)().FirstOrDefault()
     End Function
+
+    ''' <summary>
+    ''' Modal windows (message boxes, dialogs) block the test's thread until closed: a timer on that
+    ''' thread answers them. Each message box is closed with its default button and its text added
+    ''' to Messages; each other new form goes to the handlers given to OnForm, first that takes it.
+    ''' </summary>
+    Public ReadOnly Messages As New List(Of String)
+    Private ReadOnly formHandlers As New List(Of Func(Of Form, Boolean))
+    Private answering As Timer
+
+    Public Sub OnForm(ByVal handler As Func(Of Form, Boolean))
+        formHandlers.Add(handler)
+        StartAnswering()
+    End Sub
+
+    Public Sub ClearAnswers()
+        formHandlers.Clear()
+        Messages.Clear()
+    End Sub
+
+    Public Sub StartAnswering()
+        If answering IsNot Nothing Then Return
+        answering = New Timer With {.Interval = 200}
+        AddHandler answering.Tick, AddressOf Answer
+        answering.Start()
+    End Sub
+
+    Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If f.GetType().Name.Contains("MessageBox") Then
+                Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Messages.Add(If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
+                f.Close()
+            ElseIf f.Modal AndAlso f.Visible Then
+                For Each h In formHandlers.ToList()
+                    If h(f) Then
+                        formHandlers.Remove(h)
+                        Exit For
+                    End If
+                Next
+            End If
+        Next
+    End Sub
 
     ''' <summary>Runs a query on the test database and returns the first column of the first row.</summary>
     Public Function Scalar(ByVal sql As String) As Object
