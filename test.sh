@@ -10,7 +10,7 @@ set +e
 xvfb-run -a mono "$runner" Tests.exe -noshadow "$@" | tee /tmp/xunit-out.txt
 rc=${PIPESTATUS[0]}
 set -e
-sum=$(grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' /tmp/xunit-out.txt | tail -1)
+sum=$(grep -aoE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' /tmp/xunit-out.txt | tail -1)
 read -r t e f s <<<"$(echo "$sum" | grep -oE '[0-9]+' | tr '\n' ' ')"
 echo "$((t - e - f - s)) passed, $((e + f)) failed, $s skipped"
 exit "$rc"

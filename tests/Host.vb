@@ -1,8 +1,8 @@
 ''' <summary>
 ''' Tests.exe is also the host that a test starts in a process of its own, for program code that
 ''' ends its process (End) or waits on a message box: "mono Tests.exe JOB args" runs JOB (see
-''' RunJob), closes each message box the job raises after writing its text to standard output,
-''' and ends.
+''' RunJob), closes each message box and dialog the job raises after writing its text or name to
+''' standard output, and ends.
 ''' </summary>
 Public Module Host
 
@@ -20,9 +20,21 @@ Public Module Host
                 Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                 Console.WriteLine("MSGBOX: " & If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
                 f.Close()
+            ElseIf f.Modal AndAlso HasButton(f) Then
+                ' A dialog that waits on a user; one without buttons (progress) closes itself.
+                Console.WriteLine("DIALOG: " & f.GetType().Name & " " & String.Join(" ", Texts(f)))
+                f.Close()
             End If
         Next
     End Sub
+
+    Private Function Texts(ByVal c As Control) As IEnumerable(Of String)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x.Text}.Concat(Texts(x)))
+    End Function
+
+    Private Function HasButton(ByVal c As Control) As Boolean
+        Return c.Controls.Cast(Of Control)().Any(Function(x) TypeOf x Is ButtonBase OrElse HasButton(x))
+    End Function
 
     Private Function RunJob(ByVal job As String, ByVal args As String()) As Integer
         Select Case job

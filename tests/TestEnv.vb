@@ -35,9 +35,9 @@ Public Module TestEnv
             .WorkingDirectory = Path.GetDirectoryName(exe)}
         Using p = Process.Start(psi)
             Dim err = p.StandardError.ReadToEndAsync()
-            Dim out = p.StandardOutput.ReadToEnd()
+            Dim out = p.StandardOutput.ReadToEndAsync()
             If Not p.WaitForExit(120000) Then p.Kill()
-            Return out & err.Result
+            Return out.Result & err.Result
         End Using
     End Function
 

@@ -35,7 +35,7 @@ Partial Module Main
 
     Friend C_ZENTEVEL As String = "RalmeVio PM"
 
-    Friend RF As RunnedForms
+    Friend RF As New RunnedForms
     Friend DemoModeDays As Integer
     Private EvaluationLoginDatabaseName As String
     Friend EvaluationLoginPersistSelection As Boolean
