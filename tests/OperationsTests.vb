@@ -4,18 +4,29 @@ Imports Xunit
 ''' <summary>Jobs C8 (action center), C9 (dashboard), B1 (schedules) and B2 (tasks).</summary>
 Public Class OperationsTests
 
-    ''' <summary>A provider, a facility, a patient and a claim with one service line, by SQL; returns the claim id.</summary>
+    ''' <summary>Adds a row under the program's own next id (PrimaryKeys) and returns that id.</summary>
+    Private Shared Function AddRow(ByVal table As String, ByVal columns As String, ByVal values As String) As Integer
+        Dim id = RalmeVio.Main.PK.GetNewId(table)
+        App.Scalar("INSERT INTO " & table & " (ID, " & columns & ") VALUES (" & id & ", " & values & ")")
+        Return id
+    End Function
+
+    ''' <summary>A provider, a facility, a patient with a primary insurance and a claim with one service line; returns the claim id.</summary>
     Private Shared Function AddClaim(ByVal tag As String, ByVal isUB04 As Integer, ByVal balance As Decimal) As Integer
-        Dim prov = CInt(App.Scalar("INSERT INTO PHYS (CODE, LASTNAME, FIRSTNAME, MIDDLENAME, TITLE) VALUES ('" & tag & "', 'Doc" & tag & "', 'A', '', ''); SELECT LAST_INSERT_ID()"))
-        Dim fac = CInt(App.Scalar("INSERT INTO FACILITY (CODE, FACILITY, ADDRESS, CITY) VALUES ('" & tag & "', 'Fac " & tag & "', '', ''); SELECT LAST_INSERT_ID()"))
-        Dim pat = CInt(App.Scalar("INSERT INTO PATIENT1 (PAN, LASTNAME, FIRSTNAME) VALUES ('" & tag & "', 'Pat" & tag & "', 'B'); SELECT LAST_INSERT_ID()"))
+        Dim prov = AddRow("PHYS", "CODE, LASTNAME, FIRSTNAME, MIDDLENAME, TITLE", "'" & tag & "', 'Doc" & tag & "', 'A', '', ''")
+        Dim fac = AddRow("FACILITY", "CODE, FACILITY, ADDRESS, CITY", "'" & tag & "', 'Fac " & tag & "', '', ''")
+        Dim pat = AddRow("PATIENT1", "PAN, LASTNAME, FIRSTNAME, MIDDLENAME", "'" & tag & "', 'Pat" & tag & "', 'B', ''")
         App.Scalar("INSERT INTO PATIENT2 (ID) VALUES (" & pat & ")")
-        Dim ins = CInt(App.Scalar("INSERT INTO INSUR (CODE, NAME, ADDRESS, CITY) VALUES ('" & tag & "', 'Ins " & tag & "', '', ''); SELECT LAST_INSERT_ID()"))
-        Dim det = CInt(App.Scalar("INSERT INTO INSURDETAILS (IDPATIENT, INSTYPE, ISACTIVE, IDINSUR) VALUES (" & pat & ", 1, 1, " & ins & "); SELECT LAST_INSERT_ID()"))
-        Dim claim = CInt(App.Scalar("INSERT INTO CLAIMS (IDPATIENT, IDFACILITY, IDRENDPROV, ISUB04, DOS, BALANCE, TOTALCHARG, IDINSUR, IDINSURDET, IDINSURPRI) VALUES (" &
-                                    pat & ", " & fac & ", " & prov & ", " & isUB04 & ", CURDATE(), " & balance & ", " & balance & ", " & ins & ", " & det & ", " & det & "); SELECT LAST_INSERT_ID()"))
-        App.Scalar("INSERT INTO TRANSACT (IDCLAIMS, IDPATIENT, IDRENDPROV, SERVFROM, SERVTO) VALUES (" & claim & ", " & pat & ", " & prov & ", CURDATE(), CURDATE())")
+        Dim ins = AddRow("INSUR", "CODE, NAME, ADDRESS, CITY", "'" & tag & "', 'Ins " & tag & "', '', ''")
+        Dim det = AddRow("INSURDETAILS", "IDPATIENT, INSTYPE, ISACTIVE, IDINSUR", pat & ", 1, 1, " & ins)
+        Dim claim = AddRow("CLAIMS", "IDPATIENT, IDFACILITY, IDRENDPROV, ISUB04, DOS, BALANCE, TOTALCHARG, IDINSUR, IDINSURDET, IDINSURPRI",
+                           pat & ", " & fac & ", " & prov & ", " & isUB04 & ", CURDATE(), " & balance & ", " & balance & ", " & ins & ", " & det & ", " & det)
+        AddRow("TRANSACT", "IDCLAIMS, IDPATIENT, IDRENDPROV, SERVFROM, SERVTO", claim & ", " & pat & ", " & prov & ", CURDATE(), CURDATE()")
         Return claim
+    End Function
+
+    Private Shared Function NewTag() As String
+        Return "R" & Guid.NewGuid().ToString("N").Substring(0, 4).ToUpper()
     End Function
 
     Private Shared Function GridIds(ByVal grid As DataGridView) As List(Of Integer)
@@ -32,15 +43,15 @@ Public Class OperationsTests
     End Sub
 
     <Fact>
-    Public Sub ActionCenterFromTheMenuListsTheOpenClaims()
+    Public Sub ActionCenterFromTheToolbarListsTheOpenClaims()
         App.OpenMain() : App.ClearAnswers()
-        Dim tag = "RC" & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpper()
-        Dim claim = AddClaim(tag, 0, 120D)
+        Dim claim = AddClaim(NewTag(), 0, 120D)
         ClickToolbar("BtRCM")
         Dim fr = App.OpenForm(Of FrRevenueCycle)()
         Try
             Assert.NotNull(fr)
-            Assert.True(GridIds(fr.GridClaims).Contains(claim), fr.LbStatus.Text & " " & CType(fr.GridClaims.DataSource, DataView).RowFilter & " " & String.Join(",", CType(fr.GridClaims.DataSource, DataView).Table.Select("ID=" & claim).Select(Function(r) r("OWNER") & "/" & r("RCMINSURANCEQUEUE") & "/" & r("STATUS"))))
+            Dim dv = CType(fr.GridClaims.DataSource, DataView)
+            Assert.True(GridIds(fr.GridClaims).Contains(claim), fr.LbStatus.Text & " " & dv.RowFilter & " " & String.Join(",", dv.Table.Select("ID=" & claim).Select(Function(r) r("OWNER") & "/" & r("RCMINSURANCEQUEUE") & "/" & r("STATUS"))))
         Finally
             fr?.Close()
         End Try
