@@ -80,7 +80,8 @@ Partial Public Class FrRevenueCycle
     Private Sub ShowGridColumn(ByVal name As String, ByVal header As String, ByVal width As Integer, ByVal displayIndex As Integer)
         Dim col As DataGridViewColumn = FindGridColumn(name)
         If col IsNot Nothing Then
-            col.Visible = True : col.HeaderText = header : col.Width = width : col.DisplayIndex = displayIndex
+            ' Windows clamps a width below MinimumWidth to it; Mono throws, so the clamp is made here.
+            col.Visible = True : col.HeaderText = header : col.Width = Math.Max(width, col.MinimumWidth) : col.DisplayIndex = displayIndex
             If name = "BALANCE" OrElse name = "RCMBALANCE" OrElse name = "AMOUNT" Then
                 col.DefaultCellStyle.Format = "c"
                 col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
