@@ -13,15 +13,18 @@ Public Class OperationsTests
 
     ''' <summary>A provider, a facility, a patient with a primary insurance and a claim with one service line; returns the claim id.</summary>
     Private Shared Function AddClaim(ByVal tag As String, ByVal isUB04 As Integer, ByVal balance As Decimal) As Integer
-        Dim prov = AddRow("PHYS", "CODE, LASTNAME, FIRSTNAME, MIDDLENAME, TITLE", "'" & tag & "', 'Doc" & tag & "', 'A', '', ''")
+        Dim prov = AddRow("PHYS", "CODE, LASTNAME, FIRSTNAME, MIDDLENAME, TITLE, PROVIDER", "'" & tag & "', 'Doc" & tag & "', 'A', '', '', 1")
         Dim fac = AddRow("FACILITY", "CODE, FACILITY, ADDRESS, CITY", "'" & tag & "', 'Fac " & tag & "', '', ''")
         Dim pat = AddRow("PATIENT1", "PAN, LASTNAME, FIRSTNAME, MIDDLENAME", "'" & tag & "', 'Pat" & tag & "', 'B', ''")
         App.Scalar("INSERT INTO PATIENT2 (ID) VALUES (" & pat & ")")
         Dim ins = AddRow("INSUR", "CODE, NAME, ADDRESS, CITY", "'" & tag & "', 'Ins " & tag & "', '', ''")
         Dim det = AddRow("INSURDETAILS", "IDPATIENT, INSTYPE, ISACTIVE, IDINSUR", pat & ", 1, 1, " & ins)
         Dim claim = AddRow("CLAIMS", "IDPATIENT, IDFACILITY, IDRENDPROV, ISUB04, DOS, BALANCE, TOTALCHARG, IDINSUR, IDINSURDET, IDINSURPRI",
-                           pat & ", " & fac & ", " & prov & ", " & isUB04 & ", CURDATE(), " & balance & ", " & balance & ", " & ins & ", " & det & ", " & det)
-        AddRow("TRANSACT", "IDCLAIMS, IDPATIENT, IDRENDPROV, SERVFROM, SERVTO", claim & ", " & pat & ", " & prov & ", CURDATE(), CURDATE()")
+                           pat & ", " & fac & ", " & prov & ", " & isUB04 & ", CURDATE() - INTERVAL 60 DAY, " & balance & ", " & balance & ", " & ins & ", " & det & ", " & det)
+        AddRow("TRANSACT", "IDCLAIMS, IDPATIENT, IDRENDPROV, SERVFROM, SERVTO", claim & ", " & pat & ", " & prov & ", CURDATE() - INTERVAL 60 DAY, CURDATE() - INTERVAL 60 DAY")
+        ' Billed to the primary payer 60 days ago, with no answer since: a claim for follow-up.
+        AddRow("PAYNADJ", "IDCLAIMS, IDPATIENT, AMOUNT, PNBDATE, PNBTYPE, PNBTYPE2, IDINSURDET", claim & ", " & pat & ", " & balance & ", CURDATE() - INTERVAL 60 DAY, " & RalmeVio.Main.CN_BILLED_2 & ", " & RalmeVio.Main.CN_PRIMARY_1 & ", " & det)
+        App.Scalar("UPDATE CLAIMS SET ISPRIBILL = 1 WHERE ID = " & claim)
         Return claim
     End Function
 
@@ -29,8 +32,9 @@ Public Class OperationsTests
         Return "R" & Guid.NewGuid().ToString("N").Substring(0, 4).ToUpper()
     End Function
 
-    Private Shared Function GridIds(ByVal grid As DataGridView) As List(Of Integer)
-        Return grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CInt(DirectCast(r.DataBoundItem, DataRowView)("ID"))).ToList()
+    ''' <summary>The claims the action center's queue and filters leave in its grid (the grid groups them under collapsed patient rows).</summary>
+    Private Shared Function Claims(ByVal fr As FrRevenueCycle) As List(Of Integer)
+        Return fr.dv.Cast(Of DataRowView)().Select(Function(r) CInt(r("ID"))).ToList()
     End Function
 
     ''' <summary>Clicks the main window's toolbar button of this name, as a user does.</summary>
@@ -58,7 +62,7 @@ Public Class OperationsTests
         Return fr
     End Function
 
-    <Fact(Skip:="open: the claims the background load reads (LoadData, 44 rows) are gone from the grid once RunWorkerCompleted has applied the filter (0 claims found); the same LoadData and Learn on the test thread keep them")>
+    <Fact>
     Public Sub ActionCenterFromTheToolbarListsTheOpenClaims()
         App.OpenMain() : App.ClearAnswers()
         Dim claim = AddClaim(NewTag(), 0, 120D)
@@ -67,10 +71,34 @@ Public Class OperationsTests
         Try
             Assert.NotNull(fr)
             WaitLoaded(fr)
-            Assert.Contains(claim, GridIds(fr.GridClaims))
+            Assert.Contains(claim, Claims(fr))
         Finally
             fr?.Close()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub ActionCenterFiltersNarrowTheClaimsToThoseThatMatch()
+        App.OpenMain() : App.ClearAnswers()
+        Dim cms = AddClaim(NewTag(), 0, 80D)
+        Dim ub = AddClaim(NewTag(), 1, 90D)
+        ' Each filter on a newly opened action center: the one chosen keeps its claim and drops the other.
+        Dim check = Sub(choose As Action(Of FrRevenueCycle), keeps As Integer, drops As Integer)
+                        ClickToolbar("BtRCM")
+                        Dim fr = WaitLoaded(App.OpenForm(Of FrRevenueCycle)())
+                        Try
+                            Assert.Contains(cms, Claims(fr)) : Assert.Contains(ub, Claims(fr))
+                            choose(fr) : Application.DoEvents()
+                            Assert.Contains(keeps, Claims(fr)) : Assert.DoesNotContain(drops, Claims(fr))
+                        Finally
+                            fr.Close()
+                        End Try
+                    End Sub
+        check(Sub(fr) fr.CmFacility.Value = CInt(App.Scalar("SELECT IDFACILITY FROM CLAIMS WHERE ID = " & cms)), cms, ub)
+        check(Sub(fr) fr.CmInsur.Value = CInt(App.Scalar("SELECT IDINSUR FROM CLAIMS WHERE ID = " & ub)), ub, cms)
+        check(Sub(fr) fr.CmProvider.Value = CInt(App.Scalar("SELECT IDRENDPROV FROM CLAIMS WHERE ID = " & ub)), ub, cms)
+        check(Sub(fr) fr.CmTypeOfClaim.Text = "UB-04", ub, cms)
+        check(Sub(fr) fr.CmTypeOfClaim.Text = "CMS-1500", cms, ub)
     End Sub
 
 End Class
