@@ -101,4 +101,21 @@ Public Class OperationsTests
         check(Sub(fr) fr.CmTypeOfClaim.Text = "CMS-1500", cms, ub)
     End Sub
 
+    <Fact>
+    Public Sub DashboardFromTheToolbarShowsTheOutstandingBalanceAndMonthCharges()
+        App.OpenMain() : App.ClearAnswers()
+        Dim claim = AddClaim(NewTag(), 0, 75D)
+        App.Scalar("UPDATE CLAIMS SET FILEDATE = CURDATE() WHERE ID = " & claim)
+        ClickToolbar("BtDashboard")
+        Dim fr = App.OpenForm(Of FrDashBoard)()
+        Try
+            Assert.NotNull(fr)
+            Dim label = Function(name As String) CType(GetType(FrDashBoard).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(fr), Label).Text
+            Assert.Equal(FormatCurrency(CDec(App.Scalar("SELECT IFNULL(SUM(BALANCE),0) FROM CLAIMS WHERE BALANCE <> 0")), 0), label("LbOutstandingValue"))
+            Assert.Equal(FormatCurrency(CDec(App.Scalar("SELECT IFNULL(SUM(TOTALCHARG),0) FROM CLAIMS WHERE FILEDATE >= DATE_FORMAT(CURDATE(), '%Y-%m-01') AND FILEDATE <= CURDATE()")), 0), label("LbChargesValue"))
+        Finally
+            fr?.Close()
+        End Try
+    End Sub
+
 End Class
