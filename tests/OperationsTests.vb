@@ -118,4 +118,23 @@ Public Class OperationsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AddTaskFromTheMenuSavesItsRow()
+        App.OpenMain() : App.ClearAnswers()
+        Dim text = "Task " & NewTag()
+        Dim pat = AddRow("PATIENT1", "PAN, LASTNAME, FIRSTNAME, MIDDLENAME", "'" & NewTag() & "', 'Task', 'B', ''")
+        App.OnForm(Function(f)
+                       Dim ed = TryCast(f, FrTodoEdit)
+                       If ed Is Nothing Then Return False
+                       If ed.TxPAN.Visible Then ed.TxPAN.ID = pat
+                       ed.TxTask.Text = text
+                       ed.BtSave.PerformClick()
+                       If ed.Visible Then ed.BtCancel.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_TDoAdd)
+        RalmeVio.Main.TD.Hide()
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM TODOLIST WHERE TEXT = '" & text & "' AND IDPAT = " & pat)))
+    End Sub
+
 End Class
