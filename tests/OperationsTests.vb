@@ -1,0 +1,140 @@
+Imports RalmeVio
+Imports Xunit
+
+''' <summary>Jobs C8 (action center), C9 (dashboard), B1 (schedules) and B2 (tasks).</summary>
+Public Class OperationsTests
+
+    ''' <summary>Adds a row under the program's own next id (PrimaryKeys) and returns that id.</summary>
+    Private Shared Function AddRow(ByVal table As String, ByVal columns As String, ByVal values As String) As Integer
+        Dim id = RalmeVio.Main.PK.GetNewId()
+        App.Scalar("INSERT INTO " & table & " (ID, " & columns & ") VALUES (" & id & ", " & values & ")")
+        Return id
+    End Function
+
+    ''' <summary>A provider, a facility, a patient with a primary insurance and a claim with one service line; returns the claim id.</summary>
+    Private Shared Function AddClaim(ByVal tag As String, ByVal isUB04 As Integer, ByVal balance As Decimal) As Integer
+        Dim prov = AddRow("PHYS", "CODE, LASTNAME, FIRSTNAME, MIDDLENAME, TITLE, PROVIDER", "'" & tag & "', 'Doc" & tag & "', 'A', '', '', 1")
+        Dim fac = AddRow("FACILITY", "CODE, FACILITY, ADDRESS, CITY", "'" & tag & "', 'Fac " & tag & "', '', ''")
+        Dim pat = AddRow("PATIENT1", "PAN, LASTNAME, FIRSTNAME, MIDDLENAME", "'" & tag & "', 'Pat" & tag & "', 'B', ''")
+        App.Scalar("INSERT INTO PATIENT2 (ID) VALUES (" & pat & ")")
+        Dim ins = AddRow("INSUR", "CODE, NAME, ADDRESS, CITY", "'" & tag & "', 'Ins " & tag & "', '', ''")
+        Dim det = AddRow("INSURDETAILS", "IDPATIENT, INSTYPE, ISACTIVE, IDINSUR", pat & ", 1, 1, " & ins)
+        Dim claim = AddRow("CLAIMS", "IDPATIENT, IDFACILITY, IDRENDPROV, ISUB04, DOS, BALANCE, TOTALCHARG, IDINSUR, IDINSURDET, IDINSURPRI",
+                           pat & ", " & fac & ", " & prov & ", " & isUB04 & ", CURDATE() - INTERVAL 60 DAY, " & balance & ", " & balance & ", " & ins & ", " & det & ", " & det)
+        AddRow("TRANSACT", "IDCLAIMS, IDPATIENT, IDRENDPROV, SERVFROM, SERVTO", claim & ", " & pat & ", " & prov & ", CURDATE() - INTERVAL 60 DAY, CURDATE() - INTERVAL 60 DAY")
+        ' Billed to the primary payer 60 days ago, with no answer since: a claim for follow-up.
+        AddRow("PAYNADJ", "IDCLAIMS, IDPATIENT, AMOUNT, PNBDATE, PNBTYPE, PNBTYPE2, IDINSURDET", claim & ", " & pat & ", " & balance & ", CURDATE() - INTERVAL 60 DAY, " & RalmeVio.Main.CN_BILLED_2 & ", " & RalmeVio.Main.CN_PRIMARY_1 & ", " & det)
+        App.Scalar("UPDATE CLAIMS SET ISPRIBILL = 1 WHERE ID = " & claim)
+        Return claim
+    End Function
+
+    Private Shared Function NewTag() As String
+        Return "R" & Guid.NewGuid().ToString("N").Substring(0, 4).ToUpper()
+    End Function
+
+    ''' <summary>The claims the action center's queue and filters leave in its grid (the grid groups them under collapsed patient rows).</summary>
+    Private Shared Function Claims(ByVal fr As FrRevenueCycle) As List(Of Integer)
+        Return fr.dv.Cast(Of DataRowView)().Select(Function(r) CInt(r("ID"))).ToList()
+    End Function
+
+    ''' <summary>Clicks the main window's toolbar button of this name, as a user does.</summary>
+    Private Shared Sub ClickToolbar(ByVal name As String)
+        ' Mono's PerformClick on a toolbar item doesn't raise the toolbar's ItemClicked, as a mouse click does.
+        Dim frMain = App.OpenMain()
+        GetType(FrMain).GetMethod("TbItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(frMain, {frMain.TbMain, New ToolStripItemClickedEventArgs(frMain.TbMain.Items(name))})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Lets the window's events run until the condition holds (at most 30 s).</summary>
+    Private Shared Sub WaitUntil(ByVal condition As Func(Of Boolean))
+        Dim until = Date.Now.AddSeconds(30)
+        While Not condition() AndAlso Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
+    ''' <summary>The action center once its background load has bound the claims.</summary>
+    Private Shared Function WaitLoaded(ByVal fr As FrRevenueCycle) As FrRevenueCycle
+        WaitUntil(Function() fr.IsLoaded AndAlso Not fr.bgw.IsBusy AndAlso TypeOf fr.GridClaims.DataSource Is DataView)
+        Application.DoEvents()
+        Return fr
+    End Function
+
+    <Fact>
+    Public Sub ActionCenterFromTheToolbarListsTheOpenClaims()
+        App.OpenMain() : App.ClearAnswers()
+        Dim claim = AddClaim(NewTag(), 0, 120D)
+        ClickToolbar("BtRCM")
+        Dim fr = App.OpenForm(Of FrRevenueCycle)()
+        Try
+            Assert.NotNull(fr)
+            WaitLoaded(fr)
+            Assert.Contains(claim, Claims(fr))
+        Finally
+            fr?.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ActionCenterFiltersNarrowTheClaimsToThoseThatMatch()
+        App.OpenMain() : App.ClearAnswers()
+        Dim cms = AddClaim(NewTag(), 0, 80D)
+        Dim ub = AddClaim(NewTag(), 1, 90D)
+        ' Each filter on a newly opened action center: the one chosen keeps its claim and drops the other.
+        Dim check = Sub(choose As Action(Of FrRevenueCycle), keeps As Integer, drops As Integer)
+                        ClickToolbar("BtRCM")
+                        Dim fr = WaitLoaded(App.OpenForm(Of FrRevenueCycle)())
+                        Try
+                            Assert.Contains(cms, Claims(fr)) : Assert.Contains(ub, Claims(fr))
+                            choose(fr) : Application.DoEvents()
+                            Assert.Contains(keeps, Claims(fr)) : Assert.DoesNotContain(drops, Claims(fr))
+                        Finally
+                            fr.Close()
+                        End Try
+                    End Sub
+        check(Sub(fr) fr.CmFacility.Value = CInt(App.Scalar("SELECT IDFACILITY FROM CLAIMS WHERE ID = " & cms)), cms, ub)
+        check(Sub(fr) fr.CmInsur.Value = CInt(App.Scalar("SELECT IDINSUR FROM CLAIMS WHERE ID = " & ub)), ub, cms)
+        check(Sub(fr) fr.CmProvider.Value = CInt(App.Scalar("SELECT IDRENDPROV FROM CLAIMS WHERE ID = " & ub)), ub, cms)
+        check(Sub(fr) fr.CmTypeOfClaim.Text = "UB-04", ub, cms)
+        check(Sub(fr) fr.CmTypeOfClaim.Text = "CMS-1500", cms, ub)
+    End Sub
+
+    <Fact>
+    Public Sub DashboardFromTheToolbarShowsTheOutstandingBalanceAndMonthCharges()
+        App.OpenMain() : App.ClearAnswers()
+        Dim claim = AddClaim(NewTag(), 0, 75D)
+        App.Scalar("UPDATE CLAIMS SET FILEDATE = CURDATE() WHERE ID = " & claim)
+        ClickToolbar("BtDashboard")
+        Dim fr = App.OpenForm(Of FrDashBoard)()
+        Try
+            Assert.NotNull(fr)
+            Dim label = Function(name As String) CType(GetType(FrDashBoard).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(fr), Label).Text
+            Assert.Equal(FormatCurrency(CDec(App.Scalar("SELECT IFNULL(SUM(BALANCE),0) FROM CLAIMS WHERE BALANCE <> 0")), 0), label("LbOutstandingValue"))
+            Assert.Equal(FormatCurrency(CDec(App.Scalar("SELECT IFNULL(SUM(TOTALCHARG),0) FROM CLAIMS WHERE FILEDATE >= DATE_FORMAT(CURDATE(), '%Y-%m-01') AND FILEDATE <= CURDATE()")), 0), label("LbChargesValue"))
+        Finally
+            fr?.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AddTaskFromTheMenuSavesItsRow()
+        App.OpenMain() : App.ClearAnswers()
+        Dim text = "Task " & NewTag()
+        Dim pat = AddRow("PATIENT1", "PAN, LASTNAME, FIRSTNAME, MIDDLENAME", "'" & NewTag() & "', 'Task', 'B', ''")
+        App.OnForm(Function(f)
+                       Dim ed = TryCast(f, FrTodoEdit)
+                       If ed Is Nothing Then Return False
+                       If ed.TxPAN.Visible Then ed.TxPAN.ID = pat
+                       ed.TxTask.Text = text
+                       ed.BtSave.PerformClick()
+                       If ed.Visible Then ed.BtCancel.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_TDoAdd)
+        RalmeVio.Main.TD.Hide()
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM TODOLIST WHERE TEXT = '" & text & "' AND IDPAT = " & pat)))
+    End Sub
+
+End Class
