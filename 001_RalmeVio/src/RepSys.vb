@@ -729,6 +729,9 @@ Public Class RepSys
             page = Pages(CurrentPageNumberForRender - 1)
             e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
             e.Graphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
+            ' Mono's libgdiplus lays text out wrongly in a printer's Display unit: the same 1/100 inch
+            ' given in points (0.72 pt) prints the text where Windows does.
+            If Not IsPreview AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then e.Graphics.PageUnit = GraphicsUnit.Point : e.Graphics.PageScale = 0.72F
             _RenderCurrentPage(e.Graphics, page)
 
             ' After the last page the counter returns to FirstPageNumber, which PrintInit sets to
