@@ -54,12 +54,51 @@ Public Class ReportTests
         Return True
     End Function
 
+    ''' <summary>The lines the open report viewer (FrReportsViewer) shows once refreshed; the viewer is closed.</summary>
+    Private Shared Function ViewerLines() As String()
+        Dim viewer = App.OpenForm(Of FrReportsViewer)()
+        Assert.NotNull(viewer)
+        Application.DoEvents()
+        Dim lines = viewer.RptViewer.Controls.OfType(Of ListBox)().First().Items.Cast(Of String)().ToArray()
+        viewer.Close()
+        Return lines
+    End Function
+
+    Private Shared Function NewId() As Integer
+        Return 800000 + New Random().Next(100000)
+    End Function
+
     <Fact>
     Public Sub UsersListPrintsEachUser()
         Prepare()
         App.ClickMenu(Menu.Mn_RptUsers)
         Dim text = PrintPreview()
         Assert.Contains("DEMO", text.ToUpper)
+    End Sub
+
+    <Fact>
+    Public Sub DiagnosisCodesListShowsEachCodeInTheViewer()
+        Prepare()
+        Dim id = NewId()
+        App.Scalar("DELETE FROM DIAGNOS WHERE NAME = 'Rpt test diagnosis'")
+        App.Scalar("INSERT INTO DIAGNOS (ID, CODE, NAME, VER, ISINACTIVE) VALUES (" & id & ", 'Z" & id & "', 'Rpt test diagnosis', 10, 1)")
+        App.ClickMenu(Menu.Mn_RptProcList)
+        Dim row = ViewerLines().Single(Function(l) l.Contains("Z" & id))
+        Assert.Contains("Rpt test diagnosis", row)
+        Assert.Contains("Inactive", row)
+    End Sub
+
+    <Fact>
+    Public Sub ProcedureCodesListPrintsEachCode()
+        Prepare()
+        Dim id = NewId()
+        App.Scalar("DELETE FROM PROCCODE WHERE NAME = 'Rpt test procedure'")
+        App.Scalar("INSERT INTO PROCCODE (ID, CODE, NAME, NAME2, COST, DOLLARS, FLATRATE, UNIT, TYPE, UNITTYPE, SCUT, PERCOM, SUMMARY, NDCNO, NDCMEASURE, NDCUNITS, TAX, ACTCOST, IDMODIF, IDMODIF2, ISDOLLARS, ISTAX, ISCANCELVS) " &
+                   "VALUES (" & id & ", 'P" & id & "', 'Rpt test procedure', '', 123.45, 0, 0, 1, '', '', '', '', '', '', '', '', 0, 0, 0, 0, 0, 0, 0)")
+        App.ClickMenu(Menu.Mn_RptProcedureCodes)
+        Dim text = PrintPreview()
+        Assert.Contains("P" & id, text)
+        Assert.Contains("Rpt test procedure", text)
     End Sub
 
 End Class
