@@ -68,6 +68,23 @@ Public Class ReportTests
         Return 800000 + New Random().Next(100000)
     End Function
 
+    ''' <summary>A patient saved as the program saves one (DataManager), as SamplePracticeSeeder does.</summary>
+    Private Shared Function AddPatient(ByVal lastName As String, ByVal firstName As String, ByVal dob As Date) As Integer
+        App.Scalar("DELETE FROM PATIENT1 WHERE LASTNAME = '" & lastName & "'")
+        Dim rw1 As DataRow = RalmeVio.Main.DM.Patient.GetRowById1(0)
+        Dim rw2 As DataRow = RalmeVio.Main.DM.Patient.GetRowById2(0)
+        For Each rw In {rw1, rw2}
+            For Each col As DataColumn In rw.Table.Columns
+                If col.DataType Is GetType(Boolean) AndAlso rw.IsNull(col) Then rw(col) = False
+            Next
+        Next
+        rw1("LASTNAME") = lastName : rw1("FIRSTNAME") = firstName : rw1("MIDDLENAME") = ""
+        rw1("PAN") = RalmeVio.Main.PK.GetNewId("PAN_KEY").ToString
+        rw2("DOB") = dob : rw2("SEX") = "F" : rw2("ADDRESS1") = "1 Main St" : rw2("CITY") = "Springfield" : rw2("ZIPCODE") = "12345"
+        rw2("DATE") = Today : rw2("ISSIGN") = True : rw2("NOINSUR") = True
+        Return RalmeVio.Main.DM.Patient.SaveRowById(rw1, rw2, 0)
+    End Function
+
     <Fact>
     Public Sub UsersListPrintsEachUser()
         Prepare()
@@ -99,6 +116,20 @@ Public Class ReportTests
         Dim text = PrintPreview()
         Assert.Contains("P" & id, text)
         Assert.Contains("Rpt test procedure", text)
+    End Sub
+
+    <Fact>
+    Public Sub BirthdaysListsThePatientsBornInTheRange()
+        Prepare()
+        AddPatient("Rptbdayin", "Ann", #2/11/1980#)
+        AddPatient("Rptbdayout", "Bob", #3/20/1980#)
+        App.ClickMenu(Menu.Mn_Bdays)
+        Dim setup = App.OpenForm(Of FrBirthdays)()
+        setup.TxFrom.Value = "2/10" : setup.TxTo.Value = "2/12"
+        setup.BtOk.PerformClick()
+        Dim text = PrintPreview()
+        Assert.Contains("Rptbdayin", text)
+        Assert.DoesNotContain("Rptbdayout", text)
     End Sub
 
 End Class
