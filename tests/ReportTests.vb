@@ -85,6 +85,34 @@ Public Class ReportTests
         Return RalmeVio.Main.DM.Patient.SaveRowById(rw1, rw2, 0)
     End Function
 
+    ''' <summary>Inserts a row (values as parameters); columns not given get 0, '' or 1900-01-01 as the program's own saves leave no NULLs.</summary>
+    Private Shared Sub Insert(ByVal table As String, ByVal ParamArray nameValues() As Object)
+        Dim given As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+        For i = 0 To nameValues.Length - 1 Step 2
+            given(CStr(nameValues(i))) = nameValues(i + 1)
+        Next
+        Using cn As New MySql.Data.MySqlClient.MySqlConnection(TestEnv.ServerConnectionString & "Database=" & RalmeVio.Main.DbName & ";")
+            cn.Open()
+            Dim cols As New List(Of String)
+            Using cmd As New MySql.Data.MySqlClient.MySqlCommand("SELECT COLUMN_NAME, DATA_TYPE FROM information_schema.COLUMNS WHERE TABLE_SCHEMA = DATABASE() AND TABLE_NAME = @T", cn)
+                cmd.Parameters.AddWithValue("@T", table)
+                Using r = cmd.ExecuteReader()
+                    While r.Read()
+                        Dim name = r.GetString(0), type = r.GetString(1)
+                        cols.Add(name)
+                        If Not given.ContainsKey(name) Then given(name) = If(type.Contains("char") OrElse type.Contains("text"), CObj(""), If(type.Contains("date"), CObj(#1/1/1900#), CObj(0)))
+                    End While
+                End Using
+            End Using
+            Using cmd As New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO " & table & " (" & String.Join(",", cols) & ") VALUES (" & String.Join(",", cols.Select(Function(c) "@" & c)) & ")", cn)
+                For Each c In cols
+                    cmd.Parameters.AddWithValue("@" & c, given(c))
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
     <Fact>
     Public Sub UsersListPrintsEachUser()
         Prepare()
@@ -130,6 +158,29 @@ Public Class ReportTests
         Dim text = PrintPreview()
         Assert.Contains("Rptbdayin", text)
         Assert.DoesNotContain("Rptbdayout", text)
+    End Sub
+
+    <Fact>
+    Public Sub TransactionsReportListsThePeriodsPaymentsAndAdjustments()
+        Prepare()
+        Dim idPat = AddPatient("Rpttransact", "Tom", #1/5/1970#)
+        Dim idClaim = NewId()
+        Dim day = #5/5/2031#
+        App.Scalar("DELETE FROM PAYNADJ WHERE PNBDATE = '2031-05-05'")
+        Insert("CLAIMS", "ID", idClaim, "IDPATIENT", idPat, "DOS", day, "FILEDATE", day, "TOTALCHARG", 150D, "BALANCE", 100D)
+        Insert("PAYNADJ", "ID", idClaim, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", day, "PNBTYPE", 1, "IDPMTYPE", 1, "AMOUNT", 40D)
+        Insert("PAYNADJ", "ID", idClaim + 1, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", day, "PNBTYPE", 3, "AMOUNT", 10D)
+        App.ClickMenu(Menu.Mn_RptTransact)
+        Dim setup = App.OpenForm(Of FrRptTransact)()
+        setup.RbFileDate.PerformClick()
+        setup.TxFrom.Value = day : setup.TxTo.Value = day
+        setup.BtOK.PerformClick()
+        setup.Close()
+        Dim lines = ViewerLines()
+        Assert.Contains(lines, Function(l) l.Contains("Payment") AndAlso l.Contains("40.00") AndAlso l.Contains("Cash"))
+        Assert.Contains(lines, Function(l) l.Contains("Adjustment") AndAlso l.Contains("10.00"))
+        Assert.Contains(lines, Function(l) l.Contains("Rpttransact"))
+        Assert.Contains(lines, Function(l) l.Contains("Adjustments :") AndAlso l.Contains("10.00"))
     End Sub
 
 End Class
