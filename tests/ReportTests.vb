@@ -183,4 +183,27 @@ Public Class ReportTests
         Assert.Contains(lines, Function(l) l.Contains("Adjustments :") AndAlso l.Contains("10.00"))
     End Sub
 
+    <Fact>
+    Public Sub PatientLedgerPrintsTheClaimsChargesPaymentsAndBalance()
+        Prepare()
+        Dim idPat = AddPatient("Rptledger", "Lea", #1/5/1970#)
+        Dim idClaim = NewId()
+        Insert("CLAIMS", "ID", idClaim, "IDPATIENT", idPat, "DOS", #4/4/2031#, "FILEDATE", #4/4/2031#, "TOTALCHARG", 150D, "BALANCE", 110D)
+        Insert("TRANSACT", "ID", idClaim, "IDCLAIMS", idClaim, "SERVFROM", #4/4/2031#, "SERVTO", #4/4/2031#, "UNITSDAYS", 1D, "UNITSCHARG", 150D, "CHARGES", 150D)
+        Insert("PAYNADJ", "ID", idClaim, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", #4/10/2031#, "PNBTYPE", 1, "IDPMTYPE", 1, "AMOUNT", 40D)
+        App.ClickMenu(Menu.Mn_RptPatLedger)
+        Dim setup = App.OpenForm(Of FrRptPatientLedger)()
+        setup.TxFrom.Value = #4/1/2031# : setup.TxTo.Value = #4/30/2031#
+        Dim patients = DirectCast(GetType(FrRptPatientLedger).GetField("dvPatient", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(setup), DataView)
+        For Each r As DataRowView In patients
+            r("_SELECT") = CInt(r("ID")) = idPat
+        Next
+        setup.BtOk.PerformClick()
+        Dim text = PrintPreview()
+        Assert.Contains("Rptledger", text)
+        Assert.Contains("150.00", text)
+        Assert.Contains("40.00", text)
+        Assert.Contains("110.00", text)
+    End Sub
+
 End Class
