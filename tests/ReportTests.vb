@@ -206,4 +206,23 @@ Public Class ReportTests
         Assert.Contains("110.00", text)
     End Sub
 
+    <Fact>
+    Public Sub AgingPutsAProvidersOpenBalancesInTheirDaysColumn()
+        Prepare()
+        Dim idProv = NewId()
+        Insert("PHYS", "ID", idProv, "CODE", "RPTAGE", "LASTNAME", "Agingdoc", "FIRSTNAME", "Al", "PROVIDER", 1)
+        Dim idPat = AddPatient("Rptaging", "Amy", #1/5/1970#)
+        App.Scalar("UPDATE PATIENT2 SET IDPHYSPROV = " & idProv & " WHERE ID = " & idPat)
+        Dim idClaim = NewId()
+        Insert("CLAIMS", "ID", idClaim, "IDPATIENT", idPat, "IDRENDPROV", idProv, "DOS", Today.AddDays(-45), "FILEDATE", Today.AddDays(-45), "TOTALCHARG", 150D, "BALANCE", 123.45D)
+        App.ClickMenu(Menu.Mn_RptAging)
+        Dim setup = App.OpenForm(Of FrRptAging)()
+        setup.RbIsInsurance.Checked = True : setup.ChIsDOS.Checked = False
+        setup.CmProvider.Value = idProv
+        setup.BtOk.PerformClick()
+        Dim text = PrintPreview()
+        ' The balance, then the same amount in the 30-59 days column (the 1-29 days one stays empty).
+        Assert.Matches("Rptaging, Amy\s+\S+\s+123\.45\s+123\.45", text)
+    End Sub
+
 End Class
