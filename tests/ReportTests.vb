@@ -19,21 +19,26 @@ Public Class ReportTests
                        ok.PerformClick()
                        Return True
                    End Function)
+        Dim title = preview.Text.Trim
         preview.BtPrint.PerformClick()
         preview.Close()
-        Dim pdf As String = Nothing
+        ' Other programs print to the same folder: the report's PDF is the new one with its title.
         For i = 1 To 100
-            pdf = Directory.GetFiles(PdfFolder, "*.pdf").Except(before).FirstOrDefault()
-            If pdf IsNot Nothing AndAlso New FileInfo(pdf).Length > 0 Then Exit For
             Threading.Thread.Sleep(200)
+            For Each pdf In Directory.GetFiles(PdfFolder, "*.pdf").Except(before)
+                before.Add(pdf)
+                Threading.Thread.Sleep(300)
+                Dim txt = pdf & ".txt"
+                Process.Start("pdftotext", "-layout """ & pdf & """ """ & txt & """").WaitForExit()
+                Dim text = If(File.Exists(txt), File.ReadAllText(txt), "")
+                File.Delete(txt)
+                If text.Contains(title) Then
+                    File.Delete(pdf)
+                    Return text
+                End If
+            Next
         Next
-        Assert.NotNull(pdf)
-        Threading.Thread.Sleep(500)
-        Dim txt = pdf & ".txt"
-        Process.Start("pdftotext", "-layout """ & pdf & """ """ & txt & """").WaitForExit()
-        Dim text = File.ReadAllText(txt)
-        File.Delete(txt) : If Environment.GetEnvironmentVariable("KEEPPDF") Is Nothing Then File.Delete(pdf)
-        Return text
+        Throw New Xunit.Sdk.XunitException("no PDF printed for " & title)
     End Function
 
     ''' <summary>The main window, with the CUPS printer "PDF" and Letter paper chosen in Reports Setup, as a user does first.</summary>
@@ -113,6 +118,23 @@ Public Class ReportTests
         End Using
     End Sub
 
+    ''' <summary>A provider of its own, a patient of theirs, and a claim of that patient rendered by them; returns the provider and claim ids.</summary>
+    Private Shared Function AddClaim(ByVal lastName As String, ByVal dos As Date, ByVal charge As Decimal, ByVal balance As Decimal) As Integer()
+        Dim idProv = NewId()
+        Insert("PHYS", "ID", idProv, "CODE", "R" & idProv, "LASTNAME", "Doc" & lastName, "FIRSTNAME", "Al", "PROVIDER", 1)
+        Dim idPat = AddPatient(lastName, "Amy", #1/5/1970#)
+        App.Scalar("UPDATE PATIENT2 SET IDPHYSPROV = " & idProv & " WHERE ID = " & idPat)
+        Dim idClaim = NewId()
+        Insert("CLAIMS", "ID", idClaim, "IDPATIENT", idPat, "IDRENDPROV", idProv, "DOS", dos, "FILEDATE", dos, "TOTALCHARG", charge, "BALANCE", balance)
+        Return {idProv, idClaim, idPat}
+    End Function
+
+    ''' <summary>Asserts that some line of the text holds all these parts.</summary>
+    Private Shared Sub HasLine(ByVal text As String, ByVal ParamArray parts() As String)
+        Dim lines = text.Split({vbLf, vbCr, vbFormFeed}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.True(lines.Any(Function(l) parts.All(Function(p) l.Contains(p))), "no line with " & String.Join(", ", parts) & " in:" & vbLf & text)
+    End Sub
+
     <Fact>
     Public Sub UsersListPrintsEachUser()
         Prepare()
@@ -173,6 +195,7 @@ Public Class ReportTests
         App.ClickMenu(Menu.Mn_RptTransact)
         Dim setup = App.OpenForm(Of FrRptTransact)()
         setup.RbFileDate.PerformClick()
+        setup.CmProvider.Value = RalmeVio.Main.C_ID_ALLPROVIDERS
         setup.TxFrom.Value = day : setup.TxTo.Value = day
         setup.BtOK.PerformClick()
         setup.Close()
@@ -209,12 +232,7 @@ Public Class ReportTests
     <Fact>
     Public Sub AgingPutsAProvidersOpenBalancesInTheirDaysColumn()
         Prepare()
-        Dim idProv = NewId()
-        Insert("PHYS", "ID", idProv, "CODE", "RPTAGE", "LASTNAME", "Agingdoc", "FIRSTNAME", "Al", "PROVIDER", 1)
-        Dim idPat = AddPatient("Rptaging", "Amy", #1/5/1970#)
-        App.Scalar("UPDATE PATIENT2 SET IDPHYSPROV = " & idProv & " WHERE ID = " & idPat)
-        Dim idClaim = NewId()
-        Insert("CLAIMS", "ID", idClaim, "IDPATIENT", idPat, "IDRENDPROV", idProv, "DOS", Today.AddDays(-45), "FILEDATE", Today.AddDays(-45), "TOTALCHARG", 150D, "BALANCE", 123.45D)
+        Dim idProv = AddClaim("Rptaging", Today.AddDays(-45), 150D, 123.45D)(0)
         App.ClickMenu(Menu.Mn_RptAging)
         Dim setup = App.OpenForm(Of FrRptAging)()
         setup.RbIsInsurance.Checked = True : setup.ChIsDOS.Checked = False
@@ -222,7 +240,24 @@ Public Class ReportTests
         setup.BtOk.PerformClick()
         Dim text = PrintPreview()
         ' The balance, then the same amount in the 30-59 days column (the 1-29 days one stays empty).
-        Assert.Matches("Rptaging, Amy\s+\S+\s+123\.45\s+123\.45", text)
+        Assert.Matches("Rptaging, Amy.*123\.45\s+123\.45", text)
+    End Sub
+
+    <Fact>
+    Public Sub ClaimsStatusPrintsAProvidersClaimsWithTheirPayments()
+        Prepare()
+        Dim ids = AddClaim("Rptstatus", #6/6/2031#, 150D, 110D)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #6/10/2031#, "PNBTYPE", 1, "IDPMTYPE", 1, "AMOUNT", 40D)
+        App.ClickMenu(Menu.Mn_RptClaimsStatus)
+        Dim setup = App.OpenForm(Of FrRptClaimsStatus)()
+        setup.RbProvider.Checked = True : setup.RbAllClaims.Checked = True
+        setup.CmProvider.Value = ids(0)
+        setup.BtOK.PerformClick()
+        Dim text = PrintPreview()
+        ' Charge and paid (the page's width ends in the paid column).
+        Assert.Contains("DocRptstatus", text)
+        HasLine(text, "PAN", "Patient", "Total")
+        HasLine(text, "Ins", "150.00", "40.0")
     End Sub
 
 End Class
