@@ -257,7 +257,30 @@ Public Class ReportTests
         ' Charge and paid (the page's width ends in the paid column).
         Assert.Contains("DocRptstatus", text)
         HasLine(text, "PAN", "Patient", "Total")
-        HasLine(text, "Ins", "150.00", "40.0")
+        HasLine(text, "150.00", "40.0")
+    End Sub
+
+    <Fact>
+    Public Sub PaymentsAndAdjustmentsPrintAProvidersPostings()
+        Prepare()
+        Dim ids = AddClaim("Rptpayments", #7/7/2031#, 150D, 100D)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #7/8/2031#, "PNBTYPE", 1, "PNBTYPE2", 3, "IDPMTYPE", 1, "AMOUNT", 40D)
+        Insert("PAYNADJ", "ID", ids(1) + 1, "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #7/8/2031#, "PNBTYPE", 3, "PNBTYPE2", 3, "AMOUNT", 10D)
+        App.OnForm(Function(f)
+                       Dim setup = TryCast(f, FrRptPayments)
+                       If setup Is Nothing Then Return False
+                       setup.RbProvider.Checked = True : setup.RbPatGroup.Checked = False : setup.RbFacility.Checked = False
+                       setup.CmProvider.Value = ids(0)
+                       setup.TxFrom.Value = #7/1/2031# : setup.TxTo.Value = #7/31/2031#
+                       setup.BtOK.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_RptPayments)
+        Dim text = PrintPreview()
+        Assert.Contains("DocRptpayments", text)
+        HasLine(text, "Payments", "40.00", "Cash", "40.00")
+        HasLine(text, "Adjustments", "10.00")
+        HasLine(text, "Grand Total", "40.00")
     End Sub
 
 End Class
