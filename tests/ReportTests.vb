@@ -283,4 +283,18 @@ Public Class ReportTests
         HasLine(text, "Grand Total", "40.00")
     End Sub
 
+    <Fact>
+    Public Sub AgingByInsuranceShowsTheLibraryReportInTheViewer()
+        Prepare()
+        Dim idProv = AddClaim("Rptagingins", Today.AddDays(-45), 150D, 98.76D)(0)
+        App.ClickMenu(Menu.Mn_RptAging)
+        Dim setup = App.OpenForm(Of FrRptAging)()
+        setup.RbGroupByInsurance.Checked = True : setup.ChIsDOS.Checked = False
+        setup.CmProvider.Value = idProv
+        setup.BtOk.PerformClick()
+        Dim lines = ViewerLines()
+        Assert.Contains(lines, Function(l) l.Contains("Rptagingins") AndAlso l.Contains("98.76"))
+        Assert.Contains(lines, Function(l) l.Contains("Grand Totals:") AndAlso l.Contains("98.76"))
+    End Sub
+
 End Class
