@@ -293,7 +293,7 @@ Public Class ReportTests
         setup.CmProvider.Value = idProv
         setup.BtOk.PerformClick()
         Dim lines = ViewerLines()
-        Assert.Contains(lines, Function(l) l.Contains("Rptagingins") AndAlso l.Contains("98.76"))
+        Assert.Contains(lines, Function(l) l.Contains(Today.AddDays(-45).ToString("MM/dd/yyyy")) AndAlso l.Contains("98.76"))
         Assert.Contains(lines, Function(l) l.Contains("Grand Totals:") AndAlso l.Contains("98.76"))
     End Sub
 
