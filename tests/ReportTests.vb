@@ -1,0 +1,300 @@
+Imports System.IO
+Imports RalmeVio
+Imports Xunit
+
+''' <summary>Jobs F: the Reports menu's reports, printed (RepSys to the CUPS PDF printer) or shown (Telerik stand-in viewer).</summary>
+Public Class ReportTests
+
+    Private Shared ReadOnly PdfFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
+
+    ''' <summary>Prints the open RepSys preview (its Print button, OK in the print dialog) and returns the PDF's text.</summary>
+    Private Shared Function PrintPreview() As String
+        Dim preview = App.OpenForm(Of FrPreviewRepSys)()
+        Assert.NotNull(preview)
+        Directory.CreateDirectory(PdfFolder)
+        Dim before = Directory.GetFiles(PdfFolder).ToList()
+        App.OnForm(Function(f)
+                       Dim ok = TryCast(f.AcceptButton, IButtonControl)
+                       If ok Is Nothing Then Return False
+                       ok.PerformClick()
+                       Return True
+                   End Function)
+        Dim title = preview.Text.Trim
+        preview.BtPrint.PerformClick()
+        preview.Close()
+        ' Other programs print to the same folder: the report's PDF is the new one with its title.
+        For i = 1 To 100
+            Threading.Thread.Sleep(200)
+            For Each pdf In Directory.GetFiles(PdfFolder, "*.pdf").Except(before)
+                before.Add(pdf)
+                Threading.Thread.Sleep(300)
+                Dim txt = pdf & ".txt"
+                Process.Start("pdftotext", "-layout """ & pdf & """ """ & txt & """").WaitForExit()
+                Dim text = If(File.Exists(txt), File.ReadAllText(txt), "")
+                File.Delete(txt)
+                If text.Contains(title) Then
+                    File.Delete(pdf)
+                    Return text
+                End If
+            Next
+        Next
+        Throw New Xunit.Sdk.XunitException("no PDF printed for " & title)
+    End Function
+
+    ''' <summary>The main window, with the CUPS printer "PDF" and Letter paper chosen in Reports Setup, as a user does first.</summary>
+    Private Shared Sub Prepare()
+        App.OpenMain() : App.ClearAnswers()
+        App.OnForm(Function(f) TypeOf f Is FrReportsSetup AndAlso ChoosePrinter(DirectCast(f, FrReportsSetup)))
+        App.ClickMenu(Menu.Mn_RepSetup)
+        Dim setup = App.OpenForm(Of FrReportsSetup)()
+        If setup IsNot Nothing Then ChoosePrinter(setup)
+        App.ClearAnswers()
+    End Sub
+
+    Private Shared Function ChoosePrinter(ByVal setup As FrReportsSetup) As Boolean
+        setup.CmPrinter.Text = "PDF"
+        setup.CmPaper.DroppedDown = True : setup.CmPaper.DroppedDown = False
+        setup.CmPaper.SelectRow("US Letter")
+        setup.BtClose.PerformClick()
+        Return True
+    End Function
+
+    ''' <summary>The lines the open report viewer (FrReportsViewer) shows once refreshed; the viewer is closed.</summary>
+    Private Shared Function ViewerLines() As String()
+        Dim viewer = App.OpenForm(Of FrReportsViewer)()
+        Assert.NotNull(viewer)
+        Application.DoEvents()
+        Dim lines = viewer.RptViewer.Controls.OfType(Of ListBox)().First().Items.Cast(Of String)().ToArray()
+        viewer.Close()
+        Return lines
+    End Function
+
+    Private Shared Function NewId() As Integer
+        Return 800000 + New Random().Next(100000)
+    End Function
+
+    ''' <summary>A patient saved as the program saves one (DataManager), as SamplePracticeSeeder does.</summary>
+    Private Shared Function AddPatient(ByVal lastName As String, ByVal firstName As String, ByVal dob As Date) As Integer
+        App.Scalar("DELETE FROM PATIENT1 WHERE LASTNAME = '" & lastName & "'")
+        Dim rw1 As DataRow = RalmeVio.Main.DM.Patient.GetRowById1(0)
+        Dim rw2 As DataRow = RalmeVio.Main.DM.Patient.GetRowById2(0)
+        For Each rw In {rw1, rw2}
+            For Each col As DataColumn In rw.Table.Columns
+                If col.DataType Is GetType(Boolean) AndAlso rw.IsNull(col) Then rw(col) = False
+            Next
+        Next
+        rw1("LASTNAME") = lastName : rw1("FIRSTNAME") = firstName : rw1("MIDDLENAME") = ""
+        rw1("PAN") = RalmeVio.Main.PK.GetNewId("PAN_KEY").ToString
+        rw2("DOB") = dob : rw2("SEX") = "F" : rw2("ADDRESS1") = "1 Main St" : rw2("CITY") = "Springfield" : rw2("ZIPCODE") = "12345"
+        rw2("DATE") = Today : rw2("ISSIGN") = True : rw2("NOINSUR") = True
+        Return RalmeVio.Main.DM.Patient.SaveRowById(rw1, rw2, 0)
+    End Function
+
+    ''' <summary>Inserts a row (values as parameters); columns not given get 0, '' or 1900-01-01 as the program's own saves leave no NULLs.</summary>
+    Private Shared Sub Insert(ByVal table As String, ByVal ParamArray nameValues() As Object)
+        Dim given As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+        For i = 0 To nameValues.Length - 1 Step 2
+            given(CStr(nameValues(i))) = nameValues(i + 1)
+        Next
+        Using cn As New MySql.Data.MySqlClient.MySqlConnection(TestEnv.ServerConnectionString & "Database=" & RalmeVio.Main.DbName & ";")
+            cn.Open()
+            Dim cols As New List(Of String)
+            Using cmd As New MySql.Data.MySqlClient.MySqlCommand("SELECT COLUMN_NAME, DATA_TYPE FROM information_schema.COLUMNS WHERE TABLE_SCHEMA = DATABASE() AND TABLE_NAME = @T", cn)
+                cmd.Parameters.AddWithValue("@T", table)
+                Using r = cmd.ExecuteReader()
+                    While r.Read()
+                        Dim name = r.GetString(0), type = r.GetString(1)
+                        cols.Add(name)
+                        If Not given.ContainsKey(name) Then given(name) = If(type.Contains("char") OrElse type.Contains("text"), CObj(""), If(type.Contains("date"), CObj(#1/1/1900#), CObj(0)))
+                    End While
+                End Using
+            End Using
+            Using cmd As New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO " & table & " (" & String.Join(",", cols) & ") VALUES (" & String.Join(",", cols.Select(Function(c) "@" & c)) & ")", cn)
+                For Each c In cols
+                    cmd.Parameters.AddWithValue("@" & c, given(c))
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>A provider of its own, a patient of theirs, and a claim of that patient rendered by them; returns the provider and claim ids.</summary>
+    Private Shared Function AddClaim(ByVal lastName As String, ByVal dos As Date, ByVal charge As Decimal, ByVal balance As Decimal) As Integer()
+        Dim idProv = NewId()
+        Insert("PHYS", "ID", idProv, "CODE", "R" & idProv, "LASTNAME", "Doc" & lastName, "FIRSTNAME", "Al", "PROVIDER", 1)
+        Dim idPat = AddPatient(lastName, "Amy", #1/5/1970#)
+        App.Scalar("UPDATE PATIENT2 SET IDPHYSPROV = " & idProv & " WHERE ID = " & idPat)
+        Dim idClaim = NewId()
+        Insert("CLAIMS", "ID", idClaim, "IDPATIENT", idPat, "IDRENDPROV", idProv, "DOS", dos, "FILEDATE", dos, "TOTALCHARG", charge, "BALANCE", balance)
+        Return {idProv, idClaim, idPat}
+    End Function
+
+    ''' <summary>Asserts that some line of the text holds all these parts.</summary>
+    Private Shared Sub HasLine(ByVal text As String, ByVal ParamArray parts() As String)
+        Dim lines = text.Split({vbLf, vbCr, vbFormFeed}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.True(lines.Any(Function(l) parts.All(Function(p) l.Contains(p))), "no line with " & String.Join(", ", parts) & " in:" & vbLf & text)
+    End Sub
+
+    <Fact>
+    Public Sub UsersListPrintsEachUser()
+        Prepare()
+        App.ClickMenu(Menu.Mn_RptUsers)
+        Dim text = PrintPreview()
+        Assert.Contains("DEMO", text.ToUpper)
+    End Sub
+
+    <Fact>
+    Public Sub DiagnosisCodesListShowsEachCodeInTheViewer()
+        Prepare()
+        Dim id = NewId()
+        App.Scalar("DELETE FROM DIAGNOS WHERE NAME = 'Rpt test diagnosis'")
+        App.Scalar("INSERT INTO DIAGNOS (ID, CODE, NAME, VER, ISINACTIVE) VALUES (" & id & ", 'Z" & id & "', 'Rpt test diagnosis', 10, 1)")
+        App.ClickMenu(Menu.Mn_RptProcList)
+        Dim row = ViewerLines().Single(Function(l) l.Contains("Z" & id))
+        Assert.Contains("Rpt test diagnosis", row)
+        Assert.Contains("Inactive", row)
+    End Sub
+
+    <Fact>
+    Public Sub ProcedureCodesListPrintsEachCode()
+        Prepare()
+        Dim id = NewId()
+        App.Scalar("DELETE FROM PROCCODE WHERE NAME = 'Rpt test procedure'")
+        App.Scalar("INSERT INTO PROCCODE (ID, CODE, NAME, NAME2, COST, DOLLARS, FLATRATE, UNIT, TYPE, UNITTYPE, SCUT, PERCOM, SUMMARY, NDCNO, NDCMEASURE, NDCUNITS, TAX, ACTCOST, IDMODIF, IDMODIF2, ISDOLLARS, ISTAX, ISCANCELVS) " &
+                   "VALUES (" & id & ", 'P" & id & "', 'Rpt test procedure', '', 123.45, 0, 0, 1, '', '', '', '', '', '', '', '', 0, 0, 0, 0, 0, 0, 0)")
+        App.ClickMenu(Menu.Mn_RptProcedureCodes)
+        Dim text = PrintPreview()
+        Assert.Contains("P" & id, text)
+        Assert.Contains("Rpt test procedure", text)
+    End Sub
+
+    <Fact>
+    Public Sub BirthdaysListsThePatientsBornInTheRange()
+        Prepare()
+        AddPatient("Rptbdayin", "Ann", #2/11/1980#)
+        AddPatient("Rptbdayout", "Bob", #3/20/1980#)
+        App.ClickMenu(Menu.Mn_Bdays)
+        Dim setup = App.OpenForm(Of FrBirthdays)()
+        setup.TxFrom.Value = "2/10" : setup.TxTo.Value = "2/12"
+        setup.BtOk.PerformClick()
+        Dim text = PrintPreview()
+        Assert.Contains("Rptbdayin", text)
+        Assert.DoesNotContain("Rptbdayout", text)
+    End Sub
+
+    <Fact>
+    Public Sub TransactionsReportListsThePeriodsPaymentsAndAdjustments()
+        Prepare()
+        Dim idPat = AddPatient("Rpttransact", "Tom", #1/5/1970#)
+        Dim idClaim = NewId()
+        Dim day = #5/5/2031#
+        App.Scalar("DELETE FROM PAYNADJ WHERE PNBDATE = '2031-05-05'")
+        Insert("CLAIMS", "ID", idClaim, "IDPATIENT", idPat, "DOS", day, "FILEDATE", day, "TOTALCHARG", 150D, "BALANCE", 100D)
+        Insert("PAYNADJ", "ID", idClaim, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", day, "PNBTYPE", 1, "IDPMTYPE", 1, "AMOUNT", 40D)
+        Insert("PAYNADJ", "ID", idClaim + 1, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", day, "PNBTYPE", 3, "AMOUNT", 10D)
+        App.ClickMenu(Menu.Mn_RptTransact)
+        Dim setup = App.OpenForm(Of FrRptTransact)()
+        setup.RbFileDate.PerformClick()
+        setup.CmProvider.Value = RalmeVio.Main.C_ID_ALLPROVIDERS
+        setup.TxFrom.Value = day : setup.TxTo.Value = day
+        setup.BtOK.PerformClick()
+        setup.Close()
+        Dim lines = ViewerLines()
+        Assert.Contains(lines, Function(l) l.Contains("Payment") AndAlso l.Contains("40.00") AndAlso l.Contains("Cash"))
+        Assert.Contains(lines, Function(l) l.Contains("Adjustment") AndAlso l.Contains("10.00"))
+        Assert.Contains(lines, Function(l) l.Contains("Rpttransact"))
+        Assert.Contains(lines, Function(l) l.Contains("Adjustments :") AndAlso l.Contains("10.00"))
+    End Sub
+
+    <Fact>
+    Public Sub PatientLedgerPrintsTheClaimsChargesPaymentsAndBalance()
+        Prepare()
+        Dim idPat = AddPatient("Rptledger", "Lea", #1/5/1970#)
+        Dim idClaim = NewId()
+        Insert("CLAIMS", "ID", idClaim, "IDPATIENT", idPat, "DOS", #4/4/2031#, "FILEDATE", #4/4/2031#, "TOTALCHARG", 150D, "BALANCE", 110D)
+        Insert("TRANSACT", "ID", idClaim, "IDCLAIMS", idClaim, "SERVFROM", #4/4/2031#, "SERVTO", #4/4/2031#, "UNITSDAYS", 1D, "UNITSCHARG", 150D, "CHARGES", 150D)
+        Insert("PAYNADJ", "ID", idClaim, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", #4/10/2031#, "PNBTYPE", 1, "IDPMTYPE", 1, "AMOUNT", 40D)
+        App.ClickMenu(Menu.Mn_RptPatLedger)
+        Dim setup = App.OpenForm(Of FrRptPatientLedger)()
+        setup.TxFrom.Value = #4/1/2031# : setup.TxTo.Value = #4/30/2031#
+        Dim patients = DirectCast(GetType(FrRptPatientLedger).GetField("dvPatient", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(setup), DataView)
+        For Each r As DataRowView In patients
+            r("_SELECT") = CInt(r("ID")) = idPat
+        Next
+        setup.BtOk.PerformClick()
+        Dim text = PrintPreview()
+        Assert.Contains("Rptledger", text)
+        Assert.Contains("150.00", text)
+        Assert.Contains("40.00", text)
+        Assert.Contains("110.00", text)
+    End Sub
+
+    <Fact>
+    Public Sub AgingPutsAProvidersOpenBalancesInTheirDaysColumn()
+        Prepare()
+        Dim idProv = AddClaim("Rptaging", Today.AddDays(-45), 150D, 123.45D)(0)
+        App.ClickMenu(Menu.Mn_RptAging)
+        Dim setup = App.OpenForm(Of FrRptAging)()
+        setup.RbIsInsurance.Checked = True : setup.ChIsDOS.Checked = False
+        setup.CmProvider.Value = idProv
+        setup.BtOk.PerformClick()
+        Dim text = PrintPreview()
+        ' The balance, then the same amount in the 30-59 days column (the 1-29 days one stays empty).
+        Assert.Matches("Rptaging, Amy.*123\.45\s+123\.45", text)
+    End Sub
+
+    <Fact>
+    Public Sub ClaimsStatusPrintsAProvidersClaimsWithTheirPayments()
+        Prepare()
+        Dim ids = AddClaim("Rptstatus", #6/6/2031#, 150D, 110D)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #6/10/2031#, "PNBTYPE", 1, "IDPMTYPE", 1, "AMOUNT", 40D)
+        App.ClickMenu(Menu.Mn_RptClaimsStatus)
+        Dim setup = App.OpenForm(Of FrRptClaimsStatus)()
+        setup.RbProvider.Checked = True : setup.RbAllClaims.Checked = True
+        setup.CmProvider.Value = ids(0)
+        setup.BtOK.PerformClick()
+        Dim text = PrintPreview()
+        ' Charge and paid (the page's width ends in the paid column).
+        Assert.Contains("DocRptstatus", text)
+        HasLine(text, "PAN", "Patient", "Total")
+        HasLine(text, "150.00", "40.0")
+    End Sub
+
+    <Fact>
+    Public Sub PaymentsAndAdjustmentsPrintAProvidersPostings()
+        Prepare()
+        Dim ids = AddClaim("Rptpayments", #7/7/2031#, 150D, 100D)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #7/8/2031#, "PNBTYPE", 1, "PNBTYPE2", 3, "IDPMTYPE", 1, "AMOUNT", 40D)
+        Insert("PAYNADJ", "ID", ids(1) + 1, "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #7/8/2031#, "PNBTYPE", 3, "PNBTYPE2", 3, "AMOUNT", 10D)
+        App.OnForm(Function(f)
+                       Dim setup = TryCast(f, FrRptPayments)
+                       If setup Is Nothing Then Return False
+                       setup.RbProvider.Checked = True : setup.RbPatGroup.Checked = False : setup.RbFacility.Checked = False
+                       setup.CmProvider.Value = ids(0)
+                       setup.TxFrom.Value = #7/1/2031# : setup.TxTo.Value = #7/31/2031#
+                       setup.BtOK.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_RptPayments)
+        Dim text = PrintPreview()
+        Assert.Contains("DocRptpayments", text)
+        HasLine(text, "Payments", "40.00", "Cash", "40.00")
+        HasLine(text, "Adjustments", "10.00")
+        HasLine(text, "Grand Total", "40.00")
+    End Sub
+
+    <Fact>
+    Public Sub AgingByInsuranceShowsTheLibraryReportInTheViewer()
+        Prepare()
+        Dim idProv = AddClaim("Rptagingins", Today.AddDays(-45), 150D, 98.76D)(0)
+        App.ClickMenu(Menu.Mn_RptAging)
+        Dim setup = App.OpenForm(Of FrRptAging)()
+        setup.RbGroupByInsurance.Checked = True : setup.ChIsDOS.Checked = False
+        setup.CmProvider.Value = idProv
+        setup.BtOk.PerformClick()
+        Dim lines = ViewerLines()
+        Assert.Contains(lines, Function(l) l.Contains(Today.AddDays(-45).ToString("MM/dd/yyyy")) AndAlso l.Contains("98.76"))
+        Assert.Contains(lines, Function(l) l.Contains("Grand Totals:") AndAlso l.Contains("98.76"))
+    End Sub
+
+End Class
