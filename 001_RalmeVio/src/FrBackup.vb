@@ -23,7 +23,16 @@ Public Class FrBackup
     Private file2Zip As String = ""
 
 
+    ' BACKUP on the command line: the backup the Backup button makes, run to its end without showing the window.
     Public Sub New(ByVal IsBackup As Boolean)
+        Me.New()
+        If Not IsBackup Then Return
+        Dim h As IntPtr = Me.Handle
+        btBackup_Click(Me, EventArgs.Empty)
+        While Not (mb Is Nothing)
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
     End Sub
     Private tmpFilePath As String = ""
     Private CurrentCloudBackupState As CloudBackupPanelState = CloudBackupPanelState.NotActive

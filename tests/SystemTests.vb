@@ -1,0 +1,74 @@
+Imports System.IO
+Imports RalmeVio
+Imports Xunit
+
+''' <summary>Jobs G1-G3 and A3: security, system, import/export and the command line.</summary>
+Public Class SystemTests
+
+    Private Shared Function ExeFolder() As String
+        Return Path.GetDirectoryName(GetType(SystemTests).Assembly.Location)
+    End Function
+
+    ''' <summary>Rows of each table of a database, "table=count" lines, for comparing two databases.</summary>
+    Private Shared Function RowCounts(ByVal db As String) As String
+        Dim tables = CStr(TestEnv.Scalar("SELECT GROUP_CONCAT(TABLE_NAME ORDER BY TABLE_NAME) FROM information_schema.TABLES WHERE TABLE_SCHEMA='" & db.ToLower() & "'"))
+        Return String.Join(",", tables.Split(","c).Select(Function(t) t & "=" & CStr(TestEnv.Scalar("SELECT COUNT(*) FROM `" & db & "`.`" & t & "`"))))
+    End Function
+
+    ''' <summary>Restores a backup zip as FrBackup's restore reads it (its SQL script run into an empty database).</summary>
+    Private Shared Function RestoreInto(ByVal zipFile As String) As String
+        Dim db = "test_sys_restore_" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim dir = Path.Combine(Path.GetTempPath(), db)
+        Using zp = Ionic.Zip.ZipFile.Read(zipFile)
+            zp.ExtractAll(dir)
+        End Using
+        TestEnv.Scalar("CREATE DATABASE " & db)
+        Using cn As New MySql.Data.MySqlClient.MySqlConnection(TestEnv.ServerConnectionString & "Database=" & db & ";")
+            cn.Open()
+            Call New MySql.Data.MySqlClient.MySqlScript(cn, File.ReadAllText(Directory.GetFiles(dir)(0))).Execute()
+        End Using
+        Directory.Delete(dir, True)
+        Return db
+    End Function
+
+    <Fact>
+    Public Sub BackupFromTheMenuRestoresTheSameRowsIntoAnEmptyDatabase()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim folder = RalmeVio.Main.BackupPath.Replace("\", "/")
+        Directory.CreateDirectory(folder)
+        Dim before = Directory.GetFiles(folder, "*.zip").Length
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrBackup Then Return False
+                       DirectCast(f, FrBackup).backup.PerformClick()
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrBackup OrElse Not DirectCast(f, FrBackup).backup.Enabled Then Return False
+                       f.Close()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Backup)
+        File.Delete(Path.Combine(ExeFolder(), "conf.ini"))
+
+        Dim zips = Directory.GetFiles(folder, "*.zip").OrderBy(Function(z) File.GetLastWriteTime(z)).ToList()
+        Assert.Equal(before + 1, zips.Count)
+        Dim db = RestoreInto(zips.Last())
+        Assert.Equal(RowCounts(RalmeVio.Main.DbName), RowCounts(db))
+        TestEnv.Scalar("DROP DATABASE " & db)
+    End Sub
+
+    <Fact>
+    Public Sub BackupOnTheCommandLineWritesTheBackupAndEnds()
+        Dim folder = Path.Combine(ExeFolder(), "Backup")
+        Directory.CreateDirectory(folder)
+        Dim before = Directory.GetFiles(folder, "*.zip").Length
+        App.WriteConf(ExeFolder(), App.DefaultDatabase)
+        Dim output = TestEnv.RunHost("program", "-BACKUP")
+        File.Delete(Path.Combine(ExeFolder(), "conf.ini"))
+
+        Assert.DoesNotContain("license", output.ToLower())
+        Assert.Equal(before + 1, Directory.GetFiles(folder, "*.zip").Length)
+    End Sub
+
+End Class
