@@ -71,4 +71,27 @@ Public Class SystemTests
         Assert.Equal(before + 1, Directory.GetFiles(folder, "*.zip").Length)
     End Sub
 
+    <Fact>
+    Public Sub NetworkSaveWritesTheConnectionIntoConfIni()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim ini = RalmeVio.Main.IniFilePath & RalmeVio.Main.IniFile
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrNetwork Then Return False
+                       f.BeginInvoke(New Action(AddressOf DirectCast(f, FrNetwork).BtSave.PerformClick))
+                       Return True
+                   End Function)
+        Using fr As New FrNetwork
+            fr.ShowDialog()
+        End Using
+        RalmeVio.Main.IsNeedReRun = False
+        RalmeVio.Main.DbName = App.DefaultDatabase
+        Dim lines = File.ReadAllLines(ini.Replace("\", "/")).Select(Function(l) l.ToUpper()).ToList()
+        File.Delete(ini.Replace("\", "/"))
+
+        Assert.Contains("SERVER = 127.0.0.1", lines)
+        Assert.Contains("DATABASE = " & App.DefaultDatabase, lines)
+        Assert.Contains("PORT = 3306", lines)
+    End Sub
+
 End Class

@@ -210,7 +210,6 @@ Partial Class FrReindex
         Me.Grid1.ReadOnly = true
         Me.Grid1.Size = New System.Drawing.Size(230, 278)
         Me.Grid1.TabIndex = 0
-        Me.Grid1.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle16, Me.DataGridTableStyle15, Me.DataGridTableStyle14, Me.DataGridTableStyle13, Me.DataGridTableStyle12, Me.DataGridTableStyle11, Me.DataGridTableStyle10, Me.DataGridTableStyle9, Me.DataGridTableStyle8, Me.DataGridTableStyle7, Me.DataGridTableStyle6, Me.DataGridTableStyle5, Me.DataGridTableStyle1})
         Me.Grid1.TabStop = false
         Me.Grid1.TopRowIndex = -1
         '
