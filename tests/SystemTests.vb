@@ -94,4 +94,32 @@ Public Class SystemTests
         Assert.Contains("PORT = 3306", lines)
     End Sub
 
+    <Fact>
+    Public Sub OtherTypesAddsAState()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.Scalar("DELETE FROM STATES WHERE CODE='ZQ'")
+        App.ClickMenu(Menu.Mn_Setup_Others)
+        Dim fr = App.OpenForm(Of FrTypes)()
+        Try
+            Dim i = 0
+            While fr.CmType.TextId <> "STATES"
+                fr.CmType.SelectedIndex = i : i += 1
+            End While
+            App.OnForm(Function(f)
+                           Dim ed = TryCast(f, FrTypesEdit)
+                           If ed Is Nothing Then Return False
+                           ed.TxCode.Text = "ZQ" : ed.TxName.Text = "Zq state"
+                           f.BeginInvoke(New Action(AddressOf ed.BtSave.PerformClick))
+                           Return True
+                       End Function)
+            fr.BtAdd.PerformClick()
+        Finally
+            fr.Close()
+        End Try
+
+        Assert.Equal("Zq state", CStr(App.Scalar("SELECT NAME FROM STATES WHERE CODE='ZQ'")).Trim())
+        App.Scalar("DELETE FROM STATES WHERE CODE='ZQ'")
+    End Sub
+
 End Class
