@@ -122,4 +122,29 @@ Public Class SystemTests
         App.Scalar("DELETE FROM STATES WHERE CODE='ZQ'")
     End Sub
 
+    <Fact>
+    Public Sub ActivationRefusesALicenceCode()
+        App.OpenMain()
+        App.ClearAnswers()
+        RalmeVio.Main.LC = New LogicNP.CryptoLicensing.CryptoLicense
+        RalmeVio.Main.CreateLicense()
+        App.OnForm(Function(f)
+                       Dim fr = TryCast(f, FrLicGetSerial)
+                       If fr Is Nothing Then Return False
+                       fr.TxLicenseCode.Text = "AAAA-BBBB-CCCC-DDDD"
+                       f.BeginInvoke(New Action(AddressOf fr.BtSave.PerformClick))
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrLicGetSerial OrElse App.Messages.Count = 0 Then Return False
+                       DirectCast(f, FrLicGetSerial).BtCancel.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Register)
+        RalmeVio.Main.LC = Nothing
+
+        Assert.Contains("License Activation Failed", App.Messages.Single())
+        Assert.False(RalmeVio.Main.IsNeedReRun)
+    End Sub
+
 End Class
