@@ -147,4 +147,28 @@ Public Class SystemTests
         Assert.False(RalmeVio.Main.IsNeedReRun)
     End Sub
 
+    <Fact>
+    Public Sub EnterpriseLicenceShowsNotValidAndGenerateRefuses()
+        App.OpenMain()
+        App.ClearAnswers()
+        RalmeVio.Main.IsEssj = True
+        Try
+            Using fr As New FrEnterpriseLicense
+                fr.Show()
+                Dim labels = fr.Controls.OfType(Of Label)().Select(Function(l) l.Text).ToList()
+                Assert.DoesNotContain("Enterprise License Valid", labels)
+                Dim generate = fr.Controls.OfType(Of GroupBox)().SelectMany(Function(g) g.Controls.OfType(Of Button)()).Concat(fr.Controls.OfType(Of Button)()).
+                    First(Function(b) b.Text.StartsWith("Generate"))
+                generate.PerformClick()
+                Application.DoEvents()
+            End Using
+        Finally
+            RalmeVio.Main.IsEssj = False
+        End Try
+
+        Assert.NotEmpty(App.Messages)
+        Assert.DoesNotContain("Enterprise License Valid", App.Messages)
+        Assert.False(EnterpriseLicenseManager.GetCurrentStatus().IsValid)
+    End Sub
+
 End Class
