@@ -1,0 +1,174 @@
+Imports System.IO
+Imports RalmeVio
+Imports Xunit
+
+''' <summary>Jobs G1-G3 and A3: security, system, import/export and the command line.</summary>
+Public Class SystemTests
+
+    Private Shared Function ExeFolder() As String
+        Return Path.GetDirectoryName(GetType(SystemTests).Assembly.Location)
+    End Function
+
+    ''' <summary>Rows of each table of a database, "table=count" lines, for comparing two databases.</summary>
+    Private Shared Function RowCounts(ByVal db As String) As String
+        Dim tables = CStr(TestEnv.Scalar("SELECT GROUP_CONCAT(TABLE_NAME ORDER BY TABLE_NAME) FROM information_schema.TABLES WHERE TABLE_SCHEMA='" & db.ToLower() & "'"))
+        Return String.Join(",", tables.Split(","c).Select(Function(t) t & "=" & CStr(TestEnv.Scalar("SELECT COUNT(*) FROM `" & db & "`.`" & t & "`"))))
+    End Function
+
+    ''' <summary>Restores a backup zip as FrBackup's restore reads it (its SQL script run into an empty database).</summary>
+    Private Shared Function RestoreInto(ByVal zipFile As String) As String
+        Dim db = "test_sys_restore_" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim dir = Path.Combine(Path.GetTempPath(), db)
+        Using zp = Ionic.Zip.ZipFile.Read(zipFile)
+            zp.ExtractAll(dir)
+        End Using
+        TestEnv.Scalar("CREATE DATABASE " & db)
+        Using cn As New MySql.Data.MySqlClient.MySqlConnection(TestEnv.ServerConnectionString & "Database=" & db & ";")
+            cn.Open()
+            Call New MySql.Data.MySqlClient.MySqlScript(cn, File.ReadAllText(Directory.GetFiles(dir)(0))).Execute()
+        End Using
+        Directory.Delete(dir, True)
+        Return db
+    End Function
+
+    <Fact>
+    Public Sub BackupFromTheMenuRestoresTheSameRowsIntoAnEmptyDatabase()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim folder = RalmeVio.Main.BackupPath.Replace("\", "/")
+        Directory.CreateDirectory(folder)
+        Dim before = Directory.GetFiles(folder, "*.zip").Length
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrBackup Then Return False
+                       DirectCast(f, FrBackup).backup.PerformClick()
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrBackup OrElse Not DirectCast(f, FrBackup).backup.Enabled Then Return False
+                       f.Close()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Backup)
+        File.Delete(Path.Combine(ExeFolder(), "conf.ini"))
+
+        Dim zips = Directory.GetFiles(folder, "*.zip").OrderBy(Function(z) File.GetLastWriteTime(z)).ToList()
+        Assert.Equal(before + 1, zips.Count)
+        Dim db = RestoreInto(zips.Last())
+        Assert.Equal(RowCounts(RalmeVio.Main.DbName), RowCounts(db))
+        TestEnv.Scalar("DROP DATABASE " & db)
+    End Sub
+
+    <Fact>
+    Public Sub BackupOnTheCommandLineWritesTheBackupAndEnds()
+        Dim folder = Path.Combine(ExeFolder(), "Backup")
+        Directory.CreateDirectory(folder)
+        Dim before = Directory.GetFiles(folder, "*.zip").Length
+        App.WriteConf(ExeFolder(), App.DefaultDatabase)
+        Dim output = TestEnv.RunHost("program", "-BACKUP")
+        File.Delete(Path.Combine(ExeFolder(), "conf.ini"))
+
+        Assert.DoesNotContain("license", output.ToLower())
+        Assert.Equal(before + 1, Directory.GetFiles(folder, "*.zip").Length)
+    End Sub
+
+    <Fact>
+    Public Sub NetworkSaveWritesTheConnectionIntoConfIni()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim ini = RalmeVio.Main.IniFilePath & RalmeVio.Main.IniFile
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrNetwork Then Return False
+                       f.BeginInvoke(New Action(AddressOf DirectCast(f, FrNetwork).BtSave.PerformClick))
+                       Return True
+                   End Function)
+        Using fr As New FrNetwork
+            fr.ShowDialog()
+        End Using
+        RalmeVio.Main.IsNeedReRun = False
+        RalmeVio.Main.DbName = App.DefaultDatabase
+        Dim lines = File.ReadAllLines(ini.Replace("\", "/")).Select(Function(l) l.ToUpper()).ToList()
+        File.Delete(ini.Replace("\", "/"))
+
+        Assert.Contains("SERVER = 127.0.0.1", lines)
+        Assert.Contains("DATABASE = " & App.DefaultDatabase, lines)
+        Assert.Contains("PORT = 3306", lines)
+    End Sub
+
+    <Fact>
+    Public Sub OtherTypesAddsAState()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.Scalar("DELETE FROM STATES WHERE CODE='ZQ'")
+        App.ClickMenu(Menu.Mn_Setup_Others)
+        Dim fr = App.OpenForm(Of FrTypes)()
+        Try
+            Dim i = 0
+            While fr.CmType.TextId <> "STATES"
+                fr.CmType.SelectedIndex = i : i += 1
+            End While
+            App.OnForm(Function(f)
+                           Dim ed = TryCast(f, FrTypesEdit)
+                           If ed Is Nothing Then Return False
+                           ed.TxCode.Text = "ZQ" : ed.TxName.Text = "Zq state"
+                           f.BeginInvoke(New Action(AddressOf ed.BtSave.PerformClick))
+                           Return True
+                       End Function)
+            fr.BtAdd.PerformClick()
+        Finally
+            fr.Close()
+        End Try
+
+        Assert.Equal("Zq state", CStr(App.Scalar("SELECT NAME FROM STATES WHERE CODE='ZQ'")).Trim())
+        App.Scalar("DELETE FROM STATES WHERE CODE='ZQ'")
+    End Sub
+
+    <Fact>
+    Public Sub ActivationRefusesALicenceCode()
+        App.OpenMain()
+        App.ClearAnswers()
+        RalmeVio.Main.LC = New LogicNP.CryptoLicensing.CryptoLicense
+        RalmeVio.Main.CreateLicense()
+        App.OnForm(Function(f)
+                       Dim fr = TryCast(f, FrLicGetSerial)
+                       If fr Is Nothing Then Return False
+                       fr.TxLicenseCode.Text = "AAAA-BBBB-CCCC-DDDD"
+                       f.BeginInvoke(New Action(AddressOf fr.BtSave.PerformClick))
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrLicGetSerial OrElse App.Messages.Count = 0 Then Return False
+                       DirectCast(f, FrLicGetSerial).BtCancel.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Register)
+        RalmeVio.Main.LC = Nothing
+
+        Assert.Contains("License Activation Failed", App.Messages.Single())
+        Assert.False(RalmeVio.Main.IsNeedReRun)
+    End Sub
+
+    <Fact>
+    Public Sub EnterpriseLicenceShowsNotValidAndGenerateRefuses()
+        App.OpenMain()
+        App.ClearAnswers()
+        RalmeVio.Main.IsEssj = True
+        Try
+            Using fr As New FrEnterpriseLicense
+                fr.Show()
+                Dim labels = fr.Controls.OfType(Of Label)().Select(Function(l) l.Text).ToList()
+                Assert.DoesNotContain("Enterprise License Valid", labels)
+                Dim generate = fr.Controls.OfType(Of GroupBox)().SelectMany(Function(g) g.Controls.OfType(Of Button)()).Concat(fr.Controls.OfType(Of Button)()).
+                    First(Function(b) b.Text.StartsWith("Generate"))
+                generate.PerformClick()
+                Application.DoEvents()
+            End Using
+        Finally
+            RalmeVio.Main.IsEssj = False
+        End Try
+
+        Assert.NotEmpty(App.Messages)
+        Assert.DoesNotContain("Enterprise License Valid", App.Messages)
+        Assert.False(EnterpriseLicenseManager.GetCurrentStatus().IsValid)
+    End Sub
+
+End Class
