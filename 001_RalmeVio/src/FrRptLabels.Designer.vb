@@ -53,7 +53,7 @@ Partial Class FrRptLabels
     '
     'BtOK
     '
-    Me.BtOK.DialogResult = System.Windows.Forms.DialogResult.Cancel
+    Me.BtOK.DialogResult = System.Windows.Forms.DialogResult.OK
     Me.BtOK.Location = New System.Drawing.Point(152, 250)
     Me.BtOK.TabIndex = 10
     '
