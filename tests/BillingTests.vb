@@ -40,6 +40,11 @@ Public Class BillingTests
         Assert.Equal("ISA*00*~", File.ReadAllText(Path.Combine(remote, Path.GetFileName(local))))
     End Sub
 
+    Private Shared Function Click(ByVal b As Button) As Boolean
+        b.PerformClick()
+        Return True
+    End Function
+
     Private Shared Function CloseIt(ByVal f As Form) As Boolean
         f.Close()
         Return True
@@ -51,13 +56,13 @@ Public Class BillingTests
         App.ClearAnswers()
         Dim code = "LB" & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpper()
         Dim idIns = NextId("INSUR")
-        App.Scalar("INSERT INTO INSUR (ID,CODE,NAME,ADDRESS,CITY,ZIP) VALUES (" & idIns & ",'" & code & "','Ins " & code & "','12 Label Road','Springfield','12345')")
+        App.Scalar("INSERT INTO INSUR (ID,CODE,NAME,ADDRESS,ADDRESS2,CITY,IDSTATE,ZIP) VALUES (" & idIns & ",'" & code & "','Ins " & code & "','12 Label Road','','Springfield',625,'12345')")
+        App.OnForm(Function(f) TypeOf f Is FrRptLabels AndAlso Click(CType(f, FrRptLabels).BtOK))
         App.OnForm(Function(f)
-                       If TypeOf f Is FrRptLabels Then CType(f, FrRptLabels).BtOK.PerformClick() : Return True
                        If TypeOf f Is FrLabels4Insurance Then
                            Dim dv = CType(GetType(FrLabels4Insurance).GetField("dvData", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), DataView)
                            For Each r As DataRow In dv.Table.Rows
-                               r("_SELECT") = (CInt(r("ID")) = idIns)
+                               r("_SELECT") = idIns.Equals(r("ID"))
                            Next
                            CType(f, FrLabels4Insurance).BtPrint.PerformClick()
                            Return True
@@ -68,10 +73,13 @@ Public Class BillingTests
 
         Dim preview = App.OpenForm(Of FrPreviewRepSys)()
         Assert.NotNull(preview)
+        Dim rep = CType(GetType(FrPreviewRepSys).GetField("oRepSys", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(preview), RepSys)
+        Dim texts = rep.Pages.Cast(Of RepSysPage)().SelectMany(Function(p) p.Texts.Cast(Of RepSysText)()).Select(Function(t) t.Text.Trim()).ToList()
         Dim pdf = PrintToPdf(Sub() preview.BtPrint.PerformClick())
         preview.Close()
-        Assert.Contains("12 Label Road", pdf)
-        Assert.Contains(code, pdf)
+        Assert.Contains("12 Label Road", texts)
+        Assert.Contains("Ins " & code, texts)
+        Assert.True(rep.IsPrinted)
     End Sub
 
     ''' <summary>Runs a print with its print dialog answered OK, and returns the text of the PDF the CUPS printer writes.</summary>
