@@ -12,11 +12,91 @@ Public Class BillingTests
 
     ''' <summary>A clearinghouse row (FrMedicare's table) pointing its SFTP settings at this machine.</summary>
     Private Shared Function AddClearinghouse(ByVal code As String, ByVal folder As String) As Integer
-        Dim id = NextId("MEDICARE")
-        App.Scalar("INSERT INTO MEDICARE (ID,CODE,RECEIVER,RECEIVERID,SUBMITTER,ISFTPACTIVE,FTPHOST,FTPUSERNAME,FTPPASSWORD,FTPPORT,FTPSENDTOFOLDER,WEBURL) VALUES (" &
-                   id & ",'" & code & "','RECV" & code & "','R" & id & "','S" & id & "',1,'127.0.0.1','ralmevio-sftp','ralmevio','22','" & folder & "','')")
-        Return id
+        Return AddRow("MEDICARE", "CODE", code, "RECEIVER", "RECV" & code, "RECEIVERID", "R" & code, "SUBMITTER", "S" & code, "ISA07VALUE", "ZZ",
+                      "ISFTPACTIVE", 1, "FTPHOST", "127.0.0.1", "FTPUSERNAME", "ralmevio-sftp", "FTPPASSWORD", "ralmevio", "FTPPORT", "22", "FTPSENDTOFOLDER", folder)
     End Function
+
+    ''' <summary>Inserts a row as the program's ClearFieldsInNewRow fills one: the given values, '' / 0 / 1899-12-30 for the rest.</summary>
+    Friend Shared Function AddRow(ByVal table As String, ByVal ParamArray values() As Object) As Integer
+        Dim given As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+        For i = 0 To values.Length - 1 Step 2
+            given(CStr(values(i))) = values(i + 1)
+        Next
+        If Not given.ContainsKey("ID") Then given("ID") = NextId(table)
+        Using cn As New MySql.Data.MySqlClient.MySqlConnection(TestEnv.ServerConnectionString & "Database=" & RalmeVio.Main.DbName & ";")
+            cn.Open()
+            Dim cols As New List(Of String), types As New List(Of String)
+            Using cmd As New MySql.Data.MySqlClient.MySqlCommand("SELECT COLUMN_NAME, DATA_TYPE FROM information_schema.COLUMNS WHERE TABLE_SCHEMA=DATABASE() AND TABLE_NAME=@t", cn)
+                cmd.Parameters.AddWithValue("@t", table.ToLower())
+                Using r = cmd.ExecuteReader()
+                    While r.Read()
+                        cols.Add(r.GetString(0)) : types.Add(r.GetString(1))
+                    End While
+                End Using
+            End Using
+            Using cmd As New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO " & table & " (`" & String.Join("`,`", cols) & "`) VALUES (" & String.Join(",", cols.Select(Function(c, i) "@p" & i)) & ")", cn)
+                For i = 0 To cols.Count - 1
+                    Dim v As Object = Nothing
+                    If Not given.TryGetValue(cols(i), v) Then
+                        v = If(types(i).Contains("char") OrElse types(i).Contains("text"), CObj(""), If(types(i).Contains("date"), CObj(New Date(1899, 12, 30)), CObj(0)))
+                    End If
+                    cmd.Parameters.AddWithValue("@p" & i, v)
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Return CInt(given("ID"))
+    End Function
+
+    ''' <summary>A patient with a primary insurance billed electronically through this clearinghouse, and one claim of one service line.</summary>
+    Friend Shared Function AddClaim(ByVal idMed As Integer, ByVal tag As String, ByVal proc As String, ByVal amount As Decimal) As Integer
+        Dim idState = 625
+        Dim idIns = AddRow("INSUR", "CODE", "I" & tag, "NAME", "Payer " & tag, "ADDRESS", "1 Payer St", "CITY", "Payton", "IDSTATE", idState, "ZIP", "35004", "BILLTYPE", "ELECTRONIC", "IDMEDICARE", idMed, "IDENTIF", "P" & tag)
+        Dim idPhys = AddRow("PHYS", "CODE", "D" & tag, "LASTNAME", "Doc" & tag, "FIRSTNAME", "Ann", "TAXID", "123456789", "PROVNPI", "1234567893", "ADDRESS1", "5 Clinic Rd", "CITY", "Docton", "IDSTATE", idState, "ZIP", "35005", "PROVIDER", 1)
+        Dim idFac = AddRow("FACILITY", "CODE", "F" & tag, "FACILITY", "Clinic " & tag, "ADDRESS", "5 Clinic Rd", "CITY", "Docton", "IDSTATE", idState, "ZIP", "35005", "FACNPI", "1234567893")
+        Dim idPat = AddRow("PATIENT1", "LASTNAME", "Pat" & tag, "FIRSTNAME", "Bill", "PAN", tag)
+        AddRow("PATIENT2", "ID", idPat, "ADDRESS1", "9 Home Ln", "CITY", "Hometown", "IDSTATE", idState, "ZIPCODE", "35006", "DOB", New Date(1970, 1, 2), "SEX", "M", "IDPHYSPROV", idPhys)
+        Dim idDet = AddRow("INSURDETAILS", "IDPATIENT", idPat, "INSTYPE", 1, "ISACTIVE", 1, "IDINSUR", idIns, "IDNO", "M" & tag, "ASSAME", 1, "LASTNAME", "Pat" & tag, "FIRSTNAM", "Bill", "ADDRESS", "9 Home Ln", "CITY", "Hometown", "IDSTATE", idState, "ZIPCODE", "35006", "DOB", New Date(1970, 1, 2), "SEX", "M")
+        Dim idDiag = AddRow("DIAGNOS", "CODE", "J10.1", "NAME", "Flu")
+        Dim idProc = AddRow("PROCCODE", "CODE", proc, "NAME", "Visit " & proc, "DOLLARS", amount)
+        Dim idClaim = AddRow("CLAIMS", "IDPATIENT", idPat, "IDFACILITY", idFac, "IDRENDPROV", idPhys, "IDINSUR", idIns, "IDINSURPRI", idDet, "IDINSURDET", idDet, "TOTALCHARG", amount, "BALANCE", amount, "DOS", New Date(2026, 11, 3))
+        AddRow("TRANSACT", "IDCLAIMS", idClaim, "IDPATIENT", idPat, "IDDIAGNOS", idDiag, "IDPROCCODE", idProc, "IDRENDPROV", idPhys, "SERVFROM", New Date(2026, 11, 3), "SERVTO", New Date(2026, 11, 3), "UNITSCHARG", amount, "UNITSDAYS", 1)
+        Return idClaim
+    End Function
+
+    <Fact>
+    Public Sub ElectronicBillingWritesThe837SegmentsOfTwoClaims()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idMed = AddClearinghouse("EB" & tag, "")
+        AddClaim(idMed, tag & "A", "99213", 125.5D)
+        AddClaim(idMed, tag & "B", "99214", 210D)
+        Dim fr As New FrBill(FrBill.BillTypeEnum.ELECTRONIC)
+        fr.Show()
+        fr.CmMedicare.Value = idMed
+        fr.CmProvider.SelectedIndex = 0
+        fr.BtSearch.PerformClick()
+        Dim dv = CType(fr.GridClaims.DataSource, DataView)
+        Assert.Equal(2, dv.Count)
+        For Each r As DataRowView In dv
+            r("_SELECT") = True
+        Next
+        Dim file837 = Path.Combine(Path.GetTempPath(), "j10_" & tag & ".txt")
+        Dim writer As New EB5010.ExportDataWriter(file837)
+        Assert.True(New EB5010().Export(dv, writer, EB5010.TransactionType.Original, idMed, FrBill.BillTo.PRIMARY))
+        writer.Close()
+        fr.Close()
+
+        Dim segs = File.ReadAllText(file837).Replace(vbCr, "").Replace(vbLf, "").Split("~"c).Select(Function(x) x.Trim()).Where(Function(x) x <> "").ToList()
+        Assert.StartsWith("ISA*", segs(0))
+        Assert.StartsWith("GS*HC*", segs(1))
+        Assert.StartsWith("ST*837*", segs(2))
+        Assert.Equal(2, segs.Where(Function(x) x.StartsWith("CLM*")).Count())
+        Assert.Contains(segs, Function(x) x.StartsWith("CLM*") AndAlso x.Split("*"c)(2) = "125.5")
+        Assert.Contains(segs, Function(x) x.StartsWith("SV1*HC:99214*210*"))
+        Assert.StartsWith("IEA*", segs.Last())
+    End Sub
 
     <Fact>
     Public Sub ElectronicBillingSendsThe837FileToTheClearinghouseBySftp()
