@@ -80,7 +80,7 @@ Public Class BillingTests
         Dim dv = CType(fr.GridClaims.DataSource, DataView)
         Assert.Equal(2, dv.Count)
         For Each r As DataRowView In dv
-            r("_SELECT") = True
+            r.Row("_SELECT") = True
         Next
         Dim file837 = Path.Combine(Path.GetTempPath(), "j10_" & tag & ".txt")
         Dim writer As New EB5010.ExportDataWriter(file837)
@@ -93,8 +93,8 @@ Public Class BillingTests
         Assert.StartsWith("GS*HC*", segs(1))
         Assert.StartsWith("ST*837*", segs(2))
         Assert.Equal(2, segs.Where(Function(x) x.StartsWith("CLM*")).Count())
-        Assert.Contains(segs, Function(x) x.StartsWith("CLM*") AndAlso x.Split("*"c)(2) = "125.5")
-        Assert.Contains(segs, Function(x) x.StartsWith("SV1*HC:99214*210*"))
+        Assert.Contains(segs, Function(x) x.StartsWith("CLM*") AndAlso x.Split("*"c)(2) = "125.50")
+        Assert.Contains(segs, Function(x) x.StartsWith("SV1*HC:99214*210*UN*1*"))
         Assert.StartsWith("IEA*", segs.Last())
     End Sub
 
