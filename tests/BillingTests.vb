@@ -99,6 +99,35 @@ Public Class BillingTests
     End Sub
 
     <Fact>
+    Public Sub ElectronicRemittancePostsThe835PaymentToTheClaim()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idMed = AddClearinghouse("RA" & tag, "")
+        Dim idClaim = AddClaim(idMed, tag & "R", "99213", 100D)
+        Directory.CreateDirectory(Path.Combine(RalmeVio.Main.ExePath.Replace("\", "/"), "ERA", "Imported"))
+        Dim bpr = "BPR*I*80*C*ACH" & New String("*"c, 12) & "*20261210"
+        Dim file835 = Path.Combine(Path.GetTempPath(), "era" & tag & ".835")
+        File.WriteAllText(file835, String.Join("~" & vbLf, {"ISA*00*          *00*          *ZZ*PAYER*ZZ*CLINIC*261210*1200*^*00501*000000001*0*P*:",
+            "GS*HP*PAYER*CLINIC*20261210*1200*1*X*005010X221A1", "ST*835*0001", bpr, "TRN*1*CHK" & tag & "*1", "REF*2U*P" & tag & "R",
+            "N1*PR*Payer " & tag & "R", "N1*PE*Doc*FI*123456789", "LX*1", "CLP*" & tag & "R/0*1*100*80*0*MC*X" & tag,
+            "NM1*QC*1*Pat" & tag & "R*Bill", "SVC*HC:99213*100*80**1", "DTM*472*20261103", "CAS*CO*45*20", "SE*14*0001", "GE*1*1", "IEA*1*000000001"}) & "~")
+
+        Dim fr As New FrElectronicRemittance
+        fr.Show()
+        fr.TxFileName.Text = file835
+        For i = 1 To 3
+            fr.BtNext.PerformClick()
+            Application.DoEvents()
+        Next
+        fr.Close()
+
+        Assert.Equal("All Payments and Adjustments have been added successfully", String.Join("|", App.Messages))
+        Assert.Equal(80D, CDec(App.Scalar("SELECT SUM(AMOUNT) FROM PAYNADJ WHERE IDCLAIMS=" & idClaim & " AND PNBTYPE=" & CN_PAYMENT_1)))
+        Assert.Equal(0D, CDec(App.Scalar("SELECT BALANCE FROM CLAIMS WHERE ID=" & idClaim)))
+    End Sub
+
+    <Fact>
     Public Sub ElectronicBillingSendsThe837FileToTheClearinghouseBySftp()
         App.OpenMain()
         App.ClearAnswers()

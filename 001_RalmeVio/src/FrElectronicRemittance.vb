@@ -179,7 +179,7 @@ Public Class FrElectronicRemittance
         If Main.IsDev Then Return True
 
         Dim FileName As String = ""
-        Dim arr() As String = Split(TxFileName.Text, "\")
+        Dim arr() As String = Split(TxFileName.Text, Path.DirectorySeparatorChar)
         FileName = arr.GetValue(arr.Length - 1)
 
         Dim nPath As String = Main.ExePath & "ERA\Imported\" & FileName
