@@ -128,6 +128,42 @@ Public Class BillingTests
     End Sub
 
     <Fact>
+    Public Sub StatementsPrintThePatientWithABalance()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idClaim = AddClaim(AddClearinghouse("ST" & tag, ""), tag & "S", "99213", 75.25D)
+        App.Scalar("UPDATE CLAIMS SET IDINSUR=0, IDINSURPRI=0, IDINSURDET=0 WHERE ID=" & idClaim)
+        Dim texts As List(Of String) = Nothing
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrStatements Then Return False
+                       Dim fs = CType(f, FrStatements)
+                       For Each r As DataRowView In CType(fs.Grid1.DataSource, DataView)
+                           r.Row("_SELECT") = idClaim.Equals(r("CLAIMSID"))
+                       Next
+                       fs.BeginInvoke(New Action(Sub() fs.BtPrint.PerformClick()))
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrPreviewRepSys Then Return False
+                       texts = PageTexts(CType(f, FrPreviewRepSys))
+                       f.Close()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Statements)
+
+        Assert.Equal("", String.Join("|", App.Messages))
+        Assert.NotNull(texts)
+        Assert.Contains(texts, Function(t) t.Contains("Pat" & tag & "S"))
+        Assert.Contains(texts, Function(t) t.Contains("75.25"))
+    End Sub
+
+    Private Shared Function PageTexts(ByVal preview As FrPreviewRepSys) As List(Of String)
+        Dim rep = CType(GetType(FrPreviewRepSys).GetField("oRepSys", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(preview), RepSys)
+        Return rep.Pages.Cast(Of RepSysPage)().SelectMany(Function(p) p.Texts.Cast(Of RepSysText)()).Select(Function(t) t.Text.Trim()).ToList()
+    End Function
+
+    <Fact>
     Public Sub ElectronicBillingSendsThe837FileToTheClearinghouseBySftp()
         App.OpenMain()
         App.ClearAnswers()
@@ -183,7 +219,7 @@ Public Class BillingTests
         Dim preview = App.OpenForm(Of FrPreviewRepSys)()
         Assert.NotNull(preview)
         Dim rep = CType(GetType(FrPreviewRepSys).GetField("oRepSys", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(preview), RepSys)
-        Dim texts = rep.Pages.Cast(Of RepSysPage)().SelectMany(Function(p) p.Texts.Cast(Of RepSysText)()).Select(Function(t) t.Text.Trim()).ToList()
+        Dim texts = PageTexts(preview)
         Dim pdf = PrintToPdf(Sub() preview.BtPrint.PerformClick())
         preview.Close()
         Assert.Contains("12 Label Road", texts)
