@@ -106,12 +106,7 @@ Public Class BillingTests
         Dim idMed = AddClearinghouse("RA" & tag, "")
         Dim idClaim = AddClaim(idMed, tag & "R", "99213", 100D)
         Directory.CreateDirectory(Path.Combine(RalmeVio.Main.ExePath.Replace("\", "/"), "ERA", "Imported"))
-        Dim bpr = "BPR*I*80*C*ACH" & New String("*"c, 12) & "*20261210"
-        Dim file835 = Path.Combine(Path.GetTempPath(), "era" & tag & ".835")
-        File.WriteAllText(file835, String.Join("~" & vbLf, {"ISA*00*          *00*          *ZZ*PAYER*ZZ*CLINIC*261210*1200*^*00501*000000001*0*P*:",
-            "GS*HP*PAYER*CLINIC*20261210*1200*1*X*005010X221A1", "ST*835*0001", bpr, "TRN*1*CHK" & tag & "*1", "REF*2U*P" & tag & "R",
-            "N1*PR*Payer " & tag & "R", "N1*PE*Doc*FI*123456789", "LX*1", "CLP*" & tag & "R/0*1*100*80*0*MC*X" & tag,
-            "NM1*QC*1*Pat" & tag & "R*Bill", "SVC*HC:99213*100*80**1", "DTM*472*20261103", "CAS*CO*45*20", "SE*14*0001", "GE*1*1", "IEA*1*000000001"}) & "~")
+        Dim file835 = Write835(tag, tag & "R")
 
         Dim fr As New FrElectronicRemittance
         fr.Show()
@@ -162,6 +157,33 @@ Public Class BillingTests
         Dim rep = CType(GetType(FrPreviewRepSys).GetField("oRepSys", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(preview), RepSys)
         Return rep.Pages.Cast(Of RepSysPage)().SelectMany(Function(p) p.Texts.Cast(Of RepSysText)()).Select(Function(t) t.Text.Trim()).ToList()
     End Function
+
+    ''' <summary>An 835 of one check paying 80 of 100 on the claim of this PAN (payer, provider and service line as AddClaim makes them).</summary>
+    Private Shared Function Write835(ByVal tag As String, ByVal pan As String) As String
+        Dim bpr = "BPR*I*80*C*ACH" & New String("*"c, 12) & "*20261210"
+        Dim file835 = Path.Combine(Path.GetTempPath(), "era" & tag & ".835")
+        File.WriteAllText(file835, String.Join("~" & vbLf, {"ISA*00*          *00*          *ZZ*PAYER*ZZ*CLINIC*261210*1200*^*00501*000000001*0*P*:",
+            "GS*HP*PAYER*CLINIC*20261210*1200*1*X*005010X221A1", "ST*835*0001", bpr, "TRN*1*CHK" & tag & "*1", "REF*2U*P" & tag & "R",
+            "N1*PR*Payer " & tag & "R", "N1*PE*Doc*FI*123456789", "LX*1", "CLP*" & pan & "/0*1*100*80*0*MC*X" & tag,
+            "NM1*QC*1*Nobody" & tag & "*Bill", "SVC*HC:99213*100*80**1", "DTM*472*20261103", "CAS*CO*45*20", "SE*14*0001", "GE*1*1", "IEA*1*000000001"}) & "~")
+        Return file835
+    End Function
+
+    <Fact>
+    Public Sub ElectronicRemittanceListsAClaimOfAnUnknownPatientAsAnError()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        AddClaim(AddClearinghouse("RE" & tag, ""), tag & "R", "99213", 100D)
+        Dim fr As New FrElectronicRemittance
+        fr.Show()
+        fr.TxFileName.Text = Write835(tag, "NOPAN" & tag)
+        fr.BtNext.PerformClick()
+        fr.BtNext.PerformClick()
+        Dim errors = fr.LboxErrors.Items.Cast(Of Object)().Select(Function(x) x.ToString()).ToList()
+        fr.Close()
+        Assert.Contains("Error in patient, PAN: NOPAN" & tag, errors)
+    End Sub
 
     <Fact>
     Public Sub ElectronicBillingSendsThe837FileToTheClearinghouseBySftp()
