@@ -1,0 +1,278 @@
+Imports System.IO
+Imports System.Reflection
+Imports RalmeVio
+Imports Xunit
+
+''' <summary>Jobs C5-C7: electronic billing and its SFTP upload, remittance, statements, labels.</summary>
+Public Class BillingTests
+
+    Private Shared Function NextId(ByVal table As String) As Integer
+        Return CInt(App.Scalar("SELECT IFNULL(MAX(ID),0)+1 FROM " & table))
+    End Function
+
+    ''' <summary>A clearinghouse row (FrMedicare's table) pointing its SFTP settings at this machine.</summary>
+    Private Shared Function AddClearinghouse(ByVal code As String, ByVal folder As String) As Integer
+        Return AddRow("MEDICARE", "CODE", code, "RECEIVER", "RECV" & code, "RECEIVERID", "R" & code, "SUBMITTER", "S" & code, "ISA07VALUE", "ZZ",
+                      "ISFTPACTIVE", 1, "FTPHOST", "127.0.0.1", "FTPUSERNAME", "ralmevio-sftp", "FTPPASSWORD", "ralmevio", "FTPPORT", "22", "FTPSENDTOFOLDER", folder)
+    End Function
+
+    ''' <summary>Inserts a row as the program's ClearFieldsInNewRow fills one: the given values, '' / 0 / 1899-12-30 for the rest.</summary>
+    Friend Shared Function AddRow(ByVal table As String, ByVal ParamArray values() As Object) As Integer
+        Dim given As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+        For i = 0 To values.Length - 1 Step 2
+            given(CStr(values(i))) = values(i + 1)
+        Next
+        If Not given.ContainsKey("ID") Then given("ID") = NextId(table)
+        Using cn As New MySql.Data.MySqlClient.MySqlConnection(TestEnv.ServerConnectionString & "Database=" & RalmeVio.Main.DbName & ";")
+            cn.Open()
+            Dim cols As New List(Of String), types As New List(Of String)
+            Using cmd As New MySql.Data.MySqlClient.MySqlCommand("SELECT COLUMN_NAME, DATA_TYPE FROM information_schema.COLUMNS WHERE TABLE_SCHEMA=DATABASE() AND TABLE_NAME=@t", cn)
+                cmd.Parameters.AddWithValue("@t", table.ToLower())
+                Using r = cmd.ExecuteReader()
+                    While r.Read()
+                        cols.Add(r.GetString(0)) : types.Add(r.GetString(1))
+                    End While
+                End Using
+            End Using
+            Using cmd As New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO " & table & " (`" & String.Join("`,`", cols) & "`) VALUES (" & String.Join(",", cols.Select(Function(c, i) "@p" & i)) & ")", cn)
+                For i = 0 To cols.Count - 1
+                    Dim v As Object = Nothing
+                    If Not given.TryGetValue(cols(i), v) Then
+                        v = If(types(i).Contains("char") OrElse types(i).Contains("text"), CObj(""), If(types(i).Contains("date"), CObj(New Date(1899, 12, 30)), CObj(0)))
+                    End If
+                    cmd.Parameters.AddWithValue("@p" & i, v)
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Return CInt(given("ID"))
+    End Function
+
+    ''' <summary>A patient with a primary insurance billed electronically through this clearinghouse, and one claim of one service line.</summary>
+    Friend Shared Function AddClaim(ByVal idMed As Integer, ByVal tag As String, ByVal proc As String, ByVal amount As Decimal) As Integer
+        Dim idState = 625
+        Dim idIns = AddRow("INSUR", "CODE", "I" & tag, "NAME", "Payer " & tag, "ADDRESS", "1 Payer St", "CITY", "Payton", "IDSTATE", idState, "ZIP", "35004", "BILLTYPE", "ELECTRONIC", "IDMEDICARE", idMed, "IDENTIF", "P" & tag)
+        Dim idPhys = AddRow("PHYS", "CODE", "D" & tag, "LASTNAME", "Doc" & tag, "FIRSTNAME", "Ann", "TAXID", "123456789", "PROVNPI", "1234567893", "ADDRESS1", "5 Clinic Rd", "CITY", "Docton", "IDSTATE", idState, "ZIP", "35005", "PROVIDER", 1)
+        Dim idFac = AddRow("FACILITY", "CODE", "F" & tag, "FACILITY", "Clinic " & tag, "ADDRESS", "5 Clinic Rd", "CITY", "Docton", "IDSTATE", idState, "ZIP", "35005", "FACNPI", "1234567893")
+        Dim idPat = AddRow("PATIENT1", "LASTNAME", "Pat" & tag, "FIRSTNAME", "Bill", "PAN", tag)
+        AddRow("PATIENT2", "ID", idPat, "ADDRESS1", "9 Home Ln", "CITY", "Hometown", "IDSTATE", idState, "ZIPCODE", "35006", "DOB", New Date(1970, 1, 2), "SEX", "M", "IDPHYSPROV", idPhys)
+        Dim idDet = AddRow("INSURDETAILS", "IDPATIENT", idPat, "INSTYPE", 1, "ISACTIVE", 1, "IDINSUR", idIns, "IDNO", "M" & tag, "ASSAME", 1, "LASTNAME", "Pat" & tag, "FIRSTNAM", "Bill", "ADDRESS", "9 Home Ln", "CITY", "Hometown", "IDSTATE", idState, "ZIPCODE", "35006", "DOB", New Date(1970, 1, 2), "SEX", "M")
+        Dim idDiag = AddRow("DIAGNOS", "CODE", "J10.1", "NAME", "Flu")
+        Dim idProc = AddRow("PROCCODE", "CODE", proc, "NAME", "Visit " & proc, "DOLLARS", amount)
+        Dim idClaim = AddRow("CLAIMS", "IDPATIENT", idPat, "IDFACILITY", idFac, "IDRENDPROV", idPhys, "IDINSUR", idIns, "IDINSURPRI", idDet, "IDINSURDET", idDet, "TOTALCHARG", amount, "BALANCE", amount, "DOS", New Date(2026, 11, 3))
+        AddRow("TRANSACT", "IDCLAIMS", idClaim, "IDPATIENT", idPat, "IDDIAGNOS", idDiag, "IDPROCCODE", idProc, "IDRENDPROV", idPhys, "SERVFROM", New Date(2026, 11, 3), "SERVTO", New Date(2026, 11, 3), "UNITSCHARG", amount, "UNITSDAYS", 1)
+        Return idClaim
+    End Function
+
+    <Fact>
+    Public Sub ElectronicBillingWritesThe837SegmentsOfTwoClaims()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idMed = AddClearinghouse("EB" & tag, "")
+        AddClaim(idMed, tag & "A", "99213", 125.5D)
+        AddClaim(idMed, tag & "B", "99214", 210D)
+        Dim fr As New FrBill(FrBill.BillTypeEnum.ELECTRONIC)
+        fr.Show()
+        fr.CmMedicare.Value = idMed
+        fr.CmProvider.SelectedIndex = 0
+        fr.BtSearch.PerformClick()
+        Dim dv = CType(fr.GridClaims.DataSource, DataView)
+        Assert.Equal(2, dv.Count)
+        For Each r As DataRowView In dv
+            r.Row("_SELECT") = True
+        Next
+        Dim file837 = Path.Combine(Path.GetTempPath(), "j10_" & tag & ".txt")
+        Dim writer As New EB5010.ExportDataWriter(file837)
+        Assert.True(New EB5010().Export(dv, writer, EB5010.TransactionType.Original, idMed, FrBill.BillTo.PRIMARY))
+        writer.Close()
+        fr.Close()
+
+        Dim segs = File.ReadAllText(file837).Replace(vbCr, "").Replace(vbLf, "").Split("~"c).Select(Function(x) x.Trim()).Where(Function(x) x <> "").ToList()
+        Assert.StartsWith("ISA*", segs(0))
+        Assert.StartsWith("GS*HC*", segs(1))
+        Assert.StartsWith("ST*837*", segs(2))
+        Assert.Equal(2, segs.Where(Function(x) x.StartsWith("CLM*")).Count())
+        Assert.Contains(segs, Function(x) x.StartsWith("CLM*") AndAlso x.Split("*"c)(2) = "125.50")
+        Assert.Contains(segs, Function(x) x.StartsWith("SV1*HC:99214*210*UN*1*"))
+        Assert.StartsWith("IEA*", segs.Last())
+    End Sub
+
+    <Fact>
+    Public Sub ElectronicRemittancePostsThe835PaymentToTheClaim()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idMed = AddClearinghouse("RA" & tag, "")
+        Dim idClaim = AddClaim(idMed, tag & "R", "99213", 100D)
+        Directory.CreateDirectory(Path.Combine(RalmeVio.Main.ExePath.Replace("\", "/"), "ERA", "Imported"))
+        Dim file835 = Write835(tag, tag & "R")
+
+        Dim fr As New FrElectronicRemittance
+        fr.Show()
+        fr.TxFileName.Text = file835
+        For i = 1 To 3
+            fr.BtNext.PerformClick()
+            Application.DoEvents()
+        Next
+        fr.Close()
+
+        Assert.Equal("All Payments and Adjustments have been added successfully", String.Join("|", App.Messages))
+        Assert.Equal(80D, CDec(App.Scalar("SELECT SUM(AMOUNT) FROM PAYNADJ WHERE IDCLAIMS=" & idClaim & " AND PNBTYPE=" & CN_PAYMENT_1)))
+        Assert.Equal(0D, CDec(App.Scalar("SELECT BALANCE FROM CLAIMS WHERE ID=" & idClaim)))
+    End Sub
+
+    <Fact>
+    Public Sub StatementsPrintThePatientWithABalance()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idClaim = AddClaim(AddClearinghouse("ST" & tag, ""), tag & "S", "99213", 75.25D)
+        App.Scalar("UPDATE CLAIMS SET IDINSUR=0, IDINSURPRI=0, IDINSURDET=0 WHERE ID=" & idClaim)
+        Dim texts As List(Of String) = Nothing
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrStatements Then Return False
+                       Dim fs = CType(f, FrStatements)
+                       For Each r As DataRowView In CType(fs.Grid1.DataSource, DataView)
+                           r.Row("_SELECT") = idClaim.Equals(r("CLAIMSID"))
+                       Next
+                       fs.BeginInvoke(New Action(Sub() fs.BtPrint.PerformClick()))
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrPreviewRepSys Then Return False
+                       texts = PageTexts(CType(f, FrPreviewRepSys))
+                       f.Close()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Statements)
+
+        Assert.Equal("", String.Join("|", App.Messages))
+        Assert.NotNull(texts)
+        Assert.Contains(texts, Function(t) t.Contains("Pat" & tag & "S"))
+        Assert.Contains(texts, Function(t) t.Contains("75.25"))
+    End Sub
+
+    Private Shared Function PageTexts(ByVal preview As FrPreviewRepSys) As List(Of String)
+        Dim rep = CType(GetType(FrPreviewRepSys).GetField("oRepSys", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(preview), RepSys)
+        Return rep.Pages.Cast(Of RepSysPage)().SelectMany(Function(p) p.Texts.Cast(Of RepSysText)()).Select(Function(t) t.Text.Trim()).ToList()
+    End Function
+
+    ''' <summary>An 835 of one check paying 80 of 100 on the claim of this PAN (payer, provider and service line as AddClaim makes them).</summary>
+    Private Shared Function Write835(ByVal tag As String, ByVal pan As String) As String
+        Dim bpr = "BPR*I*80*C*ACH" & New String("*"c, 12) & "*20261210"
+        Dim file835 = Path.Combine(Path.GetTempPath(), "era" & tag & ".835")
+        File.WriteAllText(file835, String.Join("~" & vbLf, {"ISA*00*          *00*          *ZZ*PAYER*ZZ*CLINIC*261210*1200*^*00501*000000001*0*P*:",
+            "GS*HP*PAYER*CLINIC*20261210*1200*1*X*005010X221A1", "ST*835*0001", bpr, "TRN*1*CHK" & tag & "*1", "REF*2U*P" & tag & "R",
+            "N1*PR*Payer " & tag & "R", "N1*PE*Doc*FI*123456789", "LX*1", "CLP*" & pan & "/0*1*100*80*0*MC*X" & tag,
+            "NM1*QC*1*Nobody" & tag & "*Bill", "SVC*HC:99213*100*80**1", "DTM*472*20261103", "CAS*CO*45*20", "SE*14*0001", "GE*1*1", "IEA*1*000000001"}) & "~")
+        Return file835
+    End Function
+
+    <Fact>
+    Public Sub ElectronicRemittanceListsAClaimOfAnUnknownPatientAsAnError()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        AddClaim(AddClearinghouse("RE" & tag, ""), tag & "R", "99213", 100D)
+        Dim fr As New FrElectronicRemittance
+        fr.Show()
+        fr.TxFileName.Text = Write835(tag, "NOPAN" & tag)
+        fr.BtNext.PerformClick()
+        fr.BtNext.PerformClick()
+        Dim errors = fr.LboxErrors.Items.Cast(Of Object)().Select(Function(x) x.ToString()).ToList()
+        fr.Close()
+        Assert.Contains("Error in patient, PAN: NOPAN" & tag, errors)
+    End Sub
+
+    <Fact>
+    Public Sub ElectronicBillingSendsThe837FileToTheClearinghouseBySftp()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim folder = "in" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim remote = "/home/ralmevio-sftp/" & folder
+        Directory.CreateDirectory(remote)
+        Process.Start("chown", "ralmevio-sftp " & remote).WaitForExit()
+        Dim idMed = AddClearinghouse("SF" & folder.Substring(2, 4), folder)
+        Dim local = Path.Combine(Path.GetTempPath(), "claims" & folder & ".txt")
+        File.WriteAllText(local, "ISA*00*~")
+        App.OnForm(Function(f) f.GetType() IsNot GetType(FrBill) AndAlso f.GetType() IsNot GetType(FrMain) AndAlso CloseIt(f))
+
+        Dim fr As New FrBill(FrBill.BillTypeEnum.ELECTRONIC)
+        fr.Show()
+        fr.CmMedicare.Value = idMed
+        GetType(FrBill).GetMethod("AutoUpload837IfActive", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fr, {local})
+        fr.Close()
+
+        Assert.Equal("ISA*00*~", File.ReadAllText(Path.Combine(remote, Path.GetFileName(local))))
+    End Sub
+
+    Private Shared Function Click(ByVal b As Button) As Boolean
+        b.PerformClick()
+        Return True
+    End Function
+
+    Private Shared Function CloseIt(ByVal f As Form) As Boolean
+        f.Close()
+        Return True
+    End Function
+
+    <Fact>
+    Public Sub LabelsForAnInsurancePrintItsAddress()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim code = "LB" & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpper()
+        Dim idIns = NextId("INSUR")
+        App.Scalar("INSERT INTO INSUR (ID,CODE,NAME,ADDRESS,ADDRESS2,CITY,IDSTATE,ZIP) VALUES (" & idIns & ",'" & code & "','Ins " & code & "','12 Label Road','','Springfield',625,'12345')")
+        App.OnForm(Function(f) TypeOf f Is FrRptLabels AndAlso Click(CType(f, FrRptLabels).BtOK))
+        App.OnForm(Function(f)
+                       If TypeOf f Is FrLabels4Insurance Then
+                           Dim dv = CType(GetType(FrLabels4Insurance).GetField("dvData", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), DataView)
+                           For Each r As DataRow In dv.Table.Rows
+                               r("_SELECT") = idIns.Equals(r("ID"))
+                           Next
+                           CType(f, FrLabels4Insurance).BtPrint.PerformClick()
+                           Return True
+                       End If
+                       Return False
+                   End Function)
+        App.ClickMenu(Menu.Mn_Labels)
+
+        Dim preview = App.OpenForm(Of FrPreviewRepSys)()
+        Assert.NotNull(preview)
+        Dim rep = CType(GetType(FrPreviewRepSys).GetField("oRepSys", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(preview), RepSys)
+        Dim texts = PageTexts(preview)
+        Dim pdf = PrintToPdf(Sub() preview.BtPrint.PerformClick())
+        preview.Close()
+        Assert.Contains("12 Label Road", texts)
+        Assert.Contains("Ins " & code, texts)
+        Assert.True(rep.IsPrinted)
+    End Sub
+
+    ''' <summary>Runs a print with its print dialog answered OK, and returns the text of the PDF the CUPS printer writes.</summary>
+    Private Shared Function PrintToPdf(ByVal print As Action) As String
+        Dim pdfDir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Directory.CreateDirectory(pdfDir)
+        Dim before = Directory.GetFiles(pdfDir).ToList()
+        App.OnForm(Function(f)
+                       If f.AcceptButton Is Nothing OrElse TypeOf f Is FrMain Then Return False
+                       f.AcceptButton.PerformClick()
+                       Return True
+                   End Function)
+        print()
+        Dim until = Date.Now.AddSeconds(20)
+        Do
+            Application.DoEvents()
+            Threading.Thread.Sleep(200)
+            Dim added = Directory.GetFiles(pdfDir).Except(before).ToList()
+            If added.Count > 0 Then
+                Threading.Thread.Sleep(500)
+                Dim txt = Path.GetTempFileName()
+                Process.Start("pdftotext", "-layout """ & added(0) & """ """ & txt & """").WaitForExit()
+                Return File.ReadAllText(txt)
+            End If
+        Loop While Date.Now < until
+        Return ""
+    End Function
+
+End Class
