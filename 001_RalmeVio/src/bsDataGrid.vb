@@ -10,6 +10,41 @@ Public Class bsDataGrid : Inherits DataGrid
 #Region "Public Properties"
 
     ''' <summary>
+    ''' The designer files add empty table styles after the grid's own TableStyles(0); Mono refuses
+    ''' a second style under a mapping name already held, so AddRange leaves those out.
+    ''' </summary>
+    Public Shadows ReadOnly Property TableStyles() As bsTableStyles
+        Get
+            Return New bsTableStyles(MyBase.TableStyles)
+        End Get
+    End Property
+
+    Public Class bsTableStyles
+        Private ReadOnly st As GridTableStylesCollection
+        Sub New(ByVal st As GridTableStylesCollection)
+            Me.st = st
+        End Sub
+        Default Public ReadOnly Property Item(ByVal index As Integer) As DataGridTableStyle
+            Get
+                Return st(index)
+            End Get
+        End Property
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return st.Count
+            End Get
+        End Property
+        Public Function Add(ByVal table As DataGridTableStyle) As Integer
+            Return st.Add(table)
+        End Function
+        Public Sub AddRange(ByVal tables() As DataGridTableStyle)
+            For Each table As DataGridTableStyle In tables
+                If Not st.Contains(table.MappingName) Then st.Add(table)
+            Next
+        End Sub
+    End Class
+
+    ''' <summary>
     ''' Reading it hit-tests a fixed point just right of the row header to find the topmost visible
     ''' data row. The result is -1 when that point is not over a cell, for example in an empty grid.
     ''' Setting it scrolls so that the given row index is on top, and only when a source is bound.
