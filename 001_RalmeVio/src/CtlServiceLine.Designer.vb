@@ -5,6 +5,8 @@ Partial Class CtlServiceLine
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' CtlServiceLine_Disposed calls Dispose again; Mono raises Disposed on every call, .NET only once.
+        If disposing AndAlso IsDisposed Then Return
         Try
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()

@@ -1051,6 +1051,11 @@ Public Class bsDataGrid : Inherits DataGrid
     ''' MyBase.OnKeyDown is not called, so KeyDown subscribers and the base grid's key handling do
     ''' not run here.
     ''' </summary>
+    ' Mono's DataGrid.OnLeave ends the edit on its list manager without asking whether one is bound.
+    Protected Overrides Sub OnLeave(ByVal e As System.EventArgs)
+        If Me.ListManager IsNot Nothing Then MyBase.OnLeave(e)
+    End Sub
+
     Protected Overrides Sub OnKeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.Shift Then
             Me.IsPressedShift = True

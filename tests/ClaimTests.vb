@@ -1,0 +1,125 @@
+Imports RalmeVio
+Imports Xunit
+
+''' <summary>Jobs C1-C4: claims, payments and adjustments, rapid bulk posting, transactions.</summary>
+Public Class ClaimTests
+
+    ''' <summary>A provider, a patient and a claim of one 200.00 service line, by the program's own keys.</summary>
+    Private Shared Function SeedClaim(ByRef idPatient As Integer) As Integer
+        App.OpenMain()
+        Dim idPhys = RalmeVio.Main.PK.GetNewId(), idClaim = RalmeVio.Main.PK.GetNewId(), idTr = RalmeVio.Main.PK.GetNewId()
+        idPatient = RalmeVio.Main.PK.GetNewId()
+        App.Scalar("insert into PHYS (ID, CODE, LASTNAME, FIRSTNAME) values (" & idPhys & ", 'C" & idPhys & "', 'Prov" & idPhys & "', 'Ann')")
+        App.Scalar("insert into PATIENT1 (ID, LASTNAME, FIRSTNAME, PAN) values (" & idPatient & ", 'Clm" & idPatient & "', 'Bob', 'P" & idPatient & "')")
+        App.Scalar("insert into PATIENT2 (ID, IDPHYSPROV) values (" & idPatient & ", " & idPhys & ")")
+        App.Scalar("insert into CLAIMS (ID, IDPATIENT, IDRENDPROV, TOTALCHARG, BALANCE, FILEDATE, STATSHOW) values (" &
+                   idClaim & ", " & idPatient & ", " & idPhys & ", 200, 200, curdate(), 1)")
+        App.Scalar("insert into TRANSACT (ID, IDCLAIMS, IDPATIENT, SERVFROM, SERVTO, UNITSCHARG, UNITSDAYS) values (" &
+                   idTr & ", " & idClaim & ", " & idPatient & ", curdate(), curdate(), 200, 1)")
+        For Each t In {"PHYS", "PATIENT1", "PATIENT2", "CLAIMS", "TRANSACT"}
+            FillNulls(t)
+        Next
+        Return idClaim
+    End Function
+
+    ''' <summary>The empty values the program's own inserts write: 0, blank and its empty date.</summary>
+    Private Shared Sub FillNulls(ByVal table As String)
+        Dim sets = CStr(App.Scalar("select group_concat(concat(column_name, '=ifnull(', column_name, ',', " &
+            "case when data_type in ('char','varchar','text','longtext','mediumtext') then '''''' when data_type in ('date','datetime') then '''1900-01-01''' else '0' end, ')')) " &
+            "from information_schema.columns where table_schema=database() and table_name='" & table.ToLower() & "' and column_name<>'ID'"))
+        App.Scalar("update " & table & " set " & sets)
+    End Sub
+
+    Private Shared Sub PostPayNAdj(ByVal idClaim As Integer, ByVal idPatient As Integer, ByVal type As Integer, ByVal amount As Decimal)
+        App.Scalar("insert into PAYNADJ (ID, IDPATIENT, IDCLAIMS, AMOUNT, PNBDATE, PNBTYPE) values (" & RalmeVio.Main.PK.GetNewId() & ", " &
+                   idPatient & ", " & idClaim & ", " & amount.ToString(Globalization.CultureInfo.InvariantCulture) & ", curdate(), " & type & ")")
+    End Sub
+
+    Private Shared Function Ids(ByVal grid As DataGrid) As List(Of Integer)
+        Return CType(grid.DataSource, DataView).Cast(Of DataRowView)().Select(Function(r) CInt(r("ID"))).ToList()
+    End Function
+
+    <Fact>
+    Public Sub ClaimsMenuListsTheClaim()
+        Dim idPatient As Integer
+        Dim idClaim = SeedClaim(idPatient)
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_Claim)
+        Dim f = App.OpenForm(Of FrClaims)()
+        Try
+            Assert.Contains(idClaim, Ids(f.Grid1))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NewClaimWithoutDiagnosisIsRefused()
+        Dim idPatient As Integer
+        SeedClaim(idPatient)
+        App.ClearAnswers()
+        Dim before = CLng(App.Scalar("select count(*) from CLAIMS where IDPATIENT=" & idPatient))
+        Dim f As New FrClaimEdit(0, idPatient, False, 0)
+        f.Show()
+        Application.DoEvents()
+        Try
+            f.BtSave.PerformClick()
+            Application.DoEvents()
+        Finally
+            f.Dispose()
+        End Try
+        Assert.Contains(App.Messages, Function(m) m.Contains("No Diagnosis"))
+        Assert.Equal(before, CLng(App.Scalar("select count(*) from CLAIMS where IDPATIENT=" & idPatient)))
+    End Sub
+
+    <Fact>
+    Public Sub PaymentAndAdjustmentLowerTheBalanceAndAZeroBalanceHidesTheClaim()
+        Dim idPatient As Integer
+        Dim idClaim = SeedClaim(idPatient)
+        PostPayNAdj(idClaim, idPatient, RalmeVio.Main.CN_PAYMENT_1, 120D)
+        PostPayNAdj(idClaim, idPatient, RalmeVio.Main.CN_ADJUSTMENTS_3, 30D)
+        PostPayNAdj(idClaim, idPatient, RalmeVio.Main.CN_BILLED_2, 200D)
+        RalmeVio.Main.DM.UpdateClaimBalances(idClaim, idPatient)
+        Assert.Equal(50D, CDec(App.Scalar("select BALANCE from CLAIMS where ID=" & idClaim)))
+        Assert.Equal(1, CInt(App.Scalar("select STATSHOW from CLAIMS where ID=" & idClaim)))
+        PostPayNAdj(idClaim, idPatient, RalmeVio.Main.CN_PAYMENT_1, 50D)
+        RalmeVio.Main.DM.UpdateClaimBalances(idClaim, idPatient)
+        Assert.Equal(0D, CDec(App.Scalar("select BALANCE from CLAIMS where ID=" & idClaim)))
+        Assert.Equal(0, CInt(App.Scalar("select STATSHOW from CLAIMS where ID=" & idClaim)))
+    End Sub
+
+    <Fact>
+    Public Sub PayAndAdjMenuOpensTheSearch()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_Pay)
+        Dim f = App.OpenForm(Of FrPayAdjustments)()
+        Assert.NotNull(f)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub RapidBulkPostingOpens()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_BulkPosting)
+        Dim f = App.OpenForm(Of FrRapidBulkPosting)()
+        Assert.NotNull(f)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TransactionsMenuListsThePatient()
+        Dim idPatient As Integer
+        SeedClaim(idPatient)
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_Transactions)
+        Dim f = App.OpenForm(Of FrTransactionsSelPat)()
+        Try
+            Assert.Contains(idPatient, Ids(f.Grid1))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+End Class
