@@ -47,6 +47,7 @@ Public Class ClaimTests
         App.ClickMenu(Menu.Mn_Claim)
         Dim f = App.OpenForm(Of FrClaims)()
         Try
+            f.BtFind.PerformClick()
             Assert.Contains(idClaim, Ids(f.Grid1))
         Finally
             f.Close()
@@ -89,13 +90,18 @@ Public Class ClaimTests
     End Sub
 
     <Fact>
-    Public Sub PayAndAdjMenuOpensTheSearch()
-        App.OpenMain()
+    Public Sub PayAndAdjFindListsThePatientWithABalance()
+        Dim idPatient As Integer
+        SeedClaim(idPatient)
         App.ClearAnswers()
         App.ClickMenu(Menu.Mn_Pay)
         Dim f = App.OpenForm(Of FrPayAdjustments)()
-        Assert.NotNull(f)
-        f.Close()
+        Try
+            f.BtFind.PerformClick()
+            Assert.Contains(idPatient, Ids(f.Grid1))
+        Finally
+            f.Close()
+        End Try
     End Sub
 
     <Fact>
