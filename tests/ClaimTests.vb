@@ -2,10 +2,12 @@ Imports RalmeVio
 Imports Xunit
 
 ''' <summary>Jobs C1-C4: claims, payments and adjustments, rapid bulk posting, transactions.</summary>
-Public Class ClaimTests
+Public Class ClaimTests : Implements IDisposable
+
+    Private ReadOnly seeded As New List(Of String)
 
     ''' <summary>A provider, a patient and a claim of one 200.00 service line, by the program's own keys.</summary>
-    Private Shared Function SeedClaim(ByRef idPatient As Integer) As Integer
+    Private Function SeedClaim(ByRef idPatient As Integer) As Integer
         App.OpenMain()
         Dim idPhys = RalmeVio.Main.PK.GetNewId(), idClaim = RalmeVio.Main.PK.GetNewId(), idTr = RalmeVio.Main.PK.GetNewId()
         idPatient = RalmeVio.Main.PK.GetNewId()
@@ -19,8 +21,17 @@ Public Class ClaimTests
         For Each t In {"PHYS", "PATIENT1", "PATIENT2", "CLAIMS", "TRANSACT"}
             FillNulls(t)
         Next
+        seeded.AddRange({"PHYS where ID=" & idPhys, "PATIENT1 where ID=" & idPatient, "PATIENT2 where ID=" & idPatient,
+                         "CLAIMS where IDPATIENT=" & idPatient, "TRANSACT where IDPATIENT=" & idPatient, "PAYNADJ where IDPATIENT=" & idPatient})
         Return idClaim
     End Function
+
+    ''' <summary>The demo user may hold 30 claims (DataManager.IsDemoClaimsReached): each test takes its rows away.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each t In seeded
+            App.Scalar("delete from " & t)
+        Next
+    End Sub
 
     ''' <summary>The empty values the program's own inserts write: 0, blank and its empty date.</summary>
     Private Shared Sub FillNulls(ByVal table As String)
@@ -60,7 +71,7 @@ Public Class ClaimTests
         SeedClaim(idPatient)
         App.ClearAnswers()
         Dim before = CLng(App.Scalar("select count(*) from CLAIMS where IDPATIENT=" & idPatient))
-        Dim f As New FrClaimEdit(0, idPatient, False, 0)
+        Dim f As New FrClaimEdit(0, idPatient, True, 0)
         f.Show()
         Application.DoEvents()
         Try
@@ -102,6 +113,39 @@ Public Class ClaimTests
         Finally
             f.Close()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub PatientPaymentAndAdjustmentPostedOnTheFormLowerTheClaimBalance()
+        Dim idPatient As Integer
+        Dim idClaim = SeedClaim(idPatient)
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_Pay)
+        Dim search = App.OpenForm(Of FrPayAdjustments)()
+        search.BtFind.PerformClick()
+        search.Grid1.CurrentRowIndex = Ids(search.Grid1).IndexOf(idPatient)
+        search.BtOpen.PerformClick()
+        Dim f = App.OpenForm(Of FrPatPaynAdj)()
+        search.Close()
+        Try
+            Post(f, RalmeVio.Main.CN_ADJUSTMENTS_3, 0D)
+            Assert.Contains(App.Messages, Function(m) m.Contains("adjustment of ZERO"))
+            Post(f, RalmeVio.Main.CN_PAYMENT_1, 120D)
+            Post(f, RalmeVio.Main.CN_ADJUSTMENTS_3, 30D)
+        Finally
+            f.Close()
+        End Try
+        Assert.Equal(2L, CLng(App.Scalar("select count(*) from PAYNADJ where IDCLAIMS=" & idClaim)))
+        Assert.Equal(50D, CDec(App.Scalar("select BALANCE from CLAIMS where ID=" & idClaim)))
+    End Sub
+
+    Private Shared Sub Post(ByVal f As FrPatPaynAdj, ByVal type As Integer, ByVal amount As Decimal)
+        f.BtAdd.PerformClick()
+        f.CmTransaction.Value = type
+        f.CmPayer.Value = RalmeVio.Main.CN_PATIENT_3
+        f.TxAmount.Value = amount
+        f.BtSave.PerformClick()
+        Application.DoEvents()
     End Sub
 
     <Fact>

@@ -19,6 +19,17 @@ Public Class bsDataGrid : Inherits DataGrid
         End Get
     End Property
 
+    ''' <summary>-1 with no row, as on .NET (Mono keeps row 0 of an empty list current).</summary>
+    Public Shadows Property CurrentRowIndex() As Integer
+        Get
+            If Me.ListManager IsNot Nothing AndAlso Me.ListManager.Count = 0 Then Return -1
+            Return MyBase.CurrentRowIndex
+        End Get
+        Set(ByVal value As Integer)
+            MyBase.CurrentRowIndex = value
+        End Set
+    End Property
+
     Public Class bsTableStyles
         Private ReadOnly st As GridTableStylesCollection
         Sub New(ByVal st As GridTableStylesCollection)
