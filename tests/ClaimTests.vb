@@ -126,7 +126,6 @@ Public Class ClaimTests : Implements IDisposable
         search.Grid1.CurrentRowIndex = Ids(search.Grid1).IndexOf(idPatient)
         search.BtOpen.PerformClick()
         Dim f = App.OpenForm(Of FrPatPaynAdj)()
-        search.Close()
         Try
             Post(f, RalmeVio.Main.CN_ADJUSTMENTS_3, 0D)
             Assert.Contains(App.Messages, Function(m) m.Contains("adjustment of ZERO"))
@@ -134,6 +133,7 @@ Public Class ClaimTests : Implements IDisposable
             Post(f, RalmeVio.Main.CN_ADJUSTMENTS_3, 30D)
         Finally
             f.Close()
+            search.Close()
         End Try
         Assert.Equal(2L, CLng(App.Scalar("select count(*) from PAYNADJ where IDCLAIMS=" & idClaim)))
         Assert.Equal(50D, CDec(App.Scalar("select BALANCE from CLAIMS where ID=" & idClaim)))
