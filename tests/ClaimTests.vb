@@ -11,9 +11,10 @@ Public Class ClaimTests : Implements IDisposable
         App.OpenMain()
         Dim idPhys = RalmeVio.Main.PK.GetNewId(), idClaim = RalmeVio.Main.PK.GetNewId(), idTr = RalmeVio.Main.PK.GetNewId()
         idPatient = RalmeVio.Main.PK.GetNewId()
-        App.Scalar("insert into PHYS (ID, CODE, LASTNAME, FIRSTNAME) values (" & idPhys & ", 'C" & idPhys & "', 'Prov" & idPhys & "', 'Ann')")
+        App.Scalar("insert into PHYS (ID, CODE, LASTNAME, FIRSTNAME, PROVIDER) values (" & idPhys & ", 'C" & idPhys & "', 'Prov" & idPhys & "', 'Ann', 1)")
         App.Scalar("insert into PATIENT1 (ID, LASTNAME, FIRSTNAME, PAN) values (" & idPatient & ", 'Clm" & idPatient & "', 'Bob', 'P" & idPatient & "')")
-        App.Scalar("insert into PATIENT2 (ID, IDPHYSPROV) values (" & idPatient & ", " & idPhys & ")")
+        App.Scalar("insert into PATIENT2 (ID, IDPHYSPROV, ADDRESS1, CITY, ZIPCODE, SEX, DOB, IDSTATE) values (" & idPatient & ", " & idPhys &
+                   ", '1 Main St', 'Town', '90210', 'M', '1970-05-01', (select min(ID) from STATES))")
         App.Scalar("insert into CLAIMS (ID, IDPATIENT, IDRENDPROV, TOTALCHARG, BALANCE, FILEDATE, STATSHOW) values (" &
                    idClaim & ", " & idPatient & ", " & idPhys & ", 200, 200, curdate(), 1)")
         App.Scalar("insert into TRANSACT (ID, IDCLAIMS, IDPATIENT, SERVFROM, SERVTO, UNITSCHARG, UNITSDAYS) values (" &
@@ -82,6 +83,26 @@ Public Class ClaimTests : Implements IDisposable
         End Try
         Assert.Contains(App.Messages, Function(m) m.Contains("No Diagnosis"))
         Assert.Equal(before, CLng(App.Scalar("select count(*) from CLAIMS where IDPATIENT=" & idPatient)))
+    End Sub
+
+    <Fact>
+    Public Sub NewClaimWithoutServiceLineIsRefused()
+        Dim idPatient As Integer
+        SeedClaim(idPatient)
+        App.ClearAnswers()
+        Dim f As New FrClaimEdit(0, idPatient, True, 0)
+        f.Show()
+        Application.DoEvents()
+        Try
+            f.CmDiagnosA.Value = CInt(App.Scalar("select min(ID) from DIAGNOS where VER=10 and not ISINACTIVE"))
+            f.CmProvider.Value = CInt(App.Scalar("select IDPHYSPROV from PATIENT2 where ID=" & idPatient))
+            f.BtSave.PerformClick()
+            Application.DoEvents()
+        Finally
+            f.Dispose()
+        End Try
+        Assert.Contains(App.Messages, Function(m) m.Contains("empty") AndAlso m.Contains("Procedure"))
+        Assert.Equal(1L, CLng(App.Scalar("select count(*) from CLAIMS where IDPATIENT=" & idPatient)))
     End Sub
 
     <Fact>
