@@ -67,6 +67,45 @@ Public Class ClaimTests : Implements IDisposable
     End Sub
 
     <Fact>
+    Public Sub NewClaimWithAServiceLineIsSavedWithTheProcedureFee()
+        Dim idPatient As Integer
+        SeedClaim(idPatient)
+        Dim idProc = RalmeVio.Main.PK.GetNewId()
+        App.Scalar("insert into PROCCODE (ID, CODE, NAME, DOLLARS, ISDOLLARS, UNIT) values (" & idProc & ", 'T" & idProc & "', 'Visit', 80, 1, 1)")
+        FillNulls("PROCCODE")
+        seeded.Add("PROCCODE where ID=" & idProc)
+        RalmeVio.Main.DM.LoadalProcCode(Nothing, -1, True)
+        App.ClearAnswers()
+        Dim f As New FrClaimEdit(0, idPatient, True, 0)
+        f.Show()
+        Application.DoEvents()
+        Try
+            f.CmDiagnosA.Value = CInt(App.Scalar("select min(ID) from DIAGNOS where VER=10 and not ISINACTIVE"))
+            f.CmProvider.Value = CInt(App.Scalar("select IDPHYSPROV from PATIENT2 where ID=" & idPatient))
+            Dim line = CType(f.FlowLayoutPanelServices.Controls(0), CtlServiceLine)
+            line.TxDateFrom.Value = Today
+            line.TxDateTo.Value = Today
+            line.CmServPlace.Value = CInt(App.Scalar("select min(ID) from SERVPL"))
+            line.CmProcCode.Value = idProc
+            f.BtSave.PerformClick()
+            Application.DoEvents()
+        Finally
+            f.Dispose()
+        End Try
+        Dim idClaim = CInt(App.Scalar("select max(ID) from CLAIMS where IDPATIENT=" & idPatient))
+        Assert.Equal(80D, CDec(App.Scalar("select TOTALCHARG from CLAIMS where ID=" & idClaim)))
+        Assert.Equal(80D, CDec(App.Scalar("select BALANCE from CLAIMS where ID=" & idClaim)))
+        Assert.Equal(80D, CDec(App.Scalar("select UNITSCHARG from TRANSACT where IDPROCCODE=" & idProc & " and IDCLAIMS=" & idClaim)))
+        Dim reopened As New FrClaimEdit(idClaim, idPatient, True, 0)
+        Try
+            Assert.Equal(idProc, CType(reopened.FlowLayoutPanelServices.Controls(0), CtlServiceLine).CmProcCode.Value)
+            Assert.NotEqual(0, reopened.CmDiagnosA.Value)
+        Finally
+            reopened.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub NewClaimWithoutDiagnosisIsRefused()
         Dim idPatient As Integer
         SeedClaim(idPatient)
