@@ -219,15 +219,24 @@ Public Class ClaimTests : Implements IDisposable
     End Sub
 
     <Fact>
-    Public Sub TransactionsMenuListsThePatient()
+    Public Sub TransactionsListThePatientsClaimsAndOpenItsPayments()
         Dim idPatient As Integer
-        SeedClaim(idPatient)
+        Dim idClaim = SeedClaim(idPatient)
         App.ClearAnswers()
         App.ClickMenu(Menu.Mn_Transactions)
         Dim f = App.OpenForm(Of FrTransactionsSelPat)()
+        Dim claims As FrTransactionsClaims = Nothing, pay As FrPatPaynAdj = Nothing
         Try
-            Assert.Contains(idPatient, Ids(f.Grid1))
+            f.Grid1.CurrentRowIndex = Ids(f.Grid1).IndexOf(idPatient)
+            f.BtClaims.PerformClick()
+            claims = App.OpenForm(Of FrTransactionsClaims)()
+            Assert.Equal({idClaim}, Ids(claims.Grid1))
+            claims.BtOpen.PerformClick()
+            pay = App.OpenForm(Of FrPatPaynAdj)()
+            Assert.Equal(idClaim, CInt(CType(pay.Grid1.DataSource, DataView)(0)("IDCLAIMS")))
         Finally
+            If pay IsNot Nothing Then pay.Close()
+            If claims IsNot Nothing Then claims.Close()
             f.Close()
         End Try
     End Sub
