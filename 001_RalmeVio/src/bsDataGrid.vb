@@ -10,6 +10,52 @@ Public Class bsDataGrid : Inherits DataGrid
 #Region "Public Properties"
 
     ''' <summary>
+    ''' The designer files add empty table styles after the grid's own TableStyles(0); Mono refuses
+    ''' a second style under a mapping name already held, so AddRange leaves those out.
+    ''' </summary>
+    Public Shadows ReadOnly Property TableStyles() As bsTableStyles
+        Get
+            Return New bsTableStyles(MyBase.TableStyles)
+        End Get
+    End Property
+
+    ''' <summary>-1 with no row, as on .NET (Mono keeps row 0 of an empty list current).</summary>
+    Public Shadows Property CurrentRowIndex() As Integer
+        Get
+            If Me.ListManager IsNot Nothing AndAlso Me.ListManager.Count = 0 Then Return -1
+            Return MyBase.CurrentRowIndex
+        End Get
+        Set(ByVal value As Integer)
+            MyBase.CurrentRowIndex = value
+        End Set
+    End Property
+
+    Public Class bsTableStyles
+        Private ReadOnly st As GridTableStylesCollection
+        Sub New(ByVal st As GridTableStylesCollection)
+            Me.st = st
+        End Sub
+        Default Public ReadOnly Property Item(ByVal index As Integer) As DataGridTableStyle
+            Get
+                Return st(index)
+            End Get
+        End Property
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return st.Count
+            End Get
+        End Property
+        Public Function Add(ByVal table As DataGridTableStyle) As Integer
+            Return st.Add(table)
+        End Function
+        Public Sub AddRange(ByVal tables() As DataGridTableStyle)
+            For Each table As DataGridTableStyle In tables
+                If Not st.Contains(table.MappingName) Then st.Add(table)
+            Next
+        End Sub
+    End Class
+
+    ''' <summary>
     ''' Reading it hit-tests a fixed point just right of the row header to find the topmost visible
     ''' data row. The result is -1 when that point is not over a cell, for example in an empty grid.
     ''' Setting it scrolls so that the given row index is on top, and only when a source is bound.
@@ -1016,6 +1062,11 @@ Public Class bsDataGrid : Inherits DataGrid
     ''' MyBase.OnKeyDown is not called, so KeyDown subscribers and the base grid's key handling do
     ''' not run here.
     ''' </summary>
+    ' Mono's DataGrid.OnLeave ends the edit on its list manager without asking whether one is bound.
+    Protected Overrides Sub OnLeave(ByVal e As System.EventArgs)
+        If Me.ListManager IsNot Nothing Then MyBase.OnLeave(e)
+    End Sub
+
     Protected Overrides Sub OnKeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.Shift Then
             Me.IsPressedShift = True

@@ -1,0 +1,244 @@
+Imports RalmeVio
+Imports Xunit
+
+''' <summary>Jobs C1-C4: claims, payments and adjustments, rapid bulk posting, transactions.</summary>
+Public Class ClaimTests : Implements IDisposable
+
+    Private ReadOnly seeded As New List(Of String)
+
+    ''' <summary>A provider, a patient and a claim of one 200.00 service line, by the program's own keys.</summary>
+    Private Function SeedClaim(ByRef idPatient As Integer) As Integer
+        App.OpenMain()
+        Dim idPhys = RalmeVio.Main.PK.GetNewId(), idClaim = RalmeVio.Main.PK.GetNewId(), idTr = RalmeVio.Main.PK.GetNewId()
+        idPatient = RalmeVio.Main.PK.GetNewId()
+        App.Scalar("insert into PHYS (ID, CODE, LASTNAME, FIRSTNAME, PROVIDER) values (" & idPhys & ", 'C" & idPhys & "', 'Prov" & idPhys & "', 'Ann', 1)")
+        App.Scalar("insert into PATIENT1 (ID, LASTNAME, FIRSTNAME, PAN) values (" & idPatient & ", 'Clm" & idPatient & "', 'Bob', 'P" & idPatient & "')")
+        App.Scalar("insert into PATIENT2 (ID, IDPHYSPROV, ADDRESS1, CITY, ZIPCODE, SEX, DOB, IDSTATE) values (" & idPatient & ", " & idPhys &
+                   ", '1 Main St', 'Town', '90210', 'M', '1970-05-01', (select min(ID) from STATES))")
+        App.Scalar("insert into CLAIMS (ID, IDPATIENT, IDRENDPROV, TOTALCHARG, BALANCE, FILEDATE, STATSHOW) values (" &
+                   idClaim & ", " & idPatient & ", " & idPhys & ", 200, 200, curdate(), 1)")
+        App.Scalar("insert into TRANSACT (ID, IDCLAIMS, IDPATIENT, SERVFROM, SERVTO, UNITSCHARG, UNITSDAYS) values (" &
+                   idTr & ", " & idClaim & ", " & idPatient & ", curdate(), curdate(), 200, 1)")
+        For Each t In {"PHYS", "PATIENT1", "PATIENT2", "CLAIMS", "TRANSACT"}
+            FillNulls(t)
+        Next
+        seeded.AddRange({"PHYS where ID=" & idPhys, "PATIENT1 where ID=" & idPatient, "PATIENT2 where ID=" & idPatient,
+                         "CLAIMS where IDPATIENT=" & idPatient, "TRANSACT where IDPATIENT=" & idPatient, "PAYNADJ where IDPATIENT=" & idPatient})
+        Return idClaim
+    End Function
+
+    ''' <summary>The demo user may hold 30 claims (DataManager.IsDemoClaimsReached): each test takes its rows away.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each t In seeded
+            App.Scalar("delete from " & t)
+        Next
+    End Sub
+
+    ''' <summary>The empty values the program's own inserts write: 0, blank and its empty date.</summary>
+    Private Shared Sub FillNulls(ByVal table As String)
+        Dim sets = CStr(App.Scalar("select group_concat(concat(column_name, '=ifnull(', column_name, ',', " &
+            "case when data_type in ('char','varchar','text','longtext','mediumtext') then '''''' when data_type in ('date','datetime') then '''1900-01-01''' else '0' end, ')')) " &
+            "from information_schema.columns where table_schema=database() and table_name='" & table.ToLower() & "' and column_name<>'ID'"))
+        App.Scalar("update " & table & " set " & sets)
+    End Sub
+
+    Private Shared Sub PostPayNAdj(ByVal idClaim As Integer, ByVal idPatient As Integer, ByVal type As Integer, ByVal amount As Decimal)
+        App.Scalar("insert into PAYNADJ (ID, IDPATIENT, IDCLAIMS, AMOUNT, PNBDATE, PNBTYPE) values (" & RalmeVio.Main.PK.GetNewId() & ", " &
+                   idPatient & ", " & idClaim & ", " & amount.ToString(Globalization.CultureInfo.InvariantCulture) & ", curdate(), " & type & ")")
+    End Sub
+
+    Private Shared Function Ids(ByVal grid As DataGrid) As List(Of Integer)
+        Return CType(grid.DataSource, DataView).Cast(Of DataRowView)().Select(Function(r) CInt(r("ID"))).ToList()
+    End Function
+
+    <Fact>
+    Public Sub ClaimsMenuListsTheClaim()
+        Dim idPatient As Integer
+        Dim idClaim = SeedClaim(idPatient)
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_Claim)
+        Dim f = App.OpenForm(Of FrClaims)()
+        Try
+            f.BtFind.PerformClick()
+            Assert.Contains(idClaim, Ids(f.Grid1))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NewClaimWithAServiceLineIsSavedWithTheProcedureFee()
+        Dim idPatient As Integer
+        SeedClaim(idPatient)
+        Dim idProc = RalmeVio.Main.PK.GetNewId()
+        App.Scalar("insert into PROCCODE (ID, CODE, NAME, DOLLARS, ISDOLLARS, UNIT) values (" & idProc & ", 'T" & idProc & "', 'Visit', 80, 1, 1)")
+        FillNulls("PROCCODE")
+        seeded.Add("PROCCODE where ID=" & idProc)
+        RalmeVio.Main.DM.LoadalProcCode(Nothing, -1, True)
+        App.ClearAnswers()
+        Dim f As New FrClaimEdit(0, idPatient, True, 0)
+        f.Show()
+        Application.DoEvents()
+        Try
+            f.CmDiagnosA.Value = CInt(App.Scalar("select min(ID) from DIAGNOS where VER=10 and not ISINACTIVE"))
+            f.CmProvider.Value = CInt(App.Scalar("select IDPHYSPROV from PATIENT2 where ID=" & idPatient))
+            Dim line = CType(f.FlowLayoutPanelServices.Controls(0), CtlServiceLine)
+            line.TxDateFrom.Value = Today
+            line.TxDateTo.Value = Today
+            line.CmServPlace.Value = CInt(App.Scalar("select min(ID) from SERVPL"))
+            line.CmProcCode.Value = idProc
+            f.BtSave.PerformClick()
+            Application.DoEvents()
+        Finally
+            f.Dispose()
+        End Try
+        Dim idClaim = CInt(App.Scalar("select max(ID) from CLAIMS where IDPATIENT=" & idPatient))
+        Assert.Equal(80D, CDec(App.Scalar("select TOTALCHARG from CLAIMS where ID=" & idClaim)))
+        Assert.Equal(80D, CDec(App.Scalar("select BALANCE from CLAIMS where ID=" & idClaim)))
+        Assert.Equal(80D, CDec(App.Scalar("select UNITSCHARG from TRANSACT where IDPROCCODE=" & idProc & " and IDCLAIMS=" & idClaim)))
+        Dim reopened As New FrClaimEdit(idClaim, idPatient, True, 0)
+        Try
+            Assert.Equal(idProc, CType(reopened.FlowLayoutPanelServices.Controls(0), CtlServiceLine).CmProcCode.Value)
+            Assert.NotEqual(0, reopened.CmDiagnosA.Value)
+        Finally
+            reopened.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NewClaimWithoutDiagnosisIsRefused()
+        Dim idPatient As Integer
+        SeedClaim(idPatient)
+        App.ClearAnswers()
+        Dim before = CLng(App.Scalar("select count(*) from CLAIMS where IDPATIENT=" & idPatient))
+        Dim f As New FrClaimEdit(0, idPatient, True, 0)
+        f.Show()
+        Application.DoEvents()
+        Try
+            f.BtSave.PerformClick()
+            Application.DoEvents()
+        Finally
+            f.Dispose()
+        End Try
+        Assert.Contains(App.Messages, Function(m) m.Contains("No Diagnosis"))
+        Assert.Equal(before, CLng(App.Scalar("select count(*) from CLAIMS where IDPATIENT=" & idPatient)))
+    End Sub
+
+    <Fact>
+    Public Sub NewClaimWithoutServiceLineIsRefused()
+        Dim idPatient As Integer
+        SeedClaim(idPatient)
+        App.ClearAnswers()
+        Dim f As New FrClaimEdit(0, idPatient, True, 0)
+        f.Show()
+        Application.DoEvents()
+        Try
+            f.CmDiagnosA.Value = CInt(App.Scalar("select min(ID) from DIAGNOS where VER=10 and not ISINACTIVE"))
+            f.CmProvider.Value = CInt(App.Scalar("select IDPHYSPROV from PATIENT2 where ID=" & idPatient))
+            f.BtSave.PerformClick()
+            Application.DoEvents()
+        Finally
+            f.Dispose()
+        End Try
+        Assert.Contains(App.Messages, Function(m) m.Contains("empty") AndAlso m.Contains("Procedure"))
+        Assert.Equal(1L, CLng(App.Scalar("select count(*) from CLAIMS where IDPATIENT=" & idPatient)))
+    End Sub
+
+    <Fact>
+    Public Sub PaymentAndAdjustmentLowerTheBalanceAndAZeroBalanceHidesTheClaim()
+        Dim idPatient As Integer
+        Dim idClaim = SeedClaim(idPatient)
+        PostPayNAdj(idClaim, idPatient, RalmeVio.Main.CN_PAYMENT_1, 120D)
+        PostPayNAdj(idClaim, idPatient, RalmeVio.Main.CN_ADJUSTMENTS_3, 30D)
+        PostPayNAdj(idClaim, idPatient, RalmeVio.Main.CN_BILLED_2, 200D)
+        RalmeVio.Main.DM.UpdateClaimBalances(idClaim, idPatient)
+        Assert.Equal(50D, CDec(App.Scalar("select BALANCE from CLAIMS where ID=" & idClaim)))
+        Assert.Equal(1, CInt(App.Scalar("select STATSHOW from CLAIMS where ID=" & idClaim)))
+        PostPayNAdj(idClaim, idPatient, RalmeVio.Main.CN_PAYMENT_1, 50D)
+        RalmeVio.Main.DM.UpdateClaimBalances(idClaim, idPatient)
+        Assert.Equal(0D, CDec(App.Scalar("select BALANCE from CLAIMS where ID=" & idClaim)))
+        Assert.Equal(0, CInt(App.Scalar("select STATSHOW from CLAIMS where ID=" & idClaim)))
+    End Sub
+
+    <Fact>
+    Public Sub PayAndAdjFindListsThePatientWithABalance()
+        Dim idPatient As Integer
+        SeedClaim(idPatient)
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_Pay)
+        Dim f = App.OpenForm(Of FrPayAdjustments)()
+        Try
+            f.BtFind.PerformClick()
+            Assert.Contains(idPatient, Ids(f.Grid1))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PatientPaymentAndAdjustmentPostedOnTheFormLowerTheClaimBalance()
+        Dim idPatient As Integer
+        Dim idClaim = SeedClaim(idPatient)
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_Pay)
+        Dim search = App.OpenForm(Of FrPayAdjustments)()
+        search.BtFind.PerformClick()
+        search.Grid1.CurrentRowIndex = Ids(search.Grid1).IndexOf(idPatient)
+        search.BtOpen.PerformClick()
+        Dim f = App.OpenForm(Of FrPatPaynAdj)()
+        Try
+            Post(f, RalmeVio.Main.CN_ADJUSTMENTS_3, 0D)
+            Assert.Contains(App.Messages, Function(m) m.Contains("adjustment of ZERO"))
+            Post(f, RalmeVio.Main.CN_PAYMENT_1, 120D)
+            Post(f, RalmeVio.Main.CN_ADJUSTMENTS_3, 30D)
+        Finally
+            f.Close()
+            search.Close()
+        End Try
+        Assert.Equal(2L, CLng(App.Scalar("select count(*) from PAYNADJ where IDCLAIMS=" & idClaim)))
+        Assert.Equal(50D, CDec(App.Scalar("select BALANCE from CLAIMS where ID=" & idClaim)))
+    End Sub
+
+    Private Shared Sub Post(ByVal f As FrPatPaynAdj, ByVal type As Integer, ByVal amount As Decimal)
+        f.BtAdd.PerformClick()
+        f.CmTransaction.Value = type
+        f.CmPayer.Value = RalmeVio.Main.CN_PATIENT_3
+        f.TxAmount.Value = amount
+        f.BtSave.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub RapidBulkPostingOpens()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_BulkPosting)
+        Dim f = App.OpenForm(Of FrRapidBulkPosting)()
+        Assert.NotNull(f)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TransactionsListThePatientsClaimsAndOpenItsPayments()
+        Dim idPatient As Integer
+        Dim idClaim = SeedClaim(idPatient)
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_Transactions)
+        Dim f = App.OpenForm(Of FrTransactionsSelPat)()
+        Dim claims As FrTransactionsClaims = Nothing, pay As FrPatPaynAdj = Nothing
+        Try
+            f.Grid1.CurrentRowIndex = Ids(f.Grid1).IndexOf(idPatient)
+            f.BtClaims.PerformClick()
+            claims = App.OpenForm(Of FrTransactionsClaims)()
+            Assert.Equal({idClaim}, Ids(claims.Grid1))
+            claims.BtOpen.PerformClick()
+            pay = App.OpenForm(Of FrPatPaynAdj)()
+            Assert.Equal(idClaim, CInt(CType(pay.Grid1.DataSource, DataView)(0)("IDCLAIMS")))
+        Finally
+            If pay IsNot Nothing Then pay.Close()
+            If claims IsNot Nothing Then claims.Close()
+            f.Close()
+        End Try
+    End Sub
+
+End Class
