@@ -22,6 +22,8 @@ Friend Module App
 
     Public Sub Start(Optional ByVal database As String = DefaultDatabase)
         If startedDatabase = database Then Return
+        ' Each run starts from an empty database, which the program fills as on a first start.
+        TestEnv.Scalar("DROP DATABASE IF EXISTS `" & database & "`")
         RalmeVio.Main.ExePath = Application.StartupPath & "\"
         WriteConf(Application.StartupPath, database)
         RalmeVio.Main.EMPTYDATE2 = New Date
