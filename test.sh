@@ -1,17 +1,29 @@
 #!/usr/bin/env bash
 # Builds every part that joins the build and runs all tests under Mono and Xvfb (README.md).
+# Each test class runs in a process of its own (the program's globals and windows are per
+# process); arguments, if any, go to one xunit run instead (e.g. -class Tests.ClaimTests).
 set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
 dotnet build tests/Tests.vbproj -nologo -v q -clp:ErrorsOnly
 runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)/xunit.console.exe
+if [ $# -gt 0 ]; then runs=("$*"); else
+  runs=(); for c in $(grep -ho 'Public Class [A-Za-z0-9]*Tests\b' tests/*.vb | awk '{print $3}' | sort -u); do runs+=("-class Tests.$c"); done
+fi
 cd tests/bin/Debug
-out=$(mktemp)
-set +e
-xvfb-run -a mono "$runner" Tests.exe -noshadow "$@" | tee "$out"
-rc=${PIPESTATUS[0]}
-set -e
-sum=$(grep -aoE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$out" | tail -1)
-read -r t e f s <<<"$(echo "$sum" | grep -oE '[0-9]+' | tr '\n' ' ')"
-echo "$((t - e - f - s)) passed, $((e + f)) failed, $s skipped"
+out=$(mktemp); rc=0; T=0; F=0; S=0
+for r in "${runs[@]}"; do
+  set +e
+  # shellcheck disable=SC2086
+  timeout 300 xvfb-run -a mono "$runner" Tests.exe -noshadow $r > "$out" 2>&1
+  code=$?
+  set -e
+  grep -a '\[FAIL\]\|Total:' "$out" || true
+  sum=$(grep -aoE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$out" | tail -1 || true)
+  if [ -z "$sum" ]; then echo "$r: no summary (exit $code)"; tail -20 "$out"; F=$((F + 1)); rc=1; continue; fi
+  read -r t e f s <<<"$(echo "$sum" | grep -oE '[0-9]+' | tr '\n' ' ')"
+  T=$((T + t)); F=$((F + e + f)); S=$((S + s))
+  [ "$code" -eq 0 ] || rc=1
+done
+echo "$((T - F - S)) passed, $F failed, $S skipped"
 exit "$rc"

@@ -9,7 +9,8 @@ Imports RalmeVio
 ''' </summary>
 Friend Module App
 
-    Public Const DefaultDatabase As String = "RALMEVIO_TESTS"
+    ''' <summary>RALMEVIO_TESTS, or TEST_DATABASE where runs side by side need one database each.</summary>
+    Public ReadOnly DefaultDatabase As String = If(Environment.GetEnvironmentVariable("TEST_DATABASE"), "RALMEVIO_TESTS")
     Private startedDatabase As String = Nothing
 
     ''' <summary>conf.ini beside the program, written as FrNetwork writes it.</summary>
@@ -20,7 +21,8 @@ Friend Module App
         File.WriteAllLines(Path.Combine(folder, "conf.ini"), lines)
     End Sub
 
-    Public Sub Start(Optional ByVal database As String = DefaultDatabase)
+    Public Sub Start(Optional ByVal database As String = Nothing)
+        If database Is Nothing Then database = DefaultDatabase
         If startedDatabase = database Then Return
         ' Each run starts from an empty database, which the program fills as on a first start.
         TestEnv.Scalar("DROP DATABASE IF EXISTS `" & database & "`")
@@ -54,6 +56,9 @@ Friend Module App
         RalmeVio.Main.IsOkVer = True
         RalmeVio.Main.SI = New SysInfo
         Assert(RalmeVio.Main.CheckData(), "CheckData")
+        ' The practice's printer, as a user first sets it in FrReportsSetup: the system default (CUPS PDF).
+        RalmeVio.Main.SI.DefPrinterName = New Printing.PrinterSettings().PrinterName
+        RalmeVio.Main.SI.SaveData()
         SamplePracticeGuard.RefreshCurrentDatabaseIdentity()
         RalmeVio.Main.SH = New Schedules
         RalmeVio.Main.RP = New ReportParams
