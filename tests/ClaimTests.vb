@@ -208,14 +208,52 @@ Public Class ClaimTests : Implements IDisposable
         Application.DoEvents()
     End Sub
 
+    ''' <summary>The bulk posting form builds its controls as private fields.</summary>
+    Private Shared Function Field(Of T)(ByVal f As Form, ByVal name As String) As T
+        Return CType(f.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), T)
+    End Function
+
     <Fact>
-    Public Sub RapidBulkPostingOpens()
-        App.OpenMain()
+    Public Sub RapidBulkPostingPostsThePaymentAndWritesOffTheRest()
+        Dim idPatient As Integer
+        Dim idClaim = SeedClaim(idPatient)
+        Dim idInsur = RalmeVio.Main.PK.GetNewId(), idDet = RalmeVio.Main.PK.GetNewId()
+        App.Scalar("insert into INSUR (ID, CODE, NAME) values (" & idInsur & ", 'B" & idInsur & "', 'Bulk Payer')")
+        App.Scalar("insert into INSURDETAILS (ID, IDPATIENT, IDINSUR, ISACTIVE) values (" & idDet & ", " & idPatient & ", " & idInsur & ", 1)")
+        FillNulls("INSUR")
+        FillNulls("INSURDETAILS")
+        App.Scalar("update CLAIMS set IDINSUR=" & idInsur & ", IDINSURDET=" & idDet & ", IDINSURPRI=" & idDet & " where ID=" & idClaim)
+        seeded.AddRange({"INSUR where ID=" & idInsur, "INSURDETAILS where ID=" & idDet})
         App.ClearAnswers()
+        App.OnForm(Function(d)
+                       If d.Text <> "Post Payments?" Then Return False
+                       d.Controls.OfType(Of Button)().First(Function(b) b.Text = "Post Payments").PerformClick()
+                       Return True
+                   End Function)
         App.ClickMenu(Menu.Mn_BulkPosting)
         Dim f = App.OpenForm(Of FrRapidBulkPosting)()
-        Assert.NotNull(f)
-        f.Close()
+        Try
+            Dim payer = Field(Of ComboBox)(f, "cmbPayer")
+            payer.SelectedIndex = payer.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString().StartsWith("B" & idInsur))
+            Dim grid = Field(Of DataGridView)(f, "grid")
+            Dim row = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(CType(r.DataBoundItem, DataRowView)("IDCLAIM")) = idClaim)
+            grid.CurrentCell = row.Cells("PAYMENT")
+            grid.BeginEdit(True)
+            grid.EditingControl.Text = "120"
+            grid.EndEdit()
+            Assert.Equal(80D, CDec(row.Cells("ADJUSTMENT").Value))
+            Field(Of Button)(f, "btPostAll").PerformClick()
+            Application.DoEvents()
+        Finally
+            f.Dispose()
+        End Try
+        Assert.Contains(App.Messages, Function(m) m.Contains("posted successfully"))
+        Assert.Equal(120D, CDec(App.Scalar("select AMOUNT from PAYNADJ where PNBTYPE=1 and IDINSURDET=" & idDet & " and IDCLAIMS=" & idClaim)))
+        Assert.Equal(80D, CDec(App.Scalar("select AMOUNT from PAYNADJ where PNBTYPE=3 and IDCLAIMS=" & idClaim &
+                                          " and IDPAYTYPE=(select ID from PAYTYPE where NAME='Contractual Write Off')")))
+        Assert.Equal(0D, CDec(App.Scalar("select BALANCE from CLAIMS where ID=" & idClaim)))
+        Assert.Equal(1, CInt(App.Scalar("select PAID from CLAIMS where ID=" & idClaim)))
+        Assert.Equal(0, CInt(App.Scalar("select STATSHOW from CLAIMS where ID=" & idClaim)))
     End Sub
 
     <Fact>
