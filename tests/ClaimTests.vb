@@ -145,6 +145,56 @@ Public Class ClaimTests : Implements IDisposable
     End Sub
 
     <Fact>
+    Public Sub NewUB04ClaimFromTheClaimsListIsSavedWithItsServiceLine()
+        Dim idPatient As Integer
+        SeedClaim(idPatient)
+        Dim idFac = RalmeVio.Main.PK.GetNewId(), idRev = RalmeVio.Main.PK.GetNewId()
+        App.Scalar("insert into FACILITY (ID, CODE, FACILITY) values (" & idFac & ", 'F" & idFac Mod 10000 & "', 'Clinic " & idFac & "')")
+        App.Scalar("insert into UBREVS (ID, CODE, NAME, SCUT, ISDAYS) values (" & idRev & ", '0450', 'Emergency room', '', 0)")
+        FillNulls("FACILITY")
+        FillNulls("UBREVS")
+        seeded.AddRange({"FACILITY where ID=" & idFac, "UBREVS where ID=" & idRev})
+        App.ClearAnswers()
+        App.OnForm(Function(d)
+                       Dim sp = TryCast(d, FrSelectPatient)
+                       If sp Is Nothing Then Return False
+                       sp.TxSearch.Text = "P" & idPatient
+                       sp.BtFind.PerformClick()
+                       sp.BtNewUB04.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Claim)
+        Dim list = App.OpenForm(Of FrClaims)()
+        list.BtAdd.PerformClick()
+        Dim f = App.OpenForm(Of FrClaimUB04Edit)()
+        Try
+            f.CmFacility.Value = idFac
+            f.CmRenderingProv.Value = CInt(App.Scalar("select IDPHYSPROV from PATIENT2 where ID=" & idPatient))
+            App.OnForm(Function(d)
+                           Dim line = TryCast(d, FrUB04ProcEdit)
+                           If line Is Nothing Then Return False
+                           line.TxTransDate.Value = Today
+                           line.CmUBRev.Value = idRev
+                           line.TxDollars.Value = 350D
+                           line.BtSave.PerformClick()
+                           Return True
+                       End Function)
+            f.TabUB04.SelectedTab = f.TbProcedures
+            f.BtAddProcLine.PerformClick()
+            f.BtSave.PerformClick()
+            Application.DoEvents()
+        Finally
+            f.Dispose()
+            list.Close()
+        End Try
+        Dim idClaim = CInt(App.Scalar("select ID from CLAIMS where ISUB04 and IDPATIENT=" & idPatient))
+        Assert.Equal(350D, CDec(App.Scalar("select TOTALCHARG from CLAIMS where ID=" & idClaim)))
+        Assert.Equal(350D, CDec(App.Scalar("select BALANCE from CLAIMS where ID=" & idClaim)))
+        Assert.Equal(idFac, CInt(App.Scalar("select IDFACILITY from CLAIMS where ID=" & idClaim)))
+        Assert.Equal(350D, CDec(App.Scalar("select UNITSCHARG from TRANSACT where ISUB04 and IDUBREV=" & idRev & " and IDCLAIMS=" & idClaim)))
+    End Sub
+
+    <Fact>
     Public Sub PaymentAndAdjustmentLowerTheBalanceAndAZeroBalanceHidesTheClaim()
         Dim idPatient As Integer
         Dim idClaim = SeedClaim(idPatient)
