@@ -27,6 +27,19 @@ Public Class ClaimTests : Implements IDisposable
         Return idClaim
     End Function
 
+    ''' <summary>A payer billed first on the claim (its primary insurance detail).</summary>
+    Private Function SeedPrimaryInsurance(ByVal idClaim As Integer, ByVal idPatient As Integer, ByRef idInsur As Integer) As Integer
+        idInsur = RalmeVio.Main.PK.GetNewId()
+        Dim idDet = RalmeVio.Main.PK.GetNewId()
+        App.Scalar("insert into INSUR (ID, CODE, NAME) values (" & idInsur & ", 'B" & idInsur & "', 'Payer " & idInsur & "')")
+        App.Scalar("insert into INSURDETAILS (ID, IDPATIENT, IDINSUR, ISACTIVE, INSTYPE) values (" & idDet & ", " & idPatient & ", " & idInsur & ", 1, 'Primary')")
+        FillNulls("INSUR")
+        FillNulls("INSURDETAILS")
+        App.Scalar("update CLAIMS set IDINSUR=" & idInsur & ", IDINSURDET=" & idDet & ", IDINSURPRI=" & idDet & " where ID=" & idClaim)
+        seeded.AddRange({"INSUR where ID=" & idInsur, "INSURDETAILS where ID=" & idDet})
+        Return idDet
+    End Function
+
     ''' <summary>The demo user may hold 30 claims (DataManager.IsDemoClaimsReached): each test takes its rows away.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each t In seeded
@@ -249,10 +262,50 @@ Public Class ClaimTests : Implements IDisposable
         Assert.Equal(50D, CDec(App.Scalar("select BALANCE from CLAIMS where ID=" & idClaim)))
     End Sub
 
-    Private Shared Sub Post(ByVal f As FrPatPaynAdj, ByVal type As Integer, ByVal amount As Decimal)
+    <Fact>
+    Public Sub InsurancePaymentMarksTheClaimPrimaryPaidAndOnlyAFullSettlementMarksItPaid()
+        Dim idPatient, idInsur As Integer
+        Dim idClaim = SeedClaim(idPatient)
+        SeedPrimaryInsurance(idClaim, idPatient, idInsur)
+        App.ClearAnswers()
+        Dim f As New FrPatPaynAdj(idClaim, idPatient)
+        f.Show()
+        Application.DoEvents()
+        Try
+            Post(f, RalmeVio.Main.CN_PAYMENT_1, 120D, RalmeVio.Main.CN_PRIMARY_1)
+            Assert.Equal("1 0 1 80.00", CStr(App.Scalar("select concat_ws(' ', ISPRIPAID, PAID, STATSHOW, BALANCE) from CLAIMS where ID=" & idClaim)))
+            Post(f, RalmeVio.Main.CN_ADJUSTMENTS_3, 80D, RalmeVio.Main.CN_PRIMARY_1)
+        Finally
+            f.Dispose()
+        End Try
+        Assert.Equal("1 1 0 0.00", CStr(App.Scalar("select concat_ws(' ', ISPRIADJ, PAID, STATSHOW, BALANCE) from CLAIMS where ID=" & idClaim)))
+    End Sub
+
+    <Fact>
+    Public Sub AnInsurerNotOnTheClaimIsRefusedAndARefundRaisesTheBalance()
+        Dim idPatient As Integer
+        Dim idClaim = SeedClaim(idPatient)
+        App.ClearAnswers()
+        Dim f As New FrPatPaynAdj(idClaim, idPatient)
+        f.Show()
+        Application.DoEvents()
+        Try
+            Post(f, RalmeVio.Main.CN_PAYMENT_1, 120D)
+            Post(f, RalmeVio.Main.CN_PAYMENT_1, 50D, RalmeVio.Main.CN_PRIMARY_1)
+            Assert.Contains(App.Messages, Function(m) m.Contains("Payer Selected Is Not Found"))
+            Post(f, RalmeVio.Main.CN_REFUND_4, 20D)
+        Finally
+            f.Dispose()
+        End Try
+        Assert.Equal(-20D, CDec(App.Scalar("select AMOUNT from PAYNADJ where REFUND and IDCLAIMS=" & idClaim)))
+        Assert.Equal(2L, CLng(App.Scalar("select count(*) from PAYNADJ where IDCLAIMS=" & idClaim)))
+        Assert.Equal(100D, CDec(App.Scalar("select BALANCE from CLAIMS where ID=" & idClaim)))
+    End Sub
+
+    Private Shared Sub Post(ByVal f As FrPatPaynAdj, ByVal type As Integer, ByVal amount As Decimal, Optional ByVal payer As Integer = -1)
         f.BtAdd.PerformClick()
         f.CmTransaction.Value = type
-        f.CmPayer.Value = RalmeVio.Main.CN_PATIENT_3
+        f.CmPayer.Value = If(payer = -1, RalmeVio.Main.CN_PATIENT_3, payer)
         f.TxAmount.Value = amount
         f.BtSave.PerformClick()
         Application.DoEvents()
@@ -267,13 +320,8 @@ Public Class ClaimTests : Implements IDisposable
     Public Sub RapidBulkPostingPostsThePaymentAndWritesOffTheRest()
         Dim idPatient As Integer
         Dim idClaim = SeedClaim(idPatient)
-        Dim idInsur = RalmeVio.Main.PK.GetNewId(), idDet = RalmeVio.Main.PK.GetNewId()
-        App.Scalar("insert into INSUR (ID, CODE, NAME) values (" & idInsur & ", 'B" & idInsur & "', 'Bulk Payer')")
-        App.Scalar("insert into INSURDETAILS (ID, IDPATIENT, IDINSUR, ISACTIVE) values (" & idDet & ", " & idPatient & ", " & idInsur & ", 1)")
-        FillNulls("INSUR")
-        FillNulls("INSURDETAILS")
-        App.Scalar("update CLAIMS set IDINSUR=" & idInsur & ", IDINSURDET=" & idDet & ", IDINSURPRI=" & idDet & " where ID=" & idClaim)
-        seeded.AddRange({"INSUR where ID=" & idInsur, "INSURDETAILS where ID=" & idDet})
+        Dim idInsur As Integer
+        Dim idDet = SeedPrimaryInsurance(idClaim, idPatient, idInsur)
         App.ClearAnswers()
         App.OnForm(Function(d)
                        If d.Text <> "Post Payments?" Then Return False
