@@ -316,6 +316,53 @@ Public Class ClaimTests : Implements IDisposable
         Return CType(f.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), T)
     End Function
 
+    ''' <summary>Rapid bulk posting from the menu, on this payer's open claims.</summary>
+    Private Shared Function OpenBulkPosting(ByVal idInsur As Integer) As FrRapidBulkPosting
+        App.ClickMenu(Menu.Mn_BulkPosting)
+        Dim f = App.OpenForm(Of FrRapidBulkPosting)()
+        Dim payer = Field(Of ComboBox)(f, "cmbPayer")
+        payer.SelectedIndex = payer.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString().StartsWith("B" & idInsur))
+        Return f
+    End Function
+
+    ''' <summary>Types the payment into the claim's row, as a user does.</summary>
+    Private Shared Function EnterBulkPayment(ByVal f As FrRapidBulkPosting, ByVal idClaim As Integer, ByVal amount As String) As DataGridViewRow
+        Dim grid = Field(Of DataGridView)(f, "grid")
+        Dim row = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(CType(r.DataBoundItem, DataRowView)("IDCLAIM")) = idClaim)
+        grid.CurrentCell = row.Cells("PAYMENT")
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = amount
+        grid.EndEdit()
+        Return row
+    End Function
+
+    <Fact>
+    Public Sub RapidBulkPostingLeavesTheRestToTheSecondaryAndRefusesAnOverAppliedClaim()
+        Dim idPatient, idInsur As Integer
+        Dim idClaim = SeedClaim(idPatient)
+        SeedPrimaryInsurance(idClaim, idPatient, idInsur)
+        Dim idSec = RalmeVio.Main.PK.GetNewId()
+        App.Scalar("insert into INSURDETAILS (ID, IDPATIENT, IDINSUR, ISACTIVE, INSTYPE) values (" & idSec & ", " & idPatient & ", " & idInsur & ", 1, 'Secondary')")
+        FillNulls("INSURDETAILS")
+        App.Scalar("update CLAIMS set IDINSURSEC=" & idSec & " where ID=" & idClaim)
+        seeded.Add("INSURDETAILS where ID=" & idSec)
+        App.ClearAnswers()
+        Dim f = OpenBulkPosting(idInsur)
+        Try
+            Dim row = EnterBulkPayment(f, idClaim, "120")
+            Assert.Equal(0D, CDec(row.Cells("ADJUSTMENT").Value))
+            Assert.Equal("Secondary", CStr(row.Cells("NEXTSTEP").Value))
+            EnterBulkPayment(f, idClaim, "250")
+            Assert.Equal("Review", CStr(row.Cells("NEXTSTEP").Value))
+            Field(Of Button)(f, "btPostAll").PerformClick()
+            Application.DoEvents()
+        Finally
+            f.Dispose()
+        End Try
+        Assert.Contains(App.Messages, Function(m) m.Contains("Resolve warning rows"))
+        Assert.Equal(0L, CLng(App.Scalar("select count(*) from PAYNADJ where IDCLAIMS=" & idClaim)))
+    End Sub
+
     <Fact>
     Public Sub RapidBulkPostingPostsThePaymentAndWritesOffTheRest()
         Dim idPatient As Integer
@@ -328,17 +375,9 @@ Public Class ClaimTests : Implements IDisposable
                        d.Controls.OfType(Of Button)().First(Function(b) b.Text = "Post Payments").PerformClick()
                        Return True
                    End Function)
-        App.ClickMenu(Menu.Mn_BulkPosting)
-        Dim f = App.OpenForm(Of FrRapidBulkPosting)()
+        Dim f = OpenBulkPosting(idInsur)
         Try
-            Dim payer = Field(Of ComboBox)(f, "cmbPayer")
-            payer.SelectedIndex = payer.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString().StartsWith("B" & idInsur))
-            Dim grid = Field(Of DataGridView)(f, "grid")
-            Dim row = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(CType(r.DataBoundItem, DataRowView)("IDCLAIM")) = idClaim)
-            grid.CurrentCell = row.Cells("PAYMENT")
-            grid.BeginEdit(True)
-            grid.EditingControl.Text = "120"
-            grid.EndEdit()
+            Dim row = EnterBulkPayment(f, idClaim, "120")
             Assert.Equal(80D, CDec(row.Cells("ADJUSTMENT").Value))
             Field(Of Button)(f, "btPostAll").PerformClick()
             Application.DoEvents()
