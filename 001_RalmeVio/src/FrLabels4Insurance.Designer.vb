@@ -64,13 +64,14 @@ Partial Class FrLabels4Insurance
         Me.Grid1.ReadOnly = True
         Me.Grid1.Size = New System.Drawing.Size(485, 210)
         Me.Grid1.TabIndex = 1
+        Me.Grid1.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle2, Me.DataGridTableStyle1})
         Me.Grid1.TopRowIndex = -1
         'DataGridTableStyle2
-        Me.DataGridTableStyle2.DataGrid = Nothing
+        Me.DataGridTableStyle2.DataGrid = Me.Grid1
         Me.DataGridTableStyle2.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle2.RowHeadersVisible = False
         'DataGridTableStyle1
-        Me.DataGridTableStyle1.DataGrid = Nothing
+        Me.DataGridTableStyle1.DataGrid = Me.Grid1
         Me.DataGridTableStyle1.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle1.RowHeadersVisible = False
         'BtClose

@@ -70,53 +70,54 @@ Partial Class FrLabels4Patient
         Me.Grid1.ReadOnly = True
         Me.Grid1.Size = New System.Drawing.Size(485, 210)
         Me.Grid1.TabIndex = 1
+        Me.Grid1.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle8, Me.DataGridTableStyle7, Me.DataGridTableStyle6, Me.DataGridTableStyle5, Me.DataGridTableStyle4, Me.DataGridTableStyle3, Me.DataGridTableStyle2, Me.DataGridTableStyle1})
         Me.Grid1.TopRowIndex = -1
         '
         'DataGridTableStyle8
         '
-        Me.DataGridTableStyle8.DataGrid = Nothing
+        Me.DataGridTableStyle8.DataGrid = Me.Grid1
         Me.DataGridTableStyle8.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle8.RowHeadersVisible = False
         '
         'DataGridTableStyle7
         '
-        Me.DataGridTableStyle7.DataGrid = Nothing
+        Me.DataGridTableStyle7.DataGrid = Me.Grid1
         Me.DataGridTableStyle7.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle7.RowHeadersVisible = False
         '
         'DataGridTableStyle6
         '
-        Me.DataGridTableStyle6.DataGrid = Nothing
+        Me.DataGridTableStyle6.DataGrid = Me.Grid1
         Me.DataGridTableStyle6.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle6.RowHeadersVisible = False
         '
         'DataGridTableStyle5
         '
-        Me.DataGridTableStyle5.DataGrid = Nothing
+        Me.DataGridTableStyle5.DataGrid = Me.Grid1
         Me.DataGridTableStyle5.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle5.RowHeadersVisible = False
         '
         'DataGridTableStyle4
         '
-        Me.DataGridTableStyle4.DataGrid = Nothing
+        Me.DataGridTableStyle4.DataGrid = Me.Grid1
         Me.DataGridTableStyle4.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle4.RowHeadersVisible = False
         '
         'DataGridTableStyle3
         '
-        Me.DataGridTableStyle3.DataGrid = Nothing
+        Me.DataGridTableStyle3.DataGrid = Me.Grid1
         Me.DataGridTableStyle3.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle3.RowHeadersVisible = False
         '
         'DataGridTableStyle2
         '
-        Me.DataGridTableStyle2.DataGrid = Nothing
+        Me.DataGridTableStyle2.DataGrid = Me.Grid1
         Me.DataGridTableStyle2.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle2.RowHeadersVisible = False
         '
         'DataGridTableStyle1
         '
-        Me.DataGridTableStyle1.DataGrid = Nothing
+        Me.DataGridTableStyle1.DataGrid = Me.Grid1
         Me.DataGridTableStyle1.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle1.RowHeadersVisible = False
         '

@@ -74,7 +74,7 @@ Partial Class FrRptPatientLedger
         Me.Grid1.ReadOnly = True
         Me.Grid1.Size = New System.Drawing.Size(512, 164)
         Me.Grid1.TabIndex = 1
-        ' The designer's two unnamed table styles stay out of Grid1: bsDataGrid makes its own TableStyles(0), and Mono refuses a second style with the same (empty) mapping name.
+        Me.Grid1.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle2, Me.DataGridTableStyle1})
         Me.Grid1.TopRowIndex = -1
         '
         'DataGridTableStyle2

@@ -114,95 +114,96 @@ Partial Class FrStatements
         Me.Grid1.ReadOnly = True
         Me.Grid1.Size = New System.Drawing.Size(787, 391)
         Me.Grid1.TabIndex = 0
+        Me.Grid1.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle15, Me.DataGridTableStyle14, Me.DataGridTableStyle13, Me.DataGridTableStyle12, Me.DataGridTableStyle11, Me.DataGridTableStyle10, Me.DataGridTableStyle9, Me.DataGridTableStyle8, Me.DataGridTableStyle7, Me.DataGridTableStyle6, Me.DataGridTableStyle5, Me.DataGridTableStyle4, Me.DataGridTableStyle3, Me.DataGridTableStyle2, Me.DataGridTableStyle1})
         Me.Grid1.TopRowIndex = -1
         '
         'DataGridTableStyle15
         '
-        Me.DataGridTableStyle15.DataGrid = Nothing
+        Me.DataGridTableStyle15.DataGrid = Me.Grid1
         Me.DataGridTableStyle15.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle15.RowHeadersVisible = False
         '
         'DataGridTableStyle14
         '
-        Me.DataGridTableStyle14.DataGrid = Nothing
+        Me.DataGridTableStyle14.DataGrid = Me.Grid1
         Me.DataGridTableStyle14.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle14.RowHeadersVisible = False
         '
         'DataGridTableStyle13
         '
-        Me.DataGridTableStyle13.DataGrid = Nothing
+        Me.DataGridTableStyle13.DataGrid = Me.Grid1
         Me.DataGridTableStyle13.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle13.RowHeadersVisible = False
         '
         'DataGridTableStyle12
         '
-        Me.DataGridTableStyle12.DataGrid = Nothing
+        Me.DataGridTableStyle12.DataGrid = Me.Grid1
         Me.DataGridTableStyle12.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle12.RowHeadersVisible = False
         '
         'DataGridTableStyle11
         '
-        Me.DataGridTableStyle11.DataGrid = Nothing
+        Me.DataGridTableStyle11.DataGrid = Me.Grid1
         Me.DataGridTableStyle11.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle11.RowHeadersVisible = False
         '
         'DataGridTableStyle10
         '
-        Me.DataGridTableStyle10.DataGrid = Nothing
+        Me.DataGridTableStyle10.DataGrid = Me.Grid1
         Me.DataGridTableStyle10.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle10.RowHeadersVisible = False
         '
         'DataGridTableStyle9
         '
-        Me.DataGridTableStyle9.DataGrid = Nothing
+        Me.DataGridTableStyle9.DataGrid = Me.Grid1
         Me.DataGridTableStyle9.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle9.RowHeadersVisible = False
         '
         'DataGridTableStyle8
         '
-        Me.DataGridTableStyle8.DataGrid = Nothing
+        Me.DataGridTableStyle8.DataGrid = Me.Grid1
         Me.DataGridTableStyle8.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle8.RowHeadersVisible = False
         '
         'DataGridTableStyle7
         '
-        Me.DataGridTableStyle7.DataGrid = Nothing
+        Me.DataGridTableStyle7.DataGrid = Me.Grid1
         Me.DataGridTableStyle7.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle7.RowHeadersVisible = False
         '
         'DataGridTableStyle6
         '
-        Me.DataGridTableStyle6.DataGrid = Nothing
+        Me.DataGridTableStyle6.DataGrid = Me.Grid1
         Me.DataGridTableStyle6.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle6.RowHeadersVisible = False
         '
         'DataGridTableStyle5
         '
-        Me.DataGridTableStyle5.DataGrid = Nothing
+        Me.DataGridTableStyle5.DataGrid = Me.Grid1
         Me.DataGridTableStyle5.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle5.RowHeadersVisible = False
         '
         'DataGridTableStyle4
         '
-        Me.DataGridTableStyle4.DataGrid = Nothing
+        Me.DataGridTableStyle4.DataGrid = Me.Grid1
         Me.DataGridTableStyle4.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle4.RowHeadersVisible = False
         '
         'DataGridTableStyle3
         '
-        Me.DataGridTableStyle3.DataGrid = Nothing
+        Me.DataGridTableStyle3.DataGrid = Me.Grid1
         Me.DataGridTableStyle3.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle3.RowHeadersVisible = False
         '
         'DataGridTableStyle2
         '
-        Me.DataGridTableStyle2.DataGrid = Nothing
+        Me.DataGridTableStyle2.DataGrid = Me.Grid1
         Me.DataGridTableStyle2.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle2.RowHeadersVisible = False
         '
         'DataGridTableStyle1
         '
-        Me.DataGridTableStyle1.DataGrid = Nothing
+        Me.DataGridTableStyle1.DataGrid = Me.Grid1
         Me.DataGridTableStyle1.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridTableStyle1.RowHeadersVisible = False
         '
