@@ -32,6 +32,9 @@ Public Module Host
             Case "migrate"
                 MigrateTests.RunMigrate(args(0), args(1))
                 Return 0
+            Case "extapi"
+                IntegrationTests.RunExtApiCaller(args(0))
+                Return 0
         End Select
         Return 2
     End Function
