@@ -33,7 +33,7 @@ Public Class IntegrationTests
         Dim output = TestEnv.RunHost("extapi", pan)
         File.Delete(Path.Combine(folder, "conf.ini"))
 
-        Assert.Contains("LOGIN=True", output)
+        Assert.True(output.Contains("LOGIN=True"), output)
         Assert.Contains("ADD=True", output)
         Assert.Equal("Anna", CStr(App.Scalar("SELECT FIRSTNAME FROM PATIENT1 WHERE PAN='" & pan & "'")))
         Assert.Contains("ADD2=True DELETE=True", output)
@@ -90,7 +90,7 @@ Public Class IntegrationTests
                     fr.txtAmount.Text = "12.50" : fr.txtTrack.Text = "%B4111111111111111^DOE/J^2512?"
                     fr.btnSale.Enabled = True : fr.GroupBox2.Enabled = True
                     fr.btnSale.PerformClick()
-                    Assert.StartsWith("DECLINED", fr.lblMessage.Text)
+                    Assert.True(fr.lblMessage.Text.StartsWith("DECLINED"), String.Join("|", App.Messages))
                     Assert.Equal("", fr.lblAuthCode.Text)
                 End Using
             Finally

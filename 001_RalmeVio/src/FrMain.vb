@@ -667,10 +667,10 @@ Partial Class FrMain
     ''' be set.
     ''' </summary>
     Friend Function GetClientTop() As Integer
-        GetClientTop = MnMain.Height + TbPanelTop.Height + GetSamplePracticeBannerHeight() + SystemInformation.Border3DSize.Height
+        GetClientTop = MnMain.Height + If(TbPanelTop Is Nothing, 0, TbPanelTop.Height) + GetSamplePracticeBannerHeight() + SystemInformation.Border3DSize.Height
     End Function
     Friend Function GetClientLeft() As Integer
-        GetClientLeft = TbPanelLeft.Width + SystemInformation.Border3DSize.Width
+        GetClientLeft = If(TbPanelLeft Is Nothing, 0, TbPanelLeft.Width) + SystemInformation.Border3DSize.Width
     End Function
     ''' <summary>
     ''' Runs on every resize, toolbar drag and error-list show. It skips work until the constructor
