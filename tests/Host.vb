@@ -33,7 +33,7 @@ Public Module Host
                 MigrateTests.RunMigrate(args(0), args(1))
                 Return 0
             Case "extapi"
-                IntegrationTests.RunExtApiCaller(args(0))
+                IntegrationTests.RunExtApiCaller(args(0), args(1))
                 Return 0
         End Select
         Return 2

@@ -6,12 +6,11 @@ Imports Xunit
 Public Class IntegrationTests
 
     ''' <summary>Host job: an outside caller of ZENTEVELExtAPI, as the README's example. Writes each result.</summary>
-    Friend Shared Sub RunExtApiCaller(ByVal pan As String)
+    Friend Shared Sub RunExtApiCaller(ByVal pan As String, ByVal provider As String)
         Dim api As New ZENTEVELExtAPI
         Console.WriteLine("LOGIN=" & api.Login("demo", "demo") & " " & api.ErrorMessage)
-        Console.WriteLine("FACILITIES=" & (api.GetFacilities() IsNot Nothing))
         Dim p As New ExtAPI.blPatients.drPatient With {.PAN = pan, .FirstName = "Ann", .LastName = "Caller", .Address1 = "1 Main St",
-            .City = "Springfield", .State = "IL", .Zip = "62701", .Sex = "F", .DOB = #3/4/1980#}
+            .City = "Springfield", .State = "IL", .Zip = "62701", .Sex = "F", .DOB = #3/4/1980#, .ProviderCode = provider}
         Console.WriteLine("ADD=" & api.AddPatient(p) & " " & api.ErrorMessage)
         Dim got = api.GetPatient(pan)
         got.FirstName = "Anna"
@@ -19,7 +18,7 @@ Public Class IntegrationTests
         Dim idCredit = api.AddCredit(New ExtAPI.blCredit.drCredit With {.PAN = pan, .Amount = 25, .CheckNo = "77", .DateOfCredit = Today, .PayType = ExtAPI.blCredit.PayType.Check})
         Console.WriteLine("CREDIT=" & idCredit & " " & api.ErrorMessage)
         Dim gone As New ExtAPI.blPatients.drPatient With {.PAN = pan & "D", .FirstName = "Del", .LastName = "Caller", .Address1 = "1 Main St",
-            .City = "Springfield", .State = "IL", .Zip = "62701", .Sex = "M", .DOB = #3/4/1980#}
+            .City = "Springfield", .State = "IL", .Zip = "62701", .Sex = "M", .DOB = #3/4/1980#, .ProviderCode = provider}
         Console.WriteLine("ADD2=" & api.AddPatient(gone) & " DELETE=" & api.DeletePatient(pan & "D") & " " & api.ErrorMessage)
         api.Logout()
     End Sub
@@ -30,12 +29,14 @@ Public Class IntegrationTests
         Dim pan = "X" & Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
         Dim folder = Path.GetDirectoryName(GetType(IntegrationTests).Assembly.Location)
         App.WriteConf(folder, App.DefaultDatabase)
-        Dim output = TestEnv.RunHost("extapi", pan)
+        App.Scalar("INSERT INTO PHYS (ID, CODE, LASTNAME, FIRSTNAME, PROVIDER) SELECT MAX(ID) + 1, '" & pan.Substring(1, 5) & "', 'DocApi', 'Ann', 1 FROM PHYS")
+        Dim output = TestEnv.RunHost("extapi", pan, pan.Substring(1, 5))
         File.Delete(Path.Combine(folder, "conf.ini"))
 
         Assert.True(output.Contains("LOGIN=True"), output)
-        Assert.Contains("ADD=True", output)
-        Assert.Equal("Anna", CStr(App.Scalar("SELECT FIRSTNAME FROM PATIENT1 WHERE PAN='" & pan & "'")))
+        Assert.True(output.Contains("ADD=True"), output)
+        Assert.Equal("Anna", CStr(App.Scalar("SELECT TRIM(FIRSTNAME) FROM PATIENT1 WHERE PAN='" & pan & "'")))
+        Assert.Equal(25D, CDec(App.Scalar("SELECT C.AMOUNT FROM COPAY C JOIN PATIENT1 P ON P.ID=C.IDPATIENT WHERE P.PAN='" & pan & "'")))
         Assert.Contains("ADD2=True DELETE=True", output)
         Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM PATIENT1 WHERE PAN='" & pan & "D'")))
     End Sub
