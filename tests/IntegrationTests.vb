@@ -63,7 +63,9 @@ Public Class IntegrationTests
                        fr.BtClose.PerformClick()
                        Return True
                    End Function)
-        App.ClickMenu(Menu.Mn_Support)
+        Using fr As New FrSupport ' as RunMenu's Mn_Support does; no menu item carries that id
+            fr.ShowDialog()
+        End Using
         Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM information_schema.TABLES WHERE TABLE_NAME='" & table & "'")))
         App.Scalar("DROP TABLE " & table)
     End Sub
@@ -78,22 +80,30 @@ Public Class IntegrationTests
         Assert.Contains("not configured", result.Message)
     End Sub
 
+    ''' <summary>Host job (Tests.exe.config points the proxies at Servers.exe): a swiped card sale; writes the answer.</summary>
+    Friend Shared Sub RunCardSale()
+        App.OpenMain()
+        Using fr As New FrMWSwipedStandard
+            fr.Show()
+            fr.txtName.Text = "Clinic" : fr.txtKey.Text = "K" : fr.txtSiteId.Text = "1"
+            fr.txtAmount.Text = "12.50" : fr.txtTrack.Text = "%B4111111111111111^DOE/J^2512?"
+            fr.btnSale.Enabled = True : fr.GroupBox2.Enabled = True
+            fr.btnSale.PerformClick()
+            Console.WriteLine("STATUS=" & fr.lblMessage.Text & " AUTH=" & fr.lblAuthCode.Text & ".")
+        End Using
+        RalmeVio.Main.oFrMain.Dispose()
+    End Sub
+
     <Fact>
     Public Sub SwipedCardSaleIsDeclinedByTheLocalServer()
-        App.OpenMain()
-        App.ClearAnswers()
-        Using servers = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Path.GetDirectoryName(GetType(IntegrationTests).Assembly.Location), "Servers.exe") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        App.Start()
+        Dim dir = Path.GetDirectoryName(GetType(IntegrationTests).Assembly.Location)
+        Using servers = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(dir, "Servers.exe") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             servers.StandardOutput.ReadLine() ' "Servers listening on ..."
             Try
-                Using fr As New FrMWSwipedStandard
-                    fr.Show()
-                    fr.txtName.Text = "Clinic" : fr.txtKey.Text = "K" : fr.txtSiteId.Text = "1"
-                    fr.txtAmount.Text = "12.50" : fr.txtTrack.Text = "%B4111111111111111^DOE/J^2512?"
-                    fr.btnSale.Enabled = True : fr.GroupBox2.Enabled = True
-                    fr.btnSale.PerformClick()
-                    Assert.True(fr.lblMessage.Text.StartsWith("DECLINED"), String.Join("|", App.Messages))
-                    Assert.Equal("", fr.lblAuthCode.Text)
-                End Using
+                Dim output = TestEnv.RunHost("cardsale")
+                Assert.True(output.Contains("STATUS=DECLINED;local stand-in"), output)
+                Assert.Contains("AUTH=.", output)
             Finally
                 servers.Kill()
             End Try
