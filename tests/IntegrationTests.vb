@@ -29,7 +29,7 @@ Public Class IntegrationTests
         Dim pan = "X" & Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
         Dim folder = Path.GetDirectoryName(GetType(IntegrationTests).Assembly.Location)
         App.WriteConf(folder, App.DefaultDatabase)
-        App.Scalar("INSERT INTO PHYS (ID, CODE, LASTNAME, FIRSTNAME, PROVIDER) SELECT MAX(ID) + 1, '" & pan.Substring(1, 5) & "', 'DocApi', 'Ann', 1 FROM PHYS")
+        App.Scalar("INSERT INTO PHYS (ID, CODE, LASTNAME, FIRSTNAME, PROVIDER) VALUES (" & RalmeVio.Main.PK.GetNewId() & ", '" & pan.Substring(1, 5) & "', 'DocApi', 'Ann', 1)")
         Dim output = TestEnv.RunHost("extapi", pan, pan.Substring(1, 5))
         File.Delete(Path.Combine(folder, "conf.ini"))
 
