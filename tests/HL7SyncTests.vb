@@ -1,0 +1,55 @@
+Imports System.IO
+Imports RalmeVio
+Imports Renci.SshNet
+Imports Xunit
+
+''' <summary>Job I2: HL7 synchronization with the EMR (FrHL7Sync) through the local OpenSSH.</summary>
+Public Class HL7SyncTests
+
+    <Fact>
+    Public Sub SyncSendsTheFlaggedPatientAndImportsTheEMRsCharges()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = "H" & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpper()
+        Dim idPhys = BillingTests.AddRow("PHYS", "CODE", tag, "LASTNAME", "Doc" & tag, "FIRSTNAME", "Ann", "PROVIDER", 1)
+        Dim idPat = BillingTests.AddRow("PATIENT1", "LASTNAME", "Hl7" & tag, "FIRSTNAME", "Eve", "PAN", tag, "ISHL7", 1)
+        BillingTests.AddRow("PATIENT2", "ID", idPat, "ADDRESS1", "9 Home Ln", "CITY", "Hometown", "DOB", New Date(1970, 1, 2), "SEX", "F", "IDPHYSPROV", idPhys)
+        BillingTests.AddRow("PROCCODE", "CODE", "P" & tag.Substring(1), "NAME", "Visit", "DOLLARS", 40, "ISDOLLARS", 1, "UNIT", 1)
+        ' The EMR's SFTP folders: it reads from .../incoming and leaves its DFT messages in .../outgoing.
+        Dim remote = "/home/ralmevio-sftp/s14-" & tag
+        Using sftp As New SftpClient("127.0.0.1", "ralmevio-sftp", "ralmevio")
+            sftp.Connect()
+            sftp.CreateDirectory(remote) : sftp.CreateDirectory(remote & "/incoming") : sftp.CreateDirectory(remote & "/outgoing")
+            sftp.WriteAllText(remote & "/outgoing/dft1.hl7", String.Join(vbCr, {
+                "MSH|^~\&|EMR|Clinic||C1|20240105120000||DFT^P03|1|P|2.3",
+                "PID|1||" & tag & "||Hl7" & tag & "^Eve||19700102|F",
+                "PV1|1|O|||||" & tag & "^Doc" & tag & "^Ann",
+                "FT1|1|||20240105||||||2|||||||||J10.1||||||P" & tag.Substring(1)}) & vbCr)
+        End Using
+        Dim si = RalmeVio.Main.SI
+        si.HL7_IsADT = True : si.HL7_IsSIU = False : si.HL7_IsDFT = True
+        si.HL7_OUTGOING = TestEnv.NewFolder("hl7-out") : si.HL7_INCOMING = TestEnv.NewFolder("hl7-in")
+        si.HL7_FTPServer = "127.0.0.1" : si.HL7_FTPUserName = "ralmevio-sftp" : si.HL7_FTPPwd = "ralmevio" : si.HL7_FTPFolder = remote & "/incoming"
+
+        App.ClickMenu(Menu.Mn_HL7Sync)
+        Dim fr = App.OpenForm(Of FrHL7Sync)()
+        fr.ChUpload.Checked = True
+        fr.RunBatch()
+        fr.Close()
+
+        Assert.Empty(App.Messages)
+        Assert.Equal(0L, CLng(App.Scalar("SELECT ISHL7 FROM PATIENT1 WHERE ID=" & idPat)))
+        Assert.Equal(80D, CDec(App.Scalar("SELECT TOTALCHARG FROM CLAIMS WHERE IDPATIENT=" & idPat)))
+        Assert.Equal(idPhys, CInt(App.Scalar("SELECT IDRENDPROV FROM CLAIMS WHERE IDPATIENT=" & idPat)))
+        Assert.Empty(Directory.GetFiles(si.HL7_OUTGOING))
+        Using sftp As New SftpClient("127.0.0.1", "ralmevio-sftp", "ralmevio")
+            sftp.Connect()
+            Dim sent = sftp.ListDirectory(remote & "/incoming").Where(Function(f) f.IsRegularFile).ToList()
+            Assert.Single(sent)
+            Assert.Contains("ADT^A08", sftp.ReadAllText(sent(0).FullName))
+            Assert.Contains("|" & tag & "|", sftp.ReadAllText(sent(0).FullName))
+            Assert.False(sftp.Exists(remote & "/outgoing/dft1.hl7"))
+        End Using
+    End Sub
+
+End Class
