@@ -47,9 +47,6 @@ Public Module Host
             Case "extapi"
                 IntegrationTests.RunExtApiCaller(args(0), args(1))
                 Return 0
-            Case "cardsale"
-                IntegrationTests.RunCardSale()
-                Return 0
         End Select
         Return 2
     End Function

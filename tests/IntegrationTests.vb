@@ -4,6 +4,25 @@ Imports Xunit
 
 ''' <summary>Jobs H (help and first run) and I (ExtAPI, card payments against the local servers).</summary>
 Public Class IntegrationTests
+    Implements IClassFixture(Of IntegrationTests.LocalServers)
+
+    ''' <summary>stubs/Servers (Servers.exe beside Tests.exe) on 127.0.0.1:8790, where Tests.exe.config points the proxies.</summary>
+    Public Class LocalServers
+        Implements IDisposable
+        Private ReadOnly servers As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Path.GetDirectoryName(GetType(LocalServers).Assembly.Location), "Servers.exe") & """") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True})
+        Public Sub New()
+            servers.StandardOutput.ReadLine() ' "Servers listening on ..."
+            ' Under Mono the runner's domain does not read Tests.exe.config: the proxies get the same addresses here.
+            For Each setting In {"ZENTEVEL_Office_MerchantWARE_TXRetail", "ZENTEVEL_Office_ClaimScrubbing_cciCheckService", "FenveVo_net_mdtoolboxrx_test_rx"}
+                RalmeVio.My.MySettings.Default(setting) = "http://127.0.0.1:8790" & New Uri(CStr(RalmeVio.My.MySettings.Default(setting))).AbsolutePath
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            servers.Kill()
+            servers.Dispose()
+        End Sub
+    End Class
 
     ''' <summary>Host job: an outside caller of ZENTEVELExtAPI, as the README's example. Writes each result.</summary>
     Friend Shared Sub RunExtApiCaller(ByVal pan As String, ByVal provider As String)
@@ -80,34 +99,52 @@ Public Class IntegrationTests
         Assert.Contains("not configured", result.Message)
     End Sub
 
-    ''' <summary>Host job (Tests.exe.config points the proxies at Servers.exe): a swiped card sale; writes the answer.</summary>
-    Friend Shared Sub RunCardSale()
+    <Fact>
+    Public Sub SwipedCardSaleIsDeclinedByTheLocalServer()
         App.OpenMain()
+        App.ClearAnswers()
         Using fr As New FrMWSwipedStandard
             fr.Show()
             fr.txtName.Text = "Clinic" : fr.txtKey.Text = "K" : fr.txtSiteId.Text = "1"
             fr.txtAmount.Text = "12.50" : fr.txtTrack.Text = "%B4111111111111111^DOE/J^2512?"
             fr.btnSale.Enabled = True : fr.GroupBox2.Enabled = True
             fr.btnSale.PerformClick()
-            Console.WriteLine("STATUS=" & fr.lblMessage.Text & " AUTH=" & fr.lblAuthCode.Text & ".")
+            Assert.StartsWith("DECLINED;local stand-in", fr.lblMessage.Text)
+            Assert.Equal("", fr.lblAuthCode.Text)
         End Using
-        RalmeVio.Main.oFrMain.Dispose()
     End Sub
 
     <Fact>
-    Public Sub SwipedCardSaleIsDeclinedByTheLocalServer()
-        App.Start()
-        Dim dir = Path.GetDirectoryName(GetType(IntegrationTests).Assembly.Location)
-        Using servers = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(dir, "Servers.exe") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            servers.StandardOutput.ReadLine() ' "Servers listening on ..."
-            Try
-                Dim output = TestEnv.RunHost("cardsale")
-                Assert.True(output.Contains("STATUS=DECLINED;local stand-in"), output)
-                Assert.Contains("AUTH=.", output)
-            Finally
-                servers.Kill()
-            End Try
-        End Using
+    Public Sub EPrescribingSendsThePatientToTheLocalService()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = "R" & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpper()
+        Dim idPat = BillingTests.AddRow("PATIENT1", "LASTNAME", "Rx" & tag, "FIRSTNAME", "Ray", "PAN", tag)
+        BillingTests.AddRow("PATIENT2", "ID", idPat, "ADDRESS1", "9 Home Ln", "CITY", "Hometown", "IDSTATE", 625, "DOB", New Date(1970, 1, 2), "SEX", "M")
+        Dim si = RalmeVio.Main.SI
+        si.MDTB_AccountId = "41" : si.MDTB_AuthKey = "key" : si.MDTB_PracticeId = "P41" : si.MDTB_PracticeName = "Clinic"
+        Assert.True(RalmeVio.Main.RunMDToolbox(idPat))
+        si.MDTB_AuthKey = "" ' the service refuses an account without its key
+        Assert.False(RalmeVio.Main.RunMDToolbox(idPat))
+        Assert.Empty(App.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub ClaimScrubbingReportsTheClaimsFaultsFromTheLocalService()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 4).ToUpper()
+        Dim idGood = BillingTests.AddClaim(0, "SG" & tag, "991" & tag.Substring(0, 2), 90D)
+        Dim idBad = BillingTests.AddClaim(0, "SB" & tag, "993" & tag.Substring(0, 2), 90D)
+        App.Scalar("UPDATE TRANSACT SET IDSERVPL=(SELECT MIN(ID) FROM SERVPL) WHERE IDCLAIMS IN (" & idGood & "," & idBad & ")")
+        App.Scalar("UPDATE PATIENT2 SET DOB='2027-01-02' WHERE ID=(SELECT IDPATIENT FROM CLAIMS WHERE ID=" & idBad & ")")
+        RalmeVio.Main.SI.ClaimScrubbingUserName = "user" : RalmeVio.Main.SI.ClaimScrubbingPassword = "pwd"
+
+        Assert.True(RalmeVio.Main.ClaimScrub(idGood).IsScrubClean)
+        Dim res = RalmeVio.Main.ClaimScrub(idBad) ' its patient is born after the date of service
+        Assert.False(res.IsScrubClean)
+        Assert.Contains("Patient birth date is after the date of service.", res.Errors.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("DESCRIPTION"))))
+        Assert.Empty(App.Messages)
     End Sub
 
 End Class

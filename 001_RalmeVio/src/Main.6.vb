@@ -674,7 +674,7 @@ Partial Module Main
     ''' </summary>
     Private Function GenerateClaimScrubXML(ByVal nIdClaim As Integer) As String
         Dim sXml As String = ""
-        Dim drClaim As DataRow = DM.GetDataRow("select Prov.FIRSTNAME PROV_FIRSTNAME, Prov.LASTNAME PROV_LASTNAME,dos, PATIENT1.PAN, PATIENT2.DOB, PATIENT2.SEX from claims C left join phys Prov on C.IDRENDPROV = Prov.ID LEFT JOIN PATIENT1 ON PATIENT1.ID = C.IDPATIENT LEFT JOIN PATIENT2 ON PATIENT1.ID = C.IDPATIENT where C.id = " & nIdClaim)
+        Dim drClaim As DataRow = DM.GetDataRow("select Prov.FIRSTNAME PROV_FIRSTNAME, Prov.LASTNAME PROV_LASTNAME,dos, PATIENT1.PAN, PATIENT2.DOB, PATIENT2.SEX from claims C left join phys Prov on C.IDRENDPROV = Prov.ID LEFT JOIN PATIENT1 ON PATIENT1.ID = C.IDPATIENT LEFT JOIN PATIENT2 ON PATIENT2.ID = PATIENT1.ID where C.id = " & nIdClaim)
         Dim dvTrans As DataView = DM.GetData("SELECT servpl.CODE SERVPL_CODE, SERVFROM, SERVTO, IDPROCCODE, IDDIAGNOS,IDDIAGNOS2, IDDIAGNOS3, IDDIAGNOS4, IDDIAGNOS5, IDDIAGNOS6, UNITSDAYS, IDMODIF1, IDMODIF2, IDMODIF3, IDMODIF4 FROM TRANSACT LEFT JOIN servpl ON servpl.ID = TRANSACT.IDSERVPL WHERE TRANSACT.IDCLAIMS = " & nIdClaim)
 
         If drClaim IsNot Nothing Then
