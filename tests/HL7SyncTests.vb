@@ -25,12 +25,16 @@ Public Class HL7SyncTests
                 "PID|1||" & tag & "||Hl7" & tag & "^Eve||19700102|F",
                 "PV1|1|O|||||" & tag & "^Doc" & tag & "^Ann",
                 "FT1|1|||20240105||||||2|||||||||J10.1||||||P" & tag.Substring(1)}) & vbCr)
+            ' A message for a patient the program does not know: read once, no claim, not kept.
+            sftp.WriteAllText(remote & "/outgoing/dft2.hl7", "MSH|^~\&|EMR|Clinic||C1|20240105120000||DFT^P03|2|P|2.3" & vbCr &
+                "PID|1||NO" & tag & "||Nobody^No" & vbCr & "FT1|1|||20240105||||||1|||||||||||||||P" & tag.Substring(1) & vbCr)
         End Using
         Dim si = RalmeVio.Main.SI
         si.HL7_IsADT = True : si.HL7_IsSIU = False : si.HL7_IsDFT = True
         si.HL7_OUTGOING = TestEnv.NewFolder("hl7-out") : si.HL7_INCOMING = TestEnv.NewFolder("hl7-in")
         si.HL7_FTPServer = "127.0.0.1" : si.HL7_FTPUserName = "ralmevio-sftp" : si.HL7_FTPPwd = "ralmevio" : si.HL7_FTPFolder = remote & "/incoming"
 
+        Dim claimsBefore = CLng(App.Scalar("SELECT COUNT(*) FROM CLAIMS"))
         App.ClickMenu(Menu.Mn_HL7Sync)
         Dim fr = App.OpenForm(Of FrHL7Sync)()
         fr.ChUpload.Checked = True
@@ -42,14 +46,40 @@ Public Class HL7SyncTests
         Assert.Equal(80D, CDec(App.Scalar("SELECT TOTALCHARG FROM CLAIMS WHERE IDPATIENT=" & idPat)))
         Assert.Equal(idPhys, CInt(App.Scalar("SELECT IDRENDPROV FROM CLAIMS WHERE IDPATIENT=" & idPat)))
         Assert.Empty(Directory.GetFiles(si.HL7_OUTGOING))
+        Assert.Empty(Directory.GetFiles(si.HL7_INCOMING))
+        Assert.Equal(claimsBefore + 1, CLng(App.Scalar("SELECT COUNT(*) FROM CLAIMS")))
         Using sftp As New SftpClient("127.0.0.1", "ralmevio-sftp", "ralmevio")
             sftp.Connect()
             Dim sent = sftp.ListDirectory(remote & "/incoming").Where(Function(f) f.IsRegularFile).ToList()
             Assert.Single(sent)
             Assert.Contains("ADT^A08", sftp.ReadAllText(sent(0).FullName))
             Assert.Contains("|" & tag & "|", sftp.ReadAllText(sent(0).FullName))
-            Assert.False(sftp.Exists(remote & "/outgoing/dft1.hl7"))
+            Assert.Empty(sftp.ListDirectory(remote & "/outgoing").Where(Function(f) f.IsRegularFile))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub AFailedSFTPLoginKeepsTheMessagesForTheNextRun()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = "F" & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpper()
+        Dim idPat = BillingTests.AddRow("PATIENT1", "LASTNAME", "Hl7" & tag, "FIRSTNAME", "Eve", "PAN", tag, "ISHL7", 1)
+        BillingTests.AddRow("PATIENT2", "ID", idPat, "DOB", New Date(1970, 1, 2), "SEX", "F")
+        Dim si = RalmeVio.Main.SI
+        si.HL7_IsADT = True : si.HL7_IsSIU = False : si.HL7_IsDFT = False
+        si.HL7_OUTGOING = TestEnv.NewFolder("hl7-out") : si.HL7_INCOMING = TestEnv.NewFolder("hl7-in")
+        si.HL7_FTPServer = "127.0.0.1" : si.HL7_FTPUserName = "ralmevio-sftp" : si.HL7_FTPPwd = "wrong" : si.HL7_FTPFolder = "/tmp"
+
+        App.ClickMenu(Menu.Mn_HL7Sync)
+        Dim fr = App.OpenForm(Of FrHL7Sync)()
+        fr.ChUpload.Checked = True
+        fr.RunBatch()
+        Dim log = fr.lbLog.Items.Cast(Of String)().ToList()
+        fr.Close()
+
+        Assert.Contains(log, Function(l) l.StartsWith("Failed to authenticate to SFTP Server"))
+        Assert.Contains("|" & tag & "|", File.ReadAllText(Directory.GetFiles(si.HL7_OUTGOING).Single()))
+        Assert.Equal(0L, CLng(App.Scalar("SELECT ISHL7 FROM PATIENT1 WHERE ID=" & idPat)))
     End Sub
 
 End Class
