@@ -3,7 +3,7 @@ Imports RalmeVio
 Imports Renci.SshNet
 Imports Xunit
 
-''' <summary>Job I2: HL7 synchronization with the EMR (FrHL7Sync) through the local OpenSSH.</summary>
+''' <summary>Job I2: HL7 synchronization with the EMR (FrHL7Sync): ADT and SIU out, DFT in, through the local OpenSSH.</summary>
 Public Class HL7SyncTests
 
     <Fact>
@@ -15,6 +15,7 @@ Public Class HL7SyncTests
         Dim idPat = BillingTests.AddRow("PATIENT1", "LASTNAME", "Hl7" & tag, "FIRSTNAME", "Eve", "PAN", tag, "ISHL7", 1)
         BillingTests.AddRow("PATIENT2", "ID", idPat, "ADDRESS1", "9 Home Ln", "CITY", "Hometown", "DOB", New Date(1970, 1, 2), "SEX", "F", "IDPHYSPROV", idPhys)
         BillingTests.AddRow("PROCCODE", "CODE", "P" & tag.Substring(1), "NAME", "Visit", "DOLLARS", 40, "ISDOLLARS", 1, "UNIT", 1)
+        BillingTests.AddRow("SCHEDPAT", "IDPAT", idPat, "IDPROV", idPhys, "DATE", New Date(2026, 12, 20), "SCHEDFR", 600, "ISHL7", 1)
         ' The EMR's SFTP folders: it reads from .../incoming and leaves its DFT messages in .../outgoing.
         Dim remote = "/home/ralmevio-sftp/s14-" & tag
         Using sftp As New SftpClient("127.0.0.1", "ralmevio-sftp", "ralmevio")
@@ -30,7 +31,7 @@ Public Class HL7SyncTests
                 "PID|1||NO" & tag & "||Nobody^No" & vbCr & "FT1|1|||20240105||||||1|||||||||||||||P" & tag.Substring(1) & vbCr)
         End Using
         Dim si = RalmeVio.Main.SI
-        si.HL7_IsADT = True : si.HL7_IsSIU = False : si.HL7_IsDFT = True
+        si.HL7_IsADT = True : si.HL7_IsSIU = True : si.HL7_IsDFT = True
         si.HL7_OUTGOING = TestEnv.NewFolder("hl7-out") : si.HL7_INCOMING = TestEnv.NewFolder("hl7-in")
         si.HL7_FTPServer = "127.0.0.1" : si.HL7_FTPUserName = "ralmevio-sftp" : si.HL7_FTPPwd = "ralmevio" : si.HL7_FTPFolder = remote & "/incoming"
 
@@ -43,6 +44,7 @@ Public Class HL7SyncTests
 
         Assert.Empty(App.Messages)
         Assert.Equal(0L, CLng(App.Scalar("SELECT ISHL7 FROM PATIENT1 WHERE ID=" & idPat)))
+        Assert.Equal(0L, CLng(App.Scalar("SELECT ISHL7 FROM SCHEDPAT WHERE IDPAT=" & idPat)))
         Assert.Equal(80D, CDec(App.Scalar("SELECT TOTALCHARG FROM CLAIMS WHERE IDPATIENT=" & idPat)))
         Assert.Equal(idPhys, CInt(App.Scalar("SELECT IDRENDPROV FROM CLAIMS WHERE IDPATIENT=" & idPat)))
         Assert.Empty(Directory.GetFiles(si.HL7_OUTGOING))
@@ -50,10 +52,11 @@ Public Class HL7SyncTests
         Assert.Equal(claimsBefore + 1, CLng(App.Scalar("SELECT COUNT(*) FROM CLAIMS")))
         Using sftp As New SftpClient("127.0.0.1", "ralmevio-sftp", "ralmevio")
             sftp.Connect()
-            Dim sent = sftp.ListDirectory(remote & "/incoming").Where(Function(f) f.IsRegularFile).ToList()
-            Assert.Single(sent)
-            Assert.Contains("ADT^A08", sftp.ReadAllText(sent(0).FullName))
-            Assert.Contains("|" & tag & "|", sftp.ReadAllText(sent(0).FullName))
+            Dim sent = sftp.ListDirectory(remote & "/incoming").Where(Function(f) f.IsRegularFile).Select(Function(f) sftp.ReadAllText(f.FullName)).ToList()
+            Assert.Equal(2, sent.Count)
+            Assert.All(sent, Sub(m) Assert.Contains("|" & tag & "|", m)) ' PID-3: the patient's PAN
+            Assert.Contains(sent, Function(m) m.Contains("|ADT^A08|"))
+            Assert.Contains(sent, Function(m) m.Contains("|SIU^S12|") AndAlso m.Contains("|^^^20261220100000|") AndAlso m.Contains("AIP|1||" & tag & "^Doc" & tag))
             Assert.Empty(sftp.ListDirectory(remote & "/outgoing").Where(Function(f) f.IsRegularFile))
         End Using
     End Sub
