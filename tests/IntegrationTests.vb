@@ -6,14 +6,14 @@ Imports Xunit
 Public Class IntegrationTests
     Implements IClassFixture(Of IntegrationTests.LocalServers)
 
-    ''' <summary>stubs/Servers (Servers.exe beside Tests.exe) on 127.0.0.1:8790, where Tests.exe.config points the proxies.</summary>
+    ''' <summary>stubs/Servers (Servers.exe beside Tests.exe) on 127.0.0.1:8790, as in its RalmeVio.local.config.</summary>
     Public Class LocalServers
         Implements IDisposable
         Private ReadOnly servers As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Path.GetDirectoryName(GetType(LocalServers).Assembly.Location), "Servers.exe") & """") With {
             .UseShellExecute = False, .RedirectStandardOutput = True})
         Public Sub New()
             servers.StandardOutput.ReadLine() ' "Servers listening on ..."
-            ' Under Mono the runner's domain does not read Tests.exe.config: the proxies get the same addresses here.
+            ' The web-service proxies read their addresses from My.Settings: point them at it.
             For Each setting In {"ZENTEVEL_Office_MerchantWARE_TXRetail", "ZENTEVEL_Office_ClaimScrubbing_cciCheckService", "FenveVo_net_mdtoolboxrx_test_rx"}
                 RalmeVio.My.MySettings.Default(setting) = "http://127.0.0.1:8790" & New Uri(CStr(RalmeVio.My.MySettings.Default(setting))).AbsolutePath
             Next
@@ -36,6 +36,7 @@ Public Class IntegrationTests
         Console.WriteLine("UPDATE=" & api.UpdatePatient(got) & " " & api.ErrorMessage)
         Dim idCredit = api.AddCredit(New ExtAPI.blCredit.drCredit With {.PAN = pan, .Amount = 25, .CheckNo = "77", .DateOfCredit = Today, .PayType = ExtAPI.blCredit.PayType.Check})
         Console.WriteLine("CREDIT=" & idCredit & " " & api.ErrorMessage)
+        Console.WriteLine("CLAIM=" & api.AddClaimWithPAN(New ExtAPI.blClaims.drClaim With {.PAN = pan, .DOS = #11/3/2026#, .RenderingProviderCode = provider}) & " " & api.ErrorMessage)
         Dim gone As New ExtAPI.blPatients.drPatient With {.PAN = pan & "D", .FirstName = "Del", .LastName = "Caller", .Address1 = "1 Main St",
             .City = "Springfield", .State = "IL", .Zip = "62701", .Sex = "M", .DOB = #3/4/1980#, .ProviderCode = provider}
         Console.WriteLine("ADD2=" & api.AddPatient(gone) & " DELETE=" & api.DeletePatient(pan & "D") & " " & api.ErrorMessage)
@@ -43,12 +44,12 @@ Public Class IntegrationTests
     End Sub
 
     <Fact>
-    Public Sub ExtApiCallerAddsUpdatesAndDeletesPatients()
+    Public Sub AnOutsideExtApiCallerWorksOnPatientsClaimsAndCredits()
         App.Start()
         Dim pan = "X" & Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
         Dim folder = Path.GetDirectoryName(GetType(IntegrationTests).Assembly.Location)
         App.WriteConf(folder, App.DefaultDatabase)
-        App.Scalar("INSERT INTO PHYS (ID, CODE, LASTNAME, FIRSTNAME, PROVIDER) VALUES (" & RalmeVio.Main.PK.GetNewId() & ", '" & pan.Substring(1, 5) & "', 'DocApi', 'Ann', 1)")
+        BillingTests.AddRow("PHYS", "CODE", pan.Substring(1, 5), "LASTNAME", "DocApi", "FIRSTNAME", "Ann", "PROVIDER", 1)
         Dim output = TestEnv.RunHost("extapi", pan, pan.Substring(1, 5))
         File.Delete(Path.Combine(folder, "conf.ini"))
 
@@ -56,6 +57,8 @@ Public Class IntegrationTests
         Assert.True(output.Contains("ADD=True"), output)
         Assert.Equal("Anna", CStr(App.Scalar("SELECT TRIM(FIRSTNAME) FROM PATIENT1 WHERE PAN='" & pan & "'")))
         Assert.Equal(25D, CDec(App.Scalar("SELECT C.AMOUNT FROM COPAY C JOIN PATIENT1 P ON P.ID=C.IDPATIENT WHERE P.PAN='" & pan & "'")))
+        Assert.True(output.Contains("CLAIM=True"), output)
+        Assert.Equal(#11/3/2026#, CDate(App.Scalar("SELECT C.DOS FROM CLAIMS C JOIN PATIENT1 P ON P.ID=C.IDPATIENT WHERE P.PAN='" & pan & "'")))
         Assert.Contains("ADD2=True DELETE=True", output)
         Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM PATIENT1 WHERE PAN='" & pan & "D'")))
     End Sub
