@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports RalmeVio
 Imports Xunit
 
-''' <summary>Job H: Help menu, setup wizard (first-run onboarding).</summary>
+''' <summary>Job H: Help menu (About, online support and manual, setup wizard), support form, trial registration.</summary>
 Public Class HelpTests
 
     <Fact>
@@ -59,6 +59,52 @@ Public Class HelpTests
         End Try
         Assert.Equal({"https://support.example/", "https://support.example/manual/"}, File.ReadAllLines(opened))
         Assert.Empty(App.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub HelpAboutOpensTheAboutWindow()
+        App.OpenMain()
+        App.ClickMenu(Menu.Mn_About)
+        Dim about = App.OpenForm(Of FrAbout)()
+        Assert.NotNull(about)
+        about.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SupportFormRunsTheStatementOnTheDatabase()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim table = "j14_support_" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        App.OnForm(Function(f)
+                       Dim fr = TryCast(f, FrSupport)
+                       If fr Is Nothing Then Return False
+                       fr.TxSQL.Text = "CREATE TABLE " & table & " (A INT)"
+                       fr.BtRun.PerformClick()
+                       fr.BtClose.PerformClick()
+                       Return True
+                   End Function)
+        Using fr As New FrSupport ' as RunMenu's Mn_Support does; no menu item carries that id
+            fr.ShowDialog()
+        End Using
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM information_schema.TABLES WHERE TABLE_NAME='" & table & "'")))
+        App.Scalar("DROP TABLE " & table)
+    End Sub
+
+    <Fact>
+    Public Sub TrialRegistrationIsRefusedWithoutTheServer()
+        App.Start()
+        Using fr As New FrTrialRegistration(False, New TrialRegistrationStage(), "machine", "1.0")
+            fr.Show()
+            Dim field = Function(name As String) CType(GetType(FrTrialRegistration).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fr), Control)
+            field("TxFirstName").Text = "Ann"
+            field("TxEmail").Text = "ann@"
+            CType(field("BtSubmit"), Button).PerformClick()
+            Assert.Equal("Enter a valid business email address.", field("LbStatus").Text)
+            field("TxEmail").Text = "ann@example.com"
+            CType(field("BtSubmit"), Button).PerformClick()
+            Assert.Contains("not configured", field("LbStatus").Text) ' no registration server: refused
+            Assert.Equal(DialogResult.None, fr.DialogResult)
+        End Using
     End Sub
 
 End Class

@@ -2,7 +2,7 @@ Imports System.IO
 Imports RalmeVio
 Imports Xunit
 
-''' <summary>Jobs H (help and first run) and I (ExtAPI, card payments against the local servers).</summary>
+''' <summary>Job I: an outside ExtAPI caller; card payments, e-prescribing and claim scrubbing against stubs/Servers.</summary>
 Public Class IntegrationTests
     Implements IClassFixture(Of IntegrationTests.LocalServers)
 
@@ -61,45 +61,6 @@ Public Class IntegrationTests
         Assert.Equal(#11/3/2026#, CDate(App.Scalar("SELECT C.DOS FROM CLAIMS C JOIN PATIENT1 P ON P.ID=C.IDPATIENT WHERE P.PAN='" & pan & "'")))
         Assert.Contains("ADD2=True DELETE=True", output)
         Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM PATIENT1 WHERE PAN='" & pan & "D'")))
-    End Sub
-
-    <Fact>
-    Public Sub HelpAboutOpensTheAboutWindow()
-        App.OpenMain()
-        App.ClickMenu(Menu.Mn_About)
-        Dim about = App.OpenForm(Of FrAbout)()
-        Assert.NotNull(about)
-        about.Close()
-    End Sub
-
-    <Fact>
-    Public Sub SupportFormRunsTheStatementOnTheDatabase()
-        App.OpenMain()
-        App.ClearAnswers()
-        Dim table = "j14_support_" & Guid.NewGuid().ToString("N").Substring(0, 6)
-        App.OnForm(Function(f)
-                       Dim fr = TryCast(f, FrSupport)
-                       If fr Is Nothing Then Return False
-                       fr.TxSQL.Text = "CREATE TABLE " & table & " (A INT)"
-                       fr.BtRun.PerformClick()
-                       fr.BtClose.PerformClick()
-                       Return True
-                   End Function)
-        Using fr As New FrSupport ' as RunMenu's Mn_Support does; no menu item carries that id
-            fr.ShowDialog()
-        End Using
-        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM information_schema.TABLES WHERE TABLE_NAME='" & table & "'")))
-        App.Scalar("DROP TABLE " & table)
-    End Sub
-
-    <Fact>
-    Public Sub TrialRegistrationIsRefusedWithoutTheServer()
-        App.Start()
-        Dim result = TrialRegistrationManager.SubmitRegistration(New TrialRegistrationInput With {
-            .FirstName = "Ann", .BusinessEmail = "ann@example.com", .Phone = "555", .OfficeType = "Clinic"},
-            New TrialRegistrationStage(), "machine", "1.0")
-        Assert.False(result.Success)
-        Assert.Contains("not configured", result.Message)
     End Sub
 
     <Fact>
