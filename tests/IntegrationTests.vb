@@ -19,7 +19,7 @@ Public Class IntegrationTests
             Next
         End Sub
         Public Sub Dispose() Implements IDisposable.Dispose
-            servers.Kill()
+            If Not servers.HasExited Then servers.Kill() ' it exits at once where another run already serves the port
             servers.Dispose()
         End Sub
     End Class
