@@ -106,6 +106,8 @@ Public Class OperationsTests
         App.OpenMain() : App.ClearAnswers()
         Dim claim = AddClaim(NewTag(), 0, 75D)
         App.Scalar("UPDATE CLAIMS SET FILEDATE = CURDATE() WHERE ID = " & claim)
+        ' The main window opened one on an empty practice (setup checklist): the toolbar would only bring it forward.
+        CloseDashboard()
         ClickToolbar("BtDashboard")
         Dim fr = App.OpenForm(Of FrDashBoard)()
         Try
@@ -114,8 +116,19 @@ Public Class OperationsTests
             Assert.Equal(FormatCurrency(CDec(App.Scalar("SELECT IFNULL(SUM(BALANCE),0) FROM CLAIMS WHERE BALANCE <> 0")), 0), label("LbOutstandingValue"))
             Assert.Equal(FormatCurrency(CDec(App.Scalar("SELECT IFNULL(SUM(TOTALCHARG),0) FROM CLAIMS WHERE FILEDATE >= DATE_FORMAT(CURDATE(), '%Y-%m-01') AND FILEDATE <= CURDATE()")), 0), label("LbChargesValue"))
         Finally
-            fr?.Close()
+            CloseDashboard()
         End Try
+    End Sub
+
+    ''' <summary>Closes the open dashboard; with the setup checklist shown, closing opens the modal setup hint, closed too.</summary>
+    Private Shared Sub CloseDashboard()
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrOnboardingReminder Then Return False
+                       f.Close()
+                       Return True
+                   End Function)
+        App.OpenForm(Of FrDashBoard)()?.Close()
+        Application.DoEvents()
     End Sub
 
     <Fact>
