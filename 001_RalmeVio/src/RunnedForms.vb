@@ -68,8 +68,9 @@ Friend Class RunnedForms
     End Function
 
     Friend Sub Close(ByVal oForm As Form)
-        ' A form already gone from the list is closing or closed (its HandleDestroyed calls here).
-        If aForms.Remove(oForm) Then oForm.Close()
+        ' A form already gone from the list is closing or closed (its HandleDestroyed calls here);
+        ' one being disposed is too (Mono disposes an MDI child before its FormClosed).
+        If aForms.Remove(oForm) AndAlso Not oForm.Disposing Then oForm.Close()
     End Sub
 
     Private Sub FormClosed(ByVal sender As Object, ByVal e As EventArgs)

@@ -1,0 +1,70 @@
+Imports RalmeVio
+Imports Xunit
+
+''' <summary>Job B1: schedules (FrSchedules, GridSchedules, FrSchProviderEdit).</summary>
+Public Class ScheduleTests
+
+    ''' <summary>Opens the appointment editor on the row of the day's grid, as Enter on the grid does.</summary>
+    Private Shared Function EditRow(ByVal fr As FrSchedules, ByVal row As Integer) As FrSchProviderEdit
+        fr.TbProv.GridSelectedIndex = row
+        fr.EditProvSchedule(CType(fr.TbProv.TabPages(fr.TbProv.SelectedIndex), SchTabPage).Grid1)
+        Application.DoEvents()
+        Return App.OpenForm(Of FrSchProviderEdit)()
+    End Function
+
+    ''' <summary>Runs the action answering Yes to its message box (App's own answering, which closes boxes with their default button, waits meanwhile).</summary>
+    Friend Shared Sub AnsweringYes(ByVal action As Action)
+        Dim appTimer = CType(GetType(App).GetField("answering", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), Timer)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+                                   Dim yes = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                                   If f.GetType().Name.Contains("MessageBox") AndAlso yes IsNot Nothing Then t.Stop() : yes.PerformClick()
+                               Next
+                           End Sub
+        appTimer.Stop() : t.Start()
+        Try
+            action()
+        Finally
+            t.Stop() : appTimer.Start()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AppointmentIsAddedMovedAndDeletedForAProviderAndDay()
+        App.OpenMain() : App.ClearAnswers()
+        Dim tag = "S" & Guid.NewGuid().ToString("N").Substring(0, 4).ToUpper()
+        Dim prov = RalmeVio.Main.PK.GetNewId()
+        App.Scalar("INSERT INTO PHYS (ID, CODE, LASTNAME, FIRSTNAME, MIDDLENAME, TITLE, PROVIDER) VALUES (" & prov & ", '" & tag & "', 'Doc" & tag & "', 'A', '', '', 1)")
+        Dim pat = RalmeVio.Main.PK.GetNewId()
+        App.Scalar("INSERT INTO PATIENT1 (ID, PAN, LASTNAME, FIRSTNAME, MIDDLENAME, _COPAYPRI) VALUES (" & pat & ", '" & tag & "', 'Pat" & tag & "', 'B', '', '')")
+        App.Scalar("INSERT INTO PATIENT2 (ID, IDPHYSPROV, IDPATGROUP, HOMEPHONE, CONPHONE, WORKPHONE, DOB) VALUES (" & pat & ", " & prov & ", 0, '', '', '', '1970-01-01')")
+        App.ClickMenu(Menu.Mn_Schedules)
+        Dim fr = App.OpenForm(Of FrSchedules)()
+        Dim rowOf = Function(col As String) App.Scalar("SELECT " & col & " FROM SCHEDPAT WHERE IDPROV = " & prov & " AND IDPAT = " & pat & " AND DATE = CURDATE()")
+        Try
+            fr.TbProv.SelectedIndex = fr.TbProv.TabPages.Cast(Of SchTabPage)().ToList().FindIndex(Function(p) p.Grid1.GridCol.IdProv = prov)
+            ' Add: the editor on the day's second slot, an existing patient, Save.
+            Dim ed = EditRow(fr, 1)
+            ed.RbPatient.Checked = True
+            ed.TxPAN.ID = pat
+            ed.BtSave.PerformClick() : Application.DoEvents()
+            Dim first = CInt(rowOf("SCHEDFR"))
+            ' Move: the same appointment two slots later.
+            ed = EditRow(fr, 1)
+            ed.CmTimeTo.SelectedIndex = ed.CmTimeFr.SelectedIndex + 2
+            ed.CmTimeFr.SelectedIndex += 2
+            ed.BtSave.PerformClick() : Application.DoEvents()
+            Assert.Equal(first + 2 * RalmeVio.Main.SH.TimeBlockMinutes, CInt(rowOf("SCHEDFR")))
+            Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM SCHEDPAT WHERE IDPAT = " & pat)))
+            ' Delete, confirmed.
+            ed = EditRow(fr, 3)
+            AnsweringYes(Sub() ed.BtDelete.PerformClick())
+            Assert.Null(rowOf("ID"))
+        Finally
+            App.OpenForm(Of FrSchProviderEdit)()?.Close()
+            fr.Close()
+        End Try
+    End Sub
+
+End Class
