@@ -5,14 +5,14 @@ Imports Xunit
 Public Class OperationsTests
 
     ''' <summary>Adds a row under the program's own next id (PrimaryKeys) and returns that id.</summary>
-    Private Shared Function AddRow(ByVal table As String, ByVal columns As String, ByVal values As String) As Integer
+    Friend Shared Function AddRow(ByVal table As String, ByVal columns As String, ByVal values As String) As Integer
         Dim id = RalmeVio.Main.PK.GetNewId()
         App.Scalar("INSERT INTO " & table & " (ID, " & columns & ") VALUES (" & id & ", " & values & ")")
         Return id
     End Function
 
     ''' <summary>A provider, a facility, a patient with a primary insurance and a claim with one service line; returns the claim id.</summary>
-    Private Shared Function AddClaim(ByVal tag As String, ByVal isUB04 As Integer, ByVal balance As Decimal) As Integer
+    Friend Shared Function AddClaim(ByVal tag As String, ByVal isUB04 As Integer, ByVal balance As Decimal) As Integer
         Dim prov = AddRow("PHYS", "CODE, LASTNAME, FIRSTNAME, MIDDLENAME, TITLE, PROVIDER", "'" & tag & "', 'Doc" & tag & "', 'A', '', '', 1")
         Dim fac = AddRow("FACILITY", "CODE, FACILITY, ADDRESS, CITY", "'" & tag & "', 'Fac " & tag & "', '', ''")
         Dim pat = AddRow("PATIENT1", "PAN, LASTNAME, FIRSTNAME, MIDDLENAME", "'" & tag & "', 'Pat" & tag & "', 'B', ''")
@@ -28,7 +28,7 @@ Public Class OperationsTests
         Return claim
     End Function
 
-    Private Shared Function NewTag() As String
+    Friend Shared Function NewTag() As String
         Return "R" & Guid.NewGuid().ToString("N").Substring(0, 4).ToUpper()
     End Function
 
@@ -38,7 +38,7 @@ Public Class OperationsTests
     End Function
 
     ''' <summary>Clicks the main window's toolbar button of this name, as a user does.</summary>
-    Private Shared Sub ClickToolbar(ByVal name As String)
+    Friend Shared Sub ClickToolbar(ByVal name As String)
         ' Mono's PerformClick on a toolbar item doesn't raise the toolbar's ItemClicked, as a mouse click does.
         Dim frMain = App.OpenMain()
         GetType(FrMain).GetMethod("TbItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
@@ -101,40 +101,8 @@ Public Class OperationsTests
         check(Sub(fr) fr.CmTypeOfClaim.Text = "CMS-1500", cms, ub)
     End Sub
 
-    <Fact>
-    Public Sub DashboardFromTheToolbarShowsTheOutstandingBalanceAndMonthCharges()
-        App.OpenMain() : App.ClearAnswers()
-        Dim claim = AddClaim(NewTag(), 0, 75D)
-        App.Scalar("UPDATE CLAIMS SET FILEDATE = CURDATE() WHERE ID = " & claim)
-        ' The main window opened one on an empty practice (setup checklist): the toolbar would only bring it forward.
-        CloseDashboard()
-        ClickToolbar("BtDashboard")
-        Dim fr = App.OpenForm(Of FrDashBoard)()
-        Try
-            Assert.NotNull(fr)
-            Dim label = Function(name As String) CType(GetType(FrDashBoard).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(fr), Label).Text
-            Assert.Equal(FormatCurrency(CDec(App.Scalar("SELECT IFNULL(SUM(BALANCE),0) FROM CLAIMS WHERE BALANCE <> 0")), 0), label("LbOutstandingValue"))
-            Assert.Equal(FormatCurrency(CDec(App.Scalar("SELECT IFNULL(SUM(TOTALCHARG),0) FROM CLAIMS WHERE FILEDATE >= DATE_FORMAT(CURDATE(), '%Y-%m-01') AND FILEDATE <= CURDATE()")), 0), label("LbChargesValue"))
-        Finally
-            CloseDashboard()
-        End Try
-    End Sub
-
-    ''' <summary>Closes the open dashboard; with the setup checklist shown, closing opens the modal setup hint, closed too.</summary>
-    Private Shared Sub CloseDashboard()
-        App.OnForm(Function(f)
-                       If Not TypeOf f Is FrOnboardingReminder Then Return False
-                       f.Close()
-                       Return True
-                   End Function)
-        App.OpenForm(Of FrDashBoard)()?.Close()
-        Application.DoEvents()
-    End Sub
-
-    <Fact>
-    Public Sub AddTaskFromTheMenuSavesItsRow()
-        App.OpenMain() : App.ClearAnswers()
-        Dim text = "Task " & NewTag()
+    ''' <summary>Adds a task for a new patient through the menu's Add task (FrTodoEdit) and hides the task list it opens.</summary>
+    Private Shared Function AddTask(ByVal text As String) As Integer
         Dim pat = AddRow("PATIENT1", "PAN, LASTNAME, FIRSTNAME, MIDDLENAME", "'" & NewTag() & "', 'Task', 'B', ''")
         App.OnForm(Function(f)
                        Dim ed = TryCast(f, FrTodoEdit)
@@ -146,8 +114,143 @@ Public Class OperationsTests
                        Return True
                    End Function)
         App.ClickMenu(Menu.Mn_TDoAdd)
+        CloseTaskList()
+        Return pat
+    End Function
+
+    ''' <summary>Closes the task list window the test opened.</summary>
+    Private Shared Sub CloseTaskList()
         RalmeVio.Main.TD.Hide()
+        RalmeVio.Main.TD.FrTodoList?.Dispose()
+        RalmeVio.Main.TD.FrTodoList = Nothing
+    End Sub
+
+    <Fact>
+    Public Sub AddTaskFromTheMenuSavesItsRow()
+        App.OpenMain() : App.ClearAnswers()
+        Dim text = "Task " & NewTag()
+        Dim pat = AddTask(text)
         Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM TODOLIST WHERE TEXT = '" & text & "' AND IDPAT = " & pat)))
+    End Sub
+
+    <Fact>
+    Public Sub TaskListFromTheMenuShowsTheTaskAndDoneMarksIt()
+        App.OpenMain() : App.ClearAnswers()
+        Dim text = "Task " & NewTag()
+        AddTask(text)
+        App.ClickMenu(Menu.Mn_TDo)
+        Dim list = RalmeVio.Main.TD.FrTodoList
+        Try
+            Assert.True(list.Visible)
+            Dim rows = list.LsTasks.Items.Cast(Of TodoListRow)().ToList()
+            list.LsTasks.SelectedIndex = rows.FindIndex(Function(r) r.TaskText.Trim = text)
+            Assert.True(list.LsTasks.SelectedIndex >= 0)
+            list.BtDone.PerformClick()
+            Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM TODOLIST WHERE TEXT = '" & text & "' AND DONE AND DATEDONE = CURDATE()")))
+        Finally
+            CloseTaskList()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReminderTimerOpensTheTaskListWhenATaskIsDue()
+        App.OpenMain() : App.ClearAnswers()
+        Dim text = "Task " & NewTag()
+        AddTask(text)
+        ' Due now: the main window's running reminder timer, at its tick, opens the hidden task list.
+        App.Scalar("UPDATE TODOLIST SET TIME = '" & Date.Now.ToShortTimeString.Trim & "' WHERE TEXT = '" & text & "'")
+        Dim timer = RalmeVio.Main.oFrMain.TimerTodoList
+        Assert.True(timer.Enabled)
+        GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(timer, {EventArgs.Empty})
+        Assert.True(RalmeVio.Main.TD.FrTodoList.Visible)
+        CloseTaskList()
+    End Sub
+
+    <Fact>
+    Public Sub PrintTasksOfTheDayToThePrinter()
+        App.OpenMain() : App.ClearAnswers()
+        Dim text = "Task " & NewTag()
+        AddTask(text)
+        ' The PDF printer and Letter paper chosen in Reports Setup, as a user does first.
+        App.OnForm(Function(f) TypeOf f Is FrReportsSetup AndAlso ChoosePrinter(DirectCast(f, FrReportsSetup)))
+        App.ClickMenu(Menu.Mn_RepSetup)
+        Dim setup = App.OpenForm(Of FrReportsSetup)()
+        If setup IsNot Nothing Then ChoosePrinter(setup)
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_TDoPrint)
+        Dim fr = App.OpenForm(Of FrPrintToDo)()
+        fr.RbDay.Checked = True
+        fr.TxDate.Value = Today
+        fr.BtOk.PerformClick()
+        Assert.Contains("Tasks List", PrintPreview(text))
+    End Sub
+
+    Private Shared Function ChoosePrinter(ByVal setup As FrReportsSetup) As Boolean
+        setup.CmPrinter.Text = "PDF"
+        setup.CmPaper.DroppedDown = True : setup.CmPaper.DroppedDown = False
+        setup.CmPaper.SelectRow("US Letter")
+        setup.BtClose.PerformClick()
+        Return True
+    End Function
+
+    ''' <summary>Prints the open report preview (its Print button, OK in the print dialog) to the PDF printer and returns the text of the new PDF that holds the given text.</summary>
+    Private Shared Function PrintPreview(ByVal match As String) As String
+        Dim preview = App.OpenForm(Of FrPreviewRepSys)()
+        Assert.NotNull(preview)
+        Dim folder = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
+        IO.Directory.CreateDirectory(folder)
+        Dim before = IO.Directory.GetFiles(folder).ToList()
+        App.OnForm(Function(f)
+                       Dim ok = TryCast(f.AcceptButton, IButtonControl)
+                       If ok Is Nothing Then Return False
+                       ok.PerformClick()
+                       Return True
+                   End Function)
+        preview.BtPrint.PerformClick()
+        preview.Close()
+        For i = 1 To 100
+            Threading.Thread.Sleep(200)
+            For Each pdf In IO.Directory.GetFiles(folder, "*.pdf").Except(before)
+                before.Add(pdf)
+                Threading.Thread.Sleep(300)
+                Dim txt = pdf & ".txt"
+                Process.Start("pdftotext", "-layout """ & pdf & """ """ & txt & """").WaitForExit()
+                Dim pdfText = If(IO.File.Exists(txt), IO.File.ReadAllText(txt), "")
+                IO.File.Delete(txt)
+                If pdfText.Contains(match) Then IO.File.Delete(pdf) : Return pdfText
+            Next
+        Next
+        Throw New Xunit.Sdk.XunitException("no PDF printed with " & match & ": " & String.Join("|", App.Messages))
+    End Function
+
+End Class
+
+''' <summary>Job C9 (dashboard), in a process of its own: after it, Mono's finalizer of the main window loops at exit once the task list was shown again.</summary>
+Public Class DashboardTests
+
+    <Fact>
+    Public Sub DashboardFromTheToolbarShowsTheOutstandingBalanceAndMonthCharges()
+        App.OpenMain() : App.ClearAnswers()
+        Dim claim = OperationsTests.AddClaim(OperationsTests.NewTag(), 0, 75D)
+        App.Scalar("UPDATE CLAIMS SET FILEDATE = CURDATE() WHERE ID = " & claim)
+        ' The main window opened one on an empty practice (setup checklist): the toolbar would only bring it forward.
+        CloseDashboard()
+        OperationsTests.ClickToolbar("BtDashboard")
+        Dim fr = App.OpenForm(Of FrDashBoard)()
+        Try
+            Assert.NotNull(fr)
+            Dim label = Function(name As String) CType(GetType(FrDashBoard).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(fr), Label).Text
+            Assert.Equal(FormatCurrency(CDec(App.Scalar("SELECT IFNULL(SUM(BALANCE),0) FROM CLAIMS WHERE BALANCE <> 0")), 0), label("LbOutstandingValue"))
+            Assert.Equal(FormatCurrency(CDec(App.Scalar("SELECT IFNULL(SUM(TOTALCHARG),0) FROM CLAIMS WHERE FILEDATE >= DATE_FORMAT(CURDATE(), '%Y-%m-01') AND FILEDATE <= CURDATE()")), 0), label("LbChargesValue"))
+        Finally
+            CloseDashboard()
+        End Try
+    End Sub
+
+    ''' <summary>Disposes the open dashboard: closing one that shows the setup checklist would open the modal setup hint (FrOnboardingReminder).</summary>
+    Private Shared Sub CloseDashboard()
+        App.OpenForm(Of FrDashBoard)()?.Dispose()
+        Application.DoEvents()
     End Sub
 
 End Class

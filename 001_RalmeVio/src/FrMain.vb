@@ -382,6 +382,7 @@ Partial Class FrMain
                 AppendStartupTimingLog("TD.Run end")
             End If
         End If
+        TimerTodoList.Start()
 
         AppendStartupTimingLog("bgw.RunWorkerAsync start")
         ' bgw_RunWorkerCompleted hides the startup panel shown above and replays any alert load
@@ -2077,10 +2078,11 @@ Partial Class FrMain
     ''' <summary>
     ''' Ticks every minute until a minute divisible by 15, then every 900,000 ms, aligning ticks to
     ''' :00, :15, :30 and :45. Example: a tick at 10:07 keeps 60 s until 10:15, then switches to 15
-    ''' minutes.
+    ''' minutes. Each tick opens the task list when an open task is due at that time.
     ''' </summary>
     Private Sub TimerTodoList_Tick(sender As Object, e As EventArgs) Handles TimerTodoList.Tick
 
+        Main.TD.CheckTasksPresent4Timer()
         If (Main.Is15MinIncToDo) Then
             TimerTodoList.Interval = 900000
         Else
