@@ -101,6 +101,46 @@ Public Class OperationsTests
         check(Sub(fr) fr.CmTypeOfClaim.Text = "CMS-1500", cms, ub)
     End Sub
 
+    ''' <summary>Double-clicks the grid row, as a user does.</summary>
+    Private Shared Sub DoubleClickRow(ByVal fr As FrRevenueCycle, ByVal match As Func(Of DataRowView, Boolean))
+        Dim row = fr.GridClaims.Rows.Cast(Of DataGridViewRow)().First(Function(r) match(CType(r.DataBoundItem, DataRowView)))
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(fr.GridClaims, {New DataGridViewCellEventArgs(1, row.Index)})
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
+
+    <Fact>
+    Public Sub ActionCenterFollowUpLogsTheCallAndSchedulesTheNextFollowUpTask()
+        App.OpenMain() : App.ClearAnswers()
+        Dim tag = NewTag()
+        Dim claim = AddClaim(tag, 0, 50D)
+        ClickToolbar("BtRCM")
+        Dim fr = WaitLoaded(App.OpenForm(Of FrRevenueCycle)())
+        Try
+            ' The patient's group row opens on a double-click; the claim's row opens the Follow-Up Call Helper.
+            DoubleClickRow(fr, Function(r) r("RCMPATIENT").ToString.Contains("Pat" & tag))
+            App.OnForm(Function(f)
+                           If f.Text <> "Follow-Up Call Helper" Then Return False
+                           Dim all = AllControls(f).ToList()
+                           all.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDownList).SelectedIndex = 1
+                           all.OfType(Of CheckBox)().First(Function(c) c.Text = "Follow up again on").Checked = True
+                           all.OfType(Of Button)().First(Function(b) b.Text = "Log Follow-Up").PerformClick()
+                           all.OfType(Of Button)().First(Function(b) b.Text = "Close").PerformClick()
+                           Return True
+                       End Function)
+            DoubleClickRow(fr, Function(r) Not IsDBNull(r("ID")) AndAlso CInt(r("ID")) = claim)
+            Dim pat = App.Scalar("SELECT IDPATIENT FROM CLAIMS WHERE ID = " & claim)
+            Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM TODOLIST WHERE NOT DONE AND IDPAT = " & pat & " AND TEXT LIKE 'Action Center follow-up:%(Claim " & claim & ")%'")))
+            Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM PAYNADJ WHERE IDCLAIMS = " & claim & " AND NOTE LIKE 'F/U: Called%'")))
+        Finally
+            WaitLoaded(fr).Close()
+        End Try
+    End Sub
+
     ''' <summary>Adds a task for a new patient through the menu's Add task (FrTodoEdit) and hides the task list it opens.</summary>
     Private Shared Function AddTask(ByVal text As String) As Integer
         Dim pat = AddRow("PATIENT1", "PAN, LASTNAME, FIRSTNAME, MIDDLENAME", "'" & NewTag() & "', 'Task', 'B', ''")
