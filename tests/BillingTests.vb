@@ -6,6 +6,13 @@ Imports Xunit
 ''' <summary>Jobs C5-C7: electronic billing and its SFTP upload, remittance, statements, labels.</summary>
 Public Class BillingTests
 
+    ''' <summary>Main opened, with the practice's paper set to Letter as a user picks it in FrReportsSetup (the CUPS PDF printer lists a 0x0 Custom size first).</summary>
+    Private Shared Sub OpenMainOnLetter()
+        App.OpenMain()
+        App.ClearAnswers()
+        RalmeVio.Main.SI.DefPrinterPage = New Printing.PrinterSettings().PaperSizes.Cast(Of Printing.PaperSize)().ToList().FindIndex(Function(p) p.Kind = Printing.PaperKind.Letter)
+    End Sub
+
     Private Shared Function NextId(ByVal table As String) As Integer
         Return CInt(App.Scalar("SELECT IFNULL(MAX(ID),0)+1 FROM " & table))
     End Function
@@ -124,8 +131,7 @@ Public Class BillingTests
 
     <Fact>
     Public Sub StatementsPrintThePatientWithABalance()
-        App.OpenMain()
-        App.ClearAnswers()
+        OpenMainOnLetter()
         Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
         Dim idClaim = AddClaim(AddClearinghouse("ST" & tag, ""), tag & "S", "99213", 75.25D)
         App.Scalar("UPDATE CLAIMS SET IDINSUR=0, IDINSURPRI=0, IDINSURDET=0 WHERE ID=" & idClaim)
@@ -140,7 +146,7 @@ Public Class BillingTests
                        Return True
                    End Function)
         App.OnForm(Function(f)
-                       If TypeOf f IsNot FrPreviewRepSys Then Return False
+                       If TypeOf f IsNot FrPreviewRepSys OrElse Not f.Enabled Then Return False
                        texts = PageTexts(CType(f, FrPreviewRepSys))
                        f.Close()
                        Return True
@@ -219,8 +225,7 @@ Public Class BillingTests
 
     <Fact>
     Public Sub LabelsForAnInsurancePrintItsAddress()
-        App.OpenMain()
-        App.ClearAnswers()
+        OpenMainOnLetter()
         Dim code = "LB" & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpper()
         Dim idIns = NextId("INSUR")
         App.Scalar("INSERT INTO INSUR (ID,CODE,NAME,ADDRESS,ADDRESS2,CITY,IDSTATE,ZIP) VALUES (" & idIns & ",'" & code & "','Ins " & code & "','12 Label Road','','Springfield',625,'12345')")
