@@ -213,6 +213,36 @@ Public Class BillingTests
         Assert.Equal("ISA*00*~", File.ReadAllText(Path.Combine(remote, Path.GetFileName(local))))
     End Sub
 
+    <Fact>
+    Public Sub PaperBillingPrintsTheCms1500OfTheSelectedClaim()
+        OpenMainOnLetter()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idClaim = AddClaim(AddClearinghouse("PB" & tag, ""), tag & "P", "99213", 88.4D)
+        App.Scalar("UPDATE INSUR SET BILLTYPE='PAPER' WHERE CODE='I" & tag & "P'")
+        App.ClickMenu(Menu.Mn_Bill_Paper)
+        Dim fr = App.OpenForm(Of FrBill)()
+        fr.BtSearch.PerformClick()
+        For Each r As DataRowView In CType(fr.GridClaims.DataSource, DataView)
+            r.Row("_SELECT") = idClaim.Equals(r("ID"))
+        Next
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrRpt1500 Then Return False
+                       Dim fp = CType(f, FrRpt1500)
+                       fp.BeginInvoke(New Action(Sub()
+                                                     fp.BtPrint.PerformClick()
+                                                     fp.BtClose.PerformClick()
+                                                 End Sub))
+                       Return True
+                   End Function)
+        Dim pdf = PrintToPdf(Sub() fr.BtPrint.PerformClick())
+        fr.Close()
+
+        Assert.Equal("", String.Join("|", App.Messages))
+        Assert.Contains("PAT" & tag & "P", pdf.ToUpper())
+        Assert.Contains("88 40", pdf)
+        Assert.Equal(1, CInt(App.Scalar("SELECT PROCESSED FROM CLAIMS WHERE ID=" & idClaim)))
+    End Sub
+
     Private Shared Function Click(ByVal b As Button) As Boolean
         b.PerformClick()
         Return True

@@ -370,6 +370,8 @@ Partial Public Class FrRpt1500
         CurGraphics = e.Graphics
         e.Graphics.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
         e.Graphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
+        ' Mono's libgdiplus lays text out wrongly in a printer's Display unit (as in RepSys.RenderPage).
+        If IsPrint AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then e.Graphics.PageUnit = GraphicsUnit.Point : e.Graphics.PageScale = 0.72F
         If ChPrintLayout.Checked Then
             Dim Bm As Image, dLY As Integer
             If ClaimType = 1 Then
