@@ -221,6 +221,7 @@ Public Class BillingTests
         App.Scalar("UPDATE INSUR SET BILLTYPE='PAPER' WHERE CODE='I" & tag & "P'")
         App.ClickMenu(Menu.Mn_Bill_Paper)
         Dim fr = App.OpenForm(Of FrBill)()
+        fr.CmProvider.SelectedIndex = 0
         fr.BtSearch.PerformClick()
         For Each r As DataRowView In CType(fr.GridClaims.DataSource, DataView)
             r.Row("_SELECT") = idClaim.Equals(r("ID"))
