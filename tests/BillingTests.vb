@@ -159,6 +159,36 @@ Public Class BillingTests
         Assert.Contains(texts, Function(t) t.Contains("75.25"))
     End Sub
 
+    <Fact>
+    Public Sub ElectronicStatementsWriteTheFileOfTheSelectedPatient()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idClaim = AddClaim(AddClearinghouse("ES" & tag, ""), tag & "E", "99213", 64.3D)
+        App.Scalar("UPDATE CLAIMS SET IDINSUR=0, IDINSURPRI=0, IDINSURDET=0 WHERE ID=" & idClaim)
+        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "estat" & tag)).FullName
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrStatements Then Return False
+                       Dim fs = CType(f, FrStatements)
+                       For Each r As DataRowView In CType(fs.Grid1.DataSource, DataView)
+                           r.Row("_SELECT") = idClaim.Equals(r("CLAIMSID"))
+                       Next
+                       fs.TxOutputFolder.Text = folder
+                       fs.BeginInvoke(New Action(Sub()
+                                                     fs.BtElectronicStatements.PerformClick()
+                                                     fs.BtClose.PerformClick()
+                                                 End Sub))
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Statements)
+
+        Assert.Equal("E-Statements generation completed", String.Join("|", App.Messages))
+        Dim lines = File.ReadAllLines(Directory.GetFiles(folder).Single()).Select(Function(x) x.Trim()).ToList()
+        Assert.Equal("Pat" & tag & "E,Bill", lines(lines.IndexOf("Patient Name") + 1))
+        Assert.Equal("64.30", lines(lines.IndexOf("Patient Balance") + 1))
+        Assert.Equal(1, CInt(App.Scalar("SELECT PROCESSED FROM CLAIMS WHERE ID=" & idClaim)))
+    End Sub
+
     Private Shared Function PageTexts(ByVal preview As FrPreviewRepSys) As List(Of String)
         Dim rep = CType(GetType(FrPreviewRepSys).GetField("oRepSys", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(preview), RepSys)
         Return rep.Pages.Cast(Of RepSysPage)().SelectMany(Function(p) p.Texts.Cast(Of RepSysText)()).Select(Function(t) t.Text.Trim()).ToList()
