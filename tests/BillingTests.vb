@@ -274,6 +274,45 @@ Public Class BillingTests
         Assert.Equal(1, CInt(App.Scalar("SELECT PROCESSED FROM CLAIMS WHERE ID=" & idClaim)))
     End Sub
 
+    <Fact>
+    Public Sub ClearinghouseResponsesRecordTheRejectedClaimOfThe277Report()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim remote = "/home/ralmevio-sftp/out" & tag
+        Directory.CreateDirectory(remote)
+        Dim idMed = AddClearinghouse("RS" & tag, "")
+        App.Scalar("UPDATE MEDICARE SET FTPRCVFILEFOLDER='out" & tag & "' WHERE ID=" & idMed)
+        Dim idClaim = AddClaim(idMed, tag & "J", "99213", 140D)
+        File.WriteAllText(Path.Combine(remote, "resp" & tag & ".txt"), String.Join(vbCrLf, {"Electronic Claim Submission Payer Responses", "(P01) Payer " & tag,
+            "1001 " & idClaim & " " & tag & "J PAT" & tag & "J BILL $140.00 PR1 123456789 P01 12/10/2026 REJECTED Claim has been rejected. Invalid member id",
+            "1002 999999 ZZ" & tag & " OTHER ANN $10.00 PR1 123456789 P01 12/10/2026 ACCEPTED"}))
+        Process.Start("chown", "-R ralmevio-sftp " & remote).WaitForExit()
+        Dim summary As String = Nothing
+        App.OnForm(Function(f)
+                       If f.Text <> "SFTP Responses" Then Return False
+                       summary = String.Join("|", f.Controls.Cast(Of Control)().Select(Function(c) c.Text))
+                       f.Close()
+                       Return True
+                   End Function)
+
+        Dim fr As New FrBill(FrBill.BillTypeEnum.ELECTRONIC)
+        fr.Show()
+        fr.CmMedicare.Value = idMed
+        CType(GetType(FrBill).GetProperty("BtSftpResponses", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fr), Button).PerformClick()
+        fr.Close()
+        Dim local = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "BravaZo")
+        For Each f In Directory.GetFiles(local, "resp" & tag & ".txt", SearchOption.AllDirectories)
+            File.Delete(f)
+        Next
+        Directory.Delete(remote, True)
+
+        Assert.Contains("Rejected claims stored: 1", summary)
+        Dim ev = App.Scalar("SELECT CONCAT(STATUS,'|',CLEANREASON,'|',ISMATCHED) FROM CLAIMRESPONSEEVENTS WHERE IDCLAIMINTERNAL=" & idClaim)
+        Assert.Equal("REJECTED|Invalid member id|1", ev)
+        Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM CLAIMRESPONSEEVENTS WHERE PATIENTACCOUNTNUMBER='ZZ" & tag & "'")))
+    End Sub
+
     Private Shared Function Click(ByVal b As Button) As Boolean
         b.PerformClick()
         Return True

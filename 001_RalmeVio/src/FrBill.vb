@@ -1037,6 +1037,8 @@ Public Class FrBill
     ''' This fixed folder is shared by downloads, the import dialog and Open Folder.
     ''' </summary>
     Private Function GetLocalResponseDownloadFolder() As String
+        ' Mono has no drive C: there the same folder stands under the user's home.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then Return System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "BravaZo", "ElectricClaim", "Responses")
         Return "C:\BravaZo\ElectricClaim\Responses"
     End Function
 
