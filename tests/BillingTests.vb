@@ -11,6 +11,7 @@ Public Class BillingTests
         App.OpenMain()
         App.ClearAnswers()
         RalmeVio.Main.SI.DefPrinterPage = New Printing.PrinterSettings().PaperSizes.Cast(Of Printing.PaperSize)().ToList().FindIndex(Function(p) p.Kind = Printing.PaperKind.Letter)
+        RalmeVio.Main.SI.SaveData()
     End Sub
 
     Private Shared Function NextId(ByVal table As String) As Integer
@@ -139,10 +140,20 @@ Public Class BillingTests
         App.OnForm(Function(f)
                        If TypeOf f IsNot FrStatements Then Return False
                        Dim fs = CType(f, FrStatements)
-                       For Each r As DataRowView In CType(fs.Grid1.DataSource, DataView)
-                           r.Row("_SELECT") = idClaim.Equals(r("CLAIMSID"))
-                       Next
-                       fs.BeginInvoke(New Action(Sub() fs.BtPrint.PerformClick()))
+                       Dim rows = CType(fs.Grid1.DataSource, DataView).Cast(Of DataRowView)().ToList()
+                       rows.ForEach(Sub(r) r.Row("_SELECT") = False)
+                       fs.BeginInvoke(New Action(Sub()
+                                                     fs.BtSetup.PerformClick()
+                                                     rows.ForEach(Sub(r) r.Row("_SELECT") = idClaim.Equals(r("CLAIMSID")))
+                                                     fs.BtPrint.PerformClick()
+                                                 End Sub))
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrStatementsSetup Then Return False
+                       Dim fu = CType(f, FrStatementsSetup)
+                       fu.TxFooter.Text = "Thanks " & tag
+                       fu.BeginInvoke(New Action(Sub() fu.BtSave.PerformClick()))
                        Return True
                    End Function)
         App.OnForm(Function(f)
@@ -157,6 +168,8 @@ Public Class BillingTests
         Assert.NotNull(texts)
         Assert.Contains(texts, Function(t) t.Contains("Pat" & tag & "S"))
         Assert.Contains(texts, Function(t) t.Contains("75.25"))
+        Assert.Contains(texts, Function(t) t.Contains("Thanks " & tag))
+        Assert.Equal("Thanks " & tag, App.Scalar("SELECT TRIM(STMNTFTR) FROM SYSINFO"))
     End Sub
 
     <Fact>
