@@ -114,16 +114,7 @@ Public Class BillingTests
         Dim idMed = AddClearinghouse("RA" & tag, "")
         Dim idClaim = AddClaim(idMed, tag & "R", "99213", 100D)
         Directory.CreateDirectory(Path.Combine(RalmeVio.Main.ExePath.Replace("\", "/"), "ERA", "Imported"))
-        Dim file835 = Write835(tag, tag & "R")
-
-        Dim fr As New FrElectronicRemittance
-        fr.Show()
-        fr.TxFileName.Text = file835
-        For i = 1 To 3
-            fr.BtNext.PerformClick()
-            Application.DoEvents()
-        Next
-        fr.Close()
+        Import835(Write835(tag, tag & "R"))
 
         Assert.Equal("All Payments and Adjustments have been added successfully", String.Join("|", App.Messages))
         Assert.Equal(80D, CDec(App.Scalar("SELECT SUM(AMOUNT) FROM PAYNADJ WHERE IDCLAIMS=" & idClaim & " AND PNBTYPE=" & CN_PAYMENT_1)))
@@ -217,6 +208,33 @@ Public Class BillingTests
             "NM1*QC*1*Nobody" & tag & "*Bill", "SVC*HC:99213*100*80**1", "DTM*472*20261103", "CAS*CO*45*20", "SE*14*0001", "GE*1*1", "IEA*1*000000001"}) & "~")
         Return file835
     End Function
+
+    ''' <summary>Runs the remittance wizard on this file through to its last page, where it posts.</summary>
+    Private Shared Sub Import835(ByVal file835 As String)
+        Dim fr As New FrElectronicRemittance
+        fr.Show()
+        fr.TxFileName.Text = file835
+        For i = 1 To 3
+            fr.BtNext.PerformClick()
+            Application.DoEvents()
+        Next
+        fr.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ElectronicRemittanceSkipsAnAlreadyImported835File()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idClaim = AddClaim(AddClearinghouse("RD" & tag, ""), tag & "R", "99213", 100D)
+        Directory.CreateDirectory(Path.Combine(RalmeVio.Main.ExePath.Replace("\", "/"), "ERA", "Imported"))
+        Import835(Write835(tag, tag & "R"))
+        App.Messages.Clear()
+        Import835(Write835(tag, tag & "R"))
+
+        Assert.Equal("835 skipped duplicate: era" & tag & ".835", String.Join("|", App.Messages))
+        Assert.Equal(80D, CDec(App.Scalar("SELECT SUM(AMOUNT) FROM PAYNADJ WHERE IDCLAIMS=" & idClaim & " AND PNBTYPE=" & CN_PAYMENT_1)))
+    End Sub
 
     <Fact>
     Public Sub ElectronicRemittanceListsAClaimOfAnUnknownPatientAsAnError()
