@@ -80,23 +80,7 @@ Public Class BillingTests
         Dim idMed = AddClearinghouse("EB" & tag, "")
         AddClaim(idMed, tag & "A", "99213", 125.5D)
         AddClaim(idMed, tag & "B", "99214", 210D)
-        Dim fr As New FrBill(FrBill.BillTypeEnum.ELECTRONIC)
-        fr.Show()
-        fr.CmMedicare.Value = idMed
-        fr.CmProvider.SelectedIndex = 0
-        fr.BtSearch.PerformClick()
-        Dim dv = CType(fr.GridClaims.DataSource, DataView)
-        Assert.Equal(2, dv.Count)
-        For Each r As DataRowView In dv
-            r.Row("_SELECT") = True
-        Next
-        Dim file837 = Path.Combine(Path.GetTempPath(), "j10_" & tag & ".txt")
-        Dim writer As New EB5010.ExportDataWriter(file837)
-        Assert.True(New EB5010().Export(dv, writer, EB5010.TransactionType.Original, idMed, FrBill.BillTo.PRIMARY))
-        writer.Close()
-        fr.Close()
-
-        Dim segs = File.ReadAllText(file837).Replace(vbCr, "").Replace(vbLf, "").Split("~"c).Select(Function(x) x.Trim()).Where(Function(x) x <> "").ToList()
+        Dim segs = Export837(idMed, 2)
         Assert.StartsWith("ISA*", segs(0))
         Assert.StartsWith("GS*HC*", segs(1))
         Assert.StartsWith("ST*837*", segs(2))
@@ -104,6 +88,45 @@ Public Class BillingTests
         Assert.Contains(segs, Function(x) x.StartsWith("CLM*") AndAlso x.Split("*"c)(2) = "125.50")
         Assert.Contains(segs, Function(x) x.StartsWith("SV1*HC:99214*210*UN*1*"))
         Assert.StartsWith("IEA*", segs.Last())
+    End Sub
+
+    ''' <summary>The 837 that FrBill ELECTRONIC's EB5010 writes for all the claims it lists for this clearinghouse, as segments.</summary>
+    Private Shared Function Export837(ByVal idMed As Integer, ByVal claims As Integer) As List(Of String)
+        Dim fr As New FrBill(FrBill.BillTypeEnum.ELECTRONIC)
+        fr.Show()
+        fr.CmMedicare.Value = idMed
+        fr.CmProvider.SelectedIndex = 0
+        fr.BtSearch.PerformClick()
+        Dim dv = CType(fr.GridClaims.DataSource, DataView)
+        Assert.Equal(claims, dv.Count)
+        For Each r As DataRowView In dv
+            r.Row("_SELECT") = True
+        Next
+        Dim file837 = Path.GetTempFileName()
+        Dim writer As New EB5010.ExportDataWriter(file837)
+        Assert.True(New EB5010().Export(dv, writer, EB5010.TransactionType.Original, idMed, FrBill.BillTo.PRIMARY))
+        writer.Close()
+        fr.Close()
+        Return File.ReadAllText(file837).Replace(vbCr, "").Replace(vbLf, "").Split("~"c).Select(Function(x) x.Trim()).Where(Function(x) x <> "").ToList()
+    End Function
+
+    <Fact>
+    Public Sub ElectronicBillingWritesThePatientLoopWhenTheInsuredIsAParent()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idMed = AddClearinghouse("EC" & tag, "")
+        Dim idClaim = AddClaim(idMed, tag & "C", "99213", 50D)
+        App.Scalar("UPDATE INSURDETAILS SET ASSAME=0, LASTNAME='Parent" & tag & "', FIRSTNAM='Mary', IDPATINS=(SELECT ID FROM PATINS WHERE TRIM(NAME)='Child') WHERE ID=(SELECT IDINSURPRI FROM CLAIMS WHERE ID=" & idClaim & ")")
+        Dim segs = Export837(idMed, 1)
+
+        Dim sub22 = segs.FindIndex(Function(x) x.StartsWith("HL*") AndAlso x.Split("*"c)(3) = "22")
+        Assert.Equal("1", segs(sub22).Split("*"c)(4))
+        Assert.Contains(segs, Function(x) x.StartsWith("NM1*IL*1*Parent" & tag & "*Mary*"))
+        Dim pat23 = segs.FindIndex(Function(x) x.StartsWith("HL*") AndAlso x.Split("*"c)(3) = "23")
+        Assert.True(pat23 > sub22)
+        Assert.Equal("PAT*19", segs(pat23 + 1))
+        Assert.StartsWith("NM1*QC*1*Pat" & tag & "C*Bill", segs(pat23 + 2))
     End Sub
 
     <Fact>
