@@ -67,7 +67,7 @@ Public Class BillingTests
         Dim idDet = AddRow("INSURDETAILS", "IDPATIENT", idPat, "INSTYPE", 1, "ISACTIVE", 1, "IDINSUR", idIns, "IDNO", "M" & tag, "ASSAME", 1, "LASTNAME", "Pat" & tag, "FIRSTNAM", "Bill", "ADDRESS", "9 Home Ln", "CITY", "Hometown", "IDSTATE", idState, "ZIPCODE", "35006", "DOB", New Date(1970, 1, 2), "SEX", "M")
         Dim idDiag = AddRow("DIAGNOS", "CODE", "J10.1", "NAME", "Flu")
         Dim idProc = AddRow("PROCCODE", "CODE", proc, "NAME", "Visit " & proc, "DOLLARS", amount)
-        Dim idClaim = AddRow("CLAIMS", "IDPATIENT", idPat, "IDFACILITY", idFac, "IDRENDPROV", idPhys, "IDINSUR", idIns, "IDINSURPRI", idDet, "IDINSURDET", idDet, "TOTALCHARG", amount, "BALANCE", amount, "DOS", New Date(2026, 11, 3))
+        Dim idClaim = AddRow("CLAIMS", "IDPATIENT", idPat, "IDFACILITY", idFac, "IDRENDPROV", idPhys, "IDINSUR", idIns, "IDINSURPRI", idDet, "IDINSURDET", idDet, "TOTALCHARG", amount, "BALANCE", amount, "DOS", New Date(2026, 11, 3), "IDDIAGNOS1", idDiag, "ISICD10", 1)
         AddRow("TRANSACT", "IDCLAIMS", idClaim, "IDPATIENT", idPat, "IDDIAGNOS", idDiag, "IDPROCCODE", idProc, "IDRENDPROV", idPhys, "SERVFROM", New Date(2026, 11, 3), "SERVTO", New Date(2026, 11, 3), "UNITSCHARG", amount, "UNITSDAYS", 1)
         Return idClaim
     End Function
@@ -87,6 +87,7 @@ Public Class BillingTests
         Assert.Equal(2, segs.Where(Function(x) x.StartsWith("CLM*")).Count())
         Assert.Contains(segs, Function(x) x.StartsWith("CLM*") AndAlso x.Split("*"c)(2) = "125.50")
         Assert.Contains(segs, Function(x) x.StartsWith("SV1*HC:99214*210*UN*1*"))
+        Assert.Contains("HI*ABK:J101", segs)
         Assert.StartsWith("IEA*", segs.Last())
     End Sub
 
