@@ -368,6 +368,46 @@ Public Class BillingTests
         Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM CLAIMRESPONSEEVENTS WHERE PATIENTACCOUNTNUMBER='ZZ" & tag & "'")))
     End Sub
 
+    <Fact>
+    Public Sub ClearinghouseResponsesMatchARejectionByAccountAndBalanceAndSkipARepeatedReport()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idMed = AddClearinghouse("RM" & tag, "")
+        App.Scalar("UPDATE MEDICARE SET ISFTPACTIVE=0 WHERE ID=" & idMed)
+        Dim idClaim = AddClaim(idMed, tag & "K", "99213", 60D)
+        Dim local = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "BravaZo", "ElectricClaim", "Responses")
+        Directory.CreateDirectory(local)
+        File.WriteAllText(Path.Combine(local, "resp" & tag & ".txt"), String.Join(vbCrLf, {"Electronic Claim Submission Payer Responses",
+            "1001 88888888 " & tag & "K/0 PAT" & tag & "K BILL $60.00 PR1 123456789 P01 12/10/2026 REJECTED Claim has been rejected. Missing referral",
+            "1002 88888887 NO" & tag & " NOBODY ANN $10.00 PR1 123456789 P01 12/10/2026 REJECTED Claim has been rejected. Invalid member id"}))
+        Dim summaries As New List(Of String)
+        Dim take = Function(f As Form)
+                       If f.Text <> "SFTP Responses" Then Return False
+                       summaries.Add(String.Join("|", f.Controls.Cast(Of Control)().Select(Function(c) c.Text)))
+                       f.Close()
+                       Return True
+                   End Function
+        App.OnForm(take)
+        App.OnForm(take)
+
+        Dim fr As New FrBill(FrBill.BillTypeEnum.ELECTRONIC)
+        fr.Show()
+        fr.CmMedicare.Value = idMed
+        Dim bt = CType(GetType(FrBill).GetProperty("BtSftpResponses", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fr), Button)
+        bt.PerformClick()
+        bt.PerformClick()
+        fr.Close()
+        For Each f In Directory.GetFiles(local, "resp" & tag & ".txt", SearchOption.AllDirectories)
+            File.Delete(f)
+        Next
+
+        Assert.Contains("Unmatched rejected claims: 1", summaries(0))
+        Assert.Contains("Duplicate response files skipped: 1", summaries(1))
+        Assert.Equal("Missing referral|1", App.Scalar("SELECT CONCAT(CLEANREASON,'|',ISMATCHED) FROM CLAIMRESPONSEEVENTS WHERE IDCLAIMINTERNAL=" & idClaim))
+        Assert.Equal(0L, CLng(App.Scalar("SELECT ISMATCHED FROM CLAIMRESPONSEEVENTS WHERE PATIENTACCOUNTNUMBER='NO" & tag & "'")))
+    End Sub
+
     Private Shared Function Click(ByVal b As Button) As Boolean
         b.PerformClick()
         Return True
