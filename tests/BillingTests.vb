@@ -330,7 +330,7 @@ Public Class BillingTests
     End Sub
 
     <Fact>
-    Public Sub ClearinghouseResponsesRecordTheRejectedClaimOfThe277Report()
+    Public Sub ClearinghouseResponsesBySftpCountThe999AcksAndRecordTheRejectedClaimOfThe277Report()
         App.OpenMain()
         App.ClearAnswers()
         Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
@@ -342,6 +342,8 @@ Public Class BillingTests
         File.WriteAllText(Path.Combine(remote, "resp" & tag & ".txt"), String.Join(vbCrLf, {"Electronic Claim Submission Payer Responses", "(P01) Payer " & tag,
             "1001 " & idClaim & " " & tag & "J PAT" & tag & "J BILL $140.00 PR1 123456789 P01 12/10/2026 REJECTED Claim has been rejected. Invalid member id",
             "1002 999999 ZZ" & tag & " OTHER ANN $10.00 PR1 123456789 P01 12/10/2026 ACCEPTED"}))
+        File.WriteAllText(Path.Combine(remote, "ack" & tag & "a.999"), "ISA*00~GS*FA~ST*999*0001~AK1*HC*1~AK2*837*0001~IK5*A~AK9*A*1*1*1~SE*6*0001~")
+        File.WriteAllText(Path.Combine(remote, "ack" & tag & "r.999"), "ISA*00~GS*FA~ST*999*0001~AK1*HC*2~AK2*837*0001~IK3*CLM*22**8~IK5*R*5~AK9*R*1*1*0~SE*7*0001~")
         Process.Start("chown", "-R ralmevio-sftp " & remote).WaitForExit()
         Dim summary As String = Nothing
         App.OnForm(Function(f)
@@ -357,11 +359,13 @@ Public Class BillingTests
         CType(GetType(FrBill).GetProperty("BtSftpResponses", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fr), Button).PerformClick()
         fr.Close()
         Dim local = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "BravaZo")
-        For Each f In Directory.GetFiles(local, "resp" & tag & ".txt", SearchOption.AllDirectories)
+        For Each f In Directory.GetFiles(local, "*" & tag & "*", SearchOption.AllDirectories)
             File.Delete(f)
         Next
         Directory.Delete(remote, True)
 
+        Assert.Contains("New files downloaded: 3", summary)
+        Assert.Contains("Accepted: 1" & Environment.NewLine & "Rejected: 1" & Environment.NewLine & "Unknown: 1", summary)
         Assert.Contains("Rejected claims stored: 1", summary)
         Dim ev = App.Scalar("SELECT CONCAT(STATUS,'|',CLEANREASON,'|',ISMATCHED) FROM CLAIMRESPONSEEVENTS WHERE IDCLAIMINTERNAL=" & idClaim)
         Assert.Equal("REJECTED|Invalid member id|1", ev)
