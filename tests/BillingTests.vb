@@ -320,11 +320,11 @@ Public Class BillingTests
                                                  End Sub))
                        Return True
                    End Function)
-        Dim pdf = PrintToPdf(Sub() fr.BtPrint.PerformClick())
+        Dim pdf = PrintToPdf(Sub() fr.BtPrint.PerformClick(), "PAYER " & tag & "P")
         fr.Close()
 
         Assert.Equal("", String.Join("|", App.Messages))
-        Assert.Contains("PAT" & tag & "P", pdf.ToUpper())
+        Assert.Contains("PAT" & tag & "P, BILL", pdf)
         Assert.Contains("88 40", pdf)
         Assert.Equal(1, CInt(App.Scalar("SELECT PROCESSED FROM CLAIMS WHERE ID=" & idClaim)))
     End Sub
@@ -446,15 +446,16 @@ Public Class BillingTests
         Assert.NotNull(preview)
         Dim rep = CType(GetType(FrPreviewRepSys).GetField("oRepSys", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(preview), RepSys)
         Dim texts = PageTexts(preview)
-        Dim pdf = PrintToPdf(Sub() preview.BtPrint.PerformClick())
+        Dim pdf = PrintToPdf(Sub() preview.BtPrint.PerformClick(), "Ins " & code)
         preview.Close()
         Assert.Contains("12 Label Road", texts)
         Assert.Contains("Ins " & code, texts)
         Assert.True(rep.IsPrinted)
+        Assert.Contains("12 Label Road", pdf)
     End Sub
 
     ''' <summary>Runs a print with its print dialog answered OK, and returns the text of the PDF the CUPS printer writes.</summary>
-    Private Shared Function PrintToPdf(ByVal print As Action) As String
+    Private Shared Function PrintToPdf(ByVal print As Action, ByVal marker As String) As String
         Dim pdfDir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Directory.CreateDirectory(pdfDir)
         Dim before = Directory.GetFiles(pdfDir).ToList()
@@ -464,17 +465,17 @@ Public Class BillingTests
                        Return True
                    End Function)
         print()
+        ' Other runs on this machine print to the same folder: the PDF is the new one holding the marker.
         Dim until = Date.Now.AddSeconds(20)
         Do
             Application.DoEvents()
-            Threading.Thread.Sleep(200)
-            Dim added = Directory.GetFiles(pdfDir).Except(before).ToList()
-            If added.Count > 0 Then
-                Threading.Thread.Sleep(500)
+            Threading.Thread.Sleep(500)
+            For Each added In Directory.GetFiles(pdfDir).Except(before)
                 Dim txt = Path.GetTempFileName()
-                Process.Start("pdftotext", "-layout """ & added(0) & """ """ & txt & """").WaitForExit()
-                Return File.ReadAllText(txt)
-            End If
+                Process.Start("pdftotext", "-layout """ & added & """ """ & txt & """").WaitForExit()
+                Dim text = File.ReadAllText(txt)
+                If text.Contains(marker) Then Return text
+            Next
         Loop While Date.Now < until
         Return ""
     End Function
