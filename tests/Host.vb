@@ -14,9 +14,14 @@ Public Module Host
         Return RunJob(args(0), args.Skip(1).ToArray())
     End Function
 
+    Private reindexStarted As Boolean = False
+
     Private Sub CloseMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If f.GetType().Name.Contains("MessageBox") Then
+            If TypeOf f Is RalmeVio.FrReindex Then
+                ' The REINDEX job: its user starts the run once; the form closes itself when done.
+                If Not reindexStarted Then reindexStarted = True : DirectCast(f, RalmeVio.FrReindex).BtOk.PerformClick()
+            ElseIf f.GetType().Name.Contains("MessageBox") Then
                 Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                 Console.WriteLine("MSGBOX: " & If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
                 f.Close()
@@ -40,6 +45,11 @@ Public Module Host
         Select Case job
             Case "program"
                 RalmeVio.Program.Main(args)
+                Return 0
+            Case "login"
+                ' The program up to its licence gate, then its login with the command line's USER=/PWD= as bm does behind the gate.
+                RalmeVio.Program.Main(args)
+                Console.WriteLine("LOGIN: " & RalmeVio.Main.SC.Login(RalmeVio.Main.sUser, RalmeVio.Main.sPassword) & " " & RalmeVio.Main.IdUser)
                 Return 0
             Case "migrate"
                 MigrateTests.RunMigrate(args(0), args(1))

@@ -171,4 +171,84 @@ Public Class SystemTests
         Assert.False(EnterpriseLicenseManager.GetCurrentStatus().IsValid)
     End Sub
 
+    Private Shared Function MenuNames(ByVal items As ToolStripItemCollection) As IEnumerable(Of String)
+        Return items.OfType(Of ToolStripMenuItem)().SelectMany(Function(i) {i.Name}.Concat(MenuNames(i.DropDownItems)))
+    End Function
+
+    <Fact>
+    Public Sub UserWithoutTheSuperRightDoesNotGetTheSystemOptionsAfterLogin()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_Users)
+        Dim fr = App.OpenForm(Of FrUsers)()
+        App.OnForm(Function(f)
+                       Dim ed = TryCast(f, FrUserEdit)
+                       If ed Is Nothing Then Return False
+                       ed.TxLastName.Text = "Norights" : ed.TxFirstName.Text = "Sam"
+                       ed.TxLoginId.Text = "s13clerk" : ed.TxPassword.Text = "pw13"
+                       ed.ChSuperUser.Checked = False : ed.ChClaim.Checked = True
+                       f.BeginInvoke(New Action(AddressOf ed.BtSave.PerformClick))
+                       Return True
+                   End Function)
+        fr.BtAdd.PerformClick()
+        fr.Close()
+        Try
+            Assert.True(RalmeVio.Main.SC.Login("S13CLERK", "PW13"))
+            Using mn As New Menu(App.OpenMain(), New MenuStrip, False)
+                Dim names = MenuNames(mn.MnMain.Items).ToList()
+                Assert.Contains("MN" & Menu.Mn_Claim, names)
+                Assert.DoesNotContain("MN" & Menu.Mn_Options, names)
+                Assert.DoesNotContain("MN" & Menu.Mn_Users, names)
+            End Using
+        Finally
+            App.Login("demo", "demo")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReindexFromTheMenuCreatesAMissingIndex()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.Scalar("ALTER TABLE MODIFIER DROP INDEX INDEX_MODIFIER_ID")
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrReindex Then Return False
+                       f.BeginInvoke(New Action(AddressOf DirectCast(f, FrReindex).BtOk.PerformClick))
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrReindex OrElse App.Messages.Count = 0 Then Return False
+                       f.Close()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Reindex)
+
+        Assert.Empty(App.Messages)
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM information_schema.statistics WHERE table_schema=DATABASE() AND index_name='INDEX_MODIFIER_ID'")))
+    End Sub
+
+    <Fact>
+    Public Sub ReindexOnTheCommandLineCreatesAMissingIndex()
+        App.OpenMain()
+        App.Scalar("ALTER TABLE OCCUR DROP INDEX INDEX_OCCUR_ID")
+        RalmeVio.Main.SetFirstRunCompleted(True)
+        App.WriteConf(ExeFolder(), App.DefaultDatabase)
+        Dim output = TestEnv.RunHost("program", "-REINDEX")
+        File.Delete(Path.Combine(ExeFolder(), "conf.ini"))
+
+        Assert.DoesNotContain("Error", output)
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM information_schema.statistics WHERE table_schema=DATABASE() AND index_name='INDEX_OCCUR_ID'")))
+    End Sub
+
+    <Fact>
+    Public Sub UserAndPasswordOnTheCommandLineLogIn()
+        App.OpenMain()
+        App.WriteConf(ExeFolder(), App.DefaultDatabase)
+        Dim right = TestEnv.RunHost("login", "-USER=demo", "-PWD=demo")
+        Dim wrong = TestEnv.RunHost("login", "-USER=demo", "-PWD=nodemo")
+        File.Delete(Path.Combine(ExeFolder(), "conf.ini"))
+
+        Assert.Contains("LOGIN: True " & App.Scalar("SELECT ID FROM USERS ORDER BY ID LIMIT 1").ToString(), right)
+        Assert.Contains("LOGIN: False", wrong)
+    End Sub
+
 End Class

@@ -264,7 +264,7 @@ Partial Public Class DataStructure
         dv = Nothing
 
         'FIX Copay
-        Dim sv As Integer = SI.DataVersion
+        Dim sv As Integer = GetVersionAsInteger(SI.DataVersion)
         dv = DM.GetData("select C.ID, C.COPAY, I.COPAYDOL from CLAIMS C INNER JOIN INSURDETAILS I on C.IDINSURDET = I.ID WHERE C.IDINSURDET = IDINSURPRI AND C.IDINSUR > 0 AND C.BALANCE > 0 and I.COPAYDOL > 0 and C.COPAY = 0")
         ' The once-only guard prevents adding the insurance copay twice. If the loop stops
         ' partway, a rerun still skips claims already filled, because the query requires COPAY =
