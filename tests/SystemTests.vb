@@ -251,4 +251,34 @@ Public Class SystemTests
         Assert.Contains("LOGIN: False", wrong)
     End Sub
 
+    <Fact>
+    Public Sub NonPaymentAlertsSavesThePatientAlertDays()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_PayAlerts)
+        Dim fr = App.OpenForm(Of FrClaimAlerts)()
+        DirectCast(fr.Controls.Find("TxPatientAlertDays", True).Single(), NumericUpDown).Value = 47
+        fr.Close()
+
+        Assert.Equal(47, CInt(App.Scalar("SELECT NONPAYMENTALERTDAYS FROM SYSINFO")))
+    End Sub
+
+    <Fact>
+    Public Sub InformationSavesThePracticeAndRefusesEmptyFields()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_SysInfo)
+        Dim fr = App.OpenForm(Of FrSysInfoEdit)()
+        fr.TxName.Text = ""
+        fr.BtSave.PerformClick()
+        Assert.Contains("Company Name", App.Messages.Single())
+        fr.TxName.Text = "S13 Practice" : fr.TxContact.Text = "Ann Lee" : fr.TxEmail.Text = "ann@example.org"
+        fr.TxPhone.Value = "(555)123-4567" : fr.TxZip.Text = "10001" : fr.TxCity.Text = "New York"
+        fr.CmState.Value = CInt(App.Scalar("SELECT ID FROM STATES WHERE ID > 0 ORDER BY ID LIMIT 1"))
+        fr.BtSave.PerformClick()
+
+        Assert.True(fr.IsDisposed)
+        Assert.Equal("S13 Practice", CStr(App.Scalar("SELECT NAME FROM SYSINFO")).Trim())
+    End Sub
+
 End Class
