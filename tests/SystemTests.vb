@@ -281,4 +281,29 @@ Public Class SystemTests
         Assert.Equal("S13 Practice", CStr(App.Scalar("SELECT NAME FROM SYSINFO")).Trim())
     End Sub
 
+    <Fact>
+    Public Sub CodesImportAddsTheProcedureCodesOfAFile()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim csv = Path.Combine(Path.GetTempPath(), "s13codes.csv")
+        File.WriteAllLines(csv, {"PROCEDURE CODES", "S13A1|S13 first code", "S13A2|S13 second code", "s13a1|S13 repeated code"})
+        Using fr As New FrProcCodeImport
+            fr.Show()
+            fr.cmImportDataTypes.Value = RalmeVio.Main.CN_IMPORT_PROCEDURE_CODES_1
+            fr.TxFilePath.Text = csv : fr.BtStartImport.Enabled = True
+            fr.BtStartImport.PerformClick()
+            Dim till = Now.AddSeconds(20)
+            While Not fr.LbStatus.Text.EndsWith("code(s) added successfully.") AndAlso Now < till
+                Application.DoEvents()
+            End While
+            Assert.Equal("2 code(s) added successfully.", fr.LbStatus.Text)
+            fr.Close()
+        End Using
+        File.Delete(csv)
+
+        Assert.Empty(App.Messages)
+        Assert.Equal("S13 first code", CStr(App.Scalar("SELECT NAME FROM PROCCODE WHERE CODE='S13A1'")).Trim())
+        Assert.Equal(2L, CLng(App.Scalar("SELECT COUNT(*) FROM PROCCODE WHERE CODE LIKE 'S13A%'")))
+    End Sub
+
 End Class
