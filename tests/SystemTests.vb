@@ -306,4 +306,23 @@ Public Class SystemTests
         Assert.Equal(2L, CLng(App.Scalar("SELECT COUNT(*) FROM PROCCODE WHERE CODE LIKE 'S13A%'")))
     End Sub
 
+    <Fact>
+    Public Sub FixIcdCodesMergesADuplicatedCodeIntoTheLowerId()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.Scalar("DELETE FROM DIAGNOS WHERE CODE='S13D9'")
+        App.Scalar("INSERT INTO DIAGNOS (ID,CODE,NAME,VER,ISUSERDIAG,CSTATUS,INFORMAL,ISINACTIVE,SCUT) VALUES (990001,'S13D9','Dup one',9,1,'C',0,0,''),(990002,'S13D9','Dup two',9,1,'C',0,0,'')")
+        Using fr As New FrDiagnosFix
+            fr.Show()
+            Dim till = Now.AddSeconds(20)
+            While App.Messages.Count = 0 AndAlso Now < till
+                Application.DoEvents()
+            End While
+            fr.Close()
+        End Using
+
+        Assert.Contains("Operation Completed", App.Messages.Single())
+        Assert.Equal("990001", App.Scalar("SELECT GROUP_CONCAT(ID) FROM DIAGNOS WHERE CODE='S13D9'").ToString())
+    End Sub
+
 End Class
