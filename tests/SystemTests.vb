@@ -325,4 +325,33 @@ Public Class SystemTests
         Assert.Equal("990001", App.Scalar("SELECT GROUP_CONCAT(ID) FROM DIAGNOS WHERE CODE='S13D9'").ToString())
     End Sub
 
+    <Fact>
+    Public Sub ArchiveMovesAPaidOldClaimAndRestoreArchiveBringsItBack()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.Scalar("INSERT INTO CLAIMS (ID,IDPATIENT,BALANCE,TOTALCHARG,DOS,ISUB04) VALUES (990101,0,0,50,'2001-02-03',0)")
+        App.Scalar("INSERT INTO TRANSACT (ID,IDCLAIMS,UNITSDAYS) VALUES (990101,990101,1)")
+        Using fr As New FrArchive
+            fr.Show()
+            fr.TxDoS.Value = New Date(2001, 3, 1)
+            fr.BtArchive.PerformClick()
+            Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM CLAIMS WHERE ID=990101")))
+            Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM TRANSACT_ARCHIVE WHERE IDCLAIMS=990101")))
+            App.OnForm(Function(f)
+                           Dim ra = TryCast(f, FrRestoreArchive)
+                           If ra Is Nothing Then Return False
+                           ra.GridClaims.Rows(0).Selected = True
+                           f.BeginInvoke(New Action(AddressOf ra.BtOK.PerformClick))
+                           Return True
+                       End Function)
+            fr.BtRestore.Enabled = True
+            fr.BtRestore.PerformClick()
+            fr.Close()
+        End Using
+
+        Assert.Equal({"Archive process completed", "Data Restore Process Completed"}, App.Messages)
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM CLAIMS WHERE ID=990101")))
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM TRANSACT WHERE IDCLAIMS=990101")))
+    End Sub
+
 End Class

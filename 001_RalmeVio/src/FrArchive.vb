@@ -94,7 +94,7 @@ Public Class FrArchive
                 If CmProvider.Value > 0 Then
                     ' balance = 0 limits the move to fully paid claims with a service date up to
                     ' TxDoS.
-                    GetTableFilter = " and ( c.balance = 0 and c.dos <= " & Main.DtoC(Me.TxDoS.Value) & " and C.IDPROVIDER = " & CmProvider.Value.ToString & " ) "
+                    GetTableFilter = " and ( c.balance = 0 and c.dos <= " & Main.DtoC(Me.TxDoS.Value) & " and C.IDRENDPROV = " & CmProvider.Value.ToString & " ) "
                 Else
                     GetTableFilter = " and ( c.balance = 0 and c.dos <= " & Main.DtoC(Me.TxDoS.Value) & " ) "
                 End If
