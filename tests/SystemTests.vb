@@ -354,4 +354,28 @@ Public Class SystemTests
         Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM TRANSACT WHERE IDCLAIMS=990101")))
     End Sub
 
+    <Fact>
+    Public Sub ImportAddsThePatientsOfAFile()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim txt = Path.Combine(Path.GetTempPath(), "s13patients.txt")
+        File.WriteAllLines(txt, {"PAN|FIRSTNAME|LASTNAME|DOB|SEX|CITY", "S13P1|Ann|Importer|01/02/1970|F|Boston"})
+        Using fr As New FrImport
+            fr.Show()
+            fr.TxFile.Text = txt : fr.RbPatients.Checked = True
+            fr.BtNext.PerformClick()
+            Dim till = Now.AddSeconds(20)
+            While Not fr.BtFinish.Visible AndAlso Now < till
+                Application.DoEvents()
+            End While
+            fr.Close()
+        End Using
+        File.Delete(txt)
+
+        Assert.Empty(App.Messages)
+        Dim id = App.Scalar("SELECT ID FROM PATIENT1 WHERE PAN='S13P1' AND LASTNAME='Importer'").ToString()
+        Assert.Equal("Boston", CStr(App.Scalar("SELECT CITY FROM PATIENT2 WHERE ID=" & id)).Trim())
+        Assert.Equal(New Date(1970, 1, 2), CDate(App.Scalar("SELECT DOB FROM PATIENT2 WHERE ID=" & id)))
+    End Sub
+
 End Class
