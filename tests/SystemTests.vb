@@ -378,4 +378,46 @@ Public Class SystemTests
         Assert.Equal(New Date(1970, 1, 2), CDate(App.Scalar("SELECT DOB FROM PATIENT2 WHERE ID=" & id)))
     End Sub
 
+    <Fact>
+    Public Sub ExportWritesTheSelectedInsuranceColumnsToACsvFile()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.Scalar("INSERT INTO INSUR (ID,CODE,NAME) VALUES (990201,'S13IN','S13 Payer Inc')")
+        Dim dir = Path.Combine(Path.GetTempPath(), "s13export")
+        If Directory.Exists(dir) Then Directory.Delete(dir, True)
+        Directory.CreateDirectory(dir)
+        App.OnForm(Function(f)
+                       Dim ex = TryCast(f, FrExport)
+                       If ex Is Nothing Then Return False
+                       ex.CmExportType.SelectedIndex = 1
+                       For Each rw As DataRow In DirectCast(ex.Grid1.DataSource, DataTable).Rows
+                           If rw("OLDNAME").ToString = "CODE" Then rw("SELECT") = True
+                           If rw("OLDNAME").ToString = "NAME" Then rw("SELECT") = True : rw("NEWNAME") = "PAYER"
+                       Next
+                       f.BeginInvoke(New Action(AddressOf ex.BtOK.PerformClick))
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       ' The folder browser (Mono's dialog form): the user picks the folder.
+                       Dim owner = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                       Dim browser = If(owner Is Nothing, Nothing, TryCast(owner.GetValue(f), FolderBrowserDialog))
+                       If browser Is Nothing Then Return False
+                       browser.SelectedPath = dir
+                       f.DialogResult = DialogResult.OK
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrExport OrElse App.Messages.Count = 0 Then Return False
+                       f.Close()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Export)
+
+        Assert.Contains("exported successfully", App.Messages.Single())
+        Dim lines = File.ReadAllLines(Directory.GetFiles(dir, "MELVENIAExport_Insurances_*.csv").Single())
+        Directory.Delete(dir, True)
+        Assert.Equal("CODE,PAYER", lines(0))
+        Assert.Contains("""S13IN"",""S13 Payer Inc""", lines)
+    End Sub
+
 End Class
