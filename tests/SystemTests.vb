@@ -420,4 +420,23 @@ Public Class SystemTests
         Assert.Contains("""S13IN"",""S13 Payer Inc""", lines)
     End Sub
 
+    <Fact>
+    Public Sub OptionsSaveTheClearinghouseSiteAndTheNextPanAndRefuseABadEhrAddress()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_Options)
+        Dim fr = App.OpenForm(Of FrOptions)()
+        fr.TxWebSite.Text = "https://edi.example.org/s13"
+        fr.TxNextPAN.Value = 5013
+        fr.TxEHRWebsite.Text = "no address"
+        fr.BtSave.PerformClick()
+        Assert.Contains("Invalid Website Address for EHR", App.Messages.Single())
+        fr.TxEHRWebsite.Text = ""
+        fr.BtSave.PerformClick()
+
+        Assert.True(fr.IsDisposed)
+        Assert.Equal("https://edi.example.org/s13", CStr(App.Scalar("SELECT EDIWEBSITE FROM SYSINFO")).Trim())
+        Assert.Equal(5013, CInt(App.Scalar("SELECT P_KEY FROM PAN_KEY")))
+    End Sub
+
 End Class
