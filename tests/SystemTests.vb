@@ -171,4 +171,272 @@ Public Class SystemTests
         Assert.False(EnterpriseLicenseManager.GetCurrentStatus().IsValid)
     End Sub
 
+    Private Shared Function MenuNames(ByVal items As ToolStripItemCollection) As IEnumerable(Of String)
+        Return items.OfType(Of ToolStripMenuItem)().SelectMany(Function(i) {i.Name}.Concat(MenuNames(i.DropDownItems)))
+    End Function
+
+    <Fact>
+    Public Sub UserWithoutTheSuperRightDoesNotGetTheSystemOptionsAfterLogin()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_Users)
+        Dim fr = App.OpenForm(Of FrUsers)()
+        App.OnForm(Function(f)
+                       Dim ed = TryCast(f, FrUserEdit)
+                       If ed Is Nothing Then Return False
+                       ed.TxLastName.Text = "Norights" : ed.TxFirstName.Text = "Sam"
+                       ed.TxLoginId.Text = "s13clerk" : ed.TxPassword.Text = "pw13"
+                       ed.ChSuperUser.Checked = False : ed.ChClaim.Checked = True
+                       f.BeginInvoke(New Action(AddressOf ed.BtSave.PerformClick))
+                       Return True
+                   End Function)
+        fr.BtAdd.PerformClick()
+        fr.Close()
+        Try
+            Assert.True(RalmeVio.Main.SC.Login("S13CLERK", "PW13"))
+            Using mn As New Menu(App.OpenMain(), New MenuStrip, False)
+                Dim names = MenuNames(mn.MnMain.Items).ToList()
+                Assert.Contains("MN" & Menu.Mn_Claim, names)
+                Assert.DoesNotContain("MN" & Menu.Mn_Options, names)
+                Assert.DoesNotContain("MN" & Menu.Mn_Users, names)
+            End Using
+        Finally
+            App.Login("demo", "demo")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReindexFromTheMenuCreatesAMissingIndex()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.Scalar("ALTER TABLE MODIFIER DROP INDEX INDEX_MODIFIER_ID")
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrReindex Then Return False
+                       f.BeginInvoke(New Action(AddressOf DirectCast(f, FrReindex).BtOk.PerformClick))
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrReindex OrElse App.Messages.Count = 0 Then Return False
+                       f.Close()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Reindex)
+
+        Assert.Empty(App.Messages)
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM information_schema.statistics WHERE table_schema=DATABASE() AND index_name='INDEX_MODIFIER_ID'")))
+    End Sub
+
+    <Fact>
+    Public Sub ReindexOnTheCommandLineCreatesAMissingIndex()
+        App.OpenMain()
+        App.Scalar("ALTER TABLE OCCUR DROP INDEX INDEX_OCCUR_ID")
+        RalmeVio.Main.SetFirstRunCompleted(True)
+        App.WriteConf(ExeFolder(), App.DefaultDatabase)
+        Dim output = TestEnv.RunHost("program", "-REINDEX")
+        File.Delete(Path.Combine(ExeFolder(), "conf.ini"))
+
+        Assert.DoesNotContain("Error", output)
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM information_schema.statistics WHERE table_schema=DATABASE() AND index_name='INDEX_OCCUR_ID'")))
+    End Sub
+
+    <Fact>
+    Public Sub UserAndPasswordOnTheCommandLineLogIn()
+        App.OpenMain()
+        App.WriteConf(ExeFolder(), App.DefaultDatabase)
+        Dim right = TestEnv.RunHost("login", "-USER=demo", "-PWD=demo")
+        Dim wrong = TestEnv.RunHost("login", "-USER=demo", "-PWD=nodemo")
+        File.Delete(Path.Combine(ExeFolder(), "conf.ini"))
+
+        Assert.Contains("LOGIN: True " & App.Scalar("SELECT ID FROM USERS ORDER BY ID LIMIT 1").ToString(), right)
+        Assert.Contains("LOGIN: False", wrong)
+    End Sub
+
+    <Fact>
+    Public Sub NonPaymentAlertsSavesThePatientAlertDays()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_PayAlerts)
+        Dim fr = App.OpenForm(Of FrClaimAlerts)()
+        DirectCast(fr.Controls.Find("TxPatientAlertDays", True).Single(), NumericUpDown).Value = 47
+        fr.Close()
+
+        Assert.Equal(47, CInt(App.Scalar("SELECT NONPAYMENTALERTDAYS FROM SYSINFO")))
+    End Sub
+
+    <Fact>
+    Public Sub InformationSavesThePracticeAndRefusesEmptyFields()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_SysInfo)
+        Dim fr = App.OpenForm(Of FrSysInfoEdit)()
+        fr.TxName.Text = ""
+        fr.BtSave.PerformClick()
+        Assert.Contains("Company Name", App.Messages.Single())
+        fr.TxName.Text = "S13 Practice" : fr.TxContact.Text = "Ann Lee" : fr.TxEmail.Text = "ann@example.org"
+        fr.TxPhone.Value = "(555)123-4567" : fr.TxZip.Text = "10001" : fr.TxCity.Text = "New York"
+        fr.CmState.Value = CInt(App.Scalar("SELECT ID FROM STATES WHERE ID > 0 ORDER BY ID LIMIT 1"))
+        fr.BtSave.PerformClick()
+
+        Assert.True(fr.IsDisposed)
+        Assert.Equal("S13 Practice", CStr(App.Scalar("SELECT NAME FROM SYSINFO")).Trim())
+    End Sub
+
+    <Fact>
+    Public Sub CodesImportAddsTheProcedureCodesOfAFile()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim csv = Path.Combine(Path.GetTempPath(), "s13codes.csv")
+        File.WriteAllLines(csv, {"PROCEDURE CODES", "S13A1|S13 first code", "S13A2|S13 second code", "s13a1|S13 repeated code"})
+        Using fr As New FrProcCodeImport
+            fr.Show()
+            fr.cmImportDataTypes.Value = RalmeVio.Main.CN_IMPORT_PROCEDURE_CODES_1
+            fr.TxFilePath.Text = csv : fr.BtStartImport.Enabled = True
+            fr.BtStartImport.PerformClick()
+            Dim till = Now.AddSeconds(20)
+            While Not fr.LbStatus.Text.EndsWith("code(s) added successfully.") AndAlso Now < till
+                Application.DoEvents()
+            End While
+            Assert.Equal("2 code(s) added successfully.", fr.LbStatus.Text)
+            fr.Close()
+        End Using
+        File.Delete(csv)
+
+        Assert.Empty(App.Messages)
+        Assert.Equal("S13 first code", CStr(App.Scalar("SELECT NAME FROM PROCCODE WHERE CODE='S13A1'")).Trim())
+        Assert.Equal(2L, CLng(App.Scalar("SELECT COUNT(*) FROM PROCCODE WHERE CODE LIKE 'S13A%'")))
+    End Sub
+
+    <Fact>
+    Public Sub FixIcdCodesMergesADuplicatedCodeIntoTheLowerId()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.Scalar("DELETE FROM DIAGNOS WHERE CODE='S13D9'")
+        App.Scalar("INSERT INTO DIAGNOS (ID,CODE,NAME,VER,ISUSERDIAG,CSTATUS,INFORMAL,ISINACTIVE,SCUT) VALUES (990001,'S13D9','Dup one',9,1,'C',0,0,''),(990002,'S13D9','Dup two',9,1,'C',0,0,'')")
+        Using fr As New FrDiagnosFix
+            fr.Show()
+            Dim till = Now.AddSeconds(20)
+            While App.Messages.Count = 0 AndAlso Now < till
+                Application.DoEvents()
+            End While
+            fr.Close()
+        End Using
+
+        Assert.Contains("Operation Completed", App.Messages.Single())
+        Assert.Equal("990001", App.Scalar("SELECT GROUP_CONCAT(ID) FROM DIAGNOS WHERE CODE='S13D9'").ToString())
+    End Sub
+
+    <Fact>
+    Public Sub ArchiveMovesAPaidOldClaimAndRestoreArchiveBringsItBack()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.Scalar("INSERT INTO CLAIMS (ID,IDPATIENT,BALANCE,TOTALCHARG,DOS,ISUB04) VALUES (990101,0,0,50,'2001-02-03',0)")
+        App.Scalar("INSERT INTO TRANSACT (ID,IDCLAIMS,UNITSDAYS) VALUES (990101,990101,1)")
+        Using fr As New FrArchive
+            fr.Show()
+            fr.TxDoS.Value = New Date(2001, 3, 1)
+            fr.BtArchive.PerformClick()
+            Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM CLAIMS WHERE ID=990101")))
+            Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM TRANSACT_ARCHIVE WHERE IDCLAIMS=990101")))
+            App.OnForm(Function(f)
+                           Dim ra = TryCast(f, FrRestoreArchive)
+                           If ra Is Nothing Then Return False
+                           ra.GridClaims.Rows(0).Selected = True
+                           f.BeginInvoke(New Action(AddressOf ra.BtOK.PerformClick))
+                           Return True
+                       End Function)
+            fr.BtRestore.Enabled = True
+            fr.BtRestore.PerformClick()
+            fr.Close()
+        End Using
+
+        Assert.Equal({"Archive process completed", "Data Restore Process Completed"}, App.Messages)
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM CLAIMS WHERE ID=990101")))
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM TRANSACT WHERE IDCLAIMS=990101")))
+    End Sub
+
+    <Fact>
+    Public Sub ImportAddsThePatientsOfAFile()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim txt = Path.Combine(Path.GetTempPath(), "s13patients.txt")
+        File.WriteAllLines(txt, {"PAN|FIRSTNAME|LASTNAME|DOB|SEX|CITY", "S13P1|Ann|Importer|01/02/1970|F|Boston"})
+        Using fr As New FrImport
+            fr.Show()
+            fr.TxFile.Text = txt : fr.RbPatients.Checked = True
+            fr.BtNext.PerformClick()
+            Dim till = Now.AddSeconds(20)
+            While Not fr.BtFinish.Visible AndAlso Now < till
+                Application.DoEvents()
+            End While
+            fr.Close()
+        End Using
+        File.Delete(txt)
+
+        Assert.Empty(App.Messages)
+        Dim id = App.Scalar("SELECT ID FROM PATIENT1 WHERE PAN='S13P1' AND LASTNAME='Importer'").ToString()
+        Assert.Equal("Boston", CStr(App.Scalar("SELECT CITY FROM PATIENT2 WHERE ID=" & id)).Trim())
+        Assert.Equal(New Date(1970, 1, 2), CDate(App.Scalar("SELECT DOB FROM PATIENT2 WHERE ID=" & id)))
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheSelectedInsuranceColumnsToACsvFile()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.Scalar("INSERT INTO INSUR (ID,CODE,NAME) VALUES (990201,'S13IN','S13 Payer Inc')")
+        Dim dir = Path.Combine(Path.GetTempPath(), "s13export")
+        If Directory.Exists(dir) Then Directory.Delete(dir, True)
+        Directory.CreateDirectory(dir)
+        App.OnForm(Function(f)
+                       Dim ex = TryCast(f, FrExport)
+                       If ex Is Nothing Then Return False
+                       ex.CmExportType.SelectedIndex = 1
+                       For Each rw As DataRow In DirectCast(ex.Grid1.DataSource, DataTable).Rows
+                           If rw("OLDNAME").ToString = "CODE" Then rw("SELECT") = True
+                           If rw("OLDNAME").ToString = "NAME" Then rw("SELECT") = True : rw("NEWNAME") = "PAYER"
+                       Next
+                       f.BeginInvoke(New Action(AddressOf ex.BtOK.PerformClick))
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       ' The folder browser (Mono's dialog form): the user picks the folder.
+                       Dim owner = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                       Dim browser = If(owner Is Nothing, Nothing, TryCast(owner.GetValue(f), FolderBrowserDialog))
+                       If browser Is Nothing Then Return False
+                       browser.SelectedPath = dir
+                       f.DialogResult = DialogResult.OK
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrExport OrElse App.Messages.Count = 0 Then Return False
+                       f.Close()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Export)
+
+        Assert.Contains("exported successfully", App.Messages.Single())
+        Dim lines = File.ReadAllLines(Directory.GetFiles(dir, "MELVENIAExport_Insurances_*.csv").Single())
+        Directory.Delete(dir, True)
+        Assert.Equal("CODE,PAYER", lines(0))
+        Assert.Contains("""S13IN"",""S13 Payer Inc""", lines)
+    End Sub
+
+    <Fact>
+    Public Sub OptionsSaveTheClearinghouseSiteAndTheNextPanAndRefuseABadEhrAddress()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_Options)
+        Dim fr = App.OpenForm(Of FrOptions)()
+        fr.TxWebSite.Text = "https://edi.example.org/s13"
+        fr.TxNextPAN.Value = 5013
+        fr.TxEHRWebsite.Text = "no address"
+        fr.BtSave.PerformClick()
+        Assert.Contains("Invalid Website Address for EHR", App.Messages.Single())
+        fr.TxEHRWebsite.Text = ""
+        fr.BtSave.PerformClick()
+
+        Assert.True(fr.IsDisposed)
+        Assert.Equal("https://edi.example.org/s13", CStr(App.Scalar("SELECT EDIWEBSITE FROM SYSINFO")).Trim())
+        Assert.Equal(5013, CInt(App.Scalar("SELECT P_KEY FROM PAN_KEY")))
+    End Sub
+
 End Class
