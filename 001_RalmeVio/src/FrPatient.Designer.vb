@@ -184,7 +184,6 @@
         Me.Grid1.ReadOnly = True
         Me.Grid1.Size = New System.Drawing.Size(635, 385)
         Me.Grid1.TabIndex = 0
-        Me.Grid1.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle35, Me.DataGridTableStyle34, Me.DataGridTableStyle33, Me.DataGridTableStyle32, Me.DataGridTableStyle31, Me.DataGridTableStyle30, Me.DataGridTableStyle29, Me.DataGridTableStyle28, Me.DataGridTableStyle27, Me.DataGridTableStyle26, Me.DataGridTableStyle25, Me.DataGridTableStyle24, Me.DataGridTableStyle23, Me.DataGridTableStyle22, Me.DataGridTableStyle21, Me.DataGridTableStyle20, Me.DataGridTableStyle19, Me.DataGridTableStyle18, Me.DataGridTableStyle17, Me.DataGridTableStyle16, Me.DataGridTableStyle15, Me.DataGridTableStyle14, Me.DataGridTableStyle13, Me.DataGridTableStyle12, Me.DataGridTableStyle11, Me.DataGridTableStyle10, Me.DataGridTableStyle9, Me.DataGridTableStyle8, Me.DataGridTableStyle7, Me.DataGridTableStyle6, Me.DataGridTableStyle5, Me.DataGridTableStyle4, Me.DataGridTableStyle3, Me.DataGridTableStyle2, Me.DataGridTableStyle1})
         Me.Grid1.TopRowIndex = -1
         '
         'DataGridTableStyle35

@@ -1,0 +1,153 @@
+Imports RalmeVio
+Imports Xunit
+
+''' <summary>Jobs E1–E15: the set-up lists, opened from the main menu, their add/edit/delete and field checks.</summary>
+Public Class SetupTests
+
+    Private Shared ReadOnly Rnd As New Random()
+
+    ''' <summary>A code no other test uses.</summary>
+    Friend Shared Function NewCode(ByVal prefix As String) As String
+        Return prefix & Rnd.Next(1000, 9999).ToString()
+    End Function
+
+    ''' <summary>Makes the grid row of this id the current, selected one, as a user's click does.</summary>
+    Friend Shared Sub SelectRow(ByVal grid As DataGridView, ByVal id As Integer)
+        For Each r As DataGridViewRow In grid.Rows
+            If CInt(r.Cells(0).Value) = id Then
+                grid.CurrentCell = r.Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+                r.Selected = True
+                Return
+            End If
+        Next
+        Throw New InvalidOperationException("no row " & id)
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action answering Yes to its questions (App closes message boxes with Cancel): the
+    ''' fixture's own timer stands still meanwhile and this one does its work after the Yes clicks.
+    ''' </summary>
+    Friend Shared Sub AnsweringYes(ByVal action As Action)
+        Dim appTimer = CType(GetType(App).GetField("answering", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), Timer)
+        Dim answer = GetType(App).GetMethod("Answer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        Dim yes As New Timer With {.Interval = 100}
+        AddHandler yes.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                     Dim bt = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                                     If f.GetType().Name.Contains("MessageBox") AndAlso bt IsNot Nothing Then App.Messages.Add(f.Text) : bt.PerformClick()
+                                 Next
+                                 answer.Invoke(Nothing, {Nothing, EventArgs.Empty})
+                             End Sub
+        appTimer.Stop() : yes.Start()
+        Try
+            action()
+        Finally
+            yes.Stop() : yes.Dispose() : appTimer.Start()
+        End Try
+    End Sub
+
+    ''' <summary>FrFacilityEdit's Save: the button it builds over the designer's hidden one.</summary>
+    Private Shared Sub SaveFacility(ByVal ed As FrFacilityEdit)
+        CType(ed.Controls.Find("BtModernSave", True)(0), Button).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub FacilityAddEditDelete()
+        App.OpenMain() : App.ClearAnswers()
+        Dim code = NewCode("F")
+        App.ClickMenu(Menu.Mn_Facility)
+        Dim list = App.OpenForm(Of FrFacility)()
+        Try
+            list.BtAdd.PerformClick()
+            Dim ed = App.OpenForm(Of FrFacilityEdit)()
+            ed.TxCode.Text = code : ed.TxFacility.Text = "Clinic " & code
+            SaveFacility(ed)
+            Application.DoEvents()
+            Dim id = CInt(App.Scalar("SELECT ID FROM FACILITY WHERE CODE='" & code & "'"))
+            Assert.True(ed.IsDisposed)
+            Console.WriteLine("DBG rows " & list.GridFacility.Rows.Count & " dv " & CType(list.GridFacility.DataSource, DataView).Count & " db " & CStr(App.Scalar("SELECT COUNT(*) FROM FACILITY")))
+
+            SelectRow(list.GridFacility, id)
+            list.BtEdit.PerformClick()
+            ed = App.OpenForm(Of FrFacilityEdit)()
+            ed.TxFacility.Text = "Renamed " & code
+            SaveFacility(ed)
+            Application.DoEvents()
+            Assert.Equal("Renamed " & code, CStr(App.Scalar("SELECT TRIM(FACILITY) FROM FACILITY WHERE ID=" & id)))
+
+            SelectRow(list.GridFacility, id)
+            AnsweringYes(Sub() list.BtDelete.PerformClick())
+            Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM FACILITY WHERE ID=" & id)))
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ModifierAddEditDeleteThroughItsDialog()
+        App.OpenMain() : App.ClearAnswers()
+        Dim code = NewCode("M").Substring(0, 2)
+        App.Scalar("DELETE FROM MODIFIER WHERE CODE='" & code & "'")
+        App.ClickMenu(Menu.Mn_Modifier)
+        Dim list = App.OpenForm(Of FrModifier)()
+        Try
+            App.OnForm(Function(f)
+                           Dim ed = TryCast(f, FrModifierEdit)
+                           If ed Is Nothing Then Return False
+                           ed.TxCode.Text = code : ed.TxName.Text = "Mod " & code
+                           ed.BtSave.PerformClick()
+                           Return True
+                       End Function)
+            list.BtAdd.PerformClick()
+            Dim id = CInt(App.Scalar("SELECT ID FROM MODIFIER WHERE CODE='" & code & "'"))
+
+            SelectRow(list.Grid1, id)
+            App.OnForm(Function(f)
+                           Dim ed = TryCast(f, FrModifierEdit)
+                           If ed Is Nothing Then Return False
+                           ed.TxName.Text = "Edited " & code
+                           ed.BtSave.PerformClick()
+                           Return True
+                       End Function)
+            list.BtEdit.PerformClick()
+            Assert.Equal("Edited " & code, CStr(App.Scalar("SELECT TRIM(NAME) FROM MODIFIER WHERE ID=" & id)))
+
+            SelectRow(list.Grid1, id)
+            AnsweringYes(Sub() list.BtDelete.PerformClick())
+            Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM MODIFIER WHERE ID=" & id)))
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FacilityEditSavesNothingWithoutACodeAndRefusesATakenOne()
+        App.OpenMain() : App.ClearAnswers()
+        Dim code = NewCode("F")
+        App.ClickMenu(Menu.Mn_Facility)
+        Dim list = App.OpenForm(Of FrFacility)()
+        Try
+            list.BtAdd.PerformClick()
+            Dim ed = App.OpenForm(Of FrFacilityEdit)()
+            ed.TxFacility.Text = "Nameless " & code
+            SaveFacility(ed)
+            Assert.False(ed.IsDisposed)
+            Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM FACILITY WHERE FACILITY='Nameless " & code & "'")))
+
+            ed.TxCode.Text = code
+            SaveFacility(ed)
+            Application.DoEvents()
+            list.BtAdd.PerformClick()
+            ed = App.OpenForm(Of FrFacilityEdit)()
+            ed.TxCode.Text = code : ed.TxFacility.Text = "Twin " & code
+            SaveFacility(ed)
+            Application.DoEvents()
+            Assert.Contains(App.Messages, Function(m) m.Contains("Code " & code & " already exist"))
+            Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM FACILITY WHERE CODE='" & code & "'")))
+            ed.Close()
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+End Class
