@@ -6,6 +6,14 @@ Public Class SetupTests
 
     Private Shared ReadOnly Rnd As New Random()
 
+    ''' <summary>
+    ''' Mono's MdiWindowManager throws once a closed MDI child is disposed (its MdiParent is gone); with no
+    ''' ThreadException handler Mono then ends the whole program, as Windows' "Continue" would not.
+    ''' </summary>
+    Shared Sub New()
+        AddHandler Application.ThreadException, Sub(s, e) If Not e.Exception.StackTrace.Contains("MdiWindowManager.FormClosed") Then App.Messages.Add(e.Exception.ToString())
+    End Sub
+
     ''' <summary>A code no other test uses.</summary>
     Friend Shared Function NewCode(ByVal prefix As String) As String
         Return prefix & Rnd.Next(1000, 9999).ToString()
@@ -65,7 +73,6 @@ Public Class SetupTests
             Application.DoEvents()
             Dim id = CInt(App.Scalar("SELECT ID FROM FACILITY WHERE CODE='" & code & "'"))
             Assert.True(ed.IsDisposed)
-            Console.WriteLine("DBG rows " & list.GridFacility.Rows.Count & " dv " & CType(list.GridFacility.DataSource, DataView).Count & " db " & CStr(App.Scalar("SELECT COUNT(*) FROM FACILITY")))
 
             SelectRow(list.GridFacility, id)
             list.BtEdit.PerformClick()
