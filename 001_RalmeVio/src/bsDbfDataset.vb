@@ -388,8 +388,8 @@ Public Class bsDbfDataset
         End If
     End Function
     Public Function ValueIsNotUnique(ByVal FieldName As String, ByVal Value As String, ByVal CurId As Integer) As Boolean
-        Dim lnCount As Integer = DM.GetDataCount(String.Format("SELECT count(*) from {0} where {1} = '{2}'", TableName, FieldName, Value.Replace("'", "''")))
-        Return False
+        Dim lnCount As Integer = DM.GetDataCount(String.Format("SELECT count(*) from {0} where {1} = '{2}' and ID <> {3}", TableName, FieldName, Value.Replace("'", "''"), CurId))
+        Return lnCount > 0
     End Function
     Public Function NewColumnText(ByVal lcField As String, ByVal lcCaption As String) As bsReadOnlyColumn
         Dim col As New bsReadOnlyColumn
