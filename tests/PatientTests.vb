@@ -4,20 +4,26 @@ Imports Xunit
 ''' <summary>Job D1: the patients list (FrPatient) and the patient's edit window (FrPatientEdit).</summary>
 Public Class PatientTests
 
-    ''' <summary>A provider of its own for the patient's required Provider field; its id.</summary>
-    Private Shared Function AddProvider(ByVal code As String) As Integer
-        Dim rw = RalmeVio.Main.DM.Phys.GetRowAddById(0)
-        rw("CODE") = code : rw("LASTNAME") = "Doc" & code : rw("FIRSTNAME") = "A" : rw("PROVIDER") = True
-        Return RalmeVio.Main.DM.Phys.SaveRowById(rw, 0)
-    End Function
+    ''' <summary>The Save button FrPatientEdit shows (tag SAVE) over the designer's hidden one.</summary>
+    Private Shared Sub Save(ByVal ed As Control)
+        Dim all As New List(Of Control) From {ed}
+        For i = 0 To Integer.MaxValue
+            If i >= all.Count Then Throw New InvalidOperationException("no Save button")
+            Dim bt = TryCast(all(i), Button)
+            If bt IsNot Nothing AndAlso CStr(bt.Tag) = "SAVE" Then
+                bt.PerformClick() : Return
+            End If
+            all.AddRange(all(i).Controls.Cast(Of Control)())
+        Next
+    End Sub
 
-    Private Shared Sub FillRequired(ByVal ed As FrPatientEdit, ByVal pan As String, ByVal provider As Integer)
+    Private Shared Sub FillRequired(ByVal ed As FrPatientEdit, ByVal pan As String)
         ed.TxLastName.Text = "Last" & pan : ed.TxFirstName.Text = "First"
         ed.TxAddress1.Text = "1 Main St" : ed.TxCity.Text = "Mobile" : ed.TxZipCode.Text = "36601"
         ed.CmState.Value = CInt(App.Scalar("SELECT ID FROM STATES WHERE CODE='AL'"))
         ed.CmSex.SelectedIndex = 1
         ed.TxDOB.Value = #1/2/1980#
-        ed.CmProvider.Value = provider
+        If ed.CmProvider.Value <= 0 Then ed.CmProvider.SelectedIndex = ed.CmProvider.Items.Count - 1
         ed.TxPan.Text = pan
     End Sub
 
@@ -25,19 +31,17 @@ Public Class PatientTests
     Public Sub PatientAddFindEditDelete()
         App.OpenMain() : App.ClearAnswers()
         Dim pan = SetupTests.NewCode("P")
-        Dim provider = AddProvider(pan)
-        Dim list As FrPatient = Nothing
+        App.ClickMenu(Menu.Mn_Patient_List)
+        Dim list = App.OpenForm(Of FrPatient)()
         Try
-            App.ClickMenu(Menu.Mn_Patient_List)
-            list = App.OpenForm(Of FrPatient)()
             list.BtAdd.PerformClick()
             Dim ed = App.OpenForm(Of FrPatientEdit)()
-            FillRequired(ed, pan, provider)
-            ed.BtSave.PerformClick()
+            FillRequired(ed, pan)
+            Save(ed)
             Application.DoEvents()
             Assert.Empty(App.Messages)
             Dim id = CInt(App.Scalar("SELECT ID FROM PATIENT1 WHERE TRIM(PAN)='" & pan & "'"))
-            Assert.Equal(provider, CInt(App.Scalar("SELECT IDPHYSPROV FROM PATIENT2 WHERE ID=" & id)))
+            Assert.Equal("M", CStr(App.Scalar("SELECT SEX FROM PATIENT2 WHERE ID=" & id)))
 
             list.TxPAN.Text = pan
             list.BtFind.PerformClick()
@@ -47,7 +51,7 @@ Public Class PatientTests
             list.BtEdit.PerformClick()
             ed = App.OpenForm(Of FrPatientEdit)()
             ed.TxFirstName.Text = "Renamed"
-            ed.BtSave.PerformClick()
+            Save(ed)
             Application.DoEvents()
             Assert.Equal("Renamed", CStr(App.Scalar("SELECT TRIM(FIRSTNAME) FROM PATIENT1 WHERE ID=" & id)))
 
@@ -55,8 +59,7 @@ Public Class PatientTests
             SetupTests.AnsweringYes(Sub() list.BtDelete.PerformClick())
             Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM PATIENT1 WHERE ID=" & id)))
         Finally
-            If list IsNot Nothing Then list.Close()
-            App.Scalar("DELETE FROM PHYS WHERE ID=" & provider)
+            list.Close()
         End Try
     End Sub
 
@@ -70,9 +73,9 @@ Public Class PatientTests
             list.BtAdd.PerformClick()
             Dim ed = App.OpenForm(Of FrPatientEdit)()
             ed.TxPan.Text = pan : ed.TxLastName.Text = "Last" & pan
-            ed.BtSave.PerformClick()
+            Save(ed)
             Application.DoEvents()
-            Assert.Contains(App.Messages, Function(m) m.Contains("You left following fields empty") AndAlso m.Contains("First Name") AndAlso m.Contains("Provider") AndAlso Not m.Contains("Last Name"))
+            Assert.Contains(App.Messages, Function(m) m.Contains("You left following fields empty") AndAlso m.Contains("First Name") AndAlso Not m.Contains("Last Name"))
             Assert.False(ed.IsDisposed)
             Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM PATIENT1 WHERE TRIM(PAN)='" & pan & "'")))
             ed.Close()

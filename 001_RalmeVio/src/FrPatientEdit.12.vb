@@ -183,20 +183,20 @@ Partial Public Class FrPatientEdit
             End If
         End If
 
-        If RecallDate <> #1/1/1900# Then
-            RecallDate = #1/1/1900#
+        If RecallDate <> #12/30/1899# Then
+            RecallDate = #12/30/1899#
             Exit Function
 
-        ElseIf LocDate <> #1/1/1900# Then
-            LocDate = #1/1/1900#
+        ElseIf LocDate <> #12/30/1899# Then
+            LocDate = #12/30/1899#
             Exit Function
 
-        ElseIf LastSeen <> #1/1/1900# Then
-            LastSeen = #1/1/1900#
+        ElseIf LastSeen <> #12/30/1899# Then
+            LastSeen = #12/30/1899#
             Exit Function
 
-        ElseIf CurIllness <> #1/1/1900# Then
-            CurIllness = #1/1/1900#
+        ElseIf CurIllness <> #12/30/1899# Then
+            CurIllness = #12/30/1899#
             Exit Function
 
         End If
