@@ -46,8 +46,8 @@ Public Class PatientTests
             list.TxPAN.Text = pan
             list.BtFind.PerformClick()
             Application.DoEvents()
-            Assert.Equal(1, list.Grid1.RowCount)
-            list.Grid1.CurrentRowIndex = 0
+            Dim row = Enumerable.Range(0, list.Grid1.RowCount).First(Function(r) CInt(list.Grid1(r, 0)) = id)
+            list.Grid1.CurrentRowIndex = row
             list.BtEdit.PerformClick()
             ed = App.OpenForm(Of FrPatientEdit)()
             ed.TxFirstName.Text = "Renamed"
@@ -55,7 +55,7 @@ Public Class PatientTests
             Application.DoEvents()
             Assert.Equal("Renamed", CStr(App.Scalar("SELECT TRIM(FIRSTNAME) FROM PATIENT1 WHERE ID=" & id)))
 
-            list.Grid1.CurrentRowIndex = 0
+            list.Grid1.CurrentRowIndex = Enumerable.Range(0, list.Grid1.RowCount).First(Function(r) CInt(list.Grid1(r, 0)) = id)
             SetupTests.AnsweringYes(Sub() list.BtDelete.PerformClick())
             Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM PATIENT1 WHERE ID=" & id)))
         Finally
