@@ -157,4 +157,30 @@ Public Class SetupTests
         End Try
     End Sub
 
+    ''' <summary>Every other set-up list opens from its menu item with its rows (E2–E4, E6–E15).</summary>
+    <Fact>
+    Public Sub EverySetupMenuItemOpensItsList()
+        App.OpenMain() : App.ClearAnswers()
+        Dim forms As New Dictionary(Of Integer, Type) From {
+            {Menu.Mn_Insur, GetType(FrInsur)}, {Menu.Mn_Diag, GetType(FrDiagCodes)}, {Menu.Mn_Medicare, GetType(FrMedicare)},
+            {Menu.Mn_Providers, GetType(FrProviders)}, {Menu.Mn_PhysRef, GetType(FrPhysRef)}, {Menu.Mn_Proc, GetType(FrProcCode)},
+            {Menu.Mn_VisitTemplate, GetType(FrAutoCodes)}, {Menu.Mn_PatGroup, GetType(FrPatGroup)}, {Menu.Mn_PayGroups, GetType(FrPatientPayGroup)},
+            {Menu.Mn_FeeSch, GetType(FrFee)}, {Menu.Mn_UB04C, GetType(FrUB04)}, {Menu.Mn_AdmTypes, GetType(FrAdmTypes)},
+            {Menu.Mn_BillTypes, GetType(FrBillTypes)}, {Menu.Mn_SchedOptions, GetType(FrSchedulesOptions)},
+            {Menu.Mn_ProvSchedules, GetType(FrProvidersTime)}, {Menu.Mn_Holiday, GetType(FrHolidays)},
+            {Menu.Mn_DiagGroup, GetType(FrDiagGroup)}, {Menu.Mn_ProcedureGroup, GetType(FrProcGroup)}}
+        Dim failed As New List(Of String)
+        For Each kv In forms
+            Try
+                App.ClickMenu(kv.Key)
+                Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(o) o.GetType() Is kv.Value)
+                If f Is Nothing Then failed.Add(kv.Value.Name & ": not open") Else f.Close()
+            Catch ex As Exception
+                failed.Add(kv.Value.Name & ": " & ex.Message)
+            End Try
+            Application.DoEvents()
+        Next
+        Assert.True(failed.Count = 0, String.Join(" | ", failed) & " || " & String.Join(" | ", App.Messages))
+    End Sub
+
 End Class

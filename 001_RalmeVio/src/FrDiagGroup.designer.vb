@@ -88,7 +88,6 @@ Partial Class FrDiagGroup
         Me.Grid1.ReadOnly = True
         Me.Grid1.Size = New System.Drawing.Size(527, 436)
         Me.Grid1.TabIndex = 4
-        Me.Grid1.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle9, Me.DataGridTableStyle8, Me.DataGridTableStyle7, Me.DataGridTableStyle6, Me.DataGridTableStyle5, Me.DataGridTableStyle4, Me.DataGridTableStyle3, Me.DataGridTableStyle2, Me.DataGridTableStyle1})
         Me.Grid1.TopRowIndex = -1
         '
         'DataGridTableStyle9

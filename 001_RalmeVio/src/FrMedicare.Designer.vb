@@ -121,7 +121,6 @@ Partial Class FrMedicare
     Me.Grid1.ReadOnly = True
     Me.Grid1.Size = New System.Drawing.Size(500, 225)
     Me.Grid1.TabIndex = 0
-    Me.Grid1.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle2, Me.DataGridTableStyle1})
     Me.Grid1.TopRowIndex = -1
     '
     'DataGridTableStyle2

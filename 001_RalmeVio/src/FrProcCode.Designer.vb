@@ -164,7 +164,6 @@ Partial Class FrProcCode
         Me.Grid1.ReadOnly = True
         Me.Grid1.Size = New System.Drawing.Size(604, 280)
         Me.Grid1.TabIndex = 0
-        Me.Grid1.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle15, Me.DataGridTableStyle14, Me.DataGridTableStyle13, Me.DataGridTableStyle12, Me.DataGridTableStyle11, Me.DataGridTableStyle10, Me.DataGridTableStyle9, Me.DataGridTableStyle8, Me.DataGridTableStyle7, Me.DataGridTableStyle6, Me.DataGridTableStyle5, Me.DataGridTableStyle4, Me.DataGridTableStyle3, Me.DataGridTableStyle2, Me.DataGridTableStyle1})
         Me.Grid1.TopRowIndex = -1
         '
         'DataGridTableStyle15

@@ -114,7 +114,6 @@ Partial Class FrProcGroup
         Me.Grid1.ReadOnly = True
         Me.Grid1.Size = New System.Drawing.Size(527, 436)
         Me.Grid1.TabIndex = 12
-        Me.Grid1.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle3, Me.DataGridTableStyle2, Me.DataGridTableStyle1})
         Me.Grid1.TopRowIndex = -1
         '
         'DataGridTableStyle3

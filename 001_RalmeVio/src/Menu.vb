@@ -80,6 +80,8 @@ Class Menu : Implements IDisposable
                 Add1Item(Mn_VisitTemplate, "&Visit Templates", Nothing, Main.IC.MnCode)
                 Add1Item(Mn_PatGroup, "Patient Groups", Nothing, Main.IC.MnCode)
                 Add1Item(Mn_PayGroups, "Patient Pay Groups", Nothing, Main.IC.MnCode)
+                Add1Item(Mn_DiagGroup, "Dia&gnosis Groups", Nothing, Main.IC.MnCode)
+                Add1Item(Mn_ProcedureGroup, "Procedure G&roups", Nothing, Main.IC.MnCode)
                 ' Fee Schedules depends on the anesthesia-minutes licence, not a fee licence.
                 If Main.LC_AnesthesiaMinutes Then
                     Add1Item(Mn_FeeSch, "F&ee Schedules", Nothing, Main.IC.MnCode)

@@ -532,7 +532,7 @@ Public Class bsGrid
             Me.SelectedRowsIndex.Add(0)
         End If
 
-        Me.DataSource = "" ' empty data, but save other table properties
+        Me.DataSource = Nothing ' empty data, but save other table properties (Mono binds no string)
         Me.Columns.Clear()
 
     End Sub
