@@ -1045,7 +1045,8 @@ Public Class bsDataGrid : Inherits DataGrid
     ''' the select column, and row 0 is highlighted. This needs at least two columns.
     ''' </summary>
     Private Sub Grid_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
-        If Me.IsNotCurrentCell Then
+        ' Mono refuses a CurrentCell before the handle exists: the cell is set when the grid shows.
+        If Me.IsNotCurrentCell AndAlso Me.IsHandleCreated Then
             Me.IsNotCurrentCell = False
 
             If Me.CurrentRowIndex >= 0 Then
