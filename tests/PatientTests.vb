@@ -1,0 +1,87 @@
+Imports RalmeVio
+Imports Xunit
+
+''' <summary>Job D1: the patients list (FrPatient) and the patient's edit window (FrPatientEdit).</summary>
+Public Class PatientTests
+
+    ''' <summary>The Save button FrPatientEdit shows (tag SAVE) over the designer's hidden one.</summary>
+    Private Shared Sub Save(ByVal ed As Control)
+        Dim all As New List(Of Control) From {ed}
+        For i = 0 To Integer.MaxValue
+            If i >= all.Count Then Throw New InvalidOperationException("no Save button")
+            Dim bt = TryCast(all(i), Button)
+            If bt IsNot Nothing AndAlso CStr(bt.Tag) = "SAVE" Then
+                bt.PerformClick() : Return
+            End If
+            all.AddRange(all(i).Controls.Cast(Of Control)())
+        Next
+    End Sub
+
+    Private Shared Sub FillRequired(ByVal ed As FrPatientEdit, ByVal pan As String)
+        ed.TxLastName.Text = "Last" & pan : ed.TxFirstName.Text = "First"
+        ed.TxAddress1.Text = "1 Main St" : ed.TxCity.Text = "Mobile" : ed.TxZipCode.Text = "36601"
+        ed.CmState.Value = CInt(App.Scalar("SELECT ID FROM STATES WHERE CODE='AL'"))
+        ed.CmSex.SelectedIndex = 1
+        ed.TxDOB.Value = #1/2/1980#
+        If ed.CmProvider.Value <= 0 Then ed.CmProvider.SelectedIndex = ed.CmProvider.Items.Count - 1
+        ed.TxPan.Text = pan
+    End Sub
+
+    <Fact>
+    Public Sub PatientAddFindEditDelete()
+        App.OpenMain() : App.ClearAnswers()
+        Dim pan = SetupTests.NewCode("P")
+        App.ClickMenu(Menu.Mn_Patient_List)
+        Dim list = App.OpenForm(Of FrPatient)()
+        Try
+            list.BtAdd.PerformClick()
+            Dim ed = App.OpenForm(Of FrPatientEdit)()
+            FillRequired(ed, pan)
+            Save(ed)
+            Application.DoEvents()
+            Assert.Empty(App.Messages)
+            Dim id = CInt(App.Scalar("SELECT ID FROM PATIENT1 WHERE TRIM(PAN)='" & pan & "'"))
+            Assert.Equal("M", CStr(App.Scalar("SELECT SEX FROM PATIENT2 WHERE ID=" & id)))
+
+            list.TxPAN.Text = pan
+            list.BtFind.PerformClick()
+            Application.DoEvents()
+            Dim row = Enumerable.Range(0, list.Grid1.RowCount).First(Function(r) CInt(list.Grid1(r, 0)) = id)
+            list.Grid1.CurrentRowIndex = row
+            list.BtEdit.PerformClick()
+            ed = App.OpenForm(Of FrPatientEdit)()
+            ed.TxFirstName.Text = "Renamed"
+            Save(ed)
+            Application.DoEvents()
+            Assert.Equal("Renamed", CStr(App.Scalar("SELECT TRIM(FIRSTNAME) FROM PATIENT1 WHERE ID=" & id)))
+
+            list.Grid1.CurrentRowIndex = Enumerable.Range(0, list.Grid1.RowCount).First(Function(r) CInt(list.Grid1(r, 0)) = id)
+            SetupTests.AnsweringYes(Sub() list.BtDelete.PerformClick())
+            Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM PATIENT1 WHERE ID=" & id)))
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PatientEditNamesTheEmptyRequiredFieldsAndSavesNothing()
+        App.OpenMain() : App.ClearAnswers()
+        Dim pan = SetupTests.NewCode("P")
+        App.ClickMenu(Menu.Mn_Patient_List)
+        Dim list = App.OpenForm(Of FrPatient)()
+        Try
+            list.BtAdd.PerformClick()
+            Dim ed = App.OpenForm(Of FrPatientEdit)()
+            ed.TxPan.Text = pan : ed.TxLastName.Text = "Last" & pan
+            Save(ed)
+            Application.DoEvents()
+            Assert.Contains(App.Messages, Function(m) m.Contains("You left following fields empty") AndAlso m.Contains("First Name") AndAlso Not m.Contains("Last Name"))
+            Assert.False(ed.IsDisposed)
+            Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM PATIENT1 WHERE TRIM(PAN)='" & pan & "'")))
+            ed.Close()
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+End Class
