@@ -17,13 +17,15 @@ Public Class PatientTests
         Next
     End Sub
 
+    Private Shared ReadOnly Provider As Integer = SetupTests.AddProvider(SetupTests.NewCode("D"))
+
     Private Shared Sub FillRequired(ByVal ed As FrPatientEdit, ByVal pan As String)
         ed.TxLastName.Text = "Last" & pan : ed.TxFirstName.Text = "First"
         ed.TxAddress1.Text = "1 Main St" : ed.TxCity.Text = "Mobile" : ed.TxZipCode.Text = "36601"
         ed.CmState.Value = CInt(App.Scalar("SELECT ID FROM STATES WHERE CODE='AL'"))
         ed.CmSex.SelectedIndex = 1
         ed.TxDOB.Value = #1/2/1980#
-        If ed.CmProvider.Value <= 0 Then ed.CmProvider.SelectedIndex = ed.CmProvider.Items.Count - 1
+        If ed.CmProvider.Value <= 0 Then ed.CmProvider.Value = Provider
         ed.TxPan.Text = pan
     End Sub
 

@@ -46,9 +46,58 @@ Public Class SetupTests
         End Try
     End Sub
 
-    ''' <summary>FrFacilityEdit's Save: the button it builds over the designer's hidden one.</summary>
-    Private Shared Sub SaveFacility(ByVal ed As FrFacilityEdit)
-        CType(ed.Controls.Find("BtModernSave", True)(0), Button).PerformClick()
+    ''' <summary>Clicks the form's visible button of this caption (several forms show their own over the designer's hidden ones).</summary>
+    Friend Shared Sub ClickButton(ByVal f As Control, Optional ByVal caption As String = "Save")
+        Dim all As New List(Of Control) From {f}
+        For i = 0 To Integer.MaxValue
+            If i >= all.Count Then Throw New InvalidOperationException("no " & caption & " button on " & f.Name)
+            Dim bt = TryCast(all(i), Button)
+            If bt IsNot Nothing AndAlso bt.Visible AndAlso bt.Text.Replace("&", "").Trim = caption Then bt.PerformClick() : Return
+            all.AddRange(all(i).Controls.Cast(Of Control)())
+        Next
+    End Sub
+
+    ''' <summary>The next modal T gets its fields from fill, then Save; one that stays open is noted in Messages and closed.</summary>
+    Friend Shared Sub OnDialog(Of T As Form)(ByVal fill As Action(Of T), Optional ByVal caption As String = "Save")
+        App.OnForm(Function(f)
+                       Dim ed = TryCast(f, T)
+                       If ed Is Nothing Then Return False
+                       Try
+                           fill(ed) : ClickButton(ed, caption)
+                       Catch ex As Exception
+                           App.Messages.Add(ex.ToString())
+                       Finally
+                           If ed.DialogResult = DialogResult.None Then App.Messages.Add(f.Name & " stayed open") : ed.Close()
+                       End Try
+                       Return True
+                   End Function)
+    End Sub
+
+    ''' <summary>A new provider through Set Up / Providers (E6), the Code given; returns its PHYS id.</summary>
+    Friend Shared Function AddProvider(ByVal code As String) As Integer
+        App.OpenMain()
+        App.ClickMenu(Menu.Mn_Providers)
+        Dim list = App.OpenForm(Of FrProviders)()
+        Try
+            OnDialog(Of FrProviderEdit)(Sub(ed)
+                                            ed.TxCode.Text = code : ed.TxLastName.Text = "Doc" & code : ed.TxFirstName.Text = "Ann"
+                                            ed.TxAddress1.Text = "2 Oak St" : ed.TxZip.Text = "36601" : ed.TxCity.Text = "Mobile"
+                                            ed.CmStates.Value = CInt(App.Scalar("SELECT ID FROM STATES WHERE CODE='AL'"))
+                                        End Sub)
+            list.BtAdd.PerformClick()
+            Return CInt(App.Scalar("SELECT ID FROM PHYS WHERE TRIM(CODE)='" & code & "'"))
+        Finally
+            list.Close()
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub ProviderAddShowsInItsList()
+        App.OpenMain() : App.ClearAnswers()
+        Dim code = NewCode("D")
+        Dim id = AddProvider(code)
+        Assert.Equal("Doc" & code, CStr(App.Scalar("SELECT TRIM(LASTNAME) FROM PHYS WHERE ID=" & id)))
+        Assert.Empty(App.Messages)
     End Sub
 
     <Fact>
@@ -61,7 +110,7 @@ Public Class SetupTests
             list.BtAdd.PerformClick()
             Dim ed = App.OpenForm(Of FrFacilityEdit)()
             ed.TxCode.Text = code : ed.TxFacility.Text = "Clinic " & code
-            SaveFacility(ed)
+            ClickButton(ed)
             Application.DoEvents()
             Dim id = CInt(App.Scalar("SELECT ID FROM FACILITY WHERE CODE='" & code & "'"))
             Assert.True(ed.IsDisposed)
@@ -70,7 +119,7 @@ Public Class SetupTests
             list.BtEdit.PerformClick()
             ed = App.OpenForm(Of FrFacilityEdit)()
             ed.TxFacility.Text = "Renamed " & code
-            SaveFacility(ed)
+            ClickButton(ed)
             Application.DoEvents()
             Assert.Equal("Renamed " & code, CStr(App.Scalar("SELECT TRIM(FACILITY) FROM FACILITY WHERE ID=" & id)))
 
@@ -129,17 +178,17 @@ Public Class SetupTests
             list.BtAdd.PerformClick()
             Dim ed = App.OpenForm(Of FrFacilityEdit)()
             ed.TxFacility.Text = "Nameless " & code
-            SaveFacility(ed)
+            ClickButton(ed)
             Assert.False(ed.IsDisposed)
             Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM FACILITY WHERE FACILITY='Nameless " & code & "'")))
 
             ed.TxCode.Text = code
-            SaveFacility(ed)
+            ClickButton(ed)
             Application.DoEvents()
             list.BtAdd.PerformClick()
             ed = App.OpenForm(Of FrFacilityEdit)()
             ed.TxCode.Text = code : ed.TxFacility.Text = "Twin " & code
-            SaveFacility(ed)
+            ClickButton(ed)
             Application.DoEvents()
             Assert.Contains(App.Messages, Function(m) m.Contains("Code " & code & " already exist"))
             Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM FACILITY WHERE CODE='" & code & "'")))

@@ -1067,6 +1067,11 @@ Public Class bsDataGrid : Inherits DataGrid
         If Me.ListManager IsNot Nothing Then MyBase.OnLeave(e)
     End Sub
 
+    ' Mono's DataGrid.OnEnter starts an edit in the cell bounds of row 0, which an empty read-only list lacks.
+    Protected Overrides Sub OnEnter(ByVal e As System.EventArgs)
+        If Me.ListManager Is Nothing OrElse Me.ListManager.Count > 0 Then MyBase.OnEnter(e)
+    End Sub
+
     Protected Overrides Sub OnKeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.Shift Then
             Me.IsPressedShift = True
