@@ -100,6 +100,37 @@ Public Class SetupTests
         Assert.Empty(App.Messages)
     End Sub
 
+    ''' <summary>E10, E11, E13: patient groups, pay groups, admission and billing types each add a row through their own dialog.</summary>
+    <Fact>
+    Public Sub CodeListsAddTheirRowThroughTheirDialog()
+        App.OpenMain() : App.ClearAnswers()
+        Dim lists As New List(Of Tuple(Of Integer, Type, Type, String)) From {
+            Tuple.Create(Menu.Mn_PatGroup, GetType(FrPatGroup), GetType(FrPatGroupEdit), "PATGROUP"),
+            Tuple.Create(Menu.Mn_PayGroups, GetType(FrPatientPayGroup), GetType(FrPatientPayGroupEdit), "PATPAYGRP"),
+            Tuple.Create(Menu.Mn_AdmTypes, GetType(FrAdmTypes), GetType(FrAdmTypesEdit), "ADMTYPES"),
+            Tuple.Create(Menu.Mn_BillTypes, GetType(FrBillTypes), GetType(FrBillTypesEdit), "BILLTYPES")}
+        Dim failed As New List(Of String)
+        For Each l In lists
+            Dim code = NewCode("G").Substring(0, 4)
+            App.ClickMenu(l.Item1)
+            Dim list = Application.OpenForms.Cast(Of Form)().First(Function(o) o.GetType() Is l.Item2)
+            Try
+                App.OnForm(Function(f)
+                               If f.GetType() IsNot l.Item3 Then Return False
+                               f.Controls.Find("TxCode", True)(0).Text = code : f.Controls.Find("TxName", True)(0).Text = "Group " & code
+                               ClickButton(f)
+                               If f.DialogResult = DialogResult.None Then failed.Add(l.Item3.Name & " stayed open") : f.Close()
+                               Return True
+                           End Function)
+                ClickButton(list, "Add")
+                If CLng(App.Scalar("SELECT COUNT(*) FROM " & l.Item4 & " WHERE TRIM(CODE)='" & code & "' AND TRIM(NAME)='Group " & code & "'")) <> 1 Then failed.Add(l.Item4 & " has no row")
+            Finally
+                list.Close()
+            End Try
+        Next
+        Assert.True(failed.Count = 0, String.Join(" | ", failed) & " || " & String.Join(" | ", App.Messages))
+    End Sub
+
     <Fact>
     Public Sub FacilityAddEditDelete()
         App.OpenMain() : App.ClearAnswers()
