@@ -132,6 +132,66 @@ Public Class SetupTests
     End Sub
 
     <Fact>
+    Public Sub InsuranceAddThroughItsDialog()
+        App.OpenMain() : App.ClearAnswers()
+        Dim code = NewCode("I")
+        App.ClickMenu(Menu.Mn_Insur)
+        Dim list = App.OpenForm(Of FrInsur)()
+        Try
+            OnDialog(Of FrInsurEdit)(Sub(ed)
+                                         ed.TxCode.Text = code : ed.TxName.Text = "Payer " & code
+                                         ed.CmBillType.SelectedIndex = ed.CmBillType.Items.Cast(Of Object)().ToList().FindIndex(Function(i) ed.CmBillType.GetItemText(i).Trim.ToUpper = "PAPER")
+                                     End Sub)
+            list.BtAdd.PerformClick()
+            Assert.Equal("Payer " & code, CStr(App.Scalar("SELECT TRIM(NAME) FROM INSUR WHERE TRIM(CODE)='" & code & "'")))
+            Assert.Empty(App.Messages)
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DiagnosisCodeAddRefusesATakenCode()
+        App.OpenMain() : App.ClearAnswers()
+        Dim code = NewCode("Z") & ".1"
+        App.ClickMenu(Menu.Mn_Diag)
+        Dim list = App.OpenForm(Of FrDiagCodes)()
+        Try
+            For Each name In {"First", "Second"}
+                list.BtAdd.PerformClick()
+                Dim ed = App.OpenForm(Of FrDiagCodeEdit)()
+                ed.TxCode.Text = code : ed.TxName.Text = name & " " & code
+                ClickButton(ed)
+                Application.DoEvents()
+                If Not ed.IsDisposed Then ed.Close()
+            Next
+            Assert.Equal("First " & code, CStr(App.Scalar("SELECT TRIM(NAME) FROM DIAGNOS WHERE TRIM(CODE)='" & code & "'")))
+            Assert.Contains(App.Messages, Function(m) m.Contains("Code " & code & "  already exist"))
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OtherProviderAddThroughItsDialog()
+        App.OpenMain() : App.ClearAnswers()
+        Dim code = NewCode("R")
+        App.ClickMenu(Menu.Mn_PhysRef)
+        Dim list = App.OpenForm(Of FrPhysRef)()
+        Try
+            OnDialog(Of FrPhysRefEdit)(Sub(ed)
+                                           ed.TxCode.Text = code : ed.TxLastName.Text = "Ref" & code : ed.TxFirstName.Text = "Bo"
+                                           ed.TxProvNPI.Text = "1234567893"
+                                       End Sub)
+            list.BtAdd.PerformClick()
+            Assert.True(CBool(App.Scalar("SELECT PROVREF FROM PHYS WHERE TRIM(CODE)='" & code & "' AND TRIM(LASTNAME)='Ref" & code & "'")))
+            Assert.Empty(App.Messages)
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FacilityAddEditDelete()
         App.OpenMain() : App.ClearAnswers()
         Dim code = NewCode("F")
