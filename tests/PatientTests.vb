@@ -66,6 +66,38 @@ Public Class PatientTests
     End Sub
 
     <Fact>
+    Public Sub PatientSavesItsInsuranceNotesAndRecall()
+        App.OpenMain() : App.ClearAnswers()
+        Dim pan = SetupTests.NewCode("P")
+        Dim insur = SetupTests.AddInsurance(SetupTests.NewCode("I"))
+        App.ClickMenu(Menu.Mn_Patient_List)
+        Dim list = App.OpenForm(Of FrPatient)()
+        Try
+            list.BtAdd.PerformClick()
+            Dim ed = App.OpenForm(Of FrPatientEdit)()
+            FillRequired(ed, pan)
+            ed.TxNote.Text = "Allergic to " & pan
+            ed.TxRecall.Value = Date.Today.AddDays(30) : ed.TxRecallNote.Text = "Check-up"
+            SetupTests.OnDialog(Of FrPatientInsuranceEdit)(Sub(d)
+                                                               d.CmLabel.SelectedItem = "Primary" : d.CmInsurance.Value = insur : d.TxIdNo.Text = "ID" & pan
+                                                               d.BtSave.PerformClick()
+                                                           End Sub, Nothing)
+            ed.TabControl1.SelectedTab = ed.TabPage2 : Application.DoEvents()
+            If Not ed.RbInsuranceYes.Checked Then ed.RbInsuranceYes.PerformClick()
+            ed.btAddIns.PerformClick()
+            Save(ed)
+            Application.DoEvents()
+            Assert.Empty(App.Messages)
+            Dim id = CInt(App.Scalar("SELECT ID FROM PATIENT1 WHERE TRIM(PAN)='" & pan & "'"))
+            Assert.Equal(insur, CInt(App.Scalar("SELECT IDINSUR FROM INSURDETAILS WHERE IDPATIENT=" & id & " AND TRIM(IDNO)='ID" & pan & "'")))
+            Assert.Equal("Allergic to " & pan, CStr(App.Scalar("SELECT TRIM(NOTE) FROM PATNOTES WHERE IDPATIENT=" & id)))
+            Assert.Equal(Date.Today.AddDays(30), CDate(App.Scalar("SELECT RECALL FROM PATDEF WHERE ID=" & id)))
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PatientEditNamesTheEmptyRequiredFieldsAndSavesNothing()
         App.OpenMain() : App.ClearAnswers()
         Dim pan = SetupTests.NewCode("P")

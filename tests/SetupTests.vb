@@ -63,7 +63,7 @@ Public Class SetupTests
                        Dim ed = TryCast(f, T)
                        If ed Is Nothing Then Return False
                        Try
-                           fill(ed) : ClickButton(ed, caption)
+                           fill(ed) : If caption IsNot Nothing Then ClickButton(ed, caption)
                        Catch ex As Exception
                            App.Messages.Add(ex.ToString())
                        Finally
@@ -131,10 +131,9 @@ Public Class SetupTests
         Assert.True(failed.Count = 0, String.Join(" | ", failed) & " || " & String.Join(" | ", App.Messages))
     End Sub
 
-    <Fact>
-    Public Sub InsuranceAddThroughItsDialog()
-        App.OpenMain() : App.ClearAnswers()
-        Dim code = NewCode("I")
+    ''' <summary>A new paper-billed insurance through Set Up / Insurance (E2); returns its INSUR id.</summary>
+    Friend Shared Function AddInsurance(ByVal code As String) As Integer
+        App.OpenMain()
         App.ClickMenu(Menu.Mn_Insur)
         Dim list = App.OpenForm(Of FrInsur)()
         Try
@@ -143,11 +142,19 @@ Public Class SetupTests
                                          ed.CmBillType.SelectedIndex = ed.CmBillType.Items.Cast(Of Object)().ToList().FindIndex(Function(i) ed.CmBillType.GetItemText(i).Trim.ToUpper = "PAPER")
                                      End Sub)
             list.BtAdd.PerformClick()
-            Assert.Equal("Payer " & code, CStr(App.Scalar("SELECT TRIM(NAME) FROM INSUR WHERE TRIM(CODE)='" & code & "'")))
-            Assert.Empty(App.Messages)
+            Return CInt(App.Scalar("SELECT ID FROM INSUR WHERE TRIM(CODE)='" & code & "'"))
         Finally
             list.Close()
         End Try
+    End Function
+
+    <Fact>
+    Public Sub InsuranceAddThroughItsDialog()
+        App.OpenMain() : App.ClearAnswers()
+        Dim code = NewCode("I")
+        Dim id = AddInsurance(code)
+        Assert.Equal("Payer " & code, CStr(App.Scalar("SELECT TRIM(NAME) FROM INSUR WHERE ID=" & id)))
+        Assert.Empty(App.Messages)
     End Sub
 
     <Fact>
