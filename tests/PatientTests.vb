@@ -98,6 +98,46 @@ Public Class PatientTests
     End Sub
 
     <Fact>
+    Public Sub PatientDocumentAddedFromItsFilesTab()
+        App.OpenMain() : App.ClearAnswers()
+        Dim pan = SetupTests.NewCode("P")
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "doc" & pan & ".txt")
+        IO.File.WriteAllText(file, "lab result")
+        App.ClickMenu(Menu.Mn_Patient_List)
+        Dim list = App.OpenForm(Of FrPatient)()
+        Try
+            list.BtAdd.PerformClick()
+            Dim ed = App.OpenForm(Of FrPatientEdit)()
+            FillRequired(ed, pan)
+            ' FrGetDocFile opens the file picker (a CommonDialog form) as it shows: the picker is cancelled, the file typed in.
+            App.OnForm(Function(f) f.GetType().FullName.Contains("CommonDialog") AndAlso f.DialogResult = DialogResult.None AndAlso Close(f))
+            App.OnForm(Function(f)
+                           Dim d = TryCast(f, FrGetDocFile)
+                           If d Is Nothing OrElse Application.OpenForms.Cast(Of Form)().Any(Function(o) o.GetType().FullName.Contains("CommonDialog")) Then Return False
+                           d.TxFile.Text = file : d.TxType.Text = "Lab"
+                           d.BtAdd.PerformClick()
+                           Return True
+                       End Function)
+            ed.TabControl1.SelectedTab = ed.TabPage3 : Application.DoEvents()
+            ed.BtDocAdd.PerformClick()
+            Save(ed)
+            Application.DoEvents()
+            Dim id = CInt(App.Scalar("SELECT ID FROM PATIENT1 WHERE TRIM(PAN)='" & pan & "'"))
+            Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM PATDOCS WHERE IDPAT=" & id)))
+            Assert.Empty(App.Messages)
+            If Not ed.IsDisposed Then ed.Close()
+        Finally
+            list.Close()
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
+    Private Shared Function Close(ByVal f As Form) As Boolean
+        f.Close()
+        Return True
+    End Function
+
+    <Fact>
     Public Sub PatientEditNamesTheEmptyRequiredFieldsAndSavesNothing()
         App.OpenMain() : App.ClearAnswers()
         Dim pan = SetupTests.NewCode("P")
