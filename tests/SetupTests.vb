@@ -199,6 +199,49 @@ Public Class SetupTests
     End Sub
 
     <Fact>
+    Public Sub ProcedureCodeAddWithItsFee()
+        App.OpenMain() : App.ClearAnswers()
+        Dim code = NewCode("9")
+        App.ClickMenu(Menu.Mn_Proc)
+        Dim list = App.OpenForm(Of FrProcCode)()
+        Try
+            OnDialog(Of FrProcCodeEdit)(Sub(ed)
+                                            ed.TxCode.Text = code : ed.TxName.Text = "Visit " & code
+                                            ed.ChDollars.Checked = True : ed.TxDollars.Value = 80
+                                            ed.BtSave.PerformClick()
+                                        End Sub, Nothing)
+            list.BtAdd.PerformClick()
+            Assert.Equal(80D, CDec(App.Scalar("SELECT DOLLARS FROM PROCCODE WHERE TRIM(CODE)='" & code & "' AND TRIM(NAME)='Visit " & code & "'")))
+            Assert.Empty(App.Messages)
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FeeScheduleAddForAnInsurance()
+        App.OpenMain() : App.ClearAnswers()
+        Dim insur = AddInsurance(NewCode("I"))
+        Dim name = NewCode("Fee")
+        App.ClickMenu(Menu.Mn_FeeSch)
+        Dim list = App.OpenForm(Of FrFee)()
+        Try
+            OnDialog(Of FrFeeEdit)(Sub(ed)
+                                       ed.TxName.Text = name : ed.TxRate1.Value = 1.5D
+                                       ed.BtSave.PerformClick()
+                                       If ed.DialogResult <> DialogResult.None Then Return
+                                       ed.CmInsurance.Value = insur
+                                       ed.BtSave.PerformClick()
+                                   End Sub, Nothing)
+            list.BtAdd.PerformClick()
+            Assert.Equal(insur, CInt(App.Scalar("SELECT IDINSUR FROM FEE WHERE TRIM(NAME)='" & name & "'")))
+            Assert.Empty(App.Messages)
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FacilityAddEditDelete()
         App.OpenMain() : App.ClearAnswers()
         Dim code = NewCode("F")
