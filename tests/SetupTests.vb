@@ -242,6 +242,50 @@ Public Class SetupTests
     End Sub
 
     <Fact>
+    Public Sub ClearinghouseCodeIsBuiltFromItsReceiver()
+        App.OpenMain() : App.ClearAnswers()
+        Dim code = NewCode("HUB")
+        App.ClickMenu(Menu.Mn_Medicare)
+        Dim list = App.OpenForm(Of FrMedicare)()
+        Try
+            OnDialog(Of FrMedicareEdit)(Sub(ed)
+                                            ed.TxCode.Text = "" : ed.TxReceiver.Text = code.ToLower : ed.TxReceiverId.Text = "R1"
+                                            ed.BtSave.PerformClick()
+                                        End Sub, Nothing)
+            list.BtAdd.PerformClick()
+            Assert.Equal(code, CStr(App.Scalar("SELECT TRIM(CODE) FROM MEDICARE WHERE TRIM(RECEIVER)='" & code.ToLower & "'")))
+            Assert.Empty(App.Messages)
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+    ''' <summary>E15: a new diagnosis group and procedure group through their combo's add item.</summary>
+    <Fact>
+    Public Sub DiagnosisAndProcedureGroupsAddedFromTheirCombo()
+        App.OpenMain() : App.ClearAnswers()
+        For Each kv In {Tuple.Create(Menu.Mn_DiagGroup, "DIAGGROUP"), Tuple.Create(Menu.Mn_ProcedureGroup, "PROCGROUP")}
+            Dim code = NewCode("G").Substring(0, 4)
+            App.ClickMenu(kv.Item1)
+            Dim list = Application.OpenForms.Cast(Of Form)().Last(Function(f) TypeOf f Is FrDiagGroup OrElse TypeOf f Is FrProcGroup)
+            Try
+                OnDialog(Of FrPatGroupEdit)(Sub(ed)
+                                                ed.TxCode.Text = code : ed.TxName.Text = "Group " & code
+                                            End Sub)
+                Dim combo = CType(list.Controls.Find(If(TypeOf list Is FrDiagGroup, "CmbDiagGroup", "CmbProcGroup"), True)(0), bsCombo)
+                ' The user picks the combo's add entry.
+                combo.SelectedIndex = CInt(GetType(bsCombo).GetField("ItemAddIndex", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(combo))
+                Application.DoEvents()
+                Dim id = CInt(App.Scalar("SELECT ID FROM " & kv.Item2 & " WHERE TRIM(CODE)='" & code & "' AND TRIM(NAME)='Group " & code & "'"))
+                Assert.Equal(id, combo.Value)
+            Finally
+                list.Close()
+            End Try
+        Next
+        Assert.Empty(App.Messages)
+    End Sub
+
+    <Fact>
     Public Sub FacilityAddEditDelete()
         App.OpenMain() : App.ClearAnswers()
         Dim code = NewCode("F")
