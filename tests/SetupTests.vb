@@ -286,6 +286,21 @@ Public Class SetupTests
     End Sub
 
     <Fact>
+    Public Sub HolidayNamedOnItsDaySavedOnClose()
+        App.OpenMain() : App.ClearAnswers()
+        Dim name = NewCode("Feast ")
+        Dim day = Date.Today.AddDays(40)
+        App.ClickMenu(Menu.Mn_Holiday)
+        Dim cal = App.OpenForm(Of FrHolidays)()
+        cal.oCalendar.SetDate(day)
+        cal.TxName.Text = name
+        cal.Close()
+        Application.DoEvents()
+        Assert.Equal(day, CDate(App.Scalar("SELECT DATE FROM HOLIDAY WHERE TRIM(NAME)='" & name & "'")))
+        Assert.Empty(App.Messages)
+    End Sub
+
+    <Fact>
     Public Sub FacilityAddEditDelete()
         App.OpenMain() : App.ClearAnswers()
         Dim code = NewCode("F")
