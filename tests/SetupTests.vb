@@ -301,6 +301,26 @@ Public Class SetupTests
     End Sub
 
     <Fact>
+    Public Sub UB04CodeAddWithItsFee()
+        App.OpenMain() : App.ClearAnswers()
+        Dim code = NewCode("U")
+        App.ClickMenu(Menu.Mn_UB04C)
+        Dim list = App.OpenForm(Of FrUb04)()
+        Try
+            list.BtAdd.PerformClick()
+            Dim ed = App.OpenForm(Of FrUBCodeEdit)()
+            ed.TxCode.Text = code : ed.TxDesc.Text = "Room " & code : ed.TxFee.Value = 120
+            ed.BtSave.PerformClick()
+            Application.DoEvents()
+            Assert.True(ed.IsDisposed OrElse Not ed.Visible)
+            Assert.Equal(120D, CDec(App.Scalar("SELECT FEE FROM UBCODES WHERE TRIM(CODE)='" & code & "'")))
+            Assert.Empty(App.Messages)
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FacilityAddEditDelete()
         App.OpenMain() : App.ClearAnswers()
         Dim code = NewCode("F")
