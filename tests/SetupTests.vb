@@ -321,6 +321,25 @@ Public Class SetupTests
     End Sub
 
     <Fact>
+    Public Sub VisitTemplateAddedInItsInlineList()
+        App.OpenMain() : App.ClearAnswers()
+        Dim name = NewCode("Template ")
+        App.ClickMenu(Menu.Mn_VisitTemplate)
+        Dim list = App.OpenForm(Of FrAutoCodes)()
+        Dim field = Function(n As String) GetType(FrAutoCodes).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(list)
+        Try
+            CType(field("BtNewTemplate"), Button).PerformClick()
+            CType(field("TxTemplateName"), TextBox).Text = name
+            CType(field("BtSaveTemplate"), Button).PerformClick()
+            Application.DoEvents()
+            Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM CLAIMSAUTOCODES WHERE TRIM(NAME)='" & name & "'")))
+            Assert.Empty(App.Messages)
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FacilityAddEditDelete()
         App.OpenMain() : App.ClearAnswers()
         Dim code = NewCode("F")
