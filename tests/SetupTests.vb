@@ -340,6 +340,27 @@ Public Class SetupTests
     End Sub
 
     <Fact>
+    Public Sub ScheduleOptionsNeedAWorkingDayThenSaveTheWeek()
+        App.OpenMain() : App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_SchedOptions)
+        Dim op = App.OpenForm(Of FrSchedulesOptions)()
+        Try
+            Dim days = {op.ChIsSun, op.ChIsMon, op.ChIsTue, op.ChIsWed, op.ChIsThu, op.ChIsFri, op.ChIsSat}
+            For Each d In days : d.Checked = False : Next
+            op.ChColor1.Checked = True
+            op.BtSave.PerformClick()
+            Assert.Contains("Please set working days", App.Messages)
+            Assert.False(op.IsDisposed)
+            op.ChIsSat.Checked = True : op.ChIsMon.Checked = True
+            op.BtSave.PerformClick()
+            Application.DoEvents()
+            Assert.Equal("0,1,0,0,0,0,1", App.Scalar("SELECT CONCAT_WS(',',ISSUN,ISMON,ISTUE,ISWED,ISTHU,ISFRI,ISSAT) FROM SCHEDSET").ToString)
+        Finally
+            If Not op.IsDisposed Then op.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FacilityAddEditDelete()
         App.OpenMain() : App.ClearAnswers()
         Dim code = NewCode("F")
