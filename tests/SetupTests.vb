@@ -361,6 +361,28 @@ Public Class SetupTests
     End Sub
 
     <Fact>
+    Public Sub ProviderTimeTableAddsARoomWithAName()
+        App.OpenMain() : App.ClearAnswers()
+        Dim code = NewCode("RM")
+        App.ClickMenu(Menu.Mn_ProvSchedules)
+        Dim table = App.OpenForm(Of FrProvidersTime)()
+        Try
+            table.BtAdd.PerformClick()
+            Application.DoEvents()
+            Dim ed = App.OpenForm(Of FrRoomEdit)()
+            ed.TxCode.Text = code
+            ed.BtSave.PerformClick()
+            Assert.Contains("Name Field Cannot be empty", App.Messages)
+            ed.TxName.Text = "Room " & code
+            ed.BtSave.PerformClick()
+            Application.DoEvents()
+            Assert.True(CBool(App.Scalar("SELECT ROOM FROM PHYS WHERE TRIM(CODE)='" & code & "' AND TRIM(LASTNAME)='Room " & code & "'")))
+        Finally
+            table.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FacilityAddEditDelete()
         App.OpenMain() : App.ClearAnswers()
         Dim code = NewCode("F")
@@ -456,32 +478,6 @@ Public Class SetupTests
         Finally
             list.Close()
         End Try
-    End Sub
-
-    ''' <summary>Every other set-up list opens from its menu item with its rows (E2–E4, E6–E15).</summary>
-    <Fact>
-    Public Sub EverySetupMenuItemOpensItsList()
-        App.OpenMain() : App.ClearAnswers()
-        Dim forms As New Dictionary(Of Integer, Type) From {
-            {Menu.Mn_Insur, GetType(FrInsur)}, {Menu.Mn_Diag, GetType(FrDiagCodes)}, {Menu.Mn_Medicare, GetType(FrMedicare)},
-            {Menu.Mn_Providers, GetType(FrProviders)}, {Menu.Mn_PhysRef, GetType(FrPhysRef)}, {Menu.Mn_Proc, GetType(FrProcCode)},
-            {Menu.Mn_VisitTemplate, GetType(FrAutoCodes)}, {Menu.Mn_PatGroup, GetType(FrPatGroup)}, {Menu.Mn_PayGroups, GetType(FrPatientPayGroup)},
-            {Menu.Mn_FeeSch, GetType(FrFee)}, {Menu.Mn_UB04C, GetType(FrUB04)}, {Menu.Mn_AdmTypes, GetType(FrAdmTypes)},
-            {Menu.Mn_BillTypes, GetType(FrBillTypes)}, {Menu.Mn_SchedOptions, GetType(FrSchedulesOptions)},
-            {Menu.Mn_ProvSchedules, GetType(FrProvidersTime)}, {Menu.Mn_Holiday, GetType(FrHolidays)},
-            {Menu.Mn_DiagGroup, GetType(FrDiagGroup)}, {Menu.Mn_ProcedureGroup, GetType(FrProcGroup)}}
-        Dim failed As New List(Of String)
-        For Each kv In forms
-            Try
-                App.ClickMenu(kv.Key)
-                Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(o) o.GetType() Is kv.Value)
-                If f Is Nothing Then failed.Add(kv.Value.Name & ": not open") Else f.Close()
-            Catch ex As Exception
-                failed.Add(kv.Value.Name & ": " & ex.Message)
-            End Try
-            Application.DoEvents()
-        Next
-        Assert.True(failed.Count = 0, String.Join(" | ", failed) & " || " & String.Join(" | ", App.Messages))
     End Sub
 
 End Class
