@@ -6,6 +6,14 @@ Imports Xunit
 ''' <summary>Jobs C5-C7: electronic billing and its SFTP upload, remittance, statements, labels.</summary>
 Public Class BillingTests
 
+    ''' <summary>Main opened, with the practice's paper set to Letter as a user picks it in FrReportsSetup (the CUPS PDF printer lists a 0x0 Custom size first).</summary>
+    Private Shared Sub OpenMainOnLetter()
+        App.OpenMain()
+        App.ClearAnswers()
+        RalmeVio.Main.SI.DefPrinterPage = New Printing.PrinterSettings().PaperSizes.Cast(Of Printing.PaperSize)().ToList().FindIndex(Function(p) p.Kind = Printing.PaperKind.Letter)
+        RalmeVio.Main.SI.SaveData()
+    End Sub
+
     Private Shared Function NextId(ByVal table As String) As Integer
         Return CInt(App.Scalar("SELECT IFNULL(MAX(ID),0)+1 FROM " & table))
     End Function
@@ -59,7 +67,7 @@ Public Class BillingTests
         Dim idDet = AddRow("INSURDETAILS", "IDPATIENT", idPat, "INSTYPE", 1, "ISACTIVE", 1, "IDINSUR", idIns, "IDNO", "M" & tag, "ASSAME", 1, "LASTNAME", "Pat" & tag, "FIRSTNAM", "Bill", "ADDRESS", "9 Home Ln", "CITY", "Hometown", "IDSTATE", idState, "ZIPCODE", "35006", "DOB", New Date(1970, 1, 2), "SEX", "M")
         Dim idDiag = AddRow("DIAGNOS", "CODE", "J10.1", "NAME", "Flu")
         Dim idProc = AddRow("PROCCODE", "CODE", proc, "NAME", "Visit " & proc, "DOLLARS", amount)
-        Dim idClaim = AddRow("CLAIMS", "IDPATIENT", idPat, "IDFACILITY", idFac, "IDRENDPROV", idPhys, "IDINSUR", idIns, "IDINSURPRI", idDet, "IDINSURDET", idDet, "TOTALCHARG", amount, "BALANCE", amount, "DOS", New Date(2026, 11, 3))
+        Dim idClaim = AddRow("CLAIMS", "IDPATIENT", idPat, "IDFACILITY", idFac, "IDRENDPROV", idPhys, "IDINSUR", idIns, "IDINSURPRI", idDet, "IDINSURDET", idDet, "TOTALCHARG", amount, "BALANCE", amount, "DOS", New Date(2026, 11, 3), "IDDIAGNOS1", idDiag, "ISICD10", 1)
         AddRow("TRANSACT", "IDCLAIMS", idClaim, "IDPATIENT", idPat, "IDDIAGNOS", idDiag, "IDPROCCODE", idProc, "IDRENDPROV", idPhys, "SERVFROM", New Date(2026, 11, 3), "SERVTO", New Date(2026, 11, 3), "UNITSCHARG", amount, "UNITSDAYS", 1)
         Return idClaim
     End Function
@@ -72,30 +80,54 @@ Public Class BillingTests
         Dim idMed = AddClearinghouse("EB" & tag, "")
         AddClaim(idMed, tag & "A", "99213", 125.5D)
         AddClaim(idMed, tag & "B", "99214", 210D)
-        Dim fr As New FrBill(FrBill.BillTypeEnum.ELECTRONIC)
-        fr.Show()
-        fr.CmMedicare.Value = idMed
-        fr.CmProvider.SelectedIndex = 0
-        fr.BtSearch.PerformClick()
-        Dim dv = CType(fr.GridClaims.DataSource, DataView)
-        Assert.Equal(2, dv.Count)
-        For Each r As DataRowView In dv
-            r.Row("_SELECT") = True
-        Next
-        Dim file837 = Path.Combine(Path.GetTempPath(), "j10_" & tag & ".txt")
-        Dim writer As New EB5010.ExportDataWriter(file837)
-        Assert.True(New EB5010().Export(dv, writer, EB5010.TransactionType.Original, idMed, FrBill.BillTo.PRIMARY))
-        writer.Close()
-        fr.Close()
-
-        Dim segs = File.ReadAllText(file837).Replace(vbCr, "").Replace(vbLf, "").Split("~"c).Select(Function(x) x.Trim()).Where(Function(x) x <> "").ToList()
+        Dim segs = Export837(idMed, 2)
         Assert.StartsWith("ISA*", segs(0))
         Assert.StartsWith("GS*HC*", segs(1))
         Assert.StartsWith("ST*837*", segs(2))
         Assert.Equal(2, segs.Where(Function(x) x.StartsWith("CLM*")).Count())
         Assert.Contains(segs, Function(x) x.StartsWith("CLM*") AndAlso x.Split("*"c)(2) = "125.50")
         Assert.Contains(segs, Function(x) x.StartsWith("SV1*HC:99214*210*UN*1*"))
+        Assert.Contains("HI*ABK:J101", segs)
         Assert.StartsWith("IEA*", segs.Last())
+    End Sub
+
+    ''' <summary>The 837 that FrBill ELECTRONIC's EB5010 writes for all the claims it lists for this clearinghouse, as segments.</summary>
+    Private Shared Function Export837(ByVal idMed As Integer, ByVal claims As Integer) As List(Of String)
+        Dim fr As New FrBill(FrBill.BillTypeEnum.ELECTRONIC)
+        fr.Show()
+        fr.CmMedicare.Value = idMed
+        fr.CmProvider.SelectedIndex = 0
+        fr.BtSearch.PerformClick()
+        Dim dv = CType(fr.GridClaims.DataSource, DataView)
+        Assert.Equal(claims, dv.Count)
+        For Each r As DataRowView In dv
+            r.Row("_SELECT") = True
+        Next
+        Dim file837 = Path.GetTempFileName()
+        Dim writer As New EB5010.ExportDataWriter(file837)
+        Assert.True(New EB5010().Export(dv, writer, EB5010.TransactionType.Original, idMed, FrBill.BillTo.PRIMARY))
+        writer.Close()
+        fr.Close()
+        Return File.ReadAllText(file837).Replace(vbCr, "").Replace(vbLf, "").Split("~"c).Select(Function(x) x.Trim()).Where(Function(x) x <> "").ToList()
+    End Function
+
+    <Fact>
+    Public Sub ElectronicBillingWritesThePatientLoopWhenTheInsuredIsAParent()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idMed = AddClearinghouse("EC" & tag, "")
+        Dim idClaim = AddClaim(idMed, tag & "C", "99213", 50D)
+        App.Scalar("UPDATE INSURDETAILS SET ASSAME=0, LASTNAME='Parent" & tag & "', FIRSTNAM='Mary', IDPATINS=(SELECT ID FROM PATINS WHERE TRIM(NAME)='Child') WHERE ID=(SELECT IDINSURPRI FROM CLAIMS WHERE ID=" & idClaim & ")")
+        Dim segs = Export837(idMed, 1)
+
+        Dim sub22 = segs.FindIndex(Function(x) x.StartsWith("HL*") AndAlso x.Split("*"c)(3) = "22")
+        Assert.Equal("1", segs(sub22).Split("*"c)(4))
+        Assert.Contains(segs, Function(x) x.StartsWith("NM1*IL*1*Parent" & tag & "*Mary*"))
+        Dim pat23 = segs.FindIndex(Function(x) x.StartsWith("HL*") AndAlso x.Split("*"c)(3) = "23")
+        Assert.True(pat23 > sub22)
+        Assert.Equal("PAT*19", segs(pat23 + 1))
+        Assert.StartsWith("NM1*QC*1*Pat" & tag & "C*Bill", segs(pat23 + 2))
     End Sub
 
     <Fact>
@@ -106,16 +138,7 @@ Public Class BillingTests
         Dim idMed = AddClearinghouse("RA" & tag, "")
         Dim idClaim = AddClaim(idMed, tag & "R", "99213", 100D)
         Directory.CreateDirectory(Path.Combine(RalmeVio.Main.ExePath.Replace("\", "/"), "ERA", "Imported"))
-        Dim file835 = Write835(tag, tag & "R")
-
-        Dim fr As New FrElectronicRemittance
-        fr.Show()
-        fr.TxFileName.Text = file835
-        For i = 1 To 3
-            fr.BtNext.PerformClick()
-            Application.DoEvents()
-        Next
-        fr.Close()
+        Import835(Write835(tag, tag & "R"))
 
         Assert.Equal("All Payments and Adjustments have been added successfully", String.Join("|", App.Messages))
         Assert.Equal(80D, CDec(App.Scalar("SELECT SUM(AMOUNT) FROM PAYNADJ WHERE IDCLAIMS=" & idClaim & " AND PNBTYPE=" & CN_PAYMENT_1)))
@@ -124,8 +147,7 @@ Public Class BillingTests
 
     <Fact>
     Public Sub StatementsPrintThePatientWithABalance()
-        App.OpenMain()
-        App.ClearAnswers()
+        OpenMainOnLetter()
         Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
         Dim idClaim = AddClaim(AddClearinghouse("ST" & tag, ""), tag & "S", "99213", 75.25D)
         App.Scalar("UPDATE CLAIMS SET IDINSUR=0, IDINSURPRI=0, IDINSURDET=0 WHERE ID=" & idClaim)
@@ -133,14 +155,24 @@ Public Class BillingTests
         App.OnForm(Function(f)
                        If TypeOf f IsNot FrStatements Then Return False
                        Dim fs = CType(f, FrStatements)
-                       For Each r As DataRowView In CType(fs.Grid1.DataSource, DataView)
-                           r.Row("_SELECT") = idClaim.Equals(r("CLAIMSID"))
-                       Next
-                       fs.BeginInvoke(New Action(Sub() fs.BtPrint.PerformClick()))
+                       Dim rows = CType(fs.Grid1.DataSource, DataView).Cast(Of DataRowView)().ToList()
+                       rows.ForEach(Sub(r) r.Row("_SELECT") = False)
+                       fs.BeginInvoke(New Action(Sub()
+                                                     fs.BtSetup.PerformClick()
+                                                     rows.ForEach(Sub(r) r.Row("_SELECT") = idClaim.Equals(r("CLAIMSID")))
+                                                     fs.BtPrint.PerformClick()
+                                                 End Sub))
                        Return True
                    End Function)
         App.OnForm(Function(f)
-                       If TypeOf f IsNot FrPreviewRepSys Then Return False
+                       If TypeOf f IsNot FrStatementsSetup Then Return False
+                       Dim fu = CType(f, FrStatementsSetup)
+                       fu.TxFooter.Text = "Thanks " & tag
+                       fu.BeginInvoke(New Action(Sub() fu.BtSave.PerformClick()))
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrPreviewRepSys OrElse Not f.Enabled Then Return False
                        texts = PageTexts(CType(f, FrPreviewRepSys))
                        f.Close()
                        Return True
@@ -151,6 +183,38 @@ Public Class BillingTests
         Assert.NotNull(texts)
         Assert.Contains(texts, Function(t) t.Contains("Pat" & tag & "S"))
         Assert.Contains(texts, Function(t) t.Contains("75.25"))
+        Assert.Contains(texts, Function(t) t.Contains("Thanks " & tag))
+        Assert.Equal("Thanks " & tag, App.Scalar("SELECT TRIM(STMNTFTR) FROM SYSINFO"))
+    End Sub
+
+    <Fact>
+    Public Sub ElectronicStatementsWriteTheFileOfTheSelectedPatient()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idClaim = AddClaim(AddClearinghouse("ES" & tag, ""), tag & "E", "99213", 64.3D)
+        App.Scalar("UPDATE CLAIMS SET IDINSUR=0, IDINSURPRI=0, IDINSURDET=0 WHERE ID=" & idClaim)
+        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "estat" & tag)).FullName
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrStatements Then Return False
+                       Dim fs = CType(f, FrStatements)
+                       For Each r As DataRowView In CType(fs.Grid1.DataSource, DataView)
+                           r.Row("_SELECT") = idClaim.Equals(r("CLAIMSID"))
+                       Next
+                       fs.TxOutputFolder.Text = folder
+                       fs.BeginInvoke(New Action(Sub()
+                                                     fs.BtElectronicStatements.PerformClick()
+                                                     fs.BtClose.PerformClick()
+                                                 End Sub))
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Statements)
+
+        Assert.Equal("E-Statements generation completed", String.Join("|", App.Messages))
+        Dim lines = File.ReadAllLines(Directory.GetFiles(folder).Single()).Select(Function(x) x.Trim()).ToList()
+        Assert.Equal("Pat" & tag & "E,Bill", lines(lines.IndexOf("Patient Name") + 1))
+        Assert.Equal("64.30", lines(lines.IndexOf("Patient Balance") + 1))
+        Assert.Equal(1, CInt(App.Scalar("SELECT PROCESSED FROM CLAIMS WHERE ID=" & idClaim)))
     End Sub
 
     Private Shared Function PageTexts(ByVal preview As FrPreviewRepSys) As List(Of String)
@@ -168,6 +232,33 @@ Public Class BillingTests
             "NM1*QC*1*Nobody" & tag & "*Bill", "SVC*HC:99213*100*80**1", "DTM*472*20261103", "CAS*CO*45*20", "SE*14*0001", "GE*1*1", "IEA*1*000000001"}) & "~")
         Return file835
     End Function
+
+    ''' <summary>Runs the remittance wizard on this file through to its last page, where it posts.</summary>
+    Private Shared Sub Import835(ByVal file835 As String)
+        Dim fr As New FrElectronicRemittance
+        fr.Show()
+        fr.TxFileName.Text = file835
+        For i = 1 To 3
+            fr.BtNext.PerformClick()
+            Application.DoEvents()
+        Next
+        fr.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ElectronicRemittanceSkipsAnAlreadyImported835File()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idClaim = AddClaim(AddClearinghouse("RD" & tag, ""), tag & "R", "99213", 100D)
+        Directory.CreateDirectory(Path.Combine(RalmeVio.Main.ExePath.Replace("\", "/"), "ERA", "Imported"))
+        Import835(Write835(tag, tag & "R"))
+        App.Messages.Clear()
+        Import835(Write835(tag, tag & "R"))
+
+        Assert.Equal("835 skipped duplicate: era" & tag & ".835", String.Join("|", App.Messages))
+        Assert.Equal(80D, CDec(App.Scalar("SELECT SUM(AMOUNT) FROM PAYNADJ WHERE IDCLAIMS=" & idClaim & " AND PNBTYPE=" & CN_PAYMENT_1)))
+    End Sub
 
     <Fact>
     Public Sub ElectronicRemittanceListsAClaimOfAnUnknownPatientAsAnError()
@@ -207,6 +298,120 @@ Public Class BillingTests
         Assert.Equal("ISA*00*~", File.ReadAllText(Path.Combine(remote, Path.GetFileName(local))))
     End Sub
 
+    <Fact>
+    Public Sub PaperBillingPrintsTheCms1500OfTheSelectedClaim()
+        OpenMainOnLetter()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idClaim = AddClaim(AddClearinghouse("PB" & tag, ""), tag & "P", "99213", 88.4D)
+        App.Scalar("UPDATE INSUR SET BILLTYPE='PAPER' WHERE CODE='I" & tag & "P'")
+        App.ClickMenu(Menu.Mn_Bill_Paper)
+        Dim fr = App.OpenForm(Of FrBill)()
+        fr.CmProvider.SelectedIndex = 0
+        fr.BtSearch.PerformClick()
+        For Each r As DataRowView In CType(fr.GridClaims.DataSource, DataView)
+            r.Row("_SELECT") = idClaim.Equals(r("ID"))
+        Next
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrRpt1500 Then Return False
+                       Dim fp = CType(f, FrRpt1500)
+                       fp.BeginInvoke(New Action(Sub()
+                                                     fp.BtPrint.PerformClick()
+                                                     fp.BtClose.PerformClick()
+                                                 End Sub))
+                       Return True
+                   End Function)
+        Dim pdf = PrintToPdf(Sub() fr.BtPrint.PerformClick(), "PAYER " & tag & "P")
+        fr.Close()
+
+        Assert.Equal("", String.Join("|", App.Messages))
+        Assert.Contains("PAT" & tag & "P, BILL", pdf)
+        Assert.Contains("88 40", pdf)
+        Assert.Equal(1, CInt(App.Scalar("SELECT PROCESSED FROM CLAIMS WHERE ID=" & idClaim)))
+    End Sub
+
+    <Fact>
+    Public Sub ClearinghouseResponsesBySftpCountThe999AcksAndRecordTheRejectedClaimOfThe277Report()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim remote = "/home/ralmevio-sftp/out" & tag
+        Directory.CreateDirectory(remote)
+        Dim idMed = AddClearinghouse("RS" & tag, "")
+        App.Scalar("UPDATE MEDICARE SET FTPRCVFILEFOLDER='out" & tag & "' WHERE ID=" & idMed)
+        Dim idClaim = AddClaim(idMed, tag & "J", "99213", 140D)
+        File.WriteAllText(Path.Combine(remote, "resp" & tag & ".txt"), String.Join(vbCrLf, {"Electronic Claim Submission Payer Responses", "(P01) Payer " & tag,
+            "1001 " & idClaim & " " & tag & "J PAT" & tag & "J BILL $140.00 PR1 123456789 P01 12/10/2026 REJECTED Claim has been rejected. Invalid member id",
+            "1002 999999 ZZ" & tag & " OTHER ANN $10.00 PR1 123456789 P01 12/10/2026 ACCEPTED"}))
+        File.WriteAllText(Path.Combine(remote, "ack" & tag & "a.999"), "ISA*00~GS*FA~ST*999*0001~AK1*HC*1~AK2*837*0001~IK5*A~AK9*A*1*1*1~SE*6*0001~")
+        File.WriteAllText(Path.Combine(remote, "ack" & tag & "r.999"), "ISA*00~GS*FA~ST*999*0001~AK1*HC*2~AK2*837*0001~IK3*CLM*22**8~IK5*R*5~AK9*R*1*1*0~SE*7*0001~")
+        Process.Start("chown", "-R ralmevio-sftp " & remote).WaitForExit()
+        Dim summary As String = Nothing
+        App.OnForm(Function(f)
+                       If f.Text <> "SFTP Responses" Then Return False
+                       summary = String.Join("|", f.Controls.Cast(Of Control)().Select(Function(c) c.Text))
+                       f.Close()
+                       Return True
+                   End Function)
+
+        Dim fr As New FrBill(FrBill.BillTypeEnum.ELECTRONIC)
+        fr.Show()
+        fr.CmMedicare.Value = idMed
+        CType(GetType(FrBill).GetProperty("BtSftpResponses", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fr), Button).PerformClick()
+        fr.Close()
+        Dim local = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "BravaZo")
+        For Each f In Directory.GetFiles(local, "*" & tag & "*", SearchOption.AllDirectories)
+            File.Delete(f)
+        Next
+        Directory.Delete(remote, True)
+
+        Assert.Contains("New files downloaded: 3", summary)
+        Assert.Contains("Accepted: 1" & Environment.NewLine & "Rejected: 1" & Environment.NewLine & "Unknown: 1", summary)
+        Assert.Contains("Rejected claims stored: 1", summary)
+        Dim ev = App.Scalar("SELECT CONCAT(STATUS,'|',CLEANREASON,'|',ISMATCHED) FROM CLAIMRESPONSEEVENTS WHERE IDCLAIMINTERNAL=" & idClaim)
+        Assert.Equal("REJECTED|Invalid member id|1", ev)
+        Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM CLAIMRESPONSEEVENTS WHERE PATIENTACCOUNTNUMBER='ZZ" & tag & "'")))
+    End Sub
+
+    <Fact>
+    Public Sub ClearinghouseResponsesMatchARejectionByAccountAndBalanceAndSkipARepeatedReport()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idMed = AddClearinghouse("RM" & tag, "")
+        App.Scalar("UPDATE MEDICARE SET ISFTPACTIVE=0 WHERE ID=" & idMed)
+        Dim idClaim = AddClaim(idMed, tag & "K", "99213", 60D)
+        Dim local = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "BravaZo", "ElectricClaim", "Responses")
+        Directory.CreateDirectory(local)
+        File.WriteAllText(Path.Combine(local, "resp" & tag & ".txt"), String.Join(vbCrLf, {"Electronic Claim Submission Payer Responses",
+            "1001 88888888 " & tag & "K/0 PAT" & tag & "K BILL $60.00 PR1 123456789 P01 12/10/2026 REJECTED Claim has been rejected. Missing referral",
+            "1002 88888887 NO" & tag & " NOBODY ANN $10.00 PR1 123456789 P01 12/10/2026 REJECTED Claim has been rejected. Invalid member id"}))
+        Dim summaries As New List(Of String)
+        Dim take = Function(f As Form)
+                       If f.Text <> "SFTP Responses" Then Return False
+                       summaries.Add(String.Join("|", f.Controls.Cast(Of Control)().Select(Function(c) c.Text)))
+                       f.Close()
+                       Return True
+                   End Function
+        App.OnForm(take)
+        App.OnForm(take)
+
+        Dim fr As New FrBill(FrBill.BillTypeEnum.ELECTRONIC)
+        fr.Show()
+        fr.CmMedicare.Value = idMed
+        Dim bt = CType(GetType(FrBill).GetProperty("BtSftpResponses", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fr), Button)
+        bt.PerformClick()
+        bt.PerformClick()
+        fr.Close()
+        For Each f In Directory.GetFiles(local, "resp" & tag & ".txt", SearchOption.AllDirectories)
+            File.Delete(f)
+        Next
+
+        Assert.Contains("Unmatched rejected claims: 1", summaries(0))
+        Assert.Contains("Duplicate response files skipped: 1", summaries(1))
+        Assert.Equal("Missing referral|1", App.Scalar("SELECT CONCAT(CLEANREASON,'|',ISMATCHED) FROM CLAIMRESPONSEEVENTS WHERE IDCLAIMINTERNAL=" & idClaim))
+        Assert.Equal(0L, CLng(App.Scalar("SELECT ISMATCHED FROM CLAIMRESPONSEEVENTS WHERE PATIENTACCOUNTNUMBER='NO" & tag & "'")))
+    End Sub
+
     Private Shared Function Click(ByVal b As Button) As Boolean
         b.PerformClick()
         Return True
@@ -219,8 +424,7 @@ Public Class BillingTests
 
     <Fact>
     Public Sub LabelsForAnInsurancePrintItsAddress()
-        App.OpenMain()
-        App.ClearAnswers()
+        OpenMainOnLetter()
         Dim code = "LB" & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpper()
         Dim idIns = NextId("INSUR")
         App.Scalar("INSERT INTO INSUR (ID,CODE,NAME,ADDRESS,ADDRESS2,CITY,IDSTATE,ZIP) VALUES (" & idIns & ",'" & code & "','Ins " & code & "','12 Label Road','','Springfield',625,'12345')")
@@ -242,15 +446,16 @@ Public Class BillingTests
         Assert.NotNull(preview)
         Dim rep = CType(GetType(FrPreviewRepSys).GetField("oRepSys", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(preview), RepSys)
         Dim texts = PageTexts(preview)
-        Dim pdf = PrintToPdf(Sub() preview.BtPrint.PerformClick())
+        Dim pdf = PrintToPdf(Sub() preview.BtPrint.PerformClick(), "Ins " & code)
         preview.Close()
         Assert.Contains("12 Label Road", texts)
         Assert.Contains("Ins " & code, texts)
         Assert.True(rep.IsPrinted)
+        Assert.Contains("12 Label Road", pdf)
     End Sub
 
     ''' <summary>Runs a print with its print dialog answered OK, and returns the text of the PDF the CUPS printer writes.</summary>
-    Private Shared Function PrintToPdf(ByVal print As Action) As String
+    Private Shared Function PrintToPdf(ByVal print As Action, ByVal marker As String) As String
         Dim pdfDir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Directory.CreateDirectory(pdfDir)
         Dim before = Directory.GetFiles(pdfDir).ToList()
@@ -260,17 +465,17 @@ Public Class BillingTests
                        Return True
                    End Function)
         print()
+        ' Other runs on this machine print to the same folder: the PDF is the new one holding the marker.
         Dim until = Date.Now.AddSeconds(20)
         Do
             Application.DoEvents()
-            Threading.Thread.Sleep(200)
-            Dim added = Directory.GetFiles(pdfDir).Except(before).ToList()
-            If added.Count > 0 Then
-                Threading.Thread.Sleep(500)
+            Threading.Thread.Sleep(500)
+            For Each added In Directory.GetFiles(pdfDir).Except(before)
                 Dim txt = Path.GetTempFileName()
-                Process.Start("pdftotext", "-layout """ & added(0) & """ """ & txt & """").WaitForExit()
-                Return File.ReadAllText(txt)
-            End If
+                Process.Start("pdftotext", "-layout """ & added & """ """ & txt & """").WaitForExit()
+                Dim text = File.ReadAllText(txt)
+                If text.Contains(marker) Then Return text
+            Next
         Loop While Date.Now < until
         Return ""
     End Function

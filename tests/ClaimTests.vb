@@ -27,6 +27,19 @@ Public Class ClaimTests : Implements IDisposable
         Return idClaim
     End Function
 
+    ''' <summary>A payer billed first on the claim (its primary insurance detail).</summary>
+    Private Function SeedPrimaryInsurance(ByVal idClaim As Integer, ByVal idPatient As Integer, ByRef idInsur As Integer) As Integer
+        idInsur = RalmeVio.Main.PK.GetNewId()
+        Dim idDet = RalmeVio.Main.PK.GetNewId()
+        App.Scalar("insert into INSUR (ID, CODE, NAME) values (" & idInsur & ", 'B" & idInsur & "', 'Payer " & idInsur & "')")
+        App.Scalar("insert into INSURDETAILS (ID, IDPATIENT, IDINSUR, ISACTIVE, INSTYPE) values (" & idDet & ", " & idPatient & ", " & idInsur & ", 1, 'Primary')")
+        FillNulls("INSUR")
+        FillNulls("INSURDETAILS")
+        App.Scalar("update CLAIMS set IDINSUR=" & idInsur & ", IDINSURDET=" & idDet & ", IDINSURPRI=" & idDet & " where ID=" & idClaim)
+        seeded.AddRange({"INSUR where ID=" & idInsur, "INSURDETAILS where ID=" & idDet})
+        Return idDet
+    End Function
+
     ''' <summary>The demo user may hold 30 claims (DataManager.IsDemoClaimsReached): each test takes its rows away.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each t In seeded
@@ -145,6 +158,56 @@ Public Class ClaimTests : Implements IDisposable
     End Sub
 
     <Fact>
+    Public Sub NewUB04ClaimFromTheClaimsListIsSavedWithItsServiceLine()
+        Dim idPatient As Integer
+        SeedClaim(idPatient)
+        Dim idFac = RalmeVio.Main.PK.GetNewId(), idRev = RalmeVio.Main.PK.GetNewId()
+        App.Scalar("insert into FACILITY (ID, CODE, FACILITY) values (" & idFac & ", 'F" & idFac Mod 10000 & "', 'Clinic " & idFac & "')")
+        App.Scalar("insert into UBREVS (ID, CODE, NAME, SCUT, ISDAYS) values (" & idRev & ", '0450', 'Emergency room', '', 0)")
+        FillNulls("FACILITY")
+        FillNulls("UBREVS")
+        seeded.AddRange({"FACILITY where ID=" & idFac, "UBREVS where ID=" & idRev})
+        App.ClearAnswers()
+        App.OnForm(Function(d)
+                       Dim sp = TryCast(d, FrSelectPatient)
+                       If sp Is Nothing Then Return False
+                       sp.TxSearch.Text = "P" & idPatient
+                       sp.BtFind.PerformClick()
+                       sp.BtNewUB04.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Claim)
+        Dim list = App.OpenForm(Of FrClaims)()
+        list.BtAdd.PerformClick()
+        Dim f = App.OpenForm(Of FrClaimUB04Edit)()
+        Try
+            f.CmFacility.Value = idFac
+            f.CmRenderingProv.Value = CInt(App.Scalar("select IDPHYSPROV from PATIENT2 where ID=" & idPatient))
+            App.OnForm(Function(d)
+                           Dim line = TryCast(d, FrUB04ProcEdit)
+                           If line Is Nothing Then Return False
+                           line.TxTransDate.Value = Today
+                           line.CmUBRev.Value = idRev
+                           line.TxDollars.Value = 350D
+                           line.BtSave.PerformClick()
+                           Return True
+                       End Function)
+            f.TabUB04.SelectedTab = f.TbProcedures
+            f.BtAddProcLine.PerformClick()
+            f.BtSave.PerformClick()
+            Application.DoEvents()
+        Finally
+            f.Dispose()
+            list.Close()
+        End Try
+        Dim idClaim = CInt(App.Scalar("select ID from CLAIMS where ISUB04 and IDPATIENT=" & idPatient))
+        Assert.Equal(350D, CDec(App.Scalar("select TOTALCHARG from CLAIMS where ID=" & idClaim)))
+        Assert.Equal(350D, CDec(App.Scalar("select BALANCE from CLAIMS where ID=" & idClaim)))
+        Assert.Equal(idFac, CInt(App.Scalar("select IDFACILITY from CLAIMS where ID=" & idClaim)))
+        Assert.Equal(350D, CDec(App.Scalar("select UNITSCHARG from TRANSACT where ISUB04 and IDUBREV=" & idRev & " and IDCLAIMS=" & idClaim)))
+    End Sub
+
+    <Fact>
     Public Sub PaymentAndAdjustmentLowerTheBalanceAndAZeroBalanceHidesTheClaim()
         Dim idPatient As Integer
         Dim idClaim = SeedClaim(idPatient)
@@ -199,23 +262,135 @@ Public Class ClaimTests : Implements IDisposable
         Assert.Equal(50D, CDec(App.Scalar("select BALANCE from CLAIMS where ID=" & idClaim)))
     End Sub
 
-    Private Shared Sub Post(ByVal f As FrPatPaynAdj, ByVal type As Integer, ByVal amount As Decimal)
+    <Fact>
+    Public Sub InsurancePaymentMarksTheClaimPrimaryPaidAndOnlyAFullSettlementMarksItPaid()
+        Dim idPatient, idInsur As Integer
+        Dim idClaim = SeedClaim(idPatient)
+        SeedPrimaryInsurance(idClaim, idPatient, idInsur)
+        App.ClearAnswers()
+        Dim f As New FrPatPaynAdj(idClaim, idPatient)
+        f.Show()
+        Application.DoEvents()
+        Try
+            Post(f, RalmeVio.Main.CN_PAYMENT_1, 120D, RalmeVio.Main.CN_PRIMARY_1)
+            Assert.Equal("1 0 1 80.00", CStr(App.Scalar("select concat_ws(' ', ISPRIPAID, PAID, STATSHOW, BALANCE) from CLAIMS where ID=" & idClaim)))
+            Post(f, RalmeVio.Main.CN_ADJUSTMENTS_3, 80D, RalmeVio.Main.CN_PRIMARY_1)
+        Finally
+            f.Dispose()
+        End Try
+        Assert.Equal("1 1 0 0.00", CStr(App.Scalar("select concat_ws(' ', ISPRIADJ, PAID, STATSHOW, BALANCE) from CLAIMS where ID=" & idClaim)))
+    End Sub
+
+    <Fact>
+    Public Sub AnInsurerNotOnTheClaimIsRefusedAndARefundRaisesTheBalance()
+        Dim idPatient As Integer
+        Dim idClaim = SeedClaim(idPatient)
+        App.ClearAnswers()
+        Dim f As New FrPatPaynAdj(idClaim, idPatient)
+        f.Show()
+        Application.DoEvents()
+        Try
+            Post(f, RalmeVio.Main.CN_PAYMENT_1, 120D)
+            Post(f, RalmeVio.Main.CN_PAYMENT_1, 50D, RalmeVio.Main.CN_PRIMARY_1)
+            Assert.Contains(App.Messages, Function(m) m.Contains("Payer Selected Is Not Found"))
+            Post(f, RalmeVio.Main.CN_REFUND_4, 20D)
+        Finally
+            f.Dispose()
+        End Try
+        Assert.Equal(-20D, CDec(App.Scalar("select AMOUNT from PAYNADJ where REFUND and IDCLAIMS=" & idClaim)))
+        Assert.Equal(2L, CLng(App.Scalar("select count(*) from PAYNADJ where IDCLAIMS=" & idClaim)))
+        Assert.Equal(100D, CDec(App.Scalar("select BALANCE from CLAIMS where ID=" & idClaim)))
+    End Sub
+
+    Private Shared Sub Post(ByVal f As FrPatPaynAdj, ByVal type As Integer, ByVal amount As Decimal, Optional ByVal payer As Integer = -1)
         f.BtAdd.PerformClick()
         f.CmTransaction.Value = type
-        f.CmPayer.Value = RalmeVio.Main.CN_PATIENT_3
+        f.CmPayer.Value = If(payer = -1, RalmeVio.Main.CN_PATIENT_3, payer)
         f.TxAmount.Value = amount
         f.BtSave.PerformClick()
         Application.DoEvents()
     End Sub
 
-    <Fact>
-    Public Sub RapidBulkPostingOpens()
-        App.OpenMain()
-        App.ClearAnswers()
+    ''' <summary>The bulk posting form builds its controls as private fields.</summary>
+    Private Shared Function Field(Of T)(ByVal f As Form, ByVal name As String) As T
+        Return CType(f.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), T)
+    End Function
+
+    ''' <summary>Rapid bulk posting from the menu, on this payer's open claims.</summary>
+    Private Shared Function OpenBulkPosting(ByVal idInsur As Integer) As FrRapidBulkPosting
         App.ClickMenu(Menu.Mn_BulkPosting)
         Dim f = App.OpenForm(Of FrRapidBulkPosting)()
-        Assert.NotNull(f)
-        f.Close()
+        Dim payer = Field(Of ComboBox)(f, "cmbPayer")
+        payer.SelectedIndex = payer.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString().StartsWith("B" & idInsur))
+        Return f
+    End Function
+
+    ''' <summary>Types the payment into the claim's row, as a user does.</summary>
+    Private Shared Function EnterBulkPayment(ByVal f As FrRapidBulkPosting, ByVal idClaim As Integer, ByVal amount As String) As DataGridViewRow
+        Dim grid = Field(Of DataGridView)(f, "grid")
+        Dim row = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(CType(r.DataBoundItem, DataRowView)("IDCLAIM")) = idClaim)
+        grid.CurrentCell = row.Cells("PAYMENT")
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = amount
+        grid.EndEdit()
+        Return row
+    End Function
+
+    <Fact>
+    Public Sub RapidBulkPostingLeavesTheRestToTheSecondaryAndRefusesAnOverAppliedClaim()
+        Dim idPatient, idInsur As Integer
+        Dim idClaim = SeedClaim(idPatient)
+        SeedPrimaryInsurance(idClaim, idPatient, idInsur)
+        Dim idSec = RalmeVio.Main.PK.GetNewId()
+        App.Scalar("insert into INSURDETAILS (ID, IDPATIENT, IDINSUR, ISACTIVE, INSTYPE) values (" & idSec & ", " & idPatient & ", " & idInsur & ", 1, 'Secondary')")
+        FillNulls("INSURDETAILS")
+        App.Scalar("update CLAIMS set IDINSURSEC=" & idSec & " where ID=" & idClaim)
+        seeded.Add("INSURDETAILS where ID=" & idSec)
+        App.ClearAnswers()
+        Dim f = OpenBulkPosting(idInsur)
+        Try
+            Dim row = EnterBulkPayment(f, idClaim, "120")
+            Assert.Equal(0D, CDec(row.Cells("ADJUSTMENT").Value))
+            Assert.Equal("Secondary", CStr(row.Cells("NEXTSTEP").Value))
+            EnterBulkPayment(f, idClaim, "250")
+            Assert.Equal("Review", CStr(row.Cells("NEXTSTEP").Value))
+            Field(Of Button)(f, "btPostAll").PerformClick()
+            Application.DoEvents()
+        Finally
+            f.Dispose()
+        End Try
+        Assert.Contains(App.Messages, Function(m) m.Contains("Resolve warning rows"))
+        Assert.Equal(0L, CLng(App.Scalar("select count(*) from PAYNADJ where IDCLAIMS=" & idClaim)))
+    End Sub
+
+    <Fact>
+    Public Sub RapidBulkPostingPostsThePaymentAndWritesOffTheRest()
+        Dim idPatient As Integer
+        Dim idClaim = SeedClaim(idPatient)
+        Dim idInsur As Integer
+        Dim idDet = SeedPrimaryInsurance(idClaim, idPatient, idInsur)
+        App.ClearAnswers()
+        App.OnForm(Function(d)
+                       If d.Text <> "Post Payments?" Then Return False
+                       d.Controls.OfType(Of Button)().First(Function(b) b.Text = "Post Payments").PerformClick()
+                       Return True
+                   End Function)
+        Dim f = OpenBulkPosting(idInsur)
+        Try
+            Dim row = EnterBulkPayment(f, idClaim, "120")
+            Assert.Equal(80D, CDec(row.Cells("ADJUSTMENT").Value))
+            Field(Of Button)(f, "btPostAll").PerformClick()
+            Application.DoEvents()
+        Finally
+            f.Dispose()
+        End Try
+        Assert.Contains(App.Messages, Function(m) m.Contains("posted successfully"))
+        Assert.Equal(120D, CDec(App.Scalar("select AMOUNT from PAYNADJ where PNBTYPE=1 and IDINSURDET=" & idDet & " and IDCLAIMS=" & idClaim)))
+        Assert.Equal(80D, CDec(App.Scalar("select AMOUNT from PAYNADJ where PNBTYPE=3 and IDCLAIMS=" & idClaim &
+                                          " and IDPAYTYPE=(select ID from PAYTYPE where NAME='Contractual Write Off')")))
+        Assert.Equal(0D, CDec(App.Scalar("select BALANCE from CLAIMS where ID=" & idClaim)))
+        Assert.Equal(1, CInt(App.Scalar("select PAID from CLAIMS where ID=" & idClaim)))
+        Assert.Equal(0, CInt(App.Scalar("select STATSHOW from CLAIMS where ID=" & idClaim)))
     End Sub
 
     <Fact>

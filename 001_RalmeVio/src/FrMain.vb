@@ -382,6 +382,7 @@ Partial Class FrMain
                 AppendStartupTimingLog("TD.Run end")
             End If
         End If
+        TimerTodoList.Start()
 
         AppendStartupTimingLog("bgw.RunWorkerAsync start")
         ' bgw_RunWorkerCompleted hides the startup panel shown above and replays any alert load
@@ -667,10 +668,10 @@ Partial Class FrMain
     ''' be set.
     ''' </summary>
     Friend Function GetClientTop() As Integer
-        GetClientTop = MnMain.Height + TbPanelTop.Height + GetSamplePracticeBannerHeight() + SystemInformation.Border3DSize.Height
+        GetClientTop = MnMain.Height + If(TbPanelTop Is Nothing, 0, TbPanelTop.Height) + GetSamplePracticeBannerHeight() + SystemInformation.Border3DSize.Height
     End Function
     Friend Function GetClientLeft() As Integer
-        GetClientLeft = TbPanelLeft.Width + SystemInformation.Border3DSize.Width
+        GetClientLeft = If(TbPanelLeft Is Nothing, 0, TbPanelLeft.Width) + SystemInformation.Border3DSize.Width
     End Function
     ''' <summary>
     ''' Runs on every resize, toolbar drag and error-list show. It skips work until the constructor
@@ -2077,10 +2078,11 @@ Partial Class FrMain
     ''' <summary>
     ''' Ticks every minute until a minute divisible by 15, then every 900,000 ms, aligning ticks to
     ''' :00, :15, :30 and :45. Example: a tick at 10:07 keeps 60 s until 10:15, then switches to 15
-    ''' minutes.
+    ''' minutes. Each tick opens the task list when an open task is due at that time.
     ''' </summary>
     Private Sub TimerTodoList_Tick(sender As Object, e As EventArgs) Handles TimerTodoList.Tick
 
+        Main.TD.CheckTasksPresent4Timer()
         If (Main.Is15MinIncToDo) Then
             TimerTodoList.Interval = 900000
         Else

@@ -1,0 +1,110 @@
+Imports System.IO
+Imports System.Reflection
+Imports RalmeVio
+Imports Xunit
+
+''' <summary>Job H: Help menu (About, online support and manual, setup wizard), support form, trial registration.</summary>
+Public Class HelpTests
+
+    <Fact>
+    Public Sub SetupWizardSavesThePracticeFacilityAndProviderAndCompletesTheFirstRun()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        App.OnForm(Function(f)
+                       Dim fr = TryCast(f, FrOnboarding)
+                       If fr Is Nothing Then Return False
+                       Dim box = Function(name As String) CType(GetType(FrOnboarding).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fr), Control)
+                       box("TxPracticeName").Text = "Practice " & tag
+                       box("TxPracticeState").Text = "IL"
+                       box("TxFacilityName").Text = "Clinic " & tag
+                       box("TxProvFirst").Text = "Ann" : box("TxProvLast").Text = "Wiz" & tag : box("TxProvNPI").Text = "1234567893"
+                       For i = 1 To 5 ' company, facility, provider, procedure codes, finish
+                           CType(box("BtNext"), Button).PerformClick()
+                       Next
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_SetupWizard)
+
+        Assert.Empty(App.Messages)
+        Assert.Equal("Practice " & tag, CStr(App.Scalar("SELECT TRIM(NAME) FROM SYSINFO")))
+        Dim idFacility = CInt(App.Scalar("SELECT ID FROM FACILITY WHERE FACILITY='Clinic " & tag & "'"))
+        Assert.Equal(idFacility, CInt(App.Scalar("SELECT IDFACILITY FROM PHYS WHERE LASTNAME='Wiz" & tag & "' AND PROVIDER")))
+        Assert.Equal("1234567893", CStr(App.Scalar("SELECT TRIM(BILLNPI) FROM PHYS WHERE LASTNAME='Wiz" & tag & "'")))
+        Assert.True(RalmeVio.Main.IsFirstRunCompleted())
+        Assert.Null(App.OpenForm(Of FrOnboarding)())
+    End Sub
+
+    ''' <summary>Online Support and Online Manual start the browser (IExplore.exe, as the code names it) with their page.</summary>
+    <Fact>
+    Public Sub OnlineSupportAndManualOpenTheirPagesInTheBrowser()
+        App.OpenMain()
+        App.ClearAnswers()
+        ' A browser on PATH under the name the code starts: it writes the page it is given.
+        Dim bin = TestEnv.NewFolder("browser")
+        Dim opened = Path.Combine(bin, "opened.txt")
+        File.WriteAllText(Path.Combine(bin, "IExplore.exe"), "#!/bin/sh" & vbLf & "echo ""$@"" >> '" & opened & "'" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(bin, "IExplore.exe") & """").WaitForExit()
+        Dim pathBefore = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & pathBefore)
+        Try
+            App.ClickMenu(Menu.Mn_MedSupportOnline)
+            App.ClickMenu(Menu.Mn_MedHelpOnline)
+            For i = 1 To 50
+                If File.Exists(opened) AndAlso File.ReadAllLines(opened).Length = 2 Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+        Finally
+            Environment.SetEnvironmentVariable("PATH", pathBefore)
+        End Try
+        Assert.Equal({"https://support.example/", "https://support.example/manual/"}, File.ReadAllLines(opened))
+        Assert.Empty(App.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub HelpAboutOpensTheAboutWindow()
+        App.OpenMain()
+        App.ClickMenu(Menu.Mn_About)
+        Dim about = App.OpenForm(Of FrAbout)()
+        Assert.NotNull(about)
+        about.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SupportFormRunsTheStatementOnTheDatabase()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim table = "j14_support_" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        App.OnForm(Function(f)
+                       Dim fr = TryCast(f, FrSupport)
+                       If fr Is Nothing Then Return False
+                       fr.TxSQL.Text = "CREATE TABLE " & table & " (A INT)"
+                       fr.BtRun.PerformClick()
+                       fr.BtClose.PerformClick()
+                       Return True
+                   End Function)
+        Using fr As New FrSupport ' as RunMenu's Mn_Support does; no menu item carries that id
+            fr.ShowDialog()
+        End Using
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM information_schema.TABLES WHERE TABLE_NAME='" & table & "'")))
+        App.Scalar("DROP TABLE " & table)
+    End Sub
+
+    <Fact>
+    Public Sub TrialRegistrationIsRefusedWithoutTheServer()
+        App.Start()
+        Using fr As New FrTrialRegistration(False, New TrialRegistrationStage(), "machine", "1.0")
+            fr.Show()
+            Dim field = Function(name As String) CType(GetType(FrTrialRegistration).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fr), Control)
+            field("TxFirstName").Text = "Ann"
+            field("TxEmail").Text = "ann@"
+            CType(field("BtSubmit"), Button).PerformClick()
+            Assert.Equal("Enter a valid business email address.", field("LbStatus").Text)
+            field("TxEmail").Text = "ann@example.com"
+            CType(field("BtSubmit"), Button).PerformClick()
+            Assert.Contains("not configured", field("LbStatus").Text) ' no registration server: refused
+            Assert.Equal(DialogResult.None, fr.DialogResult)
+        End Using
+    End Sub
+
+End Class
