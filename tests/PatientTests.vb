@@ -101,16 +101,20 @@ Public Class PatientTests
     Public Sub PatientDocumentAddedFromItsFilesTab()
         App.OpenMain() : App.ClearAnswers()
         Dim pan = SetupTests.NewCode("P")
-        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "doc" & pan & ".txt")
+        Dim folder = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "docs" & pan)).FullName
+        Dim file = IO.Path.Combine(folder, "lab.txt")
         IO.File.WriteAllText(file, "lab result")
+        RalmeVio.Main.US.LsPathFileWordDocs = folder & "\" : RalmeVio.Main.US.LsSavedFileWordDoc = "lab.txt"
         App.ClickMenu(Menu.Mn_Patient_List)
         Dim list = App.OpenForm(Of FrPatient)()
         Try
             list.BtAdd.PerformClick()
             Dim ed = App.OpenForm(Of FrPatientEdit)()
             FillRequired(ed, pan)
-            ' FrGetDocFile opens the file picker (a CommonDialog form) as it shows: the picker is cancelled, the file typed in.
-            App.OnForm(Function(f) f.GetType().FullName.Contains("CommonDialog") AndAlso f.DialogResult = DialogResult.None AndAlso Close(f))
+            ' FrGetDocFile opens the file picker (a CommonDialog form) as it shows: the picker is cancelled once
+            ' its folder thread has listed the one-file folder (Mono's thread throws on a closed picker), the file typed in.
+            Dim ticks = 0
+            App.OnForm(Function(f) f.GetType().FullName.Contains("CommonDialog") AndAlso Threading.Interlocked.Increment(ticks) > 5 AndAlso Close(f))
             App.OnForm(Function(f)
                            Dim d = TryCast(f, FrGetDocFile)
                            If d Is Nothing OrElse Application.OpenForms.Cast(Of Form)().Any(Function(o) o.GetType().FullName.Contains("CommonDialog")) Then Return False
@@ -128,7 +132,7 @@ Public Class PatientTests
             If Not ed.IsDisposed Then ed.Close()
         Finally
             list.Close()
-            IO.File.Delete(file)
+            IO.Directory.Delete(folder, True)
         End Try
     End Sub
 
