@@ -148,8 +148,6 @@ Friend Module App
 
     Public Sub StartAnswering()
         If answering IsNot Nothing Then Return
-        ' Mono's MdiWindowManager throws once a closed MDI child is disposed; unhandled, Mono ends the program.
-        AddHandler Application.ThreadException, Sub(s, e) If Not e.Exception.StackTrace.Contains("MdiWindowManager.FormClosed") Then Messages.Add(e.Exception.ToString())
         answering = New Timer With {.Interval = 200}
         AddHandler answering.Tick, AddressOf Answer
         answering.Start()
