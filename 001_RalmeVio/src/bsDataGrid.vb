@@ -1067,6 +1067,11 @@ Public Class bsDataGrid : Inherits DataGrid
         If Me.ListManager IsNot Nothing Then MyBase.OnLeave(e)
     End Sub
 
+    ' Mono's DataGrid.OnEnter starts an edit in the cell bounds of row 0, which an empty read-only list lacks.
+    Protected Overrides Sub OnEnter(ByVal e As System.EventArgs)
+        If Me.ListManager Is Nothing OrElse Me.ListManager.Count > 0 Then MyBase.OnEnter(e)
+    End Sub
+
     Protected Overrides Sub OnKeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.Shift Then
             Me.IsPressedShift = True
@@ -1096,7 +1101,8 @@ Public Class bsDataGrid : Inherits DataGrid
     ''' the select column, and row 0 is highlighted. This needs at least two columns.
     ''' </summary>
     Private Sub Grid_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
-        If Me.IsNotCurrentCell Then
+        ' Mono refuses a CurrentCell before the handle exists: the cell is set when the grid shows.
+        If Me.IsNotCurrentCell AndAlso Me.IsHandleCreated Then
             Me.IsNotCurrentCell = False
 
             If Me.CurrentRowIndex >= 0 Then

@@ -1,0 +1,165 @@
+Imports RalmeVio
+Imports Xunit
+
+''' <summary>Job D1: the patients list (FrPatient) and the patient's edit window (FrPatientEdit).</summary>
+Public Class PatientTests
+
+    ''' <summary>The Save button FrPatientEdit shows (tag SAVE) over the designer's hidden one.</summary>
+    Private Shared Sub Save(ByVal ed As Control)
+        Dim all As New List(Of Control) From {ed}
+        For i = 0 To Integer.MaxValue
+            If i >= all.Count Then Throw New InvalidOperationException("no Save button")
+            Dim bt = TryCast(all(i), Button)
+            If bt IsNot Nothing AndAlso CStr(bt.Tag) = "SAVE" Then
+                bt.PerformClick() : Return
+            End If
+            all.AddRange(all(i).Controls.Cast(Of Control)())
+        Next
+    End Sub
+
+    Private Shared ReadOnly Provider As Integer = SetupTests.AddProvider(SetupTests.NewCode("D"))
+
+    Private Shared Sub FillRequired(ByVal ed As FrPatientEdit, ByVal pan As String)
+        ed.TxLastName.Text = "Last" & pan : ed.TxFirstName.Text = "First"
+        ed.TxAddress1.Text = "1 Main St" : ed.TxCity.Text = "Mobile" : ed.TxZipCode.Text = "36601"
+        ed.CmState.Value = CInt(App.Scalar("SELECT ID FROM STATES WHERE CODE='AL'"))
+        ed.CmSex.SelectedIndex = 1
+        ed.TxDOB.Value = #1/2/1980#
+        If ed.CmProvider.Value <= 0 Then ed.CmProvider.Value = Provider
+        ed.TxPan.Text = pan
+    End Sub
+
+    <Fact>
+    Public Sub PatientAddFindEditDelete()
+        App.OpenMain() : App.ClearAnswers()
+        Dim pan = SetupTests.NewCode("P")
+        App.ClickMenu(Menu.Mn_Patient_List)
+        Dim list = App.OpenForm(Of FrPatient)()
+        Try
+            list.BtAdd.PerformClick()
+            Dim ed = App.OpenForm(Of FrPatientEdit)()
+            FillRequired(ed, pan)
+            Save(ed)
+            Application.DoEvents()
+            Assert.Empty(App.Messages)
+            Dim id = CInt(App.Scalar("SELECT ID FROM PATIENT1 WHERE TRIM(PAN)='" & pan & "'"))
+            Assert.Equal("M", CStr(App.Scalar("SELECT SEX FROM PATIENT2 WHERE ID=" & id)))
+
+            list.TxPAN.Text = pan
+            list.BtFind.PerformClick()
+            Application.DoEvents()
+            Dim row = Enumerable.Range(0, list.Grid1.RowCount).First(Function(r) CInt(list.Grid1(r, 0)) = id)
+            list.Grid1.CurrentRowIndex = row
+            list.BtEdit.PerformClick()
+            ed = App.OpenForm(Of FrPatientEdit)()
+            ed.TxFirstName.Text = "Renamed"
+            Save(ed)
+            Application.DoEvents()
+            Assert.Equal("Renamed", CStr(App.Scalar("SELECT TRIM(FIRSTNAME) FROM PATIENT1 WHERE ID=" & id)))
+
+            list.Grid1.CurrentRowIndex = Enumerable.Range(0, list.Grid1.RowCount).First(Function(r) CInt(list.Grid1(r, 0)) = id)
+            SetupTests.AnsweringYes(Sub() list.BtDelete.PerformClick())
+            Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM PATIENT1 WHERE ID=" & id)))
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PatientSavesItsInsuranceNotesAndRecall()
+        App.OpenMain() : App.ClearAnswers()
+        Dim pan = SetupTests.NewCode("P")
+        Dim insur = SetupTests.AddInsurance(SetupTests.NewCode("I"))
+        App.ClickMenu(Menu.Mn_Patient_List)
+        Dim list = App.OpenForm(Of FrPatient)()
+        Try
+            list.BtAdd.PerformClick()
+            Dim ed = App.OpenForm(Of FrPatientEdit)()
+            FillRequired(ed, pan)
+            ed.TxNote.Text = "Allergic to " & pan
+            ed.TxRecall.Value = Date.Today.AddDays(30) : ed.TxRecallNote.Text = "Check-up"
+            SetupTests.OnDialog(Of FrPatientInsuranceEdit)(Sub(d)
+                                                               d.CmLabel.SelectedItem = "Primary" : d.CmInsurance.Value = insur : d.TxIdNo.Text = "ID" & pan
+                                                               d.BtSave.PerformClick()
+                                                           End Sub, Nothing)
+            ed.TabControl1.SelectedTab = ed.TabPage2 : Application.DoEvents()
+            If Not ed.RbInsuranceYes.Checked Then ed.RbInsuranceYes.PerformClick()
+            ed.btAddIns.PerformClick()
+            Save(ed)
+            Application.DoEvents()
+            Assert.Empty(App.Messages)
+            Dim id = CInt(App.Scalar("SELECT ID FROM PATIENT1 WHERE TRIM(PAN)='" & pan & "'"))
+            Assert.Equal(insur, CInt(App.Scalar("SELECT IDINSUR FROM INSURDETAILS WHERE IDPATIENT=" & id & " AND TRIM(IDNO)='ID" & pan & "'")))
+            Assert.Equal("Allergic to " & pan, CStr(App.Scalar("SELECT TRIM(NOTE) FROM PATNOTES WHERE IDPATIENT=" & id)))
+            Assert.Equal(Date.Today.AddDays(30), CDate(App.Scalar("SELECT RECALL FROM PATDEF WHERE ID=" & id)))
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PatientDocumentAddedFromItsFilesTab()
+        App.OpenMain() : App.ClearAnswers()
+        Dim pan = SetupTests.NewCode("P")
+        Dim folder = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "docs" & pan)).FullName
+        Dim file = IO.Path.Combine(folder, "lab.txt")
+        IO.File.WriteAllText(file, "lab result")
+        RalmeVio.Main.US.LsPathFileWordDocs = folder & "\" : RalmeVio.Main.US.LsSavedFileWordDoc = "lab.txt"
+        App.ClickMenu(Menu.Mn_Patient_List)
+        Dim list = App.OpenForm(Of FrPatient)()
+        Try
+            list.BtAdd.PerformClick()
+            Dim ed = App.OpenForm(Of FrPatientEdit)()
+            FillRequired(ed, pan)
+            ' FrGetDocFile opens the file picker (a CommonDialog form) as it shows: the picker is cancelled once
+            ' its folder thread has listed the one-file folder (Mono's thread throws on a closed picker), the file typed in.
+            Dim ticks = 0
+            App.OnForm(Function(f) f.GetType().FullName.Contains("CommonDialog") AndAlso Threading.Interlocked.Increment(ticks) > 5 AndAlso Close(f))
+            App.OnForm(Function(f)
+                           Dim d = TryCast(f, FrGetDocFile)
+                           If d Is Nothing OrElse Application.OpenForms.Cast(Of Form)().Any(Function(o) o.GetType().FullName.Contains("CommonDialog")) Then Return False
+                           d.TxFile.Text = file : d.TxType.Text = "Lab"
+                           d.BtAdd.PerformClick()
+                           Return True
+                       End Function)
+            ed.TabControl1.SelectedTab = ed.TabPage3 : Application.DoEvents()
+            ed.BtDocAdd.PerformClick()
+            Save(ed)
+            Application.DoEvents()
+            Dim id = CInt(App.Scalar("SELECT ID FROM PATIENT1 WHERE TRIM(PAN)='" & pan & "'"))
+            Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM PATDOCS WHERE IDPAT=" & id)))
+            Assert.Empty(App.Messages)
+            If Not ed.IsDisposed Then ed.Close()
+        Finally
+            list.Close()
+            IO.Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    Private Shared Function Close(ByVal f As Form) As Boolean
+        f.Close()
+        Return True
+    End Function
+
+    <Fact>
+    Public Sub PatientEditNamesTheEmptyRequiredFieldsAndSavesNothing()
+        App.OpenMain() : App.ClearAnswers()
+        Dim pan = SetupTests.NewCode("P")
+        App.ClickMenu(Menu.Mn_Patient_List)
+        Dim list = App.OpenForm(Of FrPatient)()
+        Try
+            list.BtAdd.PerformClick()
+            Dim ed = App.OpenForm(Of FrPatientEdit)()
+            ed.TxPan.Text = pan : ed.TxLastName.Text = "Last" & pan
+            Save(ed)
+            Application.DoEvents()
+            Assert.Contains(App.Messages, Function(m) m.Contains("You left following fields empty") AndAlso m.Contains("First Name") AndAlso Not m.Contains("Last Name"))
+            Assert.False(ed.IsDisposed)
+            Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM PATIENT1 WHERE TRIM(PAN)='" & pan & "'")))
+            ed.Close()
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+End Class
