@@ -297,4 +297,103 @@ Public Class ReportTests
         Assert.Contains(lines, Function(l) l.Contains("Grand Totals:") AndAlso l.Contains("98.76"))
     End Sub
 
+    ''' <summary>A procedure code of its own; returns its id.</summary>
+    Private Shared Function AddProc(ByVal code As String) As Integer
+        Dim id = NewId()
+        Insert("PROCCODE", "ID", id, "CODE", code, "NAME", "Proc " & code, "UNIT", 1)
+        Return id
+    End Function
+
+    <Fact>
+    Public Sub ChargesPrintAProvidersClaimLinesAndTotal()
+        Prepare()
+        Dim ids = AddClaim("Rptcharges", #8/8/2031#, 175D, 175D)
+        Insert("TRANSACT", "ID", ids(1), "IDCLAIMS", ids(1), "IDPROCCODE", AddProc("C" & ids(1)), "SERVFROM", #8/8/2031#, "SERVTO", #8/8/2031#, "UNITSDAYS", 1D, "UNITSCHARG", 175D, "CHARGES", 175D)
+        App.ClickMenu(Menu.Mn_RptCharges)
+        Dim setup = App.OpenForm(Of FrRptCharges)()
+        setup.RbProvider.PerformClick() : setup.RbDOS.PerformClick()
+        setup.CmProvider.Value = ids(0)
+        setup.TxFrom.Value = #8/1/2031# : setup.TxTo.Value = #8/31/2031#
+        setup.BtOK.PerformClick()
+        Dim text = PrintPreview()
+        HasLine(text, "08/08/31", "Rptcharges, Amy", "08/08/31")
+        HasLine(text, "Proc.C" & ids(1))
+    End Sub
+
+    <Fact>
+    Public Sub AdjustmentsPrintAnInsurersAdjustmentsOfAProvider()
+        Prepare()
+        Dim ids = AddClaim("Rptadjust", #9/9/2031#, 150D, 130D)
+        Dim idIns = AddInsurer(ids)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #9/10/2031#, "PNBTYPE", 3, "PNBTYPE2", 1, "AMOUNT", 20D)
+        App.ClickMenu(Menu.Mn_RptAdjust)
+        Dim setup = App.OpenForm(Of FrRptAdjustments)()
+        setup.CmProvider.Value = ids(0) : setup.CmInsurance.Value = idIns
+        setup.TxFrom.Value = #9/1/2031# : setup.TxTo.Value = #9/30/2031#
+        setup.BtOK.PerformClick()
+        Dim text = PrintPreview()
+        HasLine(text, "09/09/31", "09/10/31", "Rptadjust, Amy", "150.00")
+        HasLine(text, "Amount:", "20.00")
+    End Sub
+
+    ''' <summary>An insurer (its id also names the patient's policy) made the claim's primary; returns its id.</summary>
+    Private Shared Function AddInsurer(ByVal ids() As Integer) As Integer
+        Dim idIns = NewId()
+        Insert("INSUR", "ID", idIns, "CODE", "I" & idIns, "NAME", "Rpt Insurer")
+        Insert("INSURDETAILS", "ID", idIns, "IDINSUR", idIns, "IDPATIENT", ids(2))
+        App.Scalar("UPDATE CLAIMS SET IDINSURPRI = " & idIns & ", IDINSURDET = " & idIns & " WHERE ID = " & ids(1))
+        Return idIns
+    End Function
+
+    <Fact>
+    Public Sub AgingPaymentsShowTheMonthsClaimsPaymentsInTheViewer()
+        Prepare()
+        Dim ids = AddClaim("Rptagingpay", #10/10/2030#, 150D, 90D)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", Today.AddDays(-40), "PNBTYPE", 1, "PNBTYPE2", 1, "AMOUNT", 60D)
+        App.ClickMenu(Menu.Mn_RptAgingPayments)
+        Dim setup = App.OpenForm(Of FrRptAgingPayments)()
+        setup.NumYear.Value = 2030 : setup.NumMonth.Value = 10
+        setup.CmProviders.Value = ids(0)
+        setup.BtOk.PerformClick()
+        Dim lines = ViewerLines()
+        Assert.Contains(lines, Function(l) l.Contains("Rptagingpay, Amy") AndAlso l.Contains("60.00"))
+    End Sub
+
+    <Fact>
+    Public Sub InsurancePaymentSummarySumsAnInsurersPayments()
+        Prepare()
+        Dim ids = AddClaim("Rptinspay", #11/11/2031#, 150D, 70D)
+        Dim idIns = AddInsurer(ids)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "IDINSURDET", idIns, "PNBDATE", #11/12/2031#, "PNBTYPE", 1, "PNBTYPE2", 1, "AMOUNT", 50D)
+        Insert("PAYNADJ", "ID", ids(1) + 1, "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "IDINSURDET", idIns, "PNBDATE", #11/13/2031#, "PNBTYPE", 1, "PNBTYPE2", 1, "AMOUNT", 30D)
+        App.ClickMenu(Menu.Mn_InsurancePayment)
+        Dim setup = App.OpenForm(Of FrInsurancePaymentReport)()
+        setup.RbFileDate.Checked = True
+        setup.TxFrom.Value = #11/1/2031# : setup.TxTo.Value = #11/30/2031#
+        setup.CmProvider.Value = ids(0) : setup.CmInsurance.Value = idIns
+        setup.BtOK.PerformClick()
+        setup.Close()
+        Dim lines = ViewerLines()
+        Assert.Contains(lines, Function(l) l.Contains("I" & idIns) AndAlso l.Contains("80.00"))
+    End Sub
+
+    <Fact>
+    Public Sub ProceduresPayAndAdjShowTheChosenProceduresInTheViewer()
+        Prepare()
+        Dim ids = AddClaim("Rptprocpay", #12/12/2031#, 150D, 100D)
+        Dim idProc = AddProc("Q" & ids(1))
+        Insert("TRANSACT", "ID", ids(1), "IDCLAIMS", ids(1), "IDPROCCODE", idProc, "SERVFROM", #12/12/2031#, "SERVTO", #12/12/2031#, "UNITSDAYS", 1D, "UNITSCHARG", 150D, "CHARGES", 150D)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDTRANSACT", ids(1), "IDPATIENT", ids(2), "PNBDATE", #12/13/2031#, "PNBTYPE", 1, "PNBTYPE2", 3, "IDPMTYPE", 1, "AMOUNT", 50D)
+        App.ClickMenu(Menu.Mn_RptProceduresPayAdj)
+        Dim setup = App.OpenForm(Of FrRptProcedures)()
+        setup.TxFrom.Value = #12/1/2031# : setup.TxTo.Value = #12/31/2031#
+        Dim dv = DirectCast(GetType(FrRptProcedures).GetField("dv", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(setup), DataView)
+        For Each r As DataRowView In dv
+            r("_SELECT") = CInt(r("ID")) = idProc
+        Next
+        setup.BtOK.PerformClick()
+        Dim lines = ViewerLines()
+        Assert.Contains(lines, Function(l) l.Contains("Q" & ids(1)) AndAlso l.Contains("50.00"))
+    End Sub
+
 End Class
