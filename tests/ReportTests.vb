@@ -32,7 +32,7 @@ Public Class ReportTests
                 Process.Start("pdftotext", "-layout """ & pdf & """ """ & txt & """").WaitForExit()
                 Dim text = If(File.Exists(txt), File.ReadAllText(txt), "")
                 File.Delete(txt)
-                If text.Contains(title) Then
+                If text.Replace(" ", "").Contains(title.Replace(" ", "")) Then
                     File.Delete(pdf)
                     Return text
                 End If
@@ -394,6 +394,41 @@ Public Class ReportTests
         setup.BtOK.PerformClick()
         Dim lines = ViewerLines()
         Assert.Contains(lines, Function(l) l.Contains("Q" & ids(1)) AndAlso l.Contains("50.00"))
+    End Sub
+
+    <Fact>
+    Public Sub MonthlySummaryPrintsAProvidersMonth()
+        Prepare()
+        Dim ids = AddClaim("Rptmonthly", #3/3/2032#, 150D, 110D)
+        Insert("TRANSACT", "ID", ids(1), "IDCLAIMS", ids(1), "IDPROCCODE", AddProc("M" & ids(1)), "SERVFROM", #3/3/2032#, "SERVTO", #3/3/2032#, "UNITSDAYS", 1D, "UNITSCHARG", 150D, "CHARGES", 150D)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #3/4/2032#, "PNBTYPE", 1, "PNBTYPE2", 3, "IDPMTYPE", 1, "AMOUNT", 40D)
+        App.ClickMenu(Menu.Mn_RptMonthlySummary)
+        Dim setup = App.OpenForm(Of FrMonthlySum)()
+        setup.RbProvider.Checked = True : setup.CmProvider.Value = ids(0)
+        setup.CmMonthFrom.SelectedIndex = 2 : setup.TxYearFrom.Value = 2032
+        setup.BtOk.PerformClick()
+        Dim text = PrintPreview()
+        HasLine(text, "Charges", "150.00")
+        HasLine(text, "Grand Total", "40.00")
+    End Sub
+
+    <Fact>
+    Public Sub SalesTaxPrintsTheTaxOfTaxableCharges()
+        Prepare()
+        Dim ids = AddClaim("Rptsalestax", #4/4/2032#, 200D, 200D)
+        Dim idProc = NewId()
+        Insert("PROCCODE", "ID", idProc, "CODE", "T" & idProc, "NAME", "Taxed", "UNIT", 1, "ISTAX", 1, "TAX", 10D)
+        Insert("TRANSACT", "ID", ids(1), "IDCLAIMS", ids(1), "IDPROCCODE", idProc, "SERVFROM", #4/4/2032#, "SERVTO", #4/4/2032#, "UNITSDAYS", 1D, "UNITSCHARG", 200D, "CHARGES", 200D)
+        App.ClickMenu(Menu.Mn_RptSalesTax)
+        Dim setup = App.OpenForm(Of FrRptSalesTax)()
+        setup.RbDOS.PerformClick() : setup.CmProvider.Value = ids(0)
+        setup.TxFrom.Value = #4/1/2032# : setup.TxTo.Value = #4/30/2032#
+        setup.BtOK.PerformClick()
+        Dim text = PrintPreview()
+        ' The charge holds the tax: 200 - 200 / 1.10.
+        HasLine(text, "04/04/2032", "Rptsalestax, Amy")
+        HasLine(text, "Total Charge", "200.00")
+        HasLine(text, "Total Sales Tax", "18.18")
     End Sub
 
 End Class
