@@ -8,7 +8,7 @@ Public Class ReportTests
     Private Shared ReadOnly PdfFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
 
     ''' <summary>Prints the open RepSys preview (its Print button, OK in the print dialog) and returns the PDF's text.</summary>
-    Private Shared Function PrintPreview() As String
+    Private Shared Function PrintPreview(Optional ByVal mark As String = Nothing) As String
         Dim preview = App.OpenForm(Of FrPreviewRepSys)()
         Assert.NotNull(preview)
         Directory.CreateDirectory(PdfFolder)
@@ -19,7 +19,7 @@ Public Class ReportTests
                        ok.PerformClick()
                        Return True
                    End Function)
-        Dim title = preview.Text.Trim
+        Dim title = If(mark, preview.Text.Trim)
         preview.BtPrint.PerformClick()
         preview.Close()
         ' Other programs print to the same folder: the report's PDF is the new one with its title.
@@ -387,10 +387,7 @@ Public Class ReportTests
         App.ClickMenu(Menu.Mn_RptProceduresPayAdj)
         Dim setup = App.OpenForm(Of FrRptProcedures)()
         setup.TxFrom.Value = #12/1/2031# : setup.TxTo.Value = #12/31/2031#
-        Dim dv = DirectCast(GetType(FrRptProcedures).GetField("dv", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(setup), DataView)
-        For Each r As DataRowView In dv
-            r("_SELECT") = CInt(r("ID")) = idProc
-        Next
+        SelectRows(setup, "dv", idProc)
         setup.BtOK.PerformClick()
         Dim lines = ViewerLines()
         Assert.Contains(lines, Function(l) l.Contains("Q" & ids(1)) AndAlso l.Contains("50.00"))
@@ -429,6 +426,43 @@ Public Class ReportTests
         HasLine(text, "04/04/2032", "Rptsalestax, Amy")
         HasLine(text, "Total Charge", "200.00")
         HasLine(text, "Total Sales Tax", "18.18")
+    End Sub
+
+    ''' <summary>Checks the rows of a setup form's private list (field name) whose ID is given.</summary>
+    Private Shared Sub SelectRows(ByVal form As Form, ByVal field As String, ByVal ParamArray ids() As Integer)
+        Dim dv = DirectCast(form.GetType().GetField(field, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form), DataView)
+        For Each r As DataRowView In dv
+            r("_SELECT") = ids.Contains(CInt(r("ID")))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub FloatingCreditPrintsTheOpenCreditsOfAProvidersPatients()
+        Prepare()
+        Dim ids = AddClaim("Rptcredit", #5/5/2032#, 100D, 0D)
+        Insert("COPAY", "ID", ids(1), "IDPATIENT", ids(2), "AMOUNT", 75D, "BALANCE", 25.5D, "DATE", #5/5/2032#)
+        App.ClickMenu(Menu.Mn_RptCreditBalance)
+        Dim setup = App.OpenForm(Of FrRptCreditBalance)()
+        SelectRows(setup, "dvPhys", ids(0))
+        setup.BtOk.PerformClick()
+        Dim text = PrintPreview("Rptcredit")
+        HasLine(text, "Rptcredit, Amy", "05/05/2032")
+        HasLine(text, "Amount:", "75")
+        HasLine(text, "Balance:", "25.5")
+    End Sub
+
+    <Fact>
+    Public Sub AuditTrailPrintsThePeriodsActions()
+        Prepare()
+        App.Scalar("DELETE FROM AUDITTRAIL WHERE DACTION = '2001-01-02'")
+        Insert("AUDITTRAIL", "ID", NewId(), "DACTION", #1/2/2001#, "TIME", "10:11:12", "MODULE", "Rptaudit", "ACTION", "Rpt edit", "USER", "DEMO")
+        App.ClickMenu(Menu.Mn_AuditTrail)
+        Dim setup = App.OpenForm(Of FrRptAuditTrail)()
+        setup.CmAuditTrail.Value = RalmeVio.Main.C_ID_ALLPROVIDERS
+        setup.TxFrom.Value = #1/1/2001# : setup.TxTo.Value = #1/3/2001#
+        setup.BtOk.PerformClick()
+        Dim text = PrintPreview()
+        HasLine(text, "Rptaudit", "Rpt edit")
     End Sub
 
 End Class
