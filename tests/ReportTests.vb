@@ -465,4 +465,75 @@ Public Class ReportTests
         HasLine(text, "Rptaudit", "Rpt edit")
     End Sub
 
+    <Fact>
+    Public Sub DiagnosisReportCountsEachPatientsVisitsWithTheCode()
+        Prepare()
+        Dim ids = AddClaim("Rptdiagnos", #6/6/2032#, 100D, 100D)
+        Dim idDiag = NewId()
+        Insert("DIAGNOS", "ID", idDiag, "CODE", "Y" & idDiag, "NAME", "Rpt diagnosis", "VER", 10)
+        RalmeVio.Main.DM.LoadAllDiagnosis()
+        App.Scalar("UPDATE CLAIMS SET IDDIAGNOS1 = " & idDiag & " WHERE ID = " & ids(1))
+        Insert("CLAIMS", "ID", ids(1) + 1, "IDPATIENT", ids(2), "IDRENDPROV", ids(0), "IDDIAGNOS2", idDiag, "DOS", #6/7/2032#, "FILEDATE", #6/7/2032#)
+        App.ClickMenu(Menu.Mn_RptDiagnosList)
+        Dim setup = App.OpenForm(Of FrDiagnosReportSetup)()
+        setup.RbICD10.Checked = True : setup.CmDiagnos10.Value = idDiag
+        setup.CmInsurances.Value = RalmeVio.Main.C_ID_ALLPROVIDERS
+        setup.TxFrom.Value = #6/1/2032# : setup.TxTo.Value = #6/30/2032#
+        setup.BtPrint.PerformClick()
+        setup.Close()
+        Dim lines = ViewerLines()
+        Assert.Contains(lines, Function(l) l.Contains("Rptdiagnos") AndAlso l.Contains(" 2"))
+    End Sub
+
+    <Fact>
+    Public Sub ProvidersAndReferringPhysiciansPrintTheChosenOnes()
+        Prepare()
+        Dim idProv = AddClaim("Rptprovs", #6/6/2032#, 100D, 100D)(0)
+        Dim idRef = NewId()
+        Insert("PHYS", "ID", idRef, "CODE", "F" & idRef, "LASTNAME", "Refrptphys", "FIRSTNAME", "Bo", "PROVREF", 1)
+        App.ClickMenu(Menu.Mn_RptProviders)
+        Dim setup As Form = App.OpenForm(Of FrProvidersRep)()
+        SelectRows(setup, "dvPhys", idProv)
+        DirectCast(setup, FrProvidersRep).BtOk.PerformClick()
+        Assert.Contains("DocRptprovs", PrintPreview("DocRptprovs"))
+        App.ClickMenu(Menu.Mn_RptReferringPhysician)
+        setup = App.OpenForm(Of FrReferringPhysician)()
+        SelectRows(setup, "dvPhys", idRef)
+        DirectCast(setup, FrReferringPhysician).BtOk.PerformClick()
+        Assert.Contains("Refrptphys", PrintPreview("Refrptphys"))
+    End Sub
+
+    <Fact>
+    Public Sub ReferralsListTheReferringPhysiciansOfAProvidersNewPatients()
+        Prepare()
+        Dim ids = AddClaim("Rptreferral", #6/6/2032#, 100D, 100D)
+        Dim idRef = NewId()
+        Insert("PHYS", "ID", idRef, "CODE", "F" & idRef, "LASTNAME", "Refrptreferral", "FIRSTNAME", "Cy", "PROVREF", 1)
+        App.Scalar("UPDATE PATIENT2 SET IDPHYSREF = " & idRef & ", DATE = '2032-06-06' WHERE ID = " & ids(2))
+        App.ClickMenu(Menu.Mn_RptReferrals)
+        Dim setup = App.OpenForm(Of FrReferrals)()
+        setup.CmProvider.Value = ids(0)
+        setup.TxFrom.Value = #6/1/2032# : setup.TxTo.Value = #6/30/2032#
+        setup.BtOk.PerformClick()
+        HasLine(PrintPreview("Refrptreferral"), "Refrptreferral")
+    End Sub
+
+    <Fact>
+    Public Sub PatientGroupsListTheChosenGroupsPatients()
+        Prepare()
+        Dim idGroup = NewId()
+        Insert("PATGROUP", "ID", idGroup, "CODE", "G" & idGroup, "NAME", "Rpt group " & idGroup)
+        Dim idPat = AddPatient("Rptgrouped", "Gil", #7/7/1977#)
+        App.Scalar("UPDATE PATIENT2 SET IDPATGROUP = " & idGroup & " WHERE ID = " & idPat)
+        App.ClickMenu(Menu.Mn_RptPatGroups)
+        Dim setup = App.OpenForm(Of FrRptPatientsPerPatGroup)()
+        For Each r As DataGridViewRow In setup.GridPatGroups.Rows
+            r.Selected = DirectCast(r.DataBoundItem, arPatGroups.drPatGroup).Id = idGroup
+        Next
+        setup.BtOk.PerformClick()
+        Dim text = PrintPreview("Rptgrouped")
+        HasLine(text, "Rptgrouped", "Gil")
+        Assert.Contains("Rpt group " & idGroup, text)
+    End Sub
+
 End Class
