@@ -471,7 +471,7 @@ Public Class ReportTests
         Dim ids = AddClaim("Rptdiagnos", #6/6/2032#, 100D, 100D)
         Dim idDiag = NewId()
         Insert("DIAGNOS", "ID", idDiag, "CODE", "Y" & idDiag, "NAME", "Rpt diagnosis", "VER", 10)
-        RalmeVio.Main.DM.LoadAllDiagnosis()
+        RalmeVio.Main.DM.LoadAllDiagnosis(Nothing, -1, True)
         App.Scalar("UPDATE CLAIMS SET IDDIAGNOS1 = " & idDiag & " WHERE ID = " & ids(1))
         Insert("CLAIMS", "ID", ids(1) + 1, "IDPATIENT", ids(2), "IDRENDPROV", ids(0), "IDDIAGNOS2", idDiag, "DOS", #6/7/2032#, "FILEDATE", #6/7/2032#)
         App.ClickMenu(Menu.Mn_RptDiagnosList)
