@@ -536,4 +536,23 @@ Public Class ReportTests
         Assert.Contains("Rpt group " & idGroup, text)
     End Sub
 
+    <Fact>
+    Public Sub InsuredAndInsurancePatientsShowAnInsurersPatientsInTheViewer()
+        Prepare()
+        Dim idPat = AddPatient("Rptinsured", "Ina", #8/8/1988#)
+        Dim idIns = NewId()
+        Insert("INSUR", "ID", idIns, "CODE", "I" & idIns, "NAME", "Rpt Insurer " & idIns)
+        Insert("INSURDETAILS", "ID", idIns, "IDINSUR", idIns, "IDPATIENT", idPat, "INSTYPE", "Primary", "ISACTIVE", 1, "IDNO", "N" & idIns)
+        App.ClickMenu(Menu.Mn_RptInsured)
+        Dim insured = App.OpenForm(Of FrInsured)()
+        insured.CmInsurance.Value = idIns
+        insured.BtOk.PerformClick()
+        Assert.Contains(ViewerLines(), Function(l) l.Contains("Rptinsured, Ina") AndAlso l.Contains("N" & idIns))
+        App.ClickMenu(Menu.Mn_RptInsuredPatients)
+        Dim patients = App.OpenForm(Of FrInsurancePatients)()
+        patients.CmInsur.Value = idIns
+        patients.BtOK.PerformClick()
+        Assert.Contains(ViewerLines(), Function(l) l.Contains("Rptinsured") AndAlso l.Contains("N" & idIns))
+    End Sub
+
 End Class
