@@ -555,4 +555,119 @@ Public Class ReportTests
         Assert.Contains(ViewerLines(), Function(l) l.Contains("Rptinsured") AndAlso l.Contains("N" & idIns))
     End Sub
 
+    <Fact>
+    Public Sub TelephoneListsAndPatientDetailPrintTheChosenPatients()
+        Prepare()
+        Dim idPat = AddPatient("Rptphones", "Pia", #9/9/1999#)
+        App.Scalar("UPDATE PATIENT2 SET HOMEPHONE = '5556667777' WHERE ID = " & idPat)
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrRptPhonesSelectPat AndAlso Not TypeOf f Is FrRptPatDetailSelectPat Then Return False
+                       SelectRows(f, If(TypeOf f Is FrRptPhonesSelectPat, "dvPat", "dvPatient"), idPat)
+                       DirectCast(CallByName(f, "BtOk", CallType.Get), Button).PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Phones)
+        HasLine(PrintPreview("Rptphones"), "Rptphones", "666")
+        App.ClickMenu(Menu.Mn_RptPatDetail)
+        Dim text = PrintPreview("Rptphones")
+        Assert.Contains("09/09/1999", text)
+    End Sub
+
+    <Fact>
+    Public Sub PriorAuthorizationsPrintTheChosenAuthorizations()
+        Prepare()
+        Dim ids = AddClaim("Rptpriorauth", #6/6/2032#, 100D, 100D)
+        Insert("PRIORAUT", "ID", ids(1), "IDPATIENT", ids(2), "CODE", "A" & ids(1), "DESCRP", "Rpt auth", "MAXVISITS", 10, "VISITED", 3, "MAXDATE", #12/30/1899#)
+        App.ClickMenu(Menu.Mn_PriorAuth)
+        Dim setup = App.OpenForm(Of FrPriorAutRep)()
+        SelectRows(setup, "dvPriorAut", ids(1))
+        setup.BtOk.PerformClick()
+        Dim text = PrintPreview("Rptpriorauth")
+        HasLine(text, "A" & ids(1), "Rpt auth", "3")
+    End Sub
+
+    <Fact>
+    Public Sub SchedulesPrintAProvidersAppointments()
+        Prepare()
+        Dim ids = AddClaim("Rptsched", #6/7/2032#, 100D, 100D)
+        Dim day = #6/7/2032#
+        Insert("SCHEDPAT", "ID", ids(1), "IDPROV", ids(0), "DATE", day, "IDPAT", ids(2), "LASTNAME", "Rptsched", "FIRSTNAME", "Amy", "SCHEDFR", 600, "SCHEDTO", 630)
+        App.ClickMenu(Menu.Mn_RptSchedGetProv)
+        Dim setup = App.OpenForm(Of FrRptSchedGetProv)()
+        setup.RbDay.Checked = True : setup.TxDate.Value = day
+        setup.CmProvider.Value = ids(0)
+        setup.BtOk.PerformClick()
+        Assert.Contains("Rptsched", PrintPreview("Rptsched"))
+        ' Hours/patients: the week that holds the appointment.
+        App.ClickMenu(Menu.Mn_RptSchedGetProv2)
+        Dim hours = App.OpenForm(Of FrRptSchedGetProv2)()
+        Dim week = CDate(hours.CmWeek.Items(20))
+        Insert("SCHEDPAT", "ID", ids(1) + 1, "IDPROV", ids(0), "DATE", week.AddDays(1), "IDPAT", ids(2), "LASTNAME", "Rptsched", "FIRSTNAME", "Amy", "SCHEDFR", 600, "SCHEDTO", 630)
+        hours.CmProvider.Value = ids(0)
+        hours.BtOk.PerformClick()
+        Dim text = PrintPreview("DocRptsched")
+        Assert.Contains("DocRptsched, Al", text)
+        Assert.Contains("8.00h, 1 pat.", text)
+    End Sub
+
+    <Fact>
+    Public Sub RecallPrintsThePatientsLastSeenInTheMonth()
+        Prepare()
+        Dim ids = AddClaim("Rptrecall", #2/9/2029#, 100D, 100D)
+        App.ClickMenu(Menu.Mn_Recall)
+        Dim setup = App.OpenForm(Of FrRecall)()
+        setup.RbLastVisit.Checked = True : setup.RbTelephoneList.Checked = True
+        setup.CmMonthFrom.SelectedIndex = 1 : setup.TxYearFrom.Value = 2029
+        setup.BtFind.PerformClick()
+        Dim dv = DirectCast(GetType(FrRecall).GetField("dvPat", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(setup), DataView)
+        For Each r As DataRowView In dv
+            r("_SELECT") = CInt(r("IDPATIENT")) = ids(2)
+        Next
+        setup.BtOk.PerformClick()
+        setup.Close()
+        HasLine(PrintPreview("Rptrecall"), "Rptrecall")
+    End Sub
+
+    <Fact>
+    Public Sub ChargesByProcedureShowTheChosenProceduresChargesInTheViewer()
+        Prepare()
+        Dim ids = AddClaim("Rptproccharge", #7/7/2032#, 125D, 125D)
+        Dim idProc = AddProc("K" & ids(1))
+        Insert("TRANSACT", "ID", ids(1), "IDCLAIMS", ids(1), "IDPROCCODE", idProc, "SERVFROM", #7/7/2032#, "SERVTO", #7/7/2032#, "UNITSDAYS", 1D, "UNITSCHARG", 125D, "CHARGES", 125D)
+        App.OnForm(Function(f)
+                       Dim setup = TryCast(f, FrRptProcedureCharges)
+                       If setup Is Nothing Then Return False
+                       setup.RbDoS.Checked = True : setup.CmProviders.Value = ids(0)
+                       setup.TxFrom.Value = #7/1/2032# : setup.TxTo.Value = #7/31/2032#
+                       SelectRows(setup, "dv", idProc)
+                       setup.BtOK.PerformClick()
+                       setup.Close()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_RptProcedureCharges)
+        Assert.Contains(ViewerLines(), Function(l) l.Contains("K" & ids(1)) AndAlso l.Contains("125.00"))
+    End Sub
+
+    <Fact>
+    Public Sub ProofOfServiceFillsThePdfFormOfEachChosenPatient()
+        Prepare()
+        Dim idPat = AddPatient("Rptproof", "Pat", #3/3/1973#)
+        Dim folder = Path.Combine(Path.GetTempPath(), "s12pos" & idPat)
+        Directory.CreateDirectory(folder)
+        App.ClickMenu(Menu.Mn_PrOfSer)
+        Dim setup = App.OpenForm(Of FrProofOfService)()
+        setup.TxDestinationPath.Text = folder
+        setup.SelectPatientById(idPat)
+        Try
+            setup.BtGenerate.PerformClick()
+        Catch ex As ComponentModel.Win32Exception
+            ' Then it opens the folder in explorer.exe, which this platform lacks.
+        End Try
+        setup.Close()
+        Dim pdf = Directory.GetFiles(folder, "POS_*.pdf").Single()
+        Dim fields = New iTextSharp.text.pdf.PdfReader(pdf).AcroFields
+        Assert.Equal("Rptproof Pat", fields.GetField("TxPatientLastFirst"))
+        Directory.Delete(folder, True)
+    End Sub
+
 End Class
