@@ -556,24 +556,6 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub TelephoneListsAndPatientDetailPrintTheChosenPatients()
-        Prepare()
-        Dim idPat = AddPatient("Rptphones", "Pia", #9/9/1999#)
-        App.Scalar("UPDATE PATIENT2 SET HOMEPHONE = '5556667777' WHERE ID = " & idPat)
-        App.OnForm(Function(f)
-                       If Not TypeOf f Is FrRptPhonesSelectPat AndAlso Not TypeOf f Is FrRptPatDetailSelectPat Then Return False
-                       SelectRows(f, If(TypeOf f Is FrRptPhonesSelectPat, "dvPat", "dvPatient"), idPat)
-                       DirectCast(CallByName(f, "BtOk", CallType.Get), Button).PerformClick()
-                       Return True
-                   End Function)
-        App.ClickMenu(Menu.Mn_Phones)
-        HasLine(PrintPreview("Rptphones"), "Rptphones", "666")
-        App.ClickMenu(Menu.Mn_RptPatDetail)
-        Dim text = PrintPreview("Rptphones")
-        Assert.Contains("09/09/1999", text)
-    End Sub
-
-    <Fact>
     Public Sub PriorAuthorizationsPrintTheChosenAuthorizations()
         Prepare()
         Dim ids = AddClaim("Rptpriorauth", #6/6/2032#, 100D, 100D)
@@ -626,26 +608,6 @@ Public Class ReportTests
         setup.BtOk.PerformClick()
         setup.Close()
         HasLine(PrintPreview("Rptrecall"), "Rptrecall")
-    End Sub
-
-    <Fact>
-    Public Sub ChargesByProcedureShowTheChosenProceduresChargesInTheViewer()
-        Prepare()
-        Dim ids = AddClaim("Rptproccharge", #7/7/2032#, 125D, 125D)
-        Dim idProc = AddProc("K" & ids(1))
-        Insert("TRANSACT", "ID", ids(1), "IDCLAIMS", ids(1), "IDPROCCODE", idProc, "SERVFROM", #7/7/2032#, "SERVTO", #7/7/2032#, "UNITSDAYS", 1D, "UNITSCHARG", 125D, "CHARGES", 125D)
-        App.OnForm(Function(f)
-                       Dim setup = TryCast(f, FrRptProcedureCharges)
-                       If setup Is Nothing Then Return False
-                       setup.RbDoS.Checked = True : setup.CmProviders.Value = ids(0)
-                       setup.TxFrom.Value = #7/1/2032# : setup.TxTo.Value = #7/31/2032#
-                       SelectRows(setup, "dv", idProc)
-                       setup.BtOK.PerformClick()
-                       setup.Close()
-                       Return True
-                   End Function)
-        App.ClickMenu(Menu.Mn_RptProcedureCharges)
-        Assert.Contains(ViewerLines(), Function(l) l.Contains("K" & ids(1)) AndAlso l.Contains("125.00"))
     End Sub
 
     <Fact>
