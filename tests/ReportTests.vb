@@ -8,7 +8,7 @@ Public Class ReportTests
     Private Shared ReadOnly PdfFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
 
     ''' <summary>Prints the open RepSys preview (its Print button, OK in the print dialog) and returns the PDF's text.</summary>
-    Private Shared Function PrintPreview() As String
+    Private Shared Function PrintPreview(Optional ByVal mark As String = Nothing) As String
         Dim preview = App.OpenForm(Of FrPreviewRepSys)()
         Assert.NotNull(preview)
         Directory.CreateDirectory(PdfFolder)
@@ -19,7 +19,7 @@ Public Class ReportTests
                        ok.PerformClick()
                        Return True
                    End Function)
-        Dim title = preview.Text.Trim
+        Dim title = If(mark, preview.Text.Trim)
         preview.BtPrint.PerformClick()
         preview.Close()
         ' Other programs print to the same folder: the report's PDF is the new one with its title.
@@ -32,7 +32,7 @@ Public Class ReportTests
                 Process.Start("pdftotext", "-layout """ & pdf & """ """ & txt & """").WaitForExit()
                 Dim text = If(File.Exists(txt), File.ReadAllText(txt), "")
                 File.Delete(txt)
-                If text.Contains(title) Then
+                If text.Replace(" ", "").Contains(title.Replace(" ", "")) Then
                     File.Delete(pdf)
                     Return text
                 End If
@@ -295,6 +295,341 @@ Public Class ReportTests
         Dim lines = ViewerLines()
         Assert.Contains(lines, Function(l) l.Contains(Today.AddDays(-45).ToString("MM/dd/yyyy")) AndAlso l.Contains("98.76"))
         Assert.Contains(lines, Function(l) l.Contains("Grand Totals:") AndAlso l.Contains("98.76"))
+    End Sub
+
+    ''' <summary>A procedure code of its own; returns its id.</summary>
+    Private Shared Function AddProc(ByVal code As String) As Integer
+        Dim id = NewId()
+        Insert("PROCCODE", "ID", id, "CODE", code, "NAME", "Proc " & code, "UNIT", 1)
+        Return id
+    End Function
+
+    <Fact>
+    Public Sub ChargesPrintAProvidersClaimLinesAndTotal()
+        Prepare()
+        Dim ids = AddClaim("Rptcharges", #8/8/2031#, 175D, 175D)
+        Insert("TRANSACT", "ID", ids(1), "IDCLAIMS", ids(1), "IDPROCCODE", AddProc("C" & ids(1)), "SERVFROM", #8/8/2031#, "SERVTO", #8/8/2031#, "UNITSDAYS", 1D, "UNITSCHARG", 175D, "CHARGES", 175D)
+        App.ClickMenu(Menu.Mn_RptCharges)
+        Dim setup = App.OpenForm(Of FrRptCharges)()
+        setup.RbProvider.PerformClick() : setup.RbDOS.PerformClick()
+        setup.CmProvider.Value = ids(0)
+        setup.TxFrom.Value = #8/1/2031# : setup.TxTo.Value = #8/31/2031#
+        setup.BtOK.PerformClick()
+        Dim text = PrintPreview()
+        HasLine(text, "08/08/31", "Rptcharges, Amy", "08/08/31")
+        HasLine(text, "Proc.C" & ids(1))
+    End Sub
+
+    <Fact>
+    Public Sub AdjustmentsPrintAnInsurersAdjustmentsOfAProvider()
+        Prepare()
+        Dim ids = AddClaim("Rptadjust", #9/9/2031#, 150D, 130D)
+        Dim idIns = AddInsurer(ids)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #9/10/2031#, "PNBTYPE", 3, "PNBTYPE2", 1, "AMOUNT", 20D)
+        App.ClickMenu(Menu.Mn_RptAdjust)
+        Dim setup = App.OpenForm(Of FrRptAdjustments)()
+        setup.CmProvider.Value = ids(0) : setup.CmInsurance.Value = idIns
+        setup.TxFrom.Value = #9/1/2031# : setup.TxTo.Value = #9/30/2031#
+        setup.BtOK.PerformClick()
+        Dim text = PrintPreview()
+        HasLine(text, "09/09/31", "09/10/31", "Rptadjust, Amy", "150.00")
+        HasLine(text, "Amount:", "20.00")
+    End Sub
+
+    ''' <summary>An insurer (its id also names the patient's policy) made the claim's primary; returns its id.</summary>
+    Private Shared Function AddInsurer(ByVal ids() As Integer) As Integer
+        Dim idIns = NewId()
+        Insert("INSUR", "ID", idIns, "CODE", "I" & idIns, "NAME", "Rpt Insurer")
+        Insert("INSURDETAILS", "ID", idIns, "IDINSUR", idIns, "IDPATIENT", ids(2))
+        App.Scalar("UPDATE CLAIMS SET IDINSURPRI = " & idIns & ", IDINSURDET = " & idIns & " WHERE ID = " & ids(1))
+        Return idIns
+    End Function
+
+    <Fact>
+    Public Sub AgingPaymentsShowTheMonthsClaimsPaymentsInTheViewer()
+        Prepare()
+        Dim ids = AddClaim("Rptagingpay", #10/10/2030#, 150D, 90D)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", Today.AddDays(-40), "PNBTYPE", 1, "PNBTYPE2", 1, "AMOUNT", 60D)
+        App.ClickMenu(Menu.Mn_RptAgingPayments)
+        Dim setup = App.OpenForm(Of FrRptAgingPayments)()
+        setup.NumYear.Value = 2030 : setup.NumMonth.Value = 10
+        setup.CmProviders.Value = ids(0)
+        setup.BtOk.PerformClick()
+        Dim lines = ViewerLines()
+        Assert.Contains(lines, Function(l) l.Contains("Rptagingpay, Amy") AndAlso l.Contains("60.00"))
+    End Sub
+
+    <Fact>
+    Public Sub InsurancePaymentSummarySumsAnInsurersPayments()
+        Prepare()
+        Dim ids = AddClaim("Rptinspay", #11/11/2031#, 150D, 70D)
+        Dim idIns = AddInsurer(ids)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "IDINSURDET", idIns, "PNBDATE", #11/12/2031#, "PNBTYPE", 1, "PNBTYPE2", 1, "AMOUNT", 50D)
+        Insert("PAYNADJ", "ID", ids(1) + 1, "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "IDINSURDET", idIns, "PNBDATE", #11/13/2031#, "PNBTYPE", 1, "PNBTYPE2", 1, "AMOUNT", 30D)
+        App.ClickMenu(Menu.Mn_InsurancePayment)
+        Dim setup = App.OpenForm(Of FrInsurancePaymentReport)()
+        setup.RbFileDate.Checked = True
+        setup.TxFrom.Value = #11/1/2031# : setup.TxTo.Value = #11/30/2031#
+        setup.CmProvider.Value = ids(0) : setup.CmInsurance.Value = idIns
+        setup.BtOK.PerformClick()
+        setup.Close()
+        Dim lines = ViewerLines()
+        Assert.Contains(lines, Function(l) l.Contains("I" & idIns) AndAlso l.Contains("80.00"))
+    End Sub
+
+    <Fact>
+    Public Sub ProceduresPayAndAdjShowTheChosenProceduresInTheViewer()
+        Prepare()
+        Dim ids = AddClaim("Rptprocpay", #12/12/2031#, 150D, 100D)
+        Dim idProc = AddProc("Q" & ids(1))
+        Insert("TRANSACT", "ID", ids(1), "IDCLAIMS", ids(1), "IDPROCCODE", idProc, "SERVFROM", #12/12/2031#, "SERVTO", #12/12/2031#, "UNITSDAYS", 1D, "UNITSCHARG", 150D, "CHARGES", 150D)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDTRANSACT", ids(1), "IDPATIENT", ids(2), "PNBDATE", #12/13/2031#, "PNBTYPE", 1, "PNBTYPE2", 3, "IDPMTYPE", 1, "AMOUNT", 50D)
+        App.ClickMenu(Menu.Mn_RptProceduresPayAdj)
+        Dim setup = App.OpenForm(Of FrRptProcedures)()
+        setup.TxFrom.Value = #12/1/2031# : setup.TxTo.Value = #12/31/2031#
+        SelectRows(setup, "dv", idProc)
+        setup.BtOK.PerformClick()
+        Dim lines = ViewerLines()
+        Assert.Contains(lines, Function(l) l.Contains("Q" & ids(1)) AndAlso l.Contains("50.00"))
+    End Sub
+
+    <Fact>
+    Public Sub MonthlySummaryPrintsAProvidersMonth()
+        Prepare()
+        Dim ids = AddClaim("Rptmonthly", #3/3/2032#, 150D, 110D)
+        Insert("TRANSACT", "ID", ids(1), "IDCLAIMS", ids(1), "IDPROCCODE", AddProc("M" & ids(1)), "SERVFROM", #3/3/2032#, "SERVTO", #3/3/2032#, "UNITSDAYS", 1D, "UNITSCHARG", 150D, "CHARGES", 150D)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #3/4/2032#, "PNBTYPE", 1, "PNBTYPE2", 3, "IDPMTYPE", 1, "AMOUNT", 40D)
+        App.ClickMenu(Menu.Mn_RptMonthlySummary)
+        Dim setup = App.OpenForm(Of FrMonthlySum)()
+        setup.RbProvider.Checked = True : setup.CmProvider.Value = ids(0)
+        setup.CmMonthFrom.SelectedIndex = 2 : setup.TxYearFrom.Value = 2032
+        setup.BtOk.PerformClick()
+        Dim text = PrintPreview()
+        HasLine(text, "Charges", "150.00")
+        HasLine(text, "Grand Total", "40.00")
+    End Sub
+
+    <Fact>
+    Public Sub SalesTaxPrintsTheTaxOfTaxableCharges()
+        Prepare()
+        Dim ids = AddClaim("Rptsalestax", #4/4/2032#, 200D, 200D)
+        Dim idProc = NewId()
+        Insert("PROCCODE", "ID", idProc, "CODE", "T" & idProc, "NAME", "Taxed", "UNIT", 1, "ISTAX", 1, "TAX", 10D)
+        Insert("TRANSACT", "ID", ids(1), "IDCLAIMS", ids(1), "IDPROCCODE", idProc, "SERVFROM", #4/4/2032#, "SERVTO", #4/4/2032#, "UNITSDAYS", 1D, "UNITSCHARG", 200D, "CHARGES", 200D)
+        App.ClickMenu(Menu.Mn_RptSalesTax)
+        Dim setup = App.OpenForm(Of FrRptSalesTax)()
+        setup.RbDOS.PerformClick() : setup.CmProvider.Value = ids(0)
+        setup.TxFrom.Value = #4/1/2032# : setup.TxTo.Value = #4/30/2032#
+        setup.BtOK.PerformClick()
+        Dim text = PrintPreview()
+        ' The charge holds the tax: 200 - 200 / 1.10.
+        HasLine(text, "04/04/2032", "Rptsalestax, Amy")
+        HasLine(text, "Total Charge", "200.00")
+        HasLine(text, "Total Sales Tax", "18.18")
+    End Sub
+
+    ''' <summary>Checks the rows of a setup form's private list (field name) whose ID is given.</summary>
+    Private Shared Sub SelectRows(ByVal form As Form, ByVal field As String, ByVal ParamArray ids() As Integer)
+        Dim dv = DirectCast(form.GetType().GetField(field, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form), DataView)
+        For Each r As DataRowView In dv
+            r("_SELECT") = ids.Contains(CInt(r("ID")))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub FloatingCreditPrintsTheOpenCreditsOfAProvidersPatients()
+        Prepare()
+        Dim ids = AddClaim("Rptcredit", #5/5/2032#, 100D, 0D)
+        Insert("COPAY", "ID", ids(1), "IDPATIENT", ids(2), "AMOUNT", 75D, "BALANCE", 25.5D, "DATE", #5/5/2032#)
+        App.ClickMenu(Menu.Mn_RptCreditBalance)
+        Dim setup = App.OpenForm(Of FrRptCreditBalance)()
+        SelectRows(setup, "dvPhys", ids(0))
+        setup.BtOk.PerformClick()
+        Dim text = PrintPreview("Rptcredit")
+        HasLine(text, "Rptcredit, Amy", "05/05/2032")
+        HasLine(text, "Amount:", "75")
+        HasLine(text, "Balance:", "25.5")
+    End Sub
+
+    <Fact>
+    Public Sub AuditTrailPrintsThePeriodsActions()
+        Prepare()
+        App.Scalar("DELETE FROM AUDITTRAIL WHERE DACTION = '2001-01-02'")
+        Insert("AUDITTRAIL", "ID", NewId(), "DACTION", #1/2/2001#, "TIME", "10:11:12", "MODULE", "Rptaudit", "ACTION", "Rpt edit", "USER", "DEMO")
+        App.ClickMenu(Menu.Mn_AuditTrail)
+        Dim setup = App.OpenForm(Of FrRptAuditTrail)()
+        setup.CmAuditTrail.Value = RalmeVio.Main.C_ID_ALLPROVIDERS
+        setup.TxFrom.Value = #1/1/2001# : setup.TxTo.Value = #1/3/2001#
+        setup.BtOk.PerformClick()
+        Dim text = PrintPreview()
+        HasLine(text, "Rptaudit", "Rpt edit")
+    End Sub
+
+    <Fact>
+    Public Sub DiagnosisReportCountsEachPatientsVisitsWithTheCode()
+        Prepare()
+        Dim ids = AddClaim("Rptdiagnos", #6/6/2032#, 100D, 100D)
+        Dim idDiag = NewId()
+        Insert("DIAGNOS", "ID", idDiag, "CODE", "Y" & idDiag, "NAME", "Rpt diagnosis", "VER", 10)
+        RalmeVio.Main.DM.LoadAllDiagnosis(Nothing, -1, True)
+        App.Scalar("UPDATE CLAIMS SET IDDIAGNOS1 = " & idDiag & " WHERE ID = " & ids(1))
+        Insert("CLAIMS", "ID", ids(1) + 1, "IDPATIENT", ids(2), "IDRENDPROV", ids(0), "IDDIAGNOS2", idDiag, "DOS", #6/7/2032#, "FILEDATE", #6/7/2032#)
+        App.ClickMenu(Menu.Mn_RptDiagnosList)
+        Dim setup = App.OpenForm(Of FrDiagnosReportSetup)()
+        setup.RbICD10.Checked = True : setup.CmDiagnos10.Value = idDiag
+        setup.CmInsurances.Value = RalmeVio.Main.C_ID_ALLPROVIDERS
+        setup.TxFrom.Value = #6/1/2032# : setup.TxTo.Value = #6/30/2032#
+        setup.BtPrint.PerformClick()
+        setup.Close()
+        Dim lines = ViewerLines()
+        Assert.Contains(lines, Function(l) l.Contains("Rptdiagnos") AndAlso l.Contains(" 2"))
+    End Sub
+
+    <Fact>
+    Public Sub ProvidersAndReferringPhysiciansPrintTheChosenOnes()
+        Prepare()
+        Dim idProv = AddClaim("Rptprovs", #6/6/2032#, 100D, 100D)(0)
+        Dim idRef = NewId()
+        Insert("PHYS", "ID", idRef, "CODE", "F" & idRef, "LASTNAME", "Refrptphys", "FIRSTNAME", "Bo", "PROVREF", 1)
+        App.ClickMenu(Menu.Mn_RptProviders)
+        Dim setup As Form = App.OpenForm(Of FrProvidersRep)()
+        SelectRows(setup, "dvPhys", idProv)
+        DirectCast(setup, FrProvidersRep).BtOk.PerformClick()
+        Assert.Contains("DocRptprovs", PrintPreview("DocRptprovs"))
+        App.ClickMenu(Menu.Mn_RptReferringPhysician)
+        setup = App.OpenForm(Of FrReferringPhysician)()
+        SelectRows(setup, "dvPhys", idRef)
+        DirectCast(setup, FrReferringPhysician).BtOk.PerformClick()
+        Assert.Contains("Refrptphys", PrintPreview("Refrptphys"))
+    End Sub
+
+    <Fact>
+    Public Sub ReferralsListTheReferringPhysiciansOfAProvidersNewPatients()
+        Prepare()
+        Dim ids = AddClaim("Rptreferral", #6/6/2032#, 100D, 100D)
+        Dim idRef = NewId()
+        Insert("PHYS", "ID", idRef, "CODE", "F" & idRef, "LASTNAME", "Refrptreferral", "FIRSTNAME", "Cy", "PROVREF", 1)
+        App.Scalar("UPDATE PATIENT2 SET IDPHYSREF = " & idRef & ", DATE = '2032-06-06' WHERE ID = " & ids(2))
+        App.ClickMenu(Menu.Mn_RptReferrals)
+        Dim setup = App.OpenForm(Of FrReferrals)()
+        setup.CmProvider.Value = ids(0)
+        setup.TxFrom.Value = #6/1/2032# : setup.TxTo.Value = #6/30/2032#
+        setup.BtOk.PerformClick()
+        HasLine(PrintPreview("Refrptreferral"), "Refrptreferral")
+    End Sub
+
+    <Fact>
+    Public Sub PatientGroupsListTheChosenGroupsPatients()
+        Prepare()
+        Dim idGroup = NewId()
+        Insert("PATGROUP", "ID", idGroup, "CODE", "G" & idGroup, "NAME", "Rpt group " & idGroup)
+        Dim idPat = AddPatient("Rptgrouped", "Gil", #7/7/1977#)
+        App.Scalar("UPDATE PATIENT2 SET IDPATGROUP = " & idGroup & " WHERE ID = " & idPat)
+        App.ClickMenu(Menu.Mn_RptPatGroups)
+        Dim setup = App.OpenForm(Of FrRptPatientsPerPatGroup)()
+        For Each r As DataGridViewRow In setup.GridPatGroups.Rows
+            r.Selected = DirectCast(r.DataBoundItem, arPatGroups.drPatGroup).Id = idGroup
+        Next
+        setup.BtOk.PerformClick()
+        Dim text = PrintPreview("Rptgrouped")
+        HasLine(text, "Rptgrouped", "Gil")
+        Assert.Contains("Rpt group " & idGroup, text)
+    End Sub
+
+    <Fact>
+    Public Sub InsuredAndInsurancePatientsShowAnInsurersPatientsInTheViewer()
+        Prepare()
+        Dim idPat = AddPatient("Rptinsured", "Ina", #8/8/1988#)
+        Dim idIns = NewId()
+        Insert("INSUR", "ID", idIns, "CODE", "I" & idIns, "NAME", "Rpt Insurer " & idIns)
+        Insert("INSURDETAILS", "ID", idIns, "IDINSUR", idIns, "IDPATIENT", idPat, "INSTYPE", "Primary", "ISACTIVE", 1, "IDNO", "N" & idIns)
+        App.ClickMenu(Menu.Mn_RptInsured)
+        Dim insured = App.OpenForm(Of FrInsured)()
+        insured.CmInsurance.Value = idIns
+        insured.BtOk.PerformClick()
+        Assert.Contains(ViewerLines(), Function(l) l.Contains("Rptinsured, Ina") AndAlso l.Contains("N" & idIns))
+        App.ClickMenu(Menu.Mn_RptInsuredPatients)
+        Dim patients = App.OpenForm(Of FrInsurancePatients)()
+        patients.CmInsur.Value = idIns
+        patients.BtOK.PerformClick()
+        Assert.Contains(ViewerLines(), Function(l) l.Contains("Rptinsured") AndAlso l.Contains("N" & idIns))
+    End Sub
+
+    <Fact>
+    Public Sub PriorAuthorizationsPrintTheChosenAuthorizations()
+        Prepare()
+        Dim ids = AddClaim("Rptpriorauth", #6/6/2032#, 100D, 100D)
+        Insert("PRIORAUT", "ID", ids(1), "IDPATIENT", ids(2), "CODE", "A" & ids(1), "DESCRP", "Rpt auth", "MAXVISITS", 10, "VISITED", 3, "MAXDATE", #12/30/1899#)
+        App.ClickMenu(Menu.Mn_PriorAuth)
+        Dim setup = App.OpenForm(Of FrPriorAutRep)()
+        SelectRows(setup, "dvPriorAut", ids(1))
+        setup.BtOk.PerformClick()
+        Dim text = PrintPreview("Rptpriorauth")
+        HasLine(text, "A" & ids(1), "Rpt auth", "3")
+    End Sub
+
+    <Fact>
+    Public Sub SchedulesPrintAProvidersAppointments()
+        Prepare()
+        Dim ids = AddClaim("Rptsched", #6/7/2032#, 100D, 100D)
+        Dim day = #6/7/2032#
+        Insert("SCHEDPAT", "ID", ids(1), "IDPROV", ids(0), "DATE", day, "IDPAT", ids(2), "LASTNAME", "Rptsched", "FIRSTNAME", "Amy", "SCHEDFR", 600, "SCHEDTO", 630)
+        App.ClickMenu(Menu.Mn_RptSchedGetProv)
+        Dim setup = App.OpenForm(Of FrRptSchedGetProv)()
+        setup.RbDay.Checked = True : setup.TxDate.Value = day
+        setup.CmProvider.Value = ids(0)
+        setup.BtOk.PerformClick()
+        Assert.Contains("Rptsched", PrintPreview("Rptsched"))
+        ' Hours/patients: the week that holds the appointment.
+        App.ClickMenu(Menu.Mn_RptSchedGetProv2)
+        Dim hours = App.OpenForm(Of FrRptSchedGetProv2)()
+        Dim week = CDate(hours.CmWeek.Items(20))
+        Insert("SCHEDPAT", "ID", ids(1) + 1, "IDPROV", ids(0), "DATE", week.AddDays(1), "IDPAT", ids(2), "LASTNAME", "Rptsched", "FIRSTNAME", "Amy", "SCHEDFR", 600, "SCHEDTO", 630)
+        hours.CmProvider.Value = ids(0)
+        hours.BtOk.PerformClick()
+        Dim text = PrintPreview("DocRptsched")
+        Assert.Contains("DocRptsched, Al", text)
+        Assert.Contains("8.00h, 1 pat.", text)
+    End Sub
+
+    <Fact>
+    Public Sub RecallPrintsThePatientsLastSeenInTheMonth()
+        Prepare()
+        Dim ids = AddClaim("Rptrecall", #2/9/2029#, 100D, 100D)
+        App.ClickMenu(Menu.Mn_Recall)
+        Dim setup = App.OpenForm(Of FrRecall)()
+        setup.RbLastVisit.Checked = True : setup.RbTelephoneList.Checked = True
+        setup.CmMonthFrom.SelectedIndex = 1 : setup.TxYearFrom.Value = 2029
+        setup.BtFind.PerformClick()
+        Dim dv = DirectCast(GetType(FrRecall).GetField("dvPat", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(setup), DataView)
+        For Each r As DataRowView In dv
+            r("_SELECT") = CInt(r("IDPATIENT")) = ids(2)
+        Next
+        setup.BtOk.PerformClick()
+        setup.Close()
+        HasLine(PrintPreview("Rptrecall"), "Rptrecall")
+    End Sub
+
+    <Fact>
+    Public Sub ProofOfServiceFillsThePdfFormOfEachChosenPatient()
+        Prepare()
+        Dim idPat = AddPatient("Rptproof", "Pat", #3/3/1973#)
+        Dim folder = Path.Combine(Path.GetTempPath(), "s12pos" & idPat)
+        Directory.CreateDirectory(folder)
+        App.ClickMenu(Menu.Mn_PrOfSer)
+        Dim setup = App.OpenForm(Of FrProofOfService)()
+        setup.TxDestinationPath.Text = folder
+        setup.SelectPatientById(idPat)
+        Try
+            setup.BtGenerate.PerformClick()
+        Catch ex As ComponentModel.Win32Exception
+            ' Then it opens the folder in explorer.exe, which this platform lacks.
+        End Try
+        setup.Close()
+        Dim pdf = Directory.GetFiles(folder, "POS_*.pdf").Single()
+        Dim fields = New iTextSharp.text.pdf.PdfReader(pdf).AcroFields
+        Assert.Equal("Rptproof Pat", fields.GetField("TxPatientLastFirst"))
+        Directory.Delete(folder, True)
     End Sub
 
 End Class
