@@ -47,7 +47,7 @@ Public Class OperationsTests
     End Sub
 
     ''' <summary>Lets the window's events run until the condition holds (at most 30 s).</summary>
-    Private Shared Sub WaitUntil(ByVal condition As Func(Of Boolean))
+    Friend Shared Sub WaitUntil(ByVal condition As Func(Of Boolean))
         Dim until = Date.Now.AddSeconds(30)
         While Not condition() AndAlso Date.Now < until
             Application.DoEvents()
@@ -56,7 +56,7 @@ Public Class OperationsTests
     End Sub
 
     ''' <summary>The action center once its background load has bound the claims.</summary>
-    Private Shared Function WaitLoaded(ByVal fr As FrRevenueCycle) As FrRevenueCycle
+    Friend Shared Function WaitLoaded(ByVal fr As FrRevenueCycle) As FrRevenueCycle
         WaitUntil(Function() fr.IsLoaded AndAlso Not fr.bgw.IsBusy AndAlso TypeOf fr.GridClaims.DataSource Is DataView)
         Application.DoEvents()
         Return fr
@@ -291,6 +291,80 @@ Public Class DashboardTests
     Private Shared Sub CloseDashboard()
         App.OpenForm(Of FrDashBoard)()?.Dispose()
         Application.DoEvents()
+    End Sub
+
+End Class
+
+''' <summary>Job C8's alert banner, in a process of its own: it logs in another user and opens a main window of that user.</summary>
+Public Class RcmAlertTests
+
+    ''' <summary>The main window's own (private) member of this name: a field, or a WithEvents control.</summary>
+    Private Shared Function Member(ByVal fr As FrMain, ByVal name As String) As Object
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim p = GetType(FrMain).GetProperty(name, flags)
+        Return If(p IsNot Nothing, p.GetValue(fr), GetType(FrMain).GetField(name, flags).GetValue(fr))
+    End Function
+
+    <Fact>
+    Public Sub RcmAlertBannerShowsTheFollowUpsAndOpenSnoozeAndDismissDoWhatTheySay()
+        App.OpenMain() : App.ClearAnswers()
+        Dim claim = OperationsTests.AddClaim(OperationsTests.NewTag(), 0, 65D)
+        ' A user with the RCM right, given in Users as a user does.
+        App.ClickMenu(Menu.Mn_Users)
+        Dim users = App.OpenForm(Of FrUsers)()
+        App.OnForm(Function(f)
+                       Dim ed = TryCast(f, FrUserEdit)
+                       If ed Is Nothing Then Return False
+                       ed.TxLastName.Text = "Rcm" : ed.TxFirstName.Text = "Ann"
+                       ed.TxLoginId.Text = "rcmann" : ed.TxPassword.Text = "pw11"
+                       ed.ChSuperUser.Checked = False : ed.ChRCM.Checked = True
+                       f.BeginInvoke(New Action(AddressOf ed.BtSave.PerformClick))
+                       Return True
+                   End Function)
+        users.BtAdd.PerformClick()
+        users.Close()
+        ' The user logs in and the main window opens (as bm does).
+        RalmeVio.Main.oFrMain.Close()
+        Assert.True(App.Login("RCMANN", "PW11"))
+        Dim fr As New FrMain
+        RalmeVio.Main.oFrMain = fr
+        fr.Show()
+        Try
+            Dim banner = CType(Member(fr, "PnlRcmFollowUpAlert"), Panel)
+            Dim text = Function() CType(Member(fr, "LbRcmFollowUpAlert"), Label).Text
+            Dim click = Sub(name As String) CType(Member(fr, name), Button).PerformClick()
+            OperationsTests.WaitUntil(Function() banner.Visible AndAlso text().Contains("needing follow-up"))
+            Assert.True(banner.Visible, text())
+            Assert.Equal("You have " & CInt(Member(fr, "nRcmAlertFollowUpCount")) & " claims needing follow-up", text())
+            Assert.True(CInt(Member(fr, "nRcmAlertFollowUpCount")) >= 1)
+            ' View Follow-Up opens the action center on its follow-up queue; closing it reloads the banner.
+            click("BtRcmAlertOpen")
+            Dim ac = OperationsTests.WaitLoaded(App.OpenForm(Of FrRevenueCycle)())
+            ac.Close()
+            OperationsTests.WaitUntil(Function() Not CBool(Member(fr, "IsRcmAlertLoadRunning")) AndAlso text().Contains("needing follow-up"))
+            Assert.True(banner.Visible)
+            ' Snooze hides it for 30 minutes.
+            click("BtRcmAlertSnooze")
+            Assert.False(banner.Visible)
+            Assert.True(CBool(Member(fr, "IsRcmAlertSnoozed")))
+            Assert.InRange(CDate(Member(fr, "RcmAlertSnoozedUntil")), Date.Now.AddMinutes(29), Date.Now.AddMinutes(30))
+            ' The toolbar's Action Center clears the snooze; the next load shows the banner again.
+            OperationsTests.ClickToolbar("BtRCM")
+            Assert.False(CBool(Member(fr, "IsRcmAlertSnoozed")))
+            OperationsTests.WaitLoaded(App.OpenForm(Of FrRevenueCycle)()).Close()
+            GetType(FrMain).GetMethod("StartRcmFollowUpAlertBannerLoad", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(fr, Nothing)
+            OperationsTests.WaitUntil(Function() Not CBool(Member(fr, "IsRcmAlertLoadRunning")) AndAlso text().Contains("needing follow-up"))
+            Assert.True(banner.Visible)
+            ' Dismiss hides it and keeps the totals it was dismissed at.
+            click("BtRcmAlertDismiss")
+            Assert.False(banner.Visible)
+            Assert.True(CBool(Member(fr, "IsRcmAlertDismissedThisSession")))
+            Assert.Equal(CInt(Member(fr, "nRcmAlertCurrentCount")), CInt(Member(fr, "nRcmAlertDismissedCount")))
+            Assert.True(CDec(App.Scalar("SELECT BALANCE FROM CLAIMS WHERE ID = " & claim)) <= CDec(Member(fr, "nRcmAlertDismissedAmount")))
+        Finally
+            fr.Close()
+            RalmeVio.Main.oFrMain = Nothing
+        End Try
     End Sub
 
 End Class
