@@ -126,4 +126,43 @@ Public Class ReportFormsTests
         Assert.Contains("Sue", text)
         Assert.Contains("Docsuper", text)
     End Sub
+    ''' <summary>Mono's file dialog (a form of its own): types this file name and clicks its Save/Open button.</summary>
+    Private Shared Function AcceptFileDialog(ByVal f As Form, ByVal fileName As String) As Boolean
+        Dim owner = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim dialog = If(owner Is Nothing, Nothing, TryCast(owner.GetValue(f), FileDialog))
+        If dialog Is Nothing Then Return False
+        Dim box = GetType(FileDialog).GetField("fileNameComboBox", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        DirectCast(box.GetValue(dialog), ComboBox).Text = fileName
+        f.AcceptButton.PerformClick()
+        Return True
+    End Function
+
+    <Fact>
+    Public Sub RfaFillsTheFormsFieldsIntoTheSavedPdf()
+        App.OpenMain() : App.ClearAnswers()
+        App.Scalar("DELETE FROM PHYS WHERE ID = 990302")
+        Insert("PHYS", "ID", 990302, "CODE", "RRFA1", "LASTNAME", "Docrfa", "FIRSTNAME", "Bo", "PROVIDER", 1, "PROVNPI", "1234567893")
+        Dim file = Path.Combine(Path.GetTempPath(), "r2_rfa.pdf")
+        IO.File.Delete(file)
+        App.OnForm(Function(f) AcceptFileDialog(f, file))
+        App.ClickMenu(Menu.Mn_RFA)
+        Dim rfa = App.OpenForm(Of FrRFA)()
+        rfa.Ch1.Checked = True
+        rfa.TxLastName.Text = "Rfalast" : rfa.TxFirstName.Text = "Rita"
+        rfa.TxService1.Text = "Physical therapy"
+        rfa.CmProvider.Value = 990302
+        Try
+            rfa.BtOK.PerformClick()
+        Catch ex As Exception
+            ' Opening the folder (cut at its last "\", then explorer.exe) fails here; the PDF is written before.
+        End Try
+        rfa.Close()
+        Dim fields = New iTextSharp.text.pdf.PdfReader(file).AcroFields
+        IO.File.Delete(file)
+        Assert.Equal("Rfalast, Rita", fields.GetField("Name Last First Middle").Trim)
+        Assert.Equal("Bo Docrfa", fields.GetField("Name"))
+        Assert.Equal("1234567893", fields.GetField("NPI Number"))
+        Assert.Equal("Physical therapy", fields.GetField("ServiceGood Requested RequiredRow1"))
+        Assert.Equal(Today.ToString("MM/dd/yyyy"), fields.GetField("Date"))
+    End Sub
 End Class
