@@ -165,4 +165,55 @@ Public Class ReportFormsTests
         Assert.Equal("Physical therapy", fields.GetField("ServiceGood Requested RequiredRow1"))
         Assert.Equal(Today.ToString("MM/dd/yyyy"), fields.GetField("Date"))
     End Sub
+    <Fact>
+    Public Sub Ub04ReportWritesTheClaimLinesWithTheirPaymentsToAnXlsx()
+        App.OpenMain() : App.ClearAnswers()
+        Dim idPat = AddPatient("Rptubfour", "Uma")
+        App.Scalar("DELETE FROM CLAIMS WHERE ID = 990303")
+        App.Scalar("DELETE FROM TRANSACT WHERE ID = 990303")
+        App.Scalar("DELETE FROM PAYNADJ WHERE ID = 990303")
+        App.Scalar("DELETE FROM PAYNADJDETAILS WHERE ID = 990303")
+        Insert("CLAIMS", "ID", 990303, "IDPATIENT", idPat, "ISUB04", 1, "DOS", #6/6/2032#, "FILEDATE", #6/6/2032#, "TOTALCHARG", 200D, "BALANCE", 150D)
+        Insert("TRANSACT", "ID", 990303, "IDCLAIMS", 990303, "IDPATIENT", idPat, "SERVFROM", #6/6/2032#, "SERVTO", #6/6/2032#, "UNITSDAYS", 1D, "UNITSCHARG", 200D, "CHARGES", 200D)
+        Insert("PAYNADJ", "ID", 990303, "IDCLAIMS", 990303, "IDPATIENT", idPat, "PNBDATE", #6/10/2032#, "PNBTYPE", 1, "AMOUNT", 50D)
+        Insert("PAYNADJDETAILS", "ID", 990303, "IDPAYNADJ", 990303, "IDTRANSACT", 990303, "AMOUNT", 50D)
+        Dim dir = Path.Combine(Path.GetTempPath(), "r2ub04")
+        If Directory.Exists(dir) Then Directory.Delete(dir, True)
+        Directory.CreateDirectory(dir)
+        App.OnForm(Function(f)
+                       Dim setup = TryCast(f, FrRptUB04ServiceLines)
+                       If setup Is Nothing Then Return False
+                       setup.RbDateOfService.Checked = True
+                       setup.TxDateFrom.Value = #6/1/2032# : setup.TxDateTo.Value = #6/30/2032#
+                       f.BeginInvoke(New Action(AddressOf setup.BtOK.PerformClick))
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       ' The folder browser (Mono's dialog form): the user picks the folder.
+                       Dim owner = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                       Dim browser = If(owner Is Nothing, Nothing, TryCast(owner.GetValue(f), FolderBrowserDialog))
+                       If browser Is Nothing Then Return False
+                       browser.SelectedPath = dir
+                       f.DialogResult = DialogResult.OK
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrRptUB04ServiceLines OrElse App.Messages.Count < 2 Then Return False
+                       f.Close()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_RptUB04)
+
+        Assert.StartsWith("Report generated at", App.Messages(0))
+        Dim file = Directory.GetFiles(dir, "melvenia_ub04_report_*.xlsx").Single()
+        Using wb As New ClosedXML.Excel.XLWorkbook(file)
+            Dim ws = wb.Worksheet("UB-04 Report")
+            Dim col = Function(name As String) ws.Row(1).CellsUsed().First(Function(c) c.GetString() = name).Address.ColumnNumber
+            Dim row = ws.RowsUsed().Single(Function(r) r.Cell(col("PATIENTNAME")).GetString() = "Rptubfour, Uma")
+            Assert.Equal(200D, row.Cell(col("CHARGE")).GetValue(Of Decimal)())
+            Assert.Equal(50D, row.Cell(col("PAID")).GetValue(Of Decimal)())
+            Assert.Equal(150D, row.Cell(col("BALANCE")).GetValue(Of Decimal)())
+        End Using
+        Directory.Delete(dir, True)
+    End Sub
 End Class
