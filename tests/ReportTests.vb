@@ -556,6 +556,30 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub TelephoneListsAndPatientDetailPrintTheChosenPatients()
+        Prepare()
+        Dim ids = AddClaim("Rptphones", #9/9/2032#, 100D, 100D)
+        Dim idPat = ids(2)
+        App.Scalar("UPDATE PATIENT2 SET HOMEPHONE = '5556667777' WHERE ID = " & idPat)
+        ' One handler per picker: a handler that took a dialog is dropped.
+        For i = 1 To 2
+            App.OnForm(Function(f)
+                           Dim phones = TryCast(f, FrRptPhonesSelectPat), detail = TryCast(f, FrRptPatDetailSelectPat)
+                           If phones Is Nothing AndAlso detail Is Nothing Then Return False
+                           SelectRows(f, If(phones IsNot Nothing, "dvPat", "dvPatient"), idPat)
+                           f.BeginInvoke(New Action(AddressOf If(phones IsNot Nothing, phones.BtOk, detail.BtOk).PerformClick))
+                           Return True
+                       End Function)
+        Next
+        App.ClickMenu(Menu.Mn_Phones)
+        HasLine(PrintPreview("Rptphones"), "Rptphones", "666")
+        App.ClickMenu(Menu.Mn_RptPatDetail)
+        Dim text = PrintPreview("Rptphones")
+        Assert.Contains("01/05/1970", text)
+        HasLine(text, "Provider", "DocRptphones, Al")
+    End Sub
+
+    <Fact>
     Public Sub PriorAuthorizationsPrintTheChosenAuthorizations()
         Prepare()
         Dim ids = AddClaim("Rptpriorauth", #6/6/2032#, 100D, 100D)
@@ -608,6 +632,34 @@ Public Class ReportTests
         setup.BtOk.PerformClick()
         setup.Close()
         HasLine(PrintPreview("Rptrecall"), "Rptrecall")
+    End Sub
+
+    <Fact>
+    Public Sub ChargesByProcedureShowTheChosenProceduresChargesInTheViewer()
+        Prepare()
+        Dim ids = AddClaim("Rptproccharge", #7/7/2032#, 125D, 125D)
+        Dim idProc = AddProc("K" & ids(1))
+        Insert("TRANSACT", "ID", ids(1), "IDCLAIMS", ids(1), "IDPROCCODE", idProc, "SERVFROM", #7/7/2032#, "SERVTO", #7/7/2032#, "UNITSDAYS", 1D, "UNITSCHARG", 125D, "CHARGES", 125D)
+        App.OnForm(Function(f)
+                       Dim setup = TryCast(f, FrRptProcedureCharges)
+                       If setup Is Nothing Then Return False
+                       setup.RbDoS.Checked = True : setup.CmProviders.Value = ids(0)
+                       setup.TxFrom.Value = #7/1/2032# : setup.TxTo.Value = #7/31/2032#
+                       SelectRows(setup, "dv", idProc)
+                       ' The grid keeps its current row in edit; leaving the grid (for OK) commits it.
+                       setup.BindingContext(setup.Grid1.DataSource).EndCurrentEdit()
+                       ' Clicked from the form's own loop, not this timer's tick, so a message box it shows is answered.
+                       setup.BeginInvoke(New Action(Sub()
+                                                        setup.BtOK.PerformClick()
+                                                        setup.Close()
+                                                    End Sub))
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_RptProcedureCharges)
+        Assert.Empty(App.Messages)
+        Dim lines = ViewerLines()
+        Assert.Contains(lines, Function(l) l.Contains("K" & ids(1) & " - Proc"))
+        Assert.Contains(lines, Function(l) l.Contains("PATIENT PAY") AndAlso l.Contains("1.00") AndAlso l.Contains("125.00"))
     End Sub
 
     <Fact>
