@@ -646,8 +646,8 @@ Public Class ReportTests
                        setup.RbDoS.Checked = True : setup.CmProviders.Value = ids(0)
                        setup.TxFrom.Value = #7/1/2032# : setup.TxTo.Value = #7/31/2032#
                        SelectRows(setup, "dv", idProc)
-                       ' The grid keeps its current row in edit; leaving the grid (for OK) commits it.
-                       setup.BindingContext(setup.Grid1.DataSource).EndCurrentEdit()
+                       ' The grid keeps its current row in edit until the focus leaves it for OK, as a user's click does.
+                       setup.Grid1.Focus() : setup.BtOK.Focus()
                        ' Clicked from the form's own loop, not this timer's tick, so a message box it shows is answered.
                        setup.BeginInvoke(New Action(Sub()
                                                         setup.BtOK.PerformClick()
