@@ -660,6 +660,7 @@ Public Class ReportTests
         Dim lines = ViewerLines()
         Assert.Contains(lines, Function(l) l.Contains("K" & ids(1) & " - Proc"))
         Assert.Contains(lines, Function(l) l.Contains("PATIENT PAY") AndAlso l.Contains("1.00") AndAlso l.Contains("125.00"))
+        Assert.Contains(lines, Function(l) l.Contains("DocRptproccharge,Al"))
     End Sub
 
     <Fact>

@@ -279,14 +279,14 @@ Partial Public Class ProcedureChargesReport
             ' ID and IDRENDPROV grouping.
             sSQL = "SELECT T.IDPROCCODE as ID,trim(P.CODE) as PCODE, trim(P.NAME) as PNAME, SUM(T.UNITSDAYS) AS UNITS, SUM(T.UNITSCHARG) AS CHARGE, C.IDRENDPROV, " & _
                     " C.IDINSUR,IFNULL(TRIM(I.CODE),'') AS INSURCODE,IFNULL(TRIM(I.NAME),'PATIENT PAY') AS INSURNAME, CONCAT(TRIM(PHYS.LASTNAME),',', " & _
-                    "TRIM(PHYS.LASTNAME)) as PHYSNAME, trim(PHYS.CODE) as PHYSCODE  FROM TRANSACT T LEFT JOIN CLAIMS C ON C.ID = T.IDCLAIMS " & _
+                    "TRIM(PHYS.FIRSTNAME)) as PHYSNAME, trim(PHYS.CODE) as PHYSCODE  FROM TRANSACT T LEFT JOIN CLAIMS C ON C.ID = T.IDCLAIMS " & _
                     " LEFT JOIN PHYS ON PHYS.ID = C.IDRENDPROV  LEFT JOIN INSUR I ON I.ID = C.IDINSUR " & _
                     " LEFT JOIN PROCCODE P ON P.ID = T.IDPROCCODE  where C.DOS >= @FROMDATE and C.DOS <= @TODATE " & IIf(Params.sIdsProcCode.Trim.Length > 0, " AND T.IDPROCCODE in ( " & sProcList & " ) ", "").ToString & _
                     IIf(Params.IdProvider > 0, " AND C.IDRENDPROV = " & Params.IdProvider.ToString, "").ToString & " GROUP BY T.IDPROCCODE, C.IDRENDPROV, C.IDINSUR  ORDER BY P.NAME,PHYSNAME,INSURNAME,UNITS,CHARGE "
         Else
             sSQL = "SELECT T.IDPROCCODE as ID,trim(P.CODE) as PCODE, trim(P.NAME) as PNAME, SUM(T.UNITSDAYS) AS UNITS, SUM(T.UNITSCHARG) AS CHARGE, C.IDRENDPROV, " & _
                     " C.IDINSUR,IFNULL(TRIM(I.CODE),'') AS INSURCODE,IFNULL(TRIM(I.NAME),'PATIENT PAY') AS INSURNAME, CONCAT(TRIM(PHYS.LASTNAME),',', " & _
-                    "TRIM(PHYS.LASTNAME)) as PHYSNAME, trim(PHYS.CODE) as PHYSCODE  FROM TRANSACT T LEFT JOIN CLAIMS C ON C.ID = T.IDCLAIMS " & _
+                    "TRIM(PHYS.FIRSTNAME)) as PHYSNAME, trim(PHYS.CODE) as PHYSCODE  FROM TRANSACT T LEFT JOIN CLAIMS C ON C.ID = T.IDCLAIMS " & _
                     " LEFT JOIN PHYS ON PHYS.ID = C.IDRENDPROV  LEFT JOIN INSUR I ON I.ID = C.IDINSUR " & _
                     " LEFT JOIN PROCCODE P ON P.ID = T.IDPROCCODE  where C.FILEDATE >= @FROMDATE and C.FILEDATE <= @TODATE " & IIf(Params.sIdsProcCode.Trim.Length > 0, " AND T.IDPROCCODE in ( " & sProcList & " ) ", "").ToString & _
                             IIf(Params.IdProvider > 0, " AND C.IDRENDPROV = " & Params.IdProvider.ToString, "").ToString & " GROUP BY T.IDPROCCODE, C.IDRENDPROV, C.IDINSUR  ORDER BY P.NAME,PHYSNAME,INSURNAME,UNITS,CHARGE "
