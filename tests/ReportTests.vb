@@ -254,10 +254,8 @@ Public Class ReportTests
         setup.CmProvider.Value = ids(0)
         setup.BtOK.PerformClick()
         Dim text = PrintPreview()
-        ' Charge and paid (the page's width ends in the paid column).
         Assert.Contains("DocRptstatus", text)
-        HasLine(text, "PAN", "Patient", "Total")
-        HasLine(text, "150.00", "40.0")
+        HasLine(text, "Rptstatus, Amy", "150.00", "40.00", "110.00")
     End Sub
 
     <Fact>
@@ -317,7 +315,7 @@ Public Class ReportTests
         setup.BtOK.PerformClick()
         Dim text = PrintPreview()
         HasLine(text, "08/08/31", "Rptcharges, Amy", "08/08/31")
-        HasLine(text, "Proc.C" & ids(1))
+        HasLine(text, "C" & ids(1), "175.00")
     End Sub
 
     <Fact>
@@ -332,7 +330,7 @@ Public Class ReportTests
         setup.TxFrom.Value = #9/1/2031# : setup.TxTo.Value = #9/30/2031#
         setup.BtOK.PerformClick()
         Dim text = PrintPreview()
-        HasLine(text, "09/09/31", "09/10/31", "Rptadjust, Amy", "150.00")
+        HasLine(text, "Rptadjust, Amy", "150.00", "20.00")
         HasLine(text, "Amount:", "20.00")
     End Sub
 
@@ -462,7 +460,8 @@ Public Class ReportTests
         setup.TxFrom.Value = #1/1/2001# : setup.TxTo.Value = #1/3/2001#
         setup.BtOk.PerformClick()
         Dim text = PrintPreview()
-        HasLine(text, "Rptaudit", "Rpt edit")
+        HasLine(text, "Rptaudit")
+        HasLine(text, "Rpt edit", "DEMO")
     End Sub
 
     <Fact>

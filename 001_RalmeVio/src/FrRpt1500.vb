@@ -12,6 +12,7 @@ Partial Public Class FrRpt1500
     Private lBrushRules As System.Drawing.Brush
     Private lBrushDataRectangle As System.Drawing.Brush
     Private CurGraphics As Graphics
+    Private nMonoFontScale As Single = 1.0F
     Private dsReportData As DataSet
     Private lcYes As String = "X"
     Private CurRepSet As spReportSettings
@@ -370,8 +371,10 @@ Partial Public Class FrRpt1500
         CurGraphics = e.Graphics
         e.Graphics.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
         e.Graphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
-        ' Mono's libgdiplus lays text out wrongly in a printer's Display unit (as in RepSys.RenderPage).
-        If IsPrint AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then e.Graphics.PageUnit = GraphicsUnit.Point : e.Graphics.PageScale = 0.72F
+        ' Mono's libgdiplus takes a printer's Display unit for a point and ignores PageScale (as in
+        ' RepSys.RenderPage): the world transform scales to 0.72 pt, the fonts back by 1/0.72.
+        nMonoFontScale = If(IsPrint AndAlso Type.GetType("Mono.Runtime") IsNot Nothing, 1 / 0.72F, 1.0F)
+        If nMonoFontScale <> 1.0F Then e.Graphics.PageUnit = GraphicsUnit.Point : e.Graphics.ScaleTransform(0.72F, 0.72F)
         If ChPrintLayout.Checked Then
             Dim Bm As Image, dLY As Integer
             If ClaimType = 1 Then
@@ -543,6 +546,7 @@ Partial Public Class FrRpt1500
         If ChPrintFields.Checked Then
             CurGraphics.FillRectangle(lBrushDataRectangle, oRec)
         End If
+        If nMonoFontScale <> 1.0F Then oFont = New Font(oFont.FontFamily, oFont.SizeInPoints * nMonoFontScale, oFont.Style, GraphicsUnit.Point)
         CurGraphics.DrawString(sText, oFont, lBrushData, nLence, lStringFormat)
         If ChPrintFields.Checked Then
             CurGraphics.DrawRectangle(Main.PN.PnAqua, oRec)
@@ -618,7 +622,9 @@ Partial Public Class FrRpt1500
         If IsPrint Then
             ' The X mark is shifted 4 form units up and left before scaling, so it lands near the
             ' given point rather than hanging below and to the right of it.
-            CurGraphics.DrawString(lcYes, Main.FN.FnArial14, lBrushDataPrint, (nX - 4) * CurRepSet.KX + CurRepSet.LX, (nY - 4) * CurRepSet.KY + CurRepSet.LY)
+            Dim oFont As Font = Main.FN.FnArial14
+            If nMonoFontScale <> 1.0F Then oFont = New Font(oFont.FontFamily, oFont.SizeInPoints * nMonoFontScale, oFont.Style, GraphicsUnit.Point)
+            CurGraphics.DrawString(lcYes, oFont, lBrushDataPrint, (nX - 4) * CurRepSet.KX + CurRepSet.LX, (nY - 4) * CurRepSet.KY + CurRepSet.LY)
         Else
             CurGraphics.DrawString(lcYes, Main.FN.FnArial14, lBrushDataPreview, (nX - 4) * CurRepSet.KX + CurRepSet.LX, (nY - 4) * CurRepSet.KY + CurRepSet.LY)
         End If

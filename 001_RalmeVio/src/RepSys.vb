@@ -9,6 +9,7 @@ Public Class RepSys
     Public Pages As ArrayList
     Public CurrentPage As RepSysPage
     Public IsPreview As Boolean
+    Private nMonoFontScale As Single = 1.0F
     Public FootDefA As String
     Public FootDefB As String
     Public FootDefC As String
@@ -729,10 +730,12 @@ Public Class RepSys
             page = Pages(CurrentPageNumberForRender - 1)
             e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
             e.Graphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
-            ' Mono's libgdiplus lays text out wrongly in a printer's Display unit: the same 1/100 inch
-            ' given in points (0.72 pt) prints the text where Windows does.
-            If Not IsPreview AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then e.Graphics.PageUnit = GraphicsUnit.Point : e.Graphics.PageScale = 0.72F
+            ' Mono's libgdiplus takes a printer's Display unit for a point and ignores PageScale: the
+            ' 1/100 inch is scaled to 0.72 pt by the world transform, and the fonts back by 1/0.72.
+            nMonoFontScale = If(Not IsPreview AndAlso Type.GetType("Mono.Runtime") IsNot Nothing, 1 / 0.72F, 1.0F)
+            If nMonoFontScale <> 1.0F Then e.Graphics.PageUnit = GraphicsUnit.Point : e.Graphics.ScaleTransform(0.72F, 0.72F)
             _RenderCurrentPage(e.Graphics, page)
+            nMonoFontScale = 1.0F
 
             ' After the last page the counter returns to FirstPageNumber, which PrintInit sets to
             ' 1. A preview that renders the document again then starts from page 1.
@@ -894,6 +897,7 @@ Public Class RepSys
         ' past the previous one.
         loStringFormat.SetTabStops(0.0F, at)
 
+        If nMonoFontScale <> 1.0F Then loFont = New Font(loFont.FontFamily, loFont.SizeInPoints * nMonoFontScale, loFont.Style, GraphicsUnit.Point)
         loGraphics.DrawString(cText, loFont, loFillBrush, loRect, loStringFormat)
 
         loFillBrush = Nothing
