@@ -5,106 +5,12 @@ Imports Xunit
 ''' <summary>Jobs F: the reports with forms of their own (Super Bill, DWC Form RFA, UB-04 report), run from their menu items.</summary>
 Public Class ReportFormsTests
 
-    Private Shared ReadOnly PdfFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
-
-    ''' <summary>Prints the open RepSys preview to the CUPS PDF printer and returns the text of the new PDF holding mark.</summary>
-    Private Shared Function PrintPreview(ByVal mark As String) As String
-        Dim preview = App.OpenForm(Of FrPreviewRepSys)()
-        Assert.NotNull(preview)
-        Directory.CreateDirectory(PdfFolder)
-        Dim before = Directory.GetFiles(PdfFolder).ToList()
-        App.OnForm(Function(f)
-                       Dim ok = TryCast(f.AcceptButton, IButtonControl)
-                       If ok Is Nothing Then Return False
-                       ok.PerformClick()
-                       Return True
-                   End Function)
-        preview.BtPrint.PerformClick()
-        preview.Close()
-        For i = 1 To 100
-            Threading.Thread.Sleep(200)
-            For Each pdf In Directory.GetFiles(PdfFolder, "*.pdf").Except(before)
-                before.Add(pdf)
-                Threading.Thread.Sleep(300)
-                Dim txt = pdf & ".txt"
-                Process.Start("pdftotext", "-layout """ & pdf & """ """ & txt & """").WaitForExit()
-                Dim text = If(File.Exists(txt), File.ReadAllText(txt), "")
-                File.Delete(txt)
-                If text.Contains(mark) Then File.Delete(pdf) : Return text
-            Next
-        Next
-        Throw New Xunit.Sdk.XunitException("no PDF printed with " & mark)
-    End Function
-
-    ''' <summary>The main window, with the CUPS printer "PDF" chosen in Reports Setup.</summary>
-    Private Shared Sub Prepare()
-        App.OpenMain() : App.ClearAnswers()
-        App.OnForm(Function(f) TypeOf f Is FrReportsSetup AndAlso ChoosePrinter(DirectCast(f, FrReportsSetup)))
-        App.ClickMenu(Menu.Mn_RepSetup)
-        Dim setup = App.OpenForm(Of FrReportsSetup)()
-        If setup IsNot Nothing Then ChoosePrinter(setup)
-        App.ClearAnswers()
-    End Sub
-
-    Private Shared Function ChoosePrinter(ByVal setup As FrReportsSetup) As Boolean
-        setup.CmPrinter.Text = "PDF"
-        setup.CmPaper.DroppedDown = True : setup.CmPaper.DroppedDown = False
-        setup.CmPaper.SelectRow("US Letter")
-        setup.BtClose.PerformClick()
-        Return True
-    End Function
-
-    ''' <summary>A patient saved as the program saves one (DataManager).</summary>
-    Private Shared Function AddPatient(ByVal lastName As String, ByVal firstName As String) As Integer
-        App.Scalar("DELETE FROM PATIENT1 WHERE LASTNAME = '" & lastName & "'")
-        Dim rw1 As DataRow = RalmeVio.Main.DM.Patient.GetRowById1(0)
-        Dim rw2 As DataRow = RalmeVio.Main.DM.Patient.GetRowById2(0)
-        For Each rw In {rw1, rw2}
-            For Each col As DataColumn In rw.Table.Columns
-                If col.DataType Is GetType(Boolean) AndAlso rw.IsNull(col) Then rw(col) = False
-            Next
-        Next
-        rw1("LASTNAME") = lastName : rw1("FIRSTNAME") = firstName : rw1("MIDDLENAME") = ""
-        rw1("PAN") = RalmeVio.Main.PK.GetNewId("PAN_KEY").ToString
-        rw2("DOB") = #1/5/1970# : rw2("SEX") = "F" : rw2("ADDRESS1") = "1 Main St" : rw2("CITY") = "Springfield" : rw2("ZIPCODE") = "12345"
-        rw2("DATE") = Today : rw2("ISSIGN") = True : rw2("NOINSUR") = True
-        Return RalmeVio.Main.DM.Patient.SaveRowById(rw1, rw2, 0)
-    End Function
-
-    ''' <summary>Inserts a row (values as parameters); columns not given get 0, '' or 1900-01-01 as the program's own saves leave no NULLs.</summary>
-    Private Shared Sub Insert(ByVal table As String, ByVal ParamArray nameValues() As Object)
-        Dim given As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
-        For i = 0 To nameValues.Length - 1 Step 2
-            given(CStr(nameValues(i))) = nameValues(i + 1)
-        Next
-        Using cn As New MySql.Data.MySqlClient.MySqlConnection(TestEnv.ServerConnectionString & "Database=" & RalmeVio.Main.DbName & ";")
-            cn.Open()
-            Dim cols As New List(Of String)
-            Using cmd As New MySql.Data.MySqlClient.MySqlCommand("SELECT COLUMN_NAME, DATA_TYPE FROM information_schema.COLUMNS WHERE TABLE_SCHEMA = DATABASE() AND TABLE_NAME = @T", cn)
-                cmd.Parameters.AddWithValue("@T", table)
-                Using r = cmd.ExecuteReader()
-                    While r.Read()
-                        Dim name = r.GetString(0), type = r.GetString(1)
-                        cols.Add(name)
-                        If Not given.ContainsKey(name) Then given(name) = If(type.Contains("char") OrElse type.Contains("text"), CObj(""), If(type.Contains("date"), CObj(#1/1/1900#), CObj(0)))
-                    End While
-                End Using
-            End Using
-            Using cmd As New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO " & table & " (" & String.Join(",", cols) & ") VALUES (" & String.Join(",", cols.Select(Function(c) "@" & c)) & ")", cn)
-                For Each c In cols
-                    cmd.Parameters.AddWithValue("@" & c, given(c))
-                Next
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
-
     <Fact>
     Public Sub SuperBillPrintsTheChosenPatient()
-        Prepare()
-        Dim idPat = AddPatient("Rptsuperbill", "Sue")
+        ReportTests.Prepare()
+        Dim idPat = ReportTests.AddPatient("Rptsuperbill", "Sue", #1/5/1970#)
         App.Scalar("DELETE FROM PHYS WHERE ID = 990301")
-        Insert("PHYS", "ID", 990301, "CODE", "RSB1", "LASTNAME", "Docsuper", "FIRSTNAME", "Al", "PROVIDER", 1)
+        ReportTests.Insert("PHYS", "ID", 990301, "CODE", "RSB1", "LASTNAME", "Docsuper", "FIRSTNAME", "Al", "PROVIDER", 1)
         App.Scalar("UPDATE PATIENT2 SET IDPHYSPROV = 990301 WHERE ID = " & idPat)
         App.OnForm(Function(f)
                        Dim pick = TryCast(f, FrRptSuperBillSelectPat)
@@ -121,7 +27,7 @@ Public Class ReportFormsTests
         setup.ChIsNewPatient.Checked = False
         setup.RbLastVisit.PerformClick()
         setup.BtOk.PerformClick()
-        Dim text = PrintPreview("Rptsuperbill")
+        Dim text = ReportTests.PrintPreview("Rptsuperbill")
         Assert.Contains("Super Bill", text)
         Assert.Contains("Sue", text)
         Assert.Contains("Docsuper", text)
@@ -141,7 +47,7 @@ Public Class ReportFormsTests
     Public Sub RfaFillsTheFormsFieldsIntoTheSavedPdf()
         App.OpenMain() : App.ClearAnswers()
         App.Scalar("DELETE FROM PHYS WHERE ID = 990302")
-        Insert("PHYS", "ID", 990302, "CODE", "RRFA1", "LASTNAME", "Docrfa", "FIRSTNAME", "Bo", "PROVIDER", 1, "PROVNPI", "1234567893")
+        ReportTests.Insert("PHYS", "ID", 990302, "CODE", "RRFA1", "LASTNAME", "Docrfa", "FIRSTNAME", "Bo", "PROVIDER", 1, "PROVNPI", "1234567893")
         Dim file = Path.Combine(Path.GetTempPath(), "r2_rfa.pdf")
         IO.File.Delete(file)
         App.OnForm(Function(f) AcceptFileDialog(f, file))
@@ -168,15 +74,15 @@ Public Class ReportFormsTests
     <Fact>
     Public Sub Ub04ReportWritesTheClaimLinesWithTheirPaymentsToAnXlsx()
         App.OpenMain() : App.ClearAnswers()
-        Dim idPat = AddPatient("Rptubfour", "Uma")
+        Dim idPat = ReportTests.AddPatient("Rptubfour", "Uma", #1/5/1970#)
         App.Scalar("DELETE FROM CLAIMS WHERE ID = 990303")
         App.Scalar("DELETE FROM TRANSACT WHERE ID = 990303")
         App.Scalar("DELETE FROM PAYNADJ WHERE ID = 990303")
         App.Scalar("DELETE FROM PAYNADJDETAILS WHERE ID = 990303")
-        Insert("CLAIMS", "ID", 990303, "IDPATIENT", idPat, "ISUB04", 1, "DOS", #6/6/2032#, "FILEDATE", #6/6/2032#, "TOTALCHARG", 200D, "BALANCE", 150D)
-        Insert("TRANSACT", "ID", 990303, "IDCLAIMS", 990303, "IDPATIENT", idPat, "SERVFROM", #6/6/2032#, "SERVTO", #6/6/2032#, "UNITSDAYS", 1D, "UNITSCHARG", 200D, "CHARGES", 200D)
-        Insert("PAYNADJ", "ID", 990303, "IDCLAIMS", 990303, "IDPATIENT", idPat, "PNBDATE", #6/10/2032#, "PNBTYPE", 1, "AMOUNT", 50D)
-        Insert("PAYNADJDETAILS", "ID", 990303, "IDPAYNADJ", 990303, "IDTRANSACT", 990303, "AMOUNT", 50D)
+        ReportTests.Insert("CLAIMS", "ID", 990303, "IDPATIENT", idPat, "ISUB04", 1, "DOS", #6/6/2032#, "FILEDATE", #6/6/2032#, "TOTALCHARG", 200D, "BALANCE", 150D)
+        ReportTests.Insert("TRANSACT", "ID", 990303, "IDCLAIMS", 990303, "IDPATIENT", idPat, "SERVFROM", #6/6/2032#, "SERVTO", #6/6/2032#, "UNITSDAYS", 1D, "UNITSCHARG", 200D, "CHARGES", 200D)
+        ReportTests.Insert("PAYNADJ", "ID", 990303, "IDCLAIMS", 990303, "IDPATIENT", idPat, "PNBDATE", #6/10/2032#, "PNBTYPE", 1, "AMOUNT", 50D)
+        ReportTests.Insert("PAYNADJDETAILS", "ID", 990303, "IDPAYNADJ", 990303, "IDTRANSACT", 990303, "AMOUNT", 50D)
         Dim dir = Path.Combine(Path.GetTempPath(), "r2ub04")
         If Directory.Exists(dir) Then Directory.Delete(dir, True)
         Directory.CreateDirectory(dir)

@@ -8,7 +8,7 @@ Public Class ReportTests
     Private Shared ReadOnly PdfFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
 
     ''' <summary>Prints the open RepSys preview (its Print button, OK in the print dialog) and returns the PDF's text.</summary>
-    Private Shared Function PrintPreview(Optional ByVal mark As String = Nothing) As String
+    Friend Shared Function PrintPreview(Optional ByVal mark As String = Nothing) As String
         Dim preview = App.OpenForm(Of FrPreviewRepSys)()
         Assert.NotNull(preview)
         Directory.CreateDirectory(PdfFolder)
@@ -42,7 +42,7 @@ Public Class ReportTests
     End Function
 
     ''' <summary>The main window, with the CUPS printer "PDF" and Letter paper chosen in Reports Setup, as a user does first.</summary>
-    Private Shared Sub Prepare()
+    Friend Shared Sub Prepare()
         App.OpenMain() : App.ClearAnswers()
         App.OnForm(Function(f) TypeOf f Is FrReportsSetup AndAlso ChoosePrinter(DirectCast(f, FrReportsSetup)))
         App.ClickMenu(Menu.Mn_RepSetup)
@@ -74,7 +74,7 @@ Public Class ReportTests
     End Function
 
     ''' <summary>A patient saved as the program saves one (DataManager), as SamplePracticeSeeder does.</summary>
-    Private Shared Function AddPatient(ByVal lastName As String, ByVal firstName As String, ByVal dob As Date) As Integer
+    Friend Shared Function AddPatient(ByVal lastName As String, ByVal firstName As String, ByVal dob As Date) As Integer
         App.Scalar("DELETE FROM PATIENT1 WHERE LASTNAME = '" & lastName & "'")
         Dim rw1 As DataRow = RalmeVio.Main.DM.Patient.GetRowById1(0)
         Dim rw2 As DataRow = RalmeVio.Main.DM.Patient.GetRowById2(0)
@@ -91,7 +91,7 @@ Public Class ReportTests
     End Function
 
     ''' <summary>Inserts a row (values as parameters); columns not given get 0, '' or 1900-01-01 as the program's own saves leave no NULLs.</summary>
-    Private Shared Sub Insert(ByVal table As String, ByVal ParamArray nameValues() As Object)
+    Friend Shared Sub Insert(ByVal table As String, ByVal ParamArray nameValues() As Object)
         Dim given As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
         For i = 0 To nameValues.Length - 1 Step 2
             given(CStr(nameValues(i))) = nameValues(i + 1)
