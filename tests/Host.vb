@@ -10,7 +10,7 @@ Public Module Host
         If args.Length = 0 Then Return 2
         Dim closer As New Timer With {.Interval = 300}
         AddHandler closer.Tick, AddressOf CloseMessageBoxes
-        closer.Start()
+        If args(0) <> "gui" Then closer.Start()
         Return RunJob(args(0), args.Skip(1).ToArray())
     End Function
 
@@ -50,6 +50,14 @@ Public Module Host
                 ' The program up to its licence gate, then its login with the command line's USER=/PWD= as bm does behind the gate.
                 RalmeVio.Program.Main(args)
                 Console.WriteLine("LOGIN: " & RalmeVio.Main.SC.Login(RalmeVio.Main.sUser, RalmeVio.Main.sPassword) & " " & RalmeVio.Main.IdUser)
+                Return 0
+            Case "gui"
+                ' A try as a user makes it, behind the licence gate: a fresh database, the login (demo/demo or
+                ' the given user), then the main window as bm shows it, until the user closes it.
+                App.Start()
+                If Not App.Login(If(args.Length > 0, args(0), "demo"), If(args.Length > 1, args(1), "demo")) Then Return 1
+                RalmeVio.Main.oFrMain = New RalmeVio.FrMain With {.WindowState = FormWindowState.Maximized}
+                RalmeVio.Main.oFrMain.ShowDialog()
                 Return 0
             Case "migrate"
                 MigrateTests.RunMigrate(args(0), args(1))
