@@ -406,6 +406,7 @@ Partial Module Main
           End If
         Else
 
+          PN = New bsPens  'Pens: FrNetwork's frames are drawn with them
           Dim networkForm As New FrNetwork
           If networkForm.ShowDialog = DialogResult.Cancel Then
             End
