@@ -15,12 +15,20 @@ Public Module Host
     End Function
 
     Private reindexStarted As Boolean = False
+    ''' <summary>The "network" job's password, typed once into FrNetwork before its Save.</summary>
+    Private networkPassword As String = Nothing
 
     Private Sub CloseMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If TypeOf f Is RalmeVio.FrReindex Then
                 ' The REINDEX job: its user starts the run once; the form closes itself when done.
                 If Not reindexStarted Then reindexStarted = True : DirectCast(f, RalmeVio.FrReindex).BtOk.PerformClick()
+            ElseIf TypeOf f Is RalmeVio.FrNetwork AndAlso networkPassword IsNot Nothing Then
+                ' The "network" job: its user types the password and saves.
+                Console.WriteLine("DIALOG: FrNetwork")
+                Dim network = DirectCast(f, RalmeVio.FrNetwork)
+                network.TxPassword.Text = networkPassword : networkPassword = Nothing
+                network.BtSave.PerformClick()
             ElseIf f.GetType().Name.Contains("MessageBox") Then
                 Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                 Console.WriteLine("MSGBOX: " & If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
@@ -45,6 +53,11 @@ Public Module Host
         Select Case job
             Case "program"
                 RalmeVio.Program.Main(args)
+                Return 0
+            Case "network"
+                ' The program whose connection fails, with its network dialog answered by this password.
+                networkPassword = args(0)
+                RalmeVio.Program.Main({})
                 Return 0
             Case "login"
                 ' The program up to its licence gate, then its login with the command line's USER=/PWD= as bm does behind the gate.

@@ -18,6 +18,23 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub StartWithAWrongLoginOpensFrNetworkWhoseSaveWritesConfIniAndStartsAgain()
+        Dim db = "RALMEVIO_START_" & Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
+        Dim conf = Path.Combine(Path.GetDirectoryName(GetType(StartTests).Assembly.Location), "conf.ini")
+        App.WriteConf(Path.GetDirectoryName(conf), db)
+        File.WriteAllLines(conf, File.ReadAllLines(conf).Select(Function(l) If(l.StartsWith("PASSWORD="), "PASSWORD=", l)))
+        Dim output = TestEnv.RunHost("network", "ralmevio")
+        Dim saved = File.ReadAllText(conf)
+        File.Delete(conf)
+        TestEnv.Scalar("DROP DATABASE IF EXISTS " & db)
+
+        Assert.Contains("MSGBOX: Connection to Database Server Failed", output)
+        Assert.Contains("DIALOG: FrNetwork", output)
+        Assert.Contains("PASSWORD = " & RalmeVio.Main.GetEncryptedPassword("ralmevio"), saved)
+        Assert.Contains("Your license is corrupted", output)
+    End Sub
+
+    <Fact>
     Public Sub StartWithoutConfIniSaysSoAndEnds()
         Dim output = TestEnv.RunHost("program")
         Assert.Contains("Configuration file is missing", output)
