@@ -137,7 +137,6 @@ Public Class BillingTests
         Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
         Dim idMed = AddClearinghouse("RA" & tag, "")
         Dim idClaim = AddClaim(idMed, tag & "R", "99213", 100D)
-        Directory.CreateDirectory(Path.Combine(RalmeVio.Main.ExePath.Replace("\", "/"), "ERA", "Imported"))
         Import835(Write835(tag, tag & "R"))
 
         Assert.Equal("All Payments and Adjustments have been added successfully", String.Join("|", App.Messages))
@@ -251,7 +250,6 @@ Public Class BillingTests
         App.ClearAnswers()
         Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
         Dim idClaim = AddClaim(AddClearinghouse("RD" & tag, ""), tag & "R", "99213", 100D)
-        Directory.CreateDirectory(Path.Combine(RalmeVio.Main.ExePath.Replace("\", "/"), "ERA", "Imported"))
         Import835(Write835(tag, tag & "R"))
         App.Messages.Clear()
         Import835(Write835(tag, tag & "R"))
