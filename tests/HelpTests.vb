@@ -40,13 +40,13 @@ Public Class HelpTests
     Public Sub OnlineSupportAndManualOpenTheirPagesInTheBrowser()
         App.OpenMain()
         App.ClearAnswers()
-        ' A browser on PATH under the name the code starts: it writes the page it is given.
+        ' A browser in the current folder (searched before the program's stand-in) under the name the code starts: it writes the page it is given.
         Dim bin = TestEnv.NewFolder("browser")
         Dim opened = Path.Combine(bin, "opened.txt")
         File.WriteAllText(Path.Combine(bin, "IExplore.exe"), "#!/bin/sh" & vbLf & "echo ""$@"" >> '" & opened & "'" & vbLf)
         Process.Start("chmod", "+x """ & Path.Combine(bin, "IExplore.exe") & """").WaitForExit()
-        Dim pathBefore = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", bin & ":" & pathBefore)
+        Dim dirBefore = Environment.CurrentDirectory
+        Environment.CurrentDirectory = bin
         Try
             App.ClickMenu(Menu.Mn_MedSupportOnline)
             App.ClickMenu(Menu.Mn_MedHelpOnline)
@@ -55,7 +55,7 @@ Public Class HelpTests
                 Threading.Thread.Sleep(100)
             Next
         Finally
-            Environment.SetEnvironmentVariable("PATH", pathBefore)
+            Environment.CurrentDirectory = dirBefore
         End Try
         Assert.Equal({"https://support.example/", "https://support.example/manual/"}, File.ReadAllLines(opened))
         Assert.Empty(App.Messages)

@@ -57,11 +57,7 @@ Public Class ReportFormsTests
         rfa.TxLastName.Text = "Rfalast" : rfa.TxFirstName.Text = "Rita"
         rfa.TxService1.Text = "Physical therapy"
         rfa.CmProvider.Value = 990302
-        Try
-            rfa.BtOK.PerformClick()
-        Catch ex As Exception
-            ' Opening the folder (cut at its last "\", then explorer.exe) fails here; the PDF is written before.
-        End Try
+        rfa.BtOK.PerformClick()
         rfa.Close()
         Dim fields = New iTextSharp.text.pdf.PdfReader(file).AcroFields
         IO.File.Delete(file)

@@ -672,11 +672,7 @@ Public Class ReportTests
         Dim setup = App.OpenForm(Of FrProofOfService)()
         setup.TxDestinationPath.Text = folder
         setup.SelectPatientById(idPat)
-        Try
-            setup.BtGenerate.PerformClick()
-        Catch ex As ComponentModel.Win32Exception
-            ' Then it opens the folder in explorer.exe, which this platform lacks.
-        End Try
+        setup.BtGenerate.PerformClick()
         setup.Close()
         Dim pdf = Directory.GetFiles(folder, "POS_*.pdf").Single()
         Dim fields = New iTextSharp.text.pdf.PdfReader(pdf).AcroFields

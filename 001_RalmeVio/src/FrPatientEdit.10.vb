@@ -819,7 +819,7 @@ Partial Public Class FrPatientEdit
         ' Explorer opens only if the outgoing folder is set and exists; the message box is shown
         ' either way.
         If SI.HL7_OUTGOING.Trim.Length > 0 AndAlso Directory.Exists(SI.HL7_OUTGOING) Then
-            Process.Start("explorer.exe ", SI.HL7_OUTGOING)
+            Process.Start("explorer.exe", SI.HL7_OUTGOING)
         End If
     End Sub
 

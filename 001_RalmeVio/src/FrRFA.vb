@@ -153,8 +153,8 @@ Public Class FrRFA
         ' The output file is complete only after Close.
         pdfStamper.Close()
 
-        ' Opens the folder part of the saved path, which is everything before the last backslash.
-        Process.Start("explorer.exe", dialog.FileName.Substring(0, dialog.FileName.ToString.LastIndexOf("\"c)))
+        ' Opens the folder of the saved path.
+        Process.Start("explorer.exe", IO.Path.GetDirectoryName(dialog.FileName))
         Return True
     End Function
 
