@@ -2143,7 +2143,9 @@ Partial Class FrMain
         TbPanelBottom = New ToolStripPanel With {.Dock = DockStyle.Bottom, .BackColor = Color.White}
         TbPanelLeft = New ToolStripPanel With {.Dock = DockStyle.Left, .BackColor = Color.White}
         TbPanelRight = New ToolStripPanel With {.Dock = DockStyle.Right, .BackColor = Color.White}
-        TbMain = New ToolStrip With {.Dock = DockStyle.None, .BackColor = Color.White, .ForeColor = Color.FromArgb(45, 45, 45), .GripStyle = ToolStripGripStyle.Visible, .RenderMode = ToolStripRenderMode.System, .Padding = New Padding(0, 10, 12, 10), .AutoSize = True, .ImageScalingSize = New Size(32, 32)}
+        TbMain = New ToolStrip With {.Dock = DockStyle.None, .BackColor = Color.White, .ForeColor = Color.FromArgb(45, 45, 45), .GripStyle = ToolStripGripStyle.Visible, .RenderMode = ToolStripRenderMode.System, .Padding = New Padding(0, 10, 12, 10), .AutoSize = True, .ImageScalingSize = New Size(32, 32), .MinimumSize = New Size(0, 92)}
+        ' Under Mono a strip in a ToolStripPanel keeps its default height (25) and squeezes the buttons' fixed 64 pixels into it:
+        ' its least height holds them, 64 with a button's margin (8 at most) and the strip's padding (20), as .NET's autosize gives.
         ' Panel codes are 0 left, 1 right, 2 top and 3 bottom, matching FormShown and
         ' FormHandleDestroyed. Any unknown value falls back to left.
         Select Case Main.US.LsToolBarPanel
