@@ -4,7 +4,7 @@
 # process); arguments, if any, go to one xunit run instead (e.g. -class Tests.ClaimTests).
 set -euo pipefail
 cd "$(dirname "$0")"
-export MONO_IOMAP=all
+export MONO_IOMAP=all LANG=en_US.UTF-8
 dotnet build tests/Tests.vbproj -nologo -v q -clp:ErrorsOnly
 runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)/xunit.console.exe
 if [ $# -gt 0 ]; then runs=("$*"); else
