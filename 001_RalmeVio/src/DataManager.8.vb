@@ -278,9 +278,9 @@ Partial Class DataManager
         Return True
     End Function
     Friend Function CheckMerchantWareHouseAccount() As Boolean
-        ' The link opens if any of the three settings is empty; the function returns True in every
-        ' case.
-        If Main.SI.CredentialName.Length = 0 Or Main.SI.CredentialKey.Length = 0 Or Main.SI.SiteId.Length = 0 Then Process.Start(Main.C_MerchantWareHouseLink)
+        ' The link opens in the browser, named as Help's links name it (Mono starts nothing for a bare
+        ' link), if any of the three settings is empty; the function returns True in every case.
+        If Main.SI.CredentialName.Length = 0 Or Main.SI.CredentialKey.Length = 0 Or Main.SI.SiteId.Length = 0 Then Process.Start("IExplore.exe", Main.C_MerchantWareHouseLink)
         Return True
     End Function
 
