@@ -444,7 +444,7 @@ Public Class ReportTests
         SelectRows(setup, "dvPhys", ids(0))
         setup.BtOk.PerformClick()
         Dim text = PrintPreview("Rptcredit")
-        HasLine(text, "Rptcredit, Amy", "05/05/2032")
+        HasLine(text, "Rptcredit, Amy", #5/5/2032#.ToShortDateString())
         HasLine(text, "Amount:", "75")
         HasLine(text, "Balance:", "25.5")
     End Sub
@@ -574,7 +574,7 @@ Public Class ReportTests
         HasLine(PrintPreview("Rptphones"), "Rptphones", "666")
         App.ClickMenu(Menu.Mn_RptPatDetail)
         Dim text = PrintPreview("Rptphones")
-        Assert.Contains("01/05/1970", text)
+        Assert.Contains(#1/5/1970#.ToShortDateString(), text)
         HasLine(text, "Provider", "DocRptphones, Al")
     End Sub
 
