@@ -309,19 +309,28 @@ Public Class RcmAlertTests
     Public Sub RcmAlertBannerShowsTheFollowUpsAndOpenSnoozeAndDismissDoWhatTheySay()
         App.OpenMain() : App.ClearAnswers()
         Dim claim = OperationsTests.AddClaim(OperationsTests.NewTag(), 0, 65D)
-        ' A user with the RCM right, given in Users as a user does.
+        OperationsTests.AddRow("PHYS", "CODE, LASTNAME, FIRSTNAME, MIDDLENAME, TITLE, PROVIDER", "'" & OperationsTests.NewTag() & "', 'Doc', 'B', '', '', 1")
+        ' A user added without the RCM right, then given it in Users > Edit (its providers' grid sorts two rows), as a user does.
         App.ClickMenu(Menu.Mn_Users)
         Dim users = App.OpenForm(Of FrUsers)()
-        App.OnForm(Function(f)
-                       Dim ed = TryCast(f, FrUserEdit)
-                       If ed Is Nothing Then Return False
-                       ed.TxLastName.Text = "Rcm" : ed.TxFirstName.Text = "Ann"
-                       ed.TxLoginId.Text = "rcmann" : ed.TxPassword.Text = "pw11"
-                       ed.ChSuperUser.Checked = False : ed.ChRCM.Checked = True
-                       f.BeginInvoke(New Action(AddressOf ed.BtSave.PerformClick))
-                       Return True
-                   End Function)
+        Dim edit = Sub(fill As Action(Of FrUserEdit))
+                       App.OnForm(Function(f)
+                                      Dim ed = TryCast(f, FrUserEdit)
+                                      If ed Is Nothing Then Return False
+                                      fill(ed)
+                                      f.BeginInvoke(New Action(AddressOf ed.BtSave.PerformClick))
+                                      Return True
+                                  End Function)
+                   End Sub
+        edit(Sub(ed)
+                 ed.TxLastName.Text = "Rcm" : ed.TxFirstName.Text = "Ann"
+                 ed.TxLoginId.Text = "rcmann" : ed.TxPassword.Text = "pw11"
+                 ed.ChSuperUser.Checked = False : ed.ChRCM.Checked = False
+             End Sub)
         users.BtAdd.PerformClick()
+        SetupTests.SelectRow(users.Grid1, CInt(App.Scalar("SELECT MAX(ID) FROM USERS")))
+        edit(Sub(ed) ed.ChRCM.Checked = True)
+        users.BtEdit.PerformClick()
         users.Close()
         ' The user logs in and the main window opens (as bm does).
         RalmeVio.Main.oFrMain.Close()

@@ -590,6 +590,16 @@ Public Class bsGrid
 
     End Function
 
+    ''' <summary>
+    ''' Mono's Sort (Run's, SetSortColumn's or a header click's) finds the column's property by its
+    ''' exact name, where binding ignores case: the column first takes the property's own spelling.
+    ''' </summary>
+    Public Overrides Sub Sort(ByVal oColumn As DataGridViewColumn, ByVal nDirection As ListSortDirection)
+        Dim oProp As PropertyDescriptor = ListBindingHelper.GetListItemProperties(Me.DataSource).Find(oColumn.DataPropertyName, True)
+        If oProp IsNot Nothing AndAlso oProp.Name <> oColumn.DataPropertyName Then oColumn.DataPropertyName = oProp.Name
+        MyBase.Sort(oColumn, nDirection)
+    End Sub
+
     Public Sub SetSortColumn(ByVal nColumn As Integer)
         If nColumn < Me.ColumnCount Then
             Me.Sort(Me.Columns(nColumn), System.ComponentModel.ListSortDirection.Ascending)

@@ -3,7 +3,8 @@ Imports System.ComponentModel
 ''' <summary>
 ''' Compares two rows of a bl* list on one bound property, in the given direction: the comparer
 ''' their ApplySortCore sorts with. Nothing sorts before any value; values that are IComparable
-''' compare as such, others by their text.
+''' compare as such, others by their text. A sort without a property (Mono's grid gives none for
+''' a column whose name differs in case from the property's) finds every row equal.
 ''' </summary>
 Public Class drComparer(Of T)
     Implements IComparer(Of T)
@@ -17,6 +18,7 @@ Public Class drComparer(Of T)
     End Sub
 
     Public Function Compare(ByVal x As T, ByVal y As T) As Integer Implements IComparer(Of T).Compare
+        If m_Property Is Nothing Then Return 0
         Dim xValue As Object = m_Property.GetValue(x)
         Dim yValue As Object = m_Property.GetValue(y)
         Dim result As Integer
