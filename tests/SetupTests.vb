@@ -100,13 +100,12 @@ Public Class SetupTests
         Assert.Empty(App.Messages)
     End Sub
 
-    ''' <summary>E10, E11, E13: patient groups, pay groups, admission and billing types each add a row through their own dialog.</summary>
+    ''' <summary>E10, E13: patient groups, admission and billing types each add a row through their own dialog.</summary>
     <Fact>
     Public Sub CodeListsAddTheirRowThroughTheirDialog()
         App.OpenMain() : App.ClearAnswers()
         Dim lists As New List(Of Tuple(Of Integer, Type, Type, String)) From {
             Tuple.Create(Menu.Mn_PatGroup, GetType(FrPatGroup), GetType(FrPatGroupEdit), "PATGROUP"),
-            Tuple.Create(Menu.Mn_PayGroups, GetType(FrPatientPayGroup), GetType(FrPatientPayGroupEdit), "PATPAYGRP"),
             Tuple.Create(Menu.Mn_AdmTypes, GetType(FrAdmTypes), GetType(FrAdmTypesEdit), "ADMTYPES"),
             Tuple.Create(Menu.Mn_BillTypes, GetType(FrBillTypes), GetType(FrBillTypesEdit), "BILLTYPES")}
         Dim failed As New List(Of String)
@@ -129,6 +128,33 @@ Public Class SetupTests
             End Try
         Next
         Assert.True(failed.Count = 0, String.Join(" | ", failed) & " || " & String.Join(" | ", App.Messages))
+    End Sub
+
+    ''' <summary>E11: the pay groups' list shows an added, an edited and a deleted group at once.</summary>
+    <Fact>
+    Public Sub PayGroupListShowsEachChangeAtOnce()
+        App.OpenMain() : App.ClearAnswers()
+        Dim code = NewCode("P").Substring(0, 4)
+        App.ClickMenu(Menu.Mn_PayGroups)
+        Dim list = App.OpenForm(Of FrPatientPayGroup)()
+        Dim names = Function() list.Grid1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(2).Value).Trim).ToList()
+        Try
+            OnDialog(Of FrPatientPayGroupEdit)(Sub(ed)
+                                                   ed.TxCode.Text = code : ed.TxName.Text = "Pay " & code
+                                               End Sub)
+            list.BtAdd.PerformClick()
+            Assert.Contains("Pay " & code, names())
+            SelectRow(list.Grid1, CInt(App.Scalar("SELECT ID FROM PATPAYGRP WHERE TRIM(CODE)='" & code & "'")))
+            OnDialog(Of FrPatientPayGroupEdit)(Sub(ed) ed.TxName.Text = "Paid " & code)
+            list.BtEdit.PerformClick()
+            Assert.Contains("Paid " & code, names())
+            SelectRow(list.Grid1, CInt(App.Scalar("SELECT ID FROM PATPAYGRP WHERE TRIM(CODE)='" & code & "'")))
+            AnsweringYes(Sub() list.BtDelete.PerformClick())
+            Assert.DoesNotContain("Paid " & code, names())
+            Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM PATPAYGRP WHERE TRIM(CODE)='" & code & "'")))
+        Finally
+            list.Close()
+        End Try
     End Sub
 
     ''' <summary>A new paper-billed insurance through Set Up / Insurance (E2); returns its INSUR id.</summary>
@@ -314,6 +340,15 @@ Public Class SetupTests
             Application.DoEvents()
             Assert.True(ed.IsDisposed OrElse Not ed.Visible)
             Assert.Equal(120D, CDec(App.Scalar("SELECT FEE FROM UBCODES WHERE TRIM(CODE)='" & code & "'")))
+            ' Revenue codes: each saved code shows in the open list (from the second on, its grid sorts them).
+            list.CmType.SelectedIndex = 1
+            For Each rev In {NewCode("R"), NewCode("R")}
+                list.BtAdd.PerformClick()
+                Dim rv = App.OpenForm(Of FrUBRevEdit)()
+                rv.TxCode.Text = rev : rv.TxName.Text = "Rev " & rev
+                rv.BtSave.PerformClick() : Application.DoEvents()
+                Assert.Contains(rev, list.Grid1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value).Trim))
+            Next
             Assert.Empty(App.Messages)
         Finally
             list.Close()

@@ -146,7 +146,7 @@ Public Class FrPatientPayGroup
         End If
 
         Dim FrItem As FrPatientPayGroupEdit = New FrPatientPayGroupEdit(lccurId)
-        FrItem.ShowDialog()
+        If FrItem.ShowDialog() = DialogResult.OK Then ReLoadData()
         FrItem.Dispose()
         FrItem = Nothing
 
@@ -156,7 +156,7 @@ Public Class FrPatientPayGroup
 
         ' ID 0 puts the dialog in new mode.
         Dim FrItem As FrPatientPayGroupEdit = New FrPatientPayGroupEdit(0)
-        FrItem.ShowDialog()
+        If FrItem.ShowDialog() = DialogResult.OK Then ReLoadData()
         FrItem.Dispose()
         FrItem = Nothing
 
@@ -186,7 +186,18 @@ Public Class FrPatientPayGroup
         End If
 
         Main.DM.Execute("DELETE FROM PATPAYGRP WHERE ID = " & lccurId)
+        ReLoadData()
 
+    End Sub
+
+    ''' <summary>
+    ''' Reads the groups again and rebinds the grid, keeping the row position (not the group).
+    ''' </summary>
+    Public Overrides Sub ReLoadData()
+        Dim nIdx As Integer = Grid1.GetCurrentRowIndex
+        LoadData()
+        Grid1.DataSource = dvPatPayGroup
+        Grid1.SelectGridRow(nIdx)
     End Sub
 
     Private Function LoadData() As Boolean
