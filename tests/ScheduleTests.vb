@@ -38,16 +38,25 @@ Public Class ScheduleTests
         App.Scalar("INSERT INTO PHYS (ID, CODE, LASTNAME, FIRSTNAME, MIDDLENAME, TITLE, PROVIDER) VALUES (" & prov & ", '" & tag & "', 'Doc" & tag & "', 'A', '', '', 1)")
         Dim pat = RalmeVio.Main.PK.GetNewId()
         App.Scalar("INSERT INTO PATIENT1 (ID, PAN, LASTNAME, FIRSTNAME, MIDDLENAME, _COPAYPRI) VALUES (" & pat & ", '" & tag & "', 'Pat" & tag & "', 'B', '', '')")
-        App.Scalar("INSERT INTO PATIENT2 (ID, IDPHYSPROV, IDPATGROUP, HOMEPHONE, CONPHONE, WORKPHONE, DOB) VALUES (" & pat & ", " & prov & ", 0, '', '', '', '1970-01-01')")
+        App.Scalar("INSERT INTO PATIENT2 (ID, IDPHYSPROV, IDPATGROUP, HOMEPHONE, CONPHONE, WORKPHONE, DOB, ISRETIRE) VALUES (" & pat & ", " & prov & ", 0, '', '', '', '1970-01-01', 0)")
         App.ClickMenu(Menu.Mn_Schedules)
         Dim fr = App.OpenForm(Of FrSchedules)()
         Dim rowOf = Function(col As String) App.Scalar("SELECT " & col & " FROM SCHEDPAT WHERE IDPROV = " & prov & " AND IDPAT = " & pat & " AND DATE = CURDATE()")
         Try
             fr.TbProv.SelectedIndex = fr.TbProv.TabPages.Cast(Of SchTabPage)().ToList().FindIndex(Function(p) p.Grid1.GridCol.IdProv = prov)
-            ' Add: the editor on the day's second slot, an existing patient, Save.
+            ' Add: the editor on the day's second slot, the patient's PAN typed (no name matches: the look-up opens and it is picked there), Save.
             Dim ed = EditRow(fr, 1)
             ed.RbPatient.Checked = True
-            ed.TxPAN.ID = pat
+            App.OnForm(Function(f)
+                           Dim lk = TryCast(f, FrLookUp)
+                           If lk Is Nothing Then Return False
+                           lk.Grid1.CurrentRowIndex = CType(lk.Grid1.DataSource, DataView).Cast(Of DataRowView)().ToList().FindIndex(Function(r) CStr(r("PAN")).Trim = tag)
+                           lk.BtOk.PerformClick()
+                           Return True
+                       End Function)
+            ed.TxPAN.TxText.Text = tag
+            GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ed.TxPAN.TxText, {New ComponentModel.CancelEventArgs()})
+            Assert.Equal(pat, ed.TxPAN.ID)
             ed.BtSave.PerformClick() : Application.DoEvents()
             Dim first = CInt(rowOf("SCHEDFR"))
             ' Move: the same appointment two slots later.

@@ -58,7 +58,9 @@ Public Class bsDataGrid : Inherits DataGrid
     ''' <summary>
     ''' Reading it hit-tests a fixed point just right of the row header to find the topmost visible
     ''' data row. The result is -1 when that point is not over a cell, for example in an empty grid.
-    ''' Setting it scrolls so that the given row index is on top, and only when a source is bound.
+    ''' Setting it scrolls so that the given row index is on top, and only when a source is bound;
+    ''' an index below 0 (no row chosen) scrolls to the top, as on Windows (Mono's DataGrid would
+    ''' take it as its first visible row and fail).
     ''' </summary>
     Public Property TopRowIndex() As Integer
         Get
@@ -72,7 +74,7 @@ Public Class bsDataGrid : Inherits DataGrid
         End Get
         Set(ByVal value As Integer)
             If Not (Me.DataSource Is Nothing) Then
-                GridVScrolled(Me, New System.Windows.Forms.ScrollEventArgs(System.Windows.Forms.ScrollEventType.LargeIncrement, value))
+                GridVScrolled(Me, New System.Windows.Forms.ScrollEventArgs(System.Windows.Forms.ScrollEventType.LargeIncrement, Math.Max(0, value)))
             End If
         End Set
     End Property
