@@ -59,6 +59,14 @@ Public Class ScheduleTests
             Assert.Equal(pat, ed.TxPAN.ID)
             ed.BtSave.PerformClick() : Application.DoEvents()
             Dim first = CInt(rowOf("SCHEDFR"))
+            ' The day view follows the days: its grid paints the next day, then today again.
+            Dim grid = CType(fr.TbProv.SelectedTab, SchTabPage).Grid1
+            Dim painted As New List(Of Date)
+            AddHandler grid.Paint, Sub() painted.Add(grid.GridCol.DayDate)
+            fr.BtNextDay.PerformClick() : Application.DoEvents()
+            Assert.Equal(Date.Today.AddDays(1), painted.LastOrDefault())
+            fr.BtPrevDay.PerformClick() : Application.DoEvents()
+            Assert.Equal(Date.Today, painted.LastOrDefault())
             ' Move: the same appointment two slots later.
             ed = EditRow(fr, 1)
             ed.CmTimeTo.SelectedIndex = ed.CmTimeFr.SelectedIndex + 2

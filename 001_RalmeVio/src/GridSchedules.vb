@@ -376,6 +376,10 @@ Imports System.Drawing.Drawing2D
     End Sub
 
     '
+    ''' <summary>
+    ''' Both SetData overloads repaint the grid with its new data: the form's Refresh does not reach
+    ''' it under Mono, which invalidates only a control's direct children.
+    ''' </summary>
     Public Sub SetData(ByVal arDays As arSchProvDays)
         GridDays = arDays
         ' With no days, or a LongDayIndex out of range, the grid is emptied and the scroll bar
@@ -392,6 +396,7 @@ Imports System.Drawing.Drawing2D
                 ScrollV.Enabled = False
             End If
             IsLoaded = True
+            Invalidate()
             Exit Sub
         End If
 
@@ -428,6 +433,7 @@ Imports System.Drawing.Drawing2D
             ScrollV.Enabled = False
         End If
         IsLoaded = True
+        Invalidate()
     End Sub
 
     Public Sub SetData(ByVal lCol As SchProvDay)
@@ -453,6 +459,7 @@ Imports System.Drawing.Drawing2D
             ScrollV.Enabled = False
         End If
         IsLoaded = True
+        Invalidate()
     End Sub
     '
     Public Sub RePos()
