@@ -286,8 +286,9 @@ Partial Public Class FrClaimEdit
     End Function
 
     Private Function GetDataRowDate(ByVal row As DataRow, ByVal fieldName As String) As Date
-        ' #12/30/1899# is the empty-date value that the date checks on this form compare against.
-        If row Is Nothing OrElse Not row.Table.Columns.Contains(fieldName) OrElse IsDBNull(row(fieldName)) Then Return #12/30/1899#
+        ' #1/1/1900# is the empty-date value that the date checks on this form compare against: a
+        ' missing value or the new row's and database's empty 12/30/1899 loads as that.
+        If row Is Nothing OrElse Not row.Table.Columns.Contains(fieldName) OrElse IsDBNull(row(fieldName)) OrElse CDate(row(fieldName)) = #12/30/1899# Then Return #1/1/1900#
         Return CDate(row(fieldName))
     End Function
 

@@ -229,8 +229,8 @@ Partial Module Main
 
     Friend Function DateToEmptyString(ByVal dDate As Date) As String
         ' 12/30/1899 is the OLE Automation zero date. It is treated as an empty date here and in
-        ' the date checks below.
-        If dDate = #12/30/1899# Then
+        ' the date checks below; so is 1/1/1900, the print data's and the windows' empty date.
+        If dDate = #12/30/1899# OrElse dDate = #1/1/1900# Then
             Return ""
         Else
             Return dDate.ToShortDateString.Trim

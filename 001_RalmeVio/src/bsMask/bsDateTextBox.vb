@@ -105,8 +105,9 @@ Namespace bsMask
                 ' The change check is reset here as well, so assigning Value in code never counts
                 ' as a user edit in OnValidating.
                 __dOldValue = value
-                ' The empty-date sentinel is written as the blank mask instead of being formatted.
-                If _Value = New Date(599264352000000000L) Then
+                ' The empty-date sentinel (12/30/1899) and the windows' empty date 1/1/1900 are
+                ' written as the blank mask instead of being formatted.
+                If _Value = New Date(599264352000000000L) OrElse _Value = #1/1/1900# Then
                     Me.Text = "  /  /    "
                 Else
                     Me.Text = value.ToString("MM/dd/yyyy")
@@ -151,10 +152,11 @@ Namespace bsMask
             Dim cDD = "  "
             Dim cYY = "    "
             Dim cSeparador = "/"
-            ' A blank field is accepted and reset to the empty sentinel without a message.
+            ' A blank field is accepted and reset to the empty sentinel without a message; one
+            ' holding the empty date 1/1/1900 keeps it.
             If sText = "/  /" Then
                 e.Cancel = False
-                Me.Value = New Date(599264352000000000L)
+                If _Value <> #1/1/1900# Then Me.Value = New Date(599264352000000000L)
                 Exit Sub
             End If
             Try
