@@ -119,7 +119,8 @@ Inherits bsFormRf
 
     Private Sub QueueSimilarClaimBillingChangePrompt(changes As List(Of ClaimBillingChange))
         ' While a guided batch is running, edits made during review must not open another prompt.
-        If IsGuidedModifierBatch OrElse changes Is Nothing OrElse changes.Count = 0 Then
+        ' Only an edited claim is marked for rebilling: a new claim never is, nor prompted.
+        If IsGuidedModifierBatch OrElse Me.Mode <> Main.C_EDIT OrElse changes Is Nothing OrElse changes.Count = 0 Then
             Return
         End If
 
