@@ -7,7 +7,7 @@ Imports Xunit
 Public Class BillingTests
 
     ''' <summary>Main opened, with the practice's paper set to Letter as a user picks it in FrReportsSetup (the CUPS PDF printer lists a 0x0 Custom size first).</summary>
-    Private Shared Sub OpenMainOnLetter()
+    Friend Shared Sub OpenMainOnLetter()
         App.OpenMain()
         App.ClearAnswers()
         RalmeVio.Main.SI.DefPrinterPage = New Printing.PrinterSettings().PaperSizes.Cast(Of Printing.PaperSize)().ToList().FindIndex(Function(p) p.Kind = Printing.PaperKind.Letter)
@@ -311,15 +311,7 @@ Public Class BillingTests
         For Each r As DataRowView In CType(fr.GridClaims.DataSource, DataView)
             r.Row("_SELECT") = idClaim.Equals(r("ID"))
         Next
-        App.OnForm(Function(f)
-                       If TypeOf f IsNot FrRpt1500 Then Return False
-                       Dim fp = CType(f, FrRpt1500)
-                       fp.BeginInvoke(New Action(Sub()
-                                                     fp.BtPrint.PerformClick()
-                                                     fp.BtClose.PerformClick()
-                                                 End Sub))
-                       Return True
-                   End Function)
+        PrintThe1500Preview()
         Dim pdf = PrintToPdf(Sub() fr.BtPrint.PerformClick(), "PAYER " & tag & "P")
         fr.Close()
 
@@ -454,8 +446,21 @@ Public Class BillingTests
         Assert.Contains("12 Label Road", pdf)
     End Sub
 
+    ''' <summary>The CMS-1500 preview (FrRpt1500), when it shows, is printed and closed by its buttons.</summary>
+    Friend Shared Sub PrintThe1500Preview()
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrRpt1500 Then Return False
+                       Dim fp = CType(f, FrRpt1500)
+                       fp.BeginInvoke(New Action(Sub()
+                                                     fp.BtPrint.PerformClick()
+                                                     fp.BtClose.PerformClick()
+                                                 End Sub))
+                       Return True
+                   End Function)
+    End Sub
+
     ''' <summary>Runs a print with its print dialog answered OK, and returns the text of the PDF the CUPS printer writes.</summary>
-    Private Shared Function PrintToPdf(ByVal print As Action, ByVal marker As String) As String
+    Friend Shared Function PrintToPdf(ByVal print As Action, ByVal marker As String) As String
         Dim pdfDir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Directory.CreateDirectory(pdfDir)
         Dim before = Directory.GetFiles(pdfDir).ToList()

@@ -158,6 +158,71 @@ Public Class ClaimTests : Implements IDisposable
     End Sub
 
     <Fact>
+    Public Sub NewClaimWithoutHospitalDatesSavesUnwarnedAndUnmarkedPrintsNoEmptyDatesAndAnEditIsMarked()
+        BillingTests.OpenMainOnLetter()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim seed = BillingTests.AddClaim(0, tag, "99213", 60D)
+        Dim idPatient = CInt(App.Scalar("select IDPATIENT from CLAIMS where ID=" & seed))
+        Dim idFac = CInt(App.Scalar("select IDFACILITY from CLAIMS where ID=" & seed))
+        seeded.AddRange({"CLAIMS where IDPATIENT=" & idPatient, "TRANSACT where IDPATIENT=" & idPatient, "CLAIMRESPONSEEVENTS where IDPATIENT=" & idPatient})
+        App.Scalar("update INSURDETAILS set INSTYPE='Primary' where IDPATIENT=" & idPatient)
+        ' An office facility: a hospitalization date would be warned of.
+        Dim office = CInt(App.Scalar("select min(ID) from SERVPL where CODE='11'"))
+        App.Scalar("update FACILITY set IDSERVPL=" & office & " where ID=" & idFac)
+        RalmeVio.Main.DM.LoadalProcCode(Nothing, -1, True)
+        App.ClearAnswers()
+        Dim f As New FrClaimEdit(0, idPatient, True, 0)
+        f.Show()
+        Application.DoEvents()
+        Try
+            f.CmDiagnosA.Value = CInt(App.Scalar("select min(ID) from DIAGNOS where VER=10 and not ISINACTIVE"))
+            f.CmFacility.Value = idFac
+            f.BtAdd.PerformClick()
+            For Each line In f.FlowLayoutPanelServices.Controls.OfType(Of CtlServiceLine)()
+                line.TxDateFrom.Value = Today
+                line.TxDateTo.Value = Today
+                line.CmServPlace.Value = office
+                line.CmProcCode.Value = CInt(App.Scalar("select ID from PROCCODE where CODE='99213' order by ID desc limit 1"))
+            Next
+            App.OnForm(Function(d)
+                           Dim p = TryCast(d, FrClaimPrt)
+                           If p Is Nothing Then Return False
+                           p.ChIsHCFA1500.Checked = True
+                           p.RbCMS_Pri.Checked = True
+                           p.BeginInvoke(New Action(Sub() p.BtPrint.PerformClick()))
+                           Return True
+                       End Function)
+            BillingTests.PrintThe1500Preview()
+            ' The claim window's Print saves the new claim first, then prints its CMS-1500.
+            Dim pdf = BillingTests.PrintToPdf(Sub() f.BtPrint.PerformClick(), "PAT" & tag)
+            Assert.Equal("", String.Join("|", App.Messages))
+            Assert.Contains("PAT" & tag, pdf)
+            Assert.DoesNotContain("12 30 99", pdf)
+            Assert.DoesNotContain("LAST SEEN", pdf)
+        Finally
+            f.Dispose()
+        End Try
+        Dim idClaim = CInt(App.Scalar("select max(ID) from CLAIMS where IDPATIENT=" & idPatient))
+        Assert.Equal(2L, CLng(App.Scalar("select count(*) from TRANSACT where IDCLAIMS=" & idClaim)))
+        Assert.Equal(idFac, CInt(App.Scalar("select IDFACILITY from CLAIMS where ID=" & idClaim)))
+        Assert.False(ClaimRebillWorkflow.IsClaimNeedsRebilled(idClaim))
+        Assert.Equal(0L, CLng(App.Scalar("select count(*) from CLAIMRESPONSEEVENTS where IDCLAIMINTERNAL=" & idClaim)))
+
+        ' An edited claim whose diagnoses change is marked for rebilling.
+        Dim edit As New FrClaimEdit(idClaim, idPatient, True, 0)
+        edit.Show()
+        Application.DoEvents()
+        Try
+            edit.CmDiagnosB.Value = CInt(App.Scalar("select max(ID) from DIAGNOS where VER=10 and not ISINACTIVE"))
+            edit.BtSave.PerformClick()
+            Application.DoEvents()
+        Finally
+            edit.Dispose()
+        End Try
+        Assert.True(ClaimRebillWorkflow.IsClaimNeedsRebilled(idClaim))
+    End Sub
+
+    <Fact>
     Public Sub NewUB04ClaimFromTheClaimsListIsSavedWithItsServiceLine()
         Dim idPatient As Integer
         SeedClaim(idPatient)
