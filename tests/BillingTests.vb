@@ -91,6 +91,29 @@ Public Class BillingTests
         Assert.StartsWith("IEA*", segs.Last())
     End Sub
 
+    <Fact>
+    Public Sub ElectronicBillingWritesNoDtpForTheEmptyDatesOfAClaimSavedInItsWindow()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idMed = AddClearinghouse("HD" & tag, "")
+        Dim idClaim = AddClaim(idMed, tag & "H", "99213", 75D)
+        ' What the claim window asks for: a file date, an ICD-10 diagnosis, a place of service, a primary.
+        App.Scalar("UPDATE CLAIMS SET FILEDATE=CURDATE(), IDDIAGNOS1=(SELECT MIN(ID) FROM DIAGNOS WHERE VER=10 AND NOT ISINACTIVE) WHERE ID=" & idClaim)
+        App.Scalar("UPDATE TRANSACT SET IDSERVPL=(SELECT MIN(ID) FROM SERVPL WHERE CODE='11') WHERE IDCLAIMS=" & idClaim)
+        App.Scalar("UPDATE INSURDETAILS SET INSTYPE='Primary' WHERE IDPATIENT=(SELECT IDPATIENT FROM CLAIMS WHERE ID=" & idClaim & ")")
+        RalmeVio.Main.DM.LoadalProcCode(Nothing, -1, True)
+        ' Stored as the program's new rows hold them (empty dates 1899-12-30), then saved by the claim window.
+        Dim f As New FrClaimEdit(idClaim, CInt(App.Scalar("SELECT IDPATIENT FROM CLAIMS WHERE ID=" & idClaim)), True, 0)
+        f.Show()
+        f.BtSave.PerformClick()
+        f.Dispose()
+        Dim segs = Export837(idMed, 1)
+        Assert.Equal("", String.Join("|", App.Messages))
+        Assert.Contains(segs, Function(x) x.StartsWith("CLM*"))
+        Assert.DoesNotContain(segs, Function(x) x.StartsWith("DTP*") AndAlso (x.EndsWith("18991230") OrElse x.EndsWith("19000101")))
+    End Sub
+
     ''' <summary>The 837 that FrBill ELECTRONIC's EB5010 writes for all the claims it lists for this clearinghouse, as segments.</summary>
     Private Shared Function Export837(ByVal idMed As Integer, ByVal claims As Integer) As List(Of String)
         Dim fr As New FrBill(FrBill.BillTypeEnum.ELECTRONIC)
