@@ -19,12 +19,12 @@ Public Class PatientTests
 
     Private Shared ReadOnly Provider As Integer = SetupTests.AddProvider(SetupTests.NewCode("D"))
 
-    Private Shared Sub FillRequired(ByVal ed As FrPatientEdit, ByVal pan As String)
+    Private Shared Sub FillRequired(ByVal ed As FrPatientEdit, ByVal pan As String, Optional ByVal withDob As Boolean = True)
         ed.TxLastName.Text = "Last" & pan : ed.TxFirstName.Text = "First"
         ed.TxAddress1.Text = "1 Main St" : ed.TxCity.Text = "Mobile" : ed.TxZipCode.Text = "36601"
         ed.CmState.Value = CInt(App.Scalar("SELECT ID FROM STATES WHERE CODE='AL'"))
         ed.CmSex.SelectedIndex = 1
-        ed.TxDOB.Value = #1/2/1980#
+        If withDob Then ed.TxDOB.Value = #1/2/1980#
         If ed.CmProvider.Value <= 0 Then ed.CmProvider.Value = Provider
         ed.TxPan.Text = pan
     End Sub
@@ -133,6 +133,27 @@ Public Class PatientTests
         Finally
             list.Close()
             IO.Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PatientWithoutDateOfBirthIsRefusedAndItsEmptyDatesShowEmpty()
+        App.OpenMain() : App.ClearAnswers()
+        Dim pan = SetupTests.NewCode("P")
+        App.ClickMenu(Menu.Mn_Patient_List)
+        Dim list = App.OpenForm(Of FrPatient)()
+        Try
+            list.BtAdd.PerformClick()
+            Dim ed = App.OpenForm(Of FrPatientEdit)()
+            FillRequired(ed, pan, False)
+            Assert.Equal({"/  /"}, {ed.TxDOB, ed.TxLastseen, ed.TxCurIllness, ed.TxLocDate}.Select(Function(t) t.Text.Trim()).Distinct())
+            Save(ed)
+            Application.DoEvents()
+            Assert.Contains(App.Messages, Function(m) m.Contains("You left following fields empty") AndAlso m.Contains("DOB"))
+            Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM PATIENT1 WHERE TRIM(PAN)='" & pan & "'")))
+            ed.Close()
+        Finally
+            list.Close()
         End Try
     End Sub
 
