@@ -677,11 +677,12 @@ Partial Public Class FrPatientEdit
     '_______________________________
     Private Sub TxRecall_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxRecall.Validated
 
-        ' 12/30/1899 stands for an empty date. A rejected value is kept in RecallDate while the
-        ' field is cleared. Today is rejected; only a later date passes.
+        ' 12/30/1899 stands for an empty date, and so does the patient defaults' 1/1/1900. A rejected
+        ' value is kept in RecallDate while the field is cleared. Today is rejected; only a later
+        ' date passes.
         RecallDate = #12/30/1899#
 
-        If TxRecall.Value <= Date.Today And TxRecall.Value <> #12/30/1899# Then
+        If TxRecall.Value <= Date.Today And TxRecall.Value <> #12/30/1899# And TxRecall.Value <> #1/1/1900# Then
 
             ToolTip.Show(Space(29) & "Warning!! " & vbCrLf & vbCrLf & "Recall date must be greater than today's date. " & vbCrLf & vbCrLf & Space(24) & "Please try again", Me, 220, 400, 5000)
             ToolTip.BackColor = Color.Yellow
