@@ -139,6 +139,12 @@ Partial Public Class DataStructure
             ' created stay in place.
             For Each strTableName As String In TableNames
                 CreateSQL = _BuildCreateTableSQL(strTableName)
+                ' The claim response tables are created by their own statements, as _CreateEmptyTable
+                ' does: their rows are inserted without an ID and take the AUTO_INCREMENT one.
+                If strTableName = "CLAIMRESPONSEIMPORTS" OrElse strTableName = "CLAIMRESPONSEEVENTS" Then
+                    CreateSQL = ""
+                    If Not EnsureClaimResponseTables() Then Return False
+                End If
                 ' An empty string means the table has no rows in TablesStructure, and it is
                 ' skipped without any error.
                 If CreateSQL <> "" Then
