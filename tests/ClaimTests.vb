@@ -208,18 +208,22 @@ Public Class ClaimTests : Implements IDisposable
         Assert.False(ClaimRebillWorkflow.IsClaimNeedsRebilled(idClaim))
         Assert.Equal(0L, CLng(App.Scalar("select count(*) from CLAIMRESPONSEEVENTS where IDCLAIMINTERNAL=" & idClaim)))
 
-        ' An edited claim whose diagnoses change is marked for rebilling.
-        Dim edit As New FrClaimEdit(idClaim, idPatient, True, 0)
-        edit.Show()
-        Application.DoEvents()
-        Try
-            edit.CmDiagnosB.Value = CInt(App.Scalar("select max(ID) from DIAGNOS where VER=10 and not ISINACTIVE"))
-            edit.BtSave.PerformClick()
+        ' An edited claim whose diagnoses change is marked for rebilling, each time it is edited.
+        Dim diag = CInt(App.Scalar("select max(ID) from DIAGNOS where VER=10 and not ISINACTIVE"))
+        For Each change As Action(Of FrClaimEdit) In {Sub(e As FrClaimEdit) e.CmDiagnosB.Value = diag, Sub(e As FrClaimEdit) e.CmDiagnosC.Value = diag}
+            Dim edit As New FrClaimEdit(idClaim, idPatient, True, 0)
+            edit.Show()
             Application.DoEvents()
-        Finally
-            edit.Dispose()
-        End Try
-        Assert.True(ClaimRebillWorkflow.IsClaimNeedsRebilled(idClaim))
+            Try
+                change(edit)
+                edit.BtSave.PerformClick()
+                Application.DoEvents()
+            Finally
+                edit.Dispose()
+            End Try
+            Assert.True(ClaimRebillWorkflow.IsClaimNeedsRebilled(idClaim))
+        Next
+        Assert.Equal(0L, CLng(App.Scalar("select count(*) from CLAIMRESPONSEEVENTS where ID is null")))
     End Sub
 
     <Fact>
