@@ -286,9 +286,11 @@ Partial Public Class FrClaimEdit
     End Function
 
     Private Function GetDataRowDate(ByVal row As DataRow, ByVal fieldName As String) As Date
-        ' #1/1/1900# is the empty-date value that the date checks on this form compare against: a
-        ' missing value or the new row's and database's empty 12/30/1899 loads as that.
-        If row Is Nothing OrElse Not row.Table.Columns.Contains(fieldName) OrElse IsDBNull(row(fieldName)) OrElse CDate(row(fieldName)) = #12/30/1899# Then Return #1/1/1900#
+        ' The claim's own dates (rwClaims) are checked on this form against #1/1/1900#: a missing
+        ' value or the new row's and database's empty 12/30/1899 loads as that. Other rows (service
+        ' lines, similar claims) keep #12/30/1899#, the empty date their checks compare against.
+        If row Is Nothing OrElse Not row.Table.Columns.Contains(fieldName) OrElse IsDBNull(row(fieldName)) Then Return If(row Is rwClaims, #1/1/1900#, #12/30/1899#)
+        If row Is rwClaims AndAlso CDate(row(fieldName)) = #12/30/1899# Then Return #1/1/1900#
         Return CDate(row(fieldName))
     End Function
 
