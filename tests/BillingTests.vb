@@ -7,7 +7,7 @@ Imports Xunit
 Public Class BillingTests
 
     ''' <summary>Main opened, with the practice's paper set to Letter as a user picks it in FrReportsSetup (the CUPS PDF printer lists a 0x0 Custom size first).</summary>
-    Private Shared Sub OpenMainOnLetter()
+    Friend Shared Sub OpenMainOnLetter()
         App.OpenMain()
         App.ClearAnswers()
         RalmeVio.Main.SI.DefPrinterPage = New Printing.PrinterSettings().PaperSizes.Cast(Of Printing.PaperSize)().ToList().FindIndex(Function(p) p.Kind = Printing.PaperKind.Letter)
@@ -89,6 +89,29 @@ Public Class BillingTests
         Assert.Contains(segs, Function(x) x.StartsWith("SV1*HC:99214*210*UN*1*"))
         Assert.Contains("HI*ABK:J101", segs)
         Assert.StartsWith("IEA*", segs.Last())
+    End Sub
+
+    <Fact>
+    Public Sub ElectronicBillingWritesNoDtpForTheEmptyDatesOfAClaimSavedInItsWindow()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idMed = AddClearinghouse("HD" & tag, "")
+        Dim idClaim = AddClaim(idMed, tag & "H", "99213", 75D)
+        ' What the claim window asks for: a file date, an ICD-10 diagnosis, a place of service, a primary.
+        App.Scalar("UPDATE CLAIMS SET FILEDATE=CURDATE(), IDDIAGNOS1=(SELECT MIN(ID) FROM DIAGNOS WHERE VER=10 AND NOT ISINACTIVE) WHERE ID=" & idClaim)
+        App.Scalar("UPDATE TRANSACT SET IDSERVPL=(SELECT MIN(ID) FROM SERVPL WHERE CODE='11') WHERE IDCLAIMS=" & idClaim)
+        App.Scalar("UPDATE INSURDETAILS SET INSTYPE='Primary' WHERE IDPATIENT=(SELECT IDPATIENT FROM CLAIMS WHERE ID=" & idClaim & ")")
+        RalmeVio.Main.DM.LoadalProcCode(Nothing, -1, True)
+        ' Stored as the program's new rows hold them (empty dates 1899-12-30), then saved by the claim window.
+        Dim f As New FrClaimEdit(idClaim, CInt(App.Scalar("SELECT IDPATIENT FROM CLAIMS WHERE ID=" & idClaim)), True, 0)
+        f.Show()
+        f.BtSave.PerformClick()
+        f.Dispose()
+        Dim segs = Export837(idMed, 1)
+        Assert.Equal("", String.Join("|", App.Messages))
+        Assert.Contains(segs, Function(x) x.StartsWith("CLM*"))
+        Assert.DoesNotContain(segs, Function(x) x.StartsWith("DTP*") AndAlso (x.EndsWith("18991230") OrElse x.EndsWith("19000101")))
     End Sub
 
     ''' <summary>The 837 that FrBill ELECTRONIC's EB5010 writes for all the claims it lists for this clearinghouse, as segments.</summary>
@@ -309,15 +332,7 @@ Public Class BillingTests
         For Each r As DataRowView In CType(fr.GridClaims.DataSource, DataView)
             r.Row("_SELECT") = idClaim.Equals(r("ID"))
         Next
-        App.OnForm(Function(f)
-                       If TypeOf f IsNot FrRpt1500 Then Return False
-                       Dim fp = CType(f, FrRpt1500)
-                       fp.BeginInvoke(New Action(Sub()
-                                                     fp.BtPrint.PerformClick()
-                                                     fp.BtClose.PerformClick()
-                                                 End Sub))
-                       Return True
-                   End Function)
+        PrintThe1500Preview()
         Dim pdf = PrintToPdf(Sub() fr.BtPrint.PerformClick(), "PAYER " & tag & "P")
         fr.Close()
 
@@ -452,8 +467,21 @@ Public Class BillingTests
         Assert.Contains("12 Label Road", pdf)
     End Sub
 
+    ''' <summary>The CMS-1500 preview (FrRpt1500), when it shows, is printed and closed by its buttons.</summary>
+    Friend Shared Sub PrintThe1500Preview()
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrRpt1500 Then Return False
+                       Dim fp = CType(f, FrRpt1500)
+                       fp.BeginInvoke(New Action(Sub()
+                                                     fp.BtPrint.PerformClick()
+                                                     fp.BtClose.PerformClick()
+                                                 End Sub))
+                       Return True
+                   End Function)
+    End Sub
+
     ''' <summary>Runs a print with its print dialog answered OK, and returns the text of the PDF the CUPS printer writes.</summary>
-    Private Shared Function PrintToPdf(ByVal print As Action, ByVal marker As String) As String
+    Friend Shared Function PrintToPdf(ByVal print As Action, ByVal marker As String) As String
         Dim pdfDir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Directory.CreateDirectory(pdfDir)
         Dim before = Directory.GetFiles(pdfDir).ToList()
