@@ -244,6 +244,22 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub AFreshPracticesFirstPrintIsOnThePrintersFirstPaper()
+        ' A fresh practice: the printer chosen (App's Start), the paper left at Reports Setup's "Default", entry 0.
+        App.OpenMain() : App.ClearAnswers()
+        RalmeVio.Main.SI.DefPrinterPage = 0
+        Dim idProv = AddClaim("Rptfresh", Today.AddDays(-45), 150D, 67.89D)(0)
+        App.ClickMenu(Menu.Mn_RptAging)
+        Dim setup = App.OpenForm(Of FrRptAging)()
+        setup.RbIsInsurance.Checked = True : setup.ChIsDOS.Checked = False
+        setup.CmProvider.Value = idProv
+        setup.BtOk.PerformClick()
+        Assert.Matches("Rptfresh, Amy.*67\.89", PrintPreview())
+        ' The preview drew its page: no GDI+ error box.
+        Assert.Empty(App.Messages)
+    End Sub
+
+    <Fact>
     Public Sub ClaimsStatusPrintsAProvidersClaimsWithTheirPayments()
         Prepare()
         Dim ids = AddClaim("Rptstatus", #6/6/2031#, 150D, 110D)
