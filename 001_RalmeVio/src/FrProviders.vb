@@ -178,6 +178,7 @@ Public Class FrProviders
             Dim S1 As String = DM.Phys.GetFieldStringById(id, "FIRSTNAME").Trim
             Dim S2 As String = DM.Phys.GetFieldStringById(id, "LASTNAME").Trim
 
+            If Not IsInstalledPrinters() Then Exit Sub
             WaitShow()
 
 

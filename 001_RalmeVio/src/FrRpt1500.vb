@@ -285,8 +285,9 @@ Partial Public Class FrRpt1500
         Dim PrintDocument1 As PrintDocument = New PrintDocument
         Dialog.Document = PrintDocument1
         Dialog.PrinterSettings.PrinterName = Main.SI.DefPrinterName
-        ' An empty paper list means no usable printer, so the reports setup form is offered first.
-        If PrintDocument1.PrinterSettings.PaperSizes.Count = 0 Then
+        ' An invalid printer (none set: Mono throws for its paper list) or an empty paper list means
+        ' no usable printer, so the reports setup form is offered first.
+        If Not PrintDocument1.PrinterSettings.IsValid OrElse PrintDocument1.PrinterSettings.PaperSizes.Count = 0 Then
             Dim fr As New FrReportsSetup
             If fr.ShowDialog = DialogResult.OK Then
             Else
