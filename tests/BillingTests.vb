@@ -6,7 +6,7 @@ Imports Xunit
 ''' <summary>Jobs C5-C7: electronic billing and its SFTP upload, remittance, statements, labels.</summary>
 Public Class BillingTests
 
-    ''' <summary>Main opened, with the practice's paper set to Letter as a user picks it in FrReportsSetup (the CUPS PDF printer lists a 0x0 Custom size first).</summary>
+    ''' <summary>Main opened, with the practice's paper set to Letter as a user picks it in FrReportsSetup.</summary>
     Private Shared Sub OpenMainOnLetter()
         App.OpenMain()
         App.ClearAnswers()
