@@ -667,11 +667,12 @@ Partial Public Class FrSchProviderEdit
         ' ============================================================
         ' CALENDAR POPUP
         ' ============================================================
-        Dim calendarTopPoint As Point = TabPage1.PointToScreen(New Point(PnDateCardNew.Left, PnDateCardNew.Bottom + 4))
-        ' The popup is placed in form coordinates. The date card's point is taken through screen
-        ' coordinates because the card lives inside TabPage1. This must run after the date card is
-        ' positioned above.
-        oCalendar.Location = Me.PointToClient(calendarTopPoint)
+        ' The popup is placed in form coordinates: the date card's point in TabPage1 moved by the
+        ' page's place in the tab control and the tab control's on the form. No screen coordinates:
+        ' they would make TabPage1's window before the form's (RePos runs from the constructor),
+        ' and Mono then leaves that window outside the tab control, so the page never showed.
+        ' This must run after the date card is positioned above.
+        oCalendar.Location = New Point(BsTabControl1.Left + TabPage1.Left + PnDateCardNew.Left, BsTabControl1.Top + TabPage1.Top + PnDateCardNew.Bottom + 4)
 
         ' ============================================================
         ' APPLY MODERN STYLES
