@@ -61,14 +61,15 @@ Partial Public Class FrSchProviderEdit
         Main.WaitDelete()
         Me.Cursor = Cursors.Default
         ' New appointments start at the patient lookup; an existing appointment for a new patient
-        ' starts at the last-name field, and any other starts at the lookup.
+        ' starts at the last-name field, and any other starts at the lookup. The form is not shown
+        ' yet, so Focus would do nothing: ActiveControl is what the form focuses when it is shown.
         If Mode = Main.C_NEW Then
-            TxPAN.Focus()
+            ActiveControl = TxPAN
         Else
             If Cell.IsNewPatient Then
-                TxLastName.Focus()
+                ActiveControl = TxLastName
             Else
-                TxPAN.Focus()
+                ActiveControl = TxPAN
             End If
         End If
         ' This is captured after LoadData and SetControls so it holds the date text as loaded,
