@@ -46,6 +46,9 @@ Public Class ScheduleTests
             fr.TbProv.SelectedIndex = fr.TbProv.TabPages.Cast(Of SchTabPage)().ToList().FindIndex(Function(p) p.Grid1.GridCol.IdProv = prov)
             ' Add: the editor on the day's second slot, the patient's PAN typed (no name matches: the look-up opens and it is picked there), Save.
             Dim ed = EditRow(fr, 1)
+            ' It opens at the patient box, and its Patient tab's window lies in the tab control (Mono had left it outside, never drawn).
+            Assert.Same(ed.TxPAN, ed.ActiveControl)
+            Assert.Equal(ed.BsTabControl1.PointToScreen(ed.TabPage1.Location), ed.TabPage1.PointToScreen(Point.Empty))
             ed.RbPatient.Checked = True
             App.OnForm(Function(f)
                            Dim lk = TryCast(f, FrLookUp)
