@@ -122,4 +122,63 @@ Public Class ReportFormsTests
         End Using
         Directory.Delete(dir, True)
     End Sub
+
+    <Fact>
+    Public Sub DocumentCreatorFillsANewTemplateFromThePatientAndSavesAndPrintsIt()
+        ReportTests.Prepare()
+        Dim idPat = ReportTests.AddPatient("Rptdocument", "Dora", #1/5/1970#)
+        App.Scalar("DELETE FROM CLAIMS WHERE ID = 990304")
+        App.Scalar("DELETE FROM TRANSACT WHERE ID = 990304")
+        App.Scalar("DELETE FROM PROCCODE WHERE ID = 990304")
+        ReportTests.Insert("PROCCODE", "ID", 990304, "CODE", "D9904", "NAME", "Letter visit")
+        ReportTests.Insert("CLAIMS", "ID", 990304, "IDPATIENT", idPat, "DOS", #3/4/2033#, "FILEDATE", #3/4/2033#)
+        ReportTests.Insert("TRANSACT", "ID", 990304, "IDCLAIMS", 990304, "IDPATIENT", idPat, "IDPROCCODE", 990304, "SERVFROM", #3/4/2033#, "SERVTO", #3/4/2033#, "UNITSDAYS", 1D)
+        Dim dir = TestEnv.NewFolder("documents")
+        Dim doc = Path.Combine(dir, "Dora.DOC")
+        ' The patient and then the claim's line, ticked in their lists, and Next.
+        Dim pick = Function(f As Form, list As String, id As Integer)
+                       Dim dv = DirectCast(f.GetType().GetField(list, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataView)
+                       For Each r As DataRowView In dv
+                           r("_SELECT") = CInt(r("ID")) = id
+                       Next
+                       DirectCast(f.GetType().GetProperty("BtNext", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Button).PerformClick()
+                       Return True
+                   End Function
+        ' Document Creator: Add makes a new template in the chosen folder, then Next with it chosen.
+        App.OnForm(Function(f)
+                       Dim docs = TryCast(f, FrDocuments)
+                       If docs Is Nothing Then Return False
+                       docs.BeginInvoke(Sub()
+                                            docs.BtAdd.PerformClick()
+                                            docs.GrTemplates.SelectRow(0)
+                                            docs.BtNext.PerformClick()
+                                        End Sub)
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       Dim add = TryCast(f, FrGetTemplateFileName)
+                       If add Is Nothing Then Return False
+                       add.TxPath.Text = dir : add.TxFile.Text = "Letter.DOC"
+                       add.BtOk.PerformClick()
+                       Return True
+                   End Function)
+        App.OnForm(Function(f) TypeOf f Is FrDocsSelectPat AndAlso pick(f, "dvPatient", idPat))
+        App.OnForm(Function(f) TypeOf f Is FrDocsClaims AndAlso pick(f, "dvData", 990304))
+        App.OnForm(Function(f)
+                       Dim save = TryCast(f, FrGetNewFileName)
+                       If save Is Nothing Then Return False
+                       save.TxFile.Text = doc : save.TxType.Text = "Letter"
+                       save.BtPrint.PerformClick()
+                       Return True
+                   End Function)
+        Dim pdfs = Directory.GetFiles(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")).ToList()
+        App.ClickMenu(Menu.Mn_TemplateDocument)
+
+        Dim text = File.ReadAllText(doc)
+        Assert.Contains("Patient DataRptdocument :", text)
+        Assert.Contains("Claim Data" & RalmeVio.Main.GetDateAsString(#3/4/2033#) & " :", text)
+        Assert.DoesNotContain("{{DROPDOWN", text)
+        Assert.EndsWith("Dora.DOC", CStr(App.Scalar("SELECT SAVEDPATH FROM PATDOCS WHERE IDPAT = " & idPat)).Trim)
+        Assert.Contains("Patient DataRptdocument :", ReportTests.PrintedPdf("Rptdocument", pdfs))
+    End Sub
 End Class

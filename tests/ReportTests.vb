@@ -22,6 +22,11 @@ Public Class ReportTests
         Dim title = If(mark, preview.Text.Trim)
         preview.BtPrint.PerformClick()
         preview.Close()
+        Return PrintedPdf(title, before)
+    End Function
+
+    ''' <summary>The text of the PDF with this title printed since the PDF folder held the files before.</summary>
+    Friend Shared Function PrintedPdf(ByVal title As String, ByVal before As List(Of String)) As String
         ' Other programs print to the same folder: the report's PDF is the new one with its title.
         For i = 1 To 100
             Threading.Thread.Sleep(200)

@@ -228,7 +228,7 @@ Public Class WordManager
             If oWord IsNot Nothing Then
                 oWord.Quit()
             End If
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oWord)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oWord) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oWord)
             oWord = Nothing
         Catch ex As Exception
             Main.ShowError("Cannot quit Word!")
