@@ -111,7 +111,7 @@ Friend Module App
         Application.DoEvents()
     End Sub
 
-    Private Function FindMenuItem(ByVal items As ToolStripItemCollection, ByVal name As String) As ToolStripMenuItem
+    Friend Function FindMenuItem(ByVal items As ToolStripItemCollection, ByVal name As String) As ToolStripMenuItem
         For Each i As ToolStripItem In items
             Dim mi = TryCast(i, ToolStripMenuItem)
             If mi Is Nothing Then Continue For

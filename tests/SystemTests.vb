@@ -206,6 +206,31 @@ Public Class SystemTests
     End Sub
 
     <Fact>
+    Public Sub SqlCommanderOfADeveloperUserOpensTheSqlCommanderWindow()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim opened As Form = Nothing
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrSupport Then Return False
+                       opened = f
+                       f.Close()
+                       Return True
+                   End Function)
+        ' DM=191 in conf.ini: LoadIniFile makes the user a developer.
+        RalmeVio.Main.IsDev = True : RalmeVio.Main.IsUser = False
+        Try
+            Using mn As New Menu(App.OpenMain(), New MenuStrip, False)
+                App.FindMenuItem(mn.MnMain.Items, "MN" & Menu.Mn_SqlCommander).PerformClick()
+            End Using
+        Finally
+            RalmeVio.Main.IsDev = False : RalmeVio.Main.IsUser = True
+        End Try
+
+        Assert.Equal("SQL Commander", opened.Text.Trim)
+        Assert.Empty(App.Messages)
+    End Sub
+
+    <Fact>
     Public Sub ReindexFromTheMenuCreatesAMissingIndex()
         App.OpenMain()
         App.ClearAnswers()

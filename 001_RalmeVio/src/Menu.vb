@@ -640,7 +640,7 @@ Class Menu : Implements IDisposable
                 If Main.IsNeedReRun Or Main.IsCloseMELVENIABegin Then Main.oFrMain.Close() _
                 Else If Main.IsShutDownStart Then Main.oFrMain.CloseMELVENIA() : Main.ShutDownWindows() _
                 Else Main.SI = New SysInfo : Main.SH = New Schedules
-            Case Mn_Support : Dim Fr As New FrSupport : Fr.ShowDialog()
+            Case Mn_Support, Mn_SqlCommander : Dim Fr As New FrSupport : Fr.ShowDialog()
             Case Mn_OperationCenter : Dim FrO As New FrRevenueCycle : FrO.MdiParent = Main.oFrMain : FrO.Show()
             Case Mn_DashBoard
                 ' A verified sample practice gets the explore view instead of the dashboard. It
