@@ -62,6 +62,50 @@ Public Class HL7SyncTests
     End Sub
 
     <Fact>
+    Public Sub StartSyncInTheWindowUploadsTheMessagesAndEnds()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = "W" & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpper()
+        ' More patients to send than the log shows at once: its list scrolls while the worker fills it.
+        For i = 1 To 15
+            Dim idPat = BillingTests.AddRow("PATIENT1", "LASTNAME", "Hl7" & tag, "FIRSTNAME", "Eve", "PAN", tag & i, "ISHL7", 1)
+            BillingTests.AddRow("PATIENT2", "ID", idPat, "DOB", New Date(1970, 1, 2), "SEX", "F")
+        Next
+        Dim remote = "/home/ralmevio-sftp/s20-" & tag
+        Using sftp As New SftpClient("127.0.0.1", "ralmevio-sftp", "ralmevio")
+            sftp.Connect()
+            sftp.CreateDirectory(remote) : sftp.CreateDirectory(remote & "/incoming") : sftp.CreateDirectory(remote & "/outgoing")
+        End Using
+        Dim si = RalmeVio.Main.SI
+        si.HL7_IsADT = True : si.HL7_IsSIU = False : si.HL7_IsDFT = False
+        si.HL7_OUTGOING = TestEnv.NewFolder("hl7-out") : si.HL7_INCOMING = TestEnv.NewFolder("hl7-in")
+        si.HL7_FTPServer = "127.0.0.1" : si.HL7_FTPUserName = "ralmevio-sftp" : si.HL7_FTPPwd = "ralmevio" : si.HL7_FTPFolder = remote & "/incoming"
+
+        App.ClickMenu(Menu.Mn_HL7Sync)
+        Dim fr = App.OpenForm(Of FrHL7Sync)()
+        fr.ChUpload.Checked = True
+        ' The sync runs on the window's worker while the program waits in its message loop (here a
+        ' modal loop), until the run's end turns Cancel back into Close.
+        fr.BtStartSync.PerformClick()
+        Dim until = Now.AddSeconds(60)
+        Using waiting As New Form With {.Size = New Size(1, 1)}, tick As New Timer With {.Interval = 200}
+            AddHandler tick.Tick, Sub() If fr.BtClose.Text = "Close" OrElse Now > until Then waiting.Close()
+            tick.Start()
+            waiting.ShowDialog()
+        End Using
+        Dim log = fr.lbLog.Items.Cast(Of String)().ToList()
+        fr.Close()
+
+        Assert.True(fr.BtClose.Text = "Close", "the sync did not end: " & String.Join(" / ", log))
+        Assert.Contains("Connection to server has been closed.", log)
+        Assert.Empty(Directory.GetFiles(si.HL7_OUTGOING))
+        Using sftp As New SftpClient("127.0.0.1", "ralmevio-sftp", "ralmevio")
+            sftp.Connect()
+            Assert.Equal(15, sftp.ListDirectory(remote & "/incoming").Count(Function(f) f.IsRegularFile AndAlso sftp.ReadAllText(f.FullName).Contains("|" & tag)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AFailedSFTPLoginKeepsTheMessagesForTheNextRun()
         App.OpenMain()
         App.ClearAnswers()

@@ -66,8 +66,13 @@ Public Class FrHL7Sync
 
     ''' <summary>
     ''' When Main.IsHL7 is set the form runs unattended, so nothing is written to the list box.
+    ''' The worker's lines are handed to the window's thread.
     ''' </summary>
     Private Sub AddLog(ByVal msg As String)
+        If Me.InvokeRequired Then
+            Me.Invoke(New Action(Of String)(AddressOf AddLog), msg)
+            Return
+        End If
         If Not Main.IsHL7 Then
             lbLog.Items.Add(msg)
             lbLog.SelectedIndex = lbLog.Items.Count - 1
