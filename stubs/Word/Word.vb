@@ -3,8 +3,9 @@
 ' documents). Word is not to be had here; the VB runtime's CreateObject finds this class by its
 ' ProgId beside the program. Written from WordManager's calls, late-bound, with only the members it
 ' uses. A document is plain text in which each form field (a drop-down) or picture takes one
-' character (Range's positions count a field as Word does, 17); it is saved as plain text with its fields written as {{DROPDOWN|n|entry 1|entry 2|...}}
-' (n the chosen entry, from 1) and its pictures as {{PICTURE|file}}, and read back from that form.
+' character (Range's positions count a field as Word does, 17). It is saved as plain text with its
+' fields written as {{DROPDOWN|n|entry 1|entry 2|...}} (n the chosen entry, from 1) and its
+' pictures as {{PICTURE|file}}, and read back from that form.
 ' Printing draws the text, a drop-down showing its chosen entry, on the active printer.
 
 Namespace Word
