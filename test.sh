@@ -13,15 +13,21 @@ fi
 cd tests/bin/Debug
 out=$(mktemp); rc=0; T=0; F=0; S=0
 for r in "${runs[@]}"; do
-  # shellcheck disable=SC2086
-  setsid timeout 300 xvfb-run -a mono "$runner" Tests.exe -noshadow $r > "$out" 2>&1 &
-  pid=$!
-  # Mono can hang at exit over the program's windows: the run's summary ends the process group.
-  while kill -0 "$pid" 2>/dev/null && ! grep -qaE 'Total: [0-9]+, Errors' "$out"; do sleep 1; done
-  sleep 1; kill -KILL -- "-$pid" 2>/dev/null || true; wait "$pid" 2>/dev/null || true
+  # libgdiplus can crash the process now and then (a font freed twice by the finalizer): a class
+  # whose process ends without a summary runs once more; a failed test still fails.
+  for try in 1 2; do
+    # shellcheck disable=SC2086
+    setsid timeout 300 xvfb-run -a mono "$runner" Tests.exe -noshadow $r > "$out" 2>&1 &
+    pid=$!
+    # Mono can hang at exit over the program's windows: the run's summary ends the process group.
+    while kill -0 "$pid" 2>/dev/null && ! grep -qaE 'Total: [0-9]+, Errors' "$out"; do sleep 1; done
+    sleep 1; kill -KILL -- "-$pid" 2>/dev/null || true; wait "$pid" 2>/dev/null || true
+    sum=$(grep -aoE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$out" | tail -1 || true)
+    [ -n "$sum" ] && break
+    echo "$r: no summary (timed out or crashed), try $try"; tail -20 "$out"
+  done
   grep -a '\[FAIL\]\|Total:' "$out" || true
-  sum=$(grep -aoE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$out" | tail -1 || true)
-  if [ -z "$sum" ]; then echo "$r: no summary (timed out or crashed)"; tail -20 "$out"; F=$((F + 1)); rc=1; continue; fi
+  if [ -z "$sum" ]; then F=$((F + 1)); rc=1; continue; fi
   read -r t e f s <<<"$(echo "$sum" | grep -oE '[0-9]+' | tr '\n' ' ')"
   T=$((T + t)); F=$((F + e + f)); S=$((S + s))
   [ $((e + f)) -eq 0 ] || rc=1
