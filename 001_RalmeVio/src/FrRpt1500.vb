@@ -547,8 +547,9 @@ Partial Public Class FrRpt1500
         If ChPrintFields.Checked Then
             CurGraphics.FillRectangle(lBrushDataRectangle, oRec)
         End If
-        If nMonoFontScale <> 1.0F Then oFont = New Font(oFont.FontFamily, oFont.SizeInPoints * nMonoFontScale, oFont.Style, GraphicsUnit.Point)
-        CurGraphics.DrawString(sText, oFont, lBrushData, nLence, lStringFormat)
+        Using oScaledFont As Font = RepSys.MonoScaledFont(oFont, nMonoFontScale)
+            CurGraphics.DrawString(sText, If(oScaledFont, oFont), lBrushData, nLence, lStringFormat)
+        End Using
         If ChPrintFields.Checked Then
             CurGraphics.DrawRectangle(Main.PN.PnAqua, oRec)
             CurGraphics.DrawRectangle(Main.PN.PnRed, oRecA)
@@ -623,9 +624,9 @@ Partial Public Class FrRpt1500
         If IsPrint Then
             ' The X mark is shifted 4 form units up and left before scaling, so it lands near the
             ' given point rather than hanging below and to the right of it.
-            Dim oFont As Font = Main.FN.FnArial14
-            If nMonoFontScale <> 1.0F Then oFont = New Font(oFont.FontFamily, oFont.SizeInPoints * nMonoFontScale, oFont.Style, GraphicsUnit.Point)
-            CurGraphics.DrawString(lcYes, oFont, lBrushDataPrint, (nX - 4) * CurRepSet.KX + CurRepSet.LX, (nY - 4) * CurRepSet.KY + CurRepSet.LY)
+            Using oScaledFont As Font = RepSys.MonoScaledFont(Main.FN.FnArial14, nMonoFontScale)
+                CurGraphics.DrawString(lcYes, If(oScaledFont, Main.FN.FnArial14), lBrushDataPrint, (nX - 4) * CurRepSet.KX + CurRepSet.LX, (nY - 4) * CurRepSet.KY + CurRepSet.LY)
+            End Using
         Else
             CurGraphics.DrawString(lcYes, Main.FN.FnArial14, lBrushDataPreview, (nX - 4) * CurRepSet.KX + CurRepSet.LX, (nY - 4) * CurRepSet.KY + CurRepSet.LY)
         End If

@@ -724,6 +724,15 @@ Public Class RepSys
     ''' into Pages and runs up to ENDPage. If drawing throws, the message is shown and HasMorePages
     ''' keeps its default False, so the job ends at that page.
     ''' </summary>
+    ''' <summary>
+    ''' The font to draw at Mono's print scale (see RenderPage): a new font that the caller disposes
+    ''' after drawing, or Nothing at scale 1, where the font itself is drawn.
+    ''' </summary>
+    Friend Shared Function MonoScaledFont(ByVal oFont As Font, ByVal nScale As Single) As Font
+        If nScale = 1.0F Then Return Nothing
+        Return New Font(oFont.FontFamily, oFont.SizeInPoints * nScale, oFont.Style, GraphicsUnit.Point)
+    End Function
+
     Private Sub RenderPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs)
         Try
             Dim page As RepSysPage
@@ -897,8 +906,9 @@ Public Class RepSys
         ' past the previous one.
         loStringFormat.SetTabStops(0.0F, at)
 
-        If nMonoFontScale <> 1.0F Then loFont = New Font(loFont.FontFamily, loFont.SizeInPoints * nMonoFontScale, loFont.Style, GraphicsUnit.Point)
-        loGraphics.DrawString(cText, loFont, loFillBrush, loRect, loStringFormat)
+        Using loScaledFont As Font = MonoScaledFont(loFont, nMonoFontScale)
+            loGraphics.DrawString(cText, If(loScaledFont, loFont), loFillBrush, loRect, loStringFormat)
+        End Using
 
         loFillBrush = Nothing
 
