@@ -235,8 +235,10 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub AgingPutsAProvidersOpenBalancesInTheirDaysColumn()
-        Prepare()
+    Public Sub AgingPutsAProvidersOpenBalancesInTheirDaysColumnOnAFreshPracticesFirstPaper()
+        ' A fresh practice: the printer chosen (App's Start), the paper left at Reports Setup's "Default", entry 0.
+        App.OpenMain() : App.ClearAnswers()
+        RalmeVio.Main.SI.DefPrinterPage = 0
         Dim idProv = AddClaim("Rptaging", Today.AddDays(-45), 150D, 123.45D)(0)
         App.ClickMenu(Menu.Mn_RptAging)
         Dim setup = App.OpenForm(Of FrRptAging)()
@@ -246,20 +248,6 @@ Public Class ReportTests
         Dim text = PrintPreview()
         ' The balance, then the same amount in the 30-59 days column (the 1-29 days one stays empty).
         Assert.Matches("Rptaging, Amy.*123\.45\s+123\.45", text)
-    End Sub
-
-    <Fact>
-    Public Sub AFreshPracticesFirstPrintIsOnThePrintersFirstPaper()
-        ' A fresh practice: the printer chosen (App's Start), the paper left at Reports Setup's "Default", entry 0.
-        App.OpenMain() : App.ClearAnswers()
-        RalmeVio.Main.SI.DefPrinterPage = 0
-        Dim idProv = AddClaim("Rptfresh", Today.AddDays(-45), 150D, 67.89D)(0)
-        App.ClickMenu(Menu.Mn_RptAging)
-        Dim setup = App.OpenForm(Of FrRptAging)()
-        setup.RbIsInsurance.Checked = True : setup.ChIsDOS.Checked = False
-        setup.CmProvider.Value = idProv
-        setup.BtOk.PerformClick()
-        Assert.Matches("Rptfresh, Amy.*67\.89", PrintPreview())
         ' The preview drew its page: no GDI+ error box.
         Assert.Empty(App.Messages)
     End Sub
