@@ -6,7 +6,8 @@ set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all LANG=en_US.UTF-8
 dotnet build tests/Tests.vbproj -nologo -v q -clp:ErrorsOnly
-runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)/xunit.console.exe
+# The runner beside Tests.exe, so that the program's folder (Application.StartupPath) is the build output.
+cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.* tests/bin/Debug/
 if [ $# -gt 0 ]; then runs=("$*"); else
   runs=(); for c in $(grep -ho 'Public Class [A-Za-z0-9]*Tests\b' tests/*.vb | awk '{print $3}' | sort -u); do runs+=("-class Tests.$c"); done
 fi
@@ -17,7 +18,7 @@ for r in "${runs[@]}"; do
   # whose process ends without a summary runs once more; a failed test still fails.
   for try in 1 2; do
     # shellcheck disable=SC2086
-    setsid timeout 300 xvfb-run -a mono "$runner" Tests.exe -noshadow $r > "$out" 2>&1 &
+    setsid timeout 300 xvfb-run -a mono xunit.console.exe Tests.exe -noshadow $r > "$out" 2>&1 &
     pid=$!
     # Mono can hang at exit over the program's windows: the run's summary ends the process group.
     while kill -0 "$pid" 2>/dev/null && ! grep -qaE 'Total: [0-9]+, Errors' "$out"; do sleep 1; done
