@@ -12,8 +12,8 @@ Public Class FrMerchantWarehouseInfo
     End Sub
 
     Private Sub BtSignUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtSignUp.Click
-        ' Opens the sign-up link with the system's default handler.
-        Process.Start(C_MerchantWareHouseLink)
+        ' Opens the sign-up link in the web browser.
+        Process.Start("IExplore.exe", C_MerchantWareHouseLink)
     End Sub
 
     Private Sub BtEditCredentials_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtEditCredentials.Click

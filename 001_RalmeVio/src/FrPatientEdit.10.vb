@@ -417,7 +417,7 @@ Partial Public Class FrPatientEdit
         If Not SamplePracticeGuard.AssertOutboundAllowed("Patient email") Then Exit Sub
         Dim lWork As String = TxContact.Text.Trim
         If lWork.Length = 0 Then Exit Sub
-        Process.Start("mailto:" & lWork)
+        Process.Start("IExplore.exe", "mailto:" & lWork)
     End Sub
 
     Private Sub TxFirstName_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxFirstName.LostFocus
@@ -832,7 +832,7 @@ Partial Public Class FrPatientEdit
         ' Without both a practice id and a practice name, the website opens instead of the
         ' toolbox.
         If SI.MDTB_PracticeId.Trim.Length = 0 Or SI.MDTB_PracticeName.Trim.Length = 0 Then
-            Process.Start("https://www.practice-software.example/")
+            Process.Start("IExplore.exe", "https://www.practice-software.example/")
         Else
             Main.RunMDToolbox(IdPatient)
         End If

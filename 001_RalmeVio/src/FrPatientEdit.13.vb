@@ -133,13 +133,13 @@ Partial Public Class FrPatientEdit
                         MsgBox("File not found: " + s, MsgBoxStyle.Exclamation, "Open document")
                     Else
                         ' Only paths whose last four characters are ".DOC" go to
-                        ' WM.RunWordEditFile; any other file opens with its associated program
-                        ' through Process.Start.
+                        ' WM.RunWordEditFile; any other file is given to explorer.exe, which opens it
+                        ' with its associated program.
                         If Main.Right(s, 4) = ".DOC" Then
                             Cursor = Cursors.WaitCursor
                             WM.RunWordEditFile(s)
                         Else
-                            Process.Start(s)
+                            Process.Start("explorer.exe", """" & s & """")
                         End If
                     End If
                 End If

@@ -80,9 +80,8 @@ Public Class FrPurchase
             LastExternalUrl = url
             LastExternalUrlTime = Date.Now
 
-            ' On .NET Framework, Process.Start with a URL goes through the shell, which opens the
-            ' default browser.
-            Process.Start(url)
+            ' The URL opens in the web browser.
+            Process.Start("IExplore.exe", url)
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, Main.C_MED)
         End Try

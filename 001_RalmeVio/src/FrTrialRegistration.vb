@@ -602,9 +602,9 @@ Public Partial Class FrLicenseRenewal
 
     Private Sub BtRenew_Click(sender As Object, e As EventArgs)
         Try
-            ' Shell execution hands the address to the default handler. If that throws, the
+            ' The address opens in the web browser. If that throws, the
             ' address is shown so it can be opened by hand.
-            Process.Start(New ProcessStartInfo(RenewalUrl) With {.UseShellExecute = True})
+            Process.Start("IExplore.exe", RenewalUrl)
         Catch ex As Exception
             MsgBox("RalmeVio PM could not open the renewal page automatically." & vbNewLine & vbNewLine &
                    "Please copy and open this address in your browser:" & vbNewLine &

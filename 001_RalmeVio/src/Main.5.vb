@@ -586,7 +586,7 @@ Partial Module Main
             tr("Invalid address : " & url)
             Exit Sub
         End If
-        System.Diagnostics.Process.Start(url)
+        System.Diagnostics.Process.Start("IExplore.exe", url)
     End Sub
     Public Function IsValid_URL_Address(ByVal sURLAdd As String) As Boolean
         ' The pattern is not anchored, so any text containing something shaped like host.tld

@@ -1155,8 +1155,8 @@ Public Class WordManager
     '* Run Edit Filr (Word)
     '*************************
     Public Sub RunWordEditFile(ByVal sPathFile As String)
-        ' This opens the file with the program Windows associates with it.
-        Process.Start(sPathFile)
+        ' explorer.exe opens the file with the program Windows associates with it.
+        Process.Start("explorer.exe", """" & sPathFile & """")
     End Sub
 
     ''' <summary>
