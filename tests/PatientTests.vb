@@ -98,7 +98,7 @@ Public Class PatientTests
     End Sub
 
     <Fact>
-    Public Sub PatientDocumentAddedFromItsFilesTab()
+    Public Sub PatientDocumentAddedFromItsFilesTabOpensWithItsProgram()
         App.OpenMain() : App.ClearAnswers()
         Dim pan = SetupTests.NewCode("P")
         Dim folder = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "docs" & pan)).FullName
@@ -124,6 +124,9 @@ Public Class PatientTests
                        End Function)
             ed.TabControl1.SelectedTab = ed.TabPage3 : Application.DoEvents()
             ed.BtDocAdd.PerformClick()
+            ' Open on it (not a .DOC) gives it to explorer.exe, which opens a file with its program.
+            ed.dvDocs(0)("_SELECT") = True
+            Assert.Equal({file}, TestEnv.OpenedBy("explorer.exe", Sub() ed.BtOpenDoc.PerformClick()))
             Save(ed)
             Application.DoEvents()
             Dim id = CInt(App.Scalar("SELECT ID FROM PATIENT1 WHERE TRIM(PAN)='" & pan & "'"))

@@ -87,4 +87,17 @@ Public Class ScheduleTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub EhrButtonOpensThePracticesEhrSiteInTheBrowser()
+        App.OpenMain() : App.ClearAnswers()
+        RalmeVio.Main.SI.EHRWebSite = "https://ehr.example/login?practice=1" ' as Options saves it
+        App.ClickMenu(Menu.Mn_Schedules)
+        Dim fr = App.OpenForm(Of FrSchedules)()
+        Try
+            Assert.Equal({"https://ehr.example/login?practice=1"}, TestEnv.OpenedBy("IExplore.exe", Sub() fr.BtEHR.PerformClick()))
+        Finally
+            fr.Close()
+        End Try
+    End Sub
+
 End Class

@@ -27,6 +27,29 @@ Public Module TestEnv
         Return p
     End Function
 
+    ''' <summary>
+    ''' Runs the action with a program of this name in the current folder, where Mono looks for the programs the
+    ''' code starts by name (the program's stand-in among them), and returns what it was asked to open, a line a start.
+    ''' </summary>
+    Public Function OpenedBy(ByVal program As String, ByVal action As Action) As String()
+        Dim bin = NewFolder("shell")
+        Dim opened = Path.Combine(bin, "opened.txt")
+        File.WriteAllText(Path.Combine(bin, program), "#!/bin/sh" & vbLf & "echo ""$@"" >> '" & opened & "'" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(bin, program) & """").WaitForExit()
+        Dim dirBefore = Environment.CurrentDirectory
+        Environment.CurrentDirectory = bin
+        Try
+            action()
+            For i = 1 To 50
+                If File.Exists(opened) AndAlso File.ReadAllLines(opened).Length > 0 Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+        Finally
+            Environment.CurrentDirectory = dirBefore
+        End Try
+        Return If(File.Exists(opened), File.ReadAllLines(opened), {})
+    End Function
+
     ''' <summary>Runs "Tests.exe job args" under Mono and returns what it wrote.</summary>
     Public Function RunHost(ByVal job As String, ByVal ParamArray args As String()) As String
         Dim exe = GetType(TestEnv).Assembly.Location
