@@ -40,24 +40,8 @@ Public Class HelpTests
     Public Sub OnlineSupportAndManualOpenTheirPagesInTheBrowser()
         App.OpenMain()
         App.ClearAnswers()
-        ' A browser in the current folder (searched before the program's stand-in) under the name the code starts: it writes the page it is given.
-        Dim bin = TestEnv.NewFolder("browser")
-        Dim opened = Path.Combine(bin, "opened.txt")
-        File.WriteAllText(Path.Combine(bin, "IExplore.exe"), "#!/bin/sh" & vbLf & "echo ""$@"" >> '" & opened & "'" & vbLf)
-        Process.Start("chmod", "+x """ & Path.Combine(bin, "IExplore.exe") & """").WaitForExit()
-        Dim dirBefore = Environment.CurrentDirectory
-        Environment.CurrentDirectory = bin
-        Try
-            App.ClickMenu(Menu.Mn_MedSupportOnline)
-            App.ClickMenu(Menu.Mn_MedHelpOnline)
-            For i = 1 To 50
-                If File.Exists(opened) AndAlso File.ReadAllLines(opened).Length = 2 Then Exit For
-                Threading.Thread.Sleep(100)
-            Next
-        Finally
-            Environment.CurrentDirectory = dirBefore
-        End Try
-        Assert.Equal({"https://support.example/", "https://support.example/manual/"}, File.ReadAllLines(opened))
+        Assert.Equal({"https://support.example/"}, TestEnv.OpenedBy("IExplore.exe", Sub() App.ClickMenu(Menu.Mn_MedSupportOnline)))
+        Assert.Equal({"https://support.example/manual/"}, TestEnv.OpenedBy("IExplore.exe", Sub() App.ClickMenu(Menu.Mn_MedHelpOnline)))
         Assert.Empty(App.Messages)
     End Sub
 
