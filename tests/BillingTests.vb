@@ -343,6 +343,22 @@ Public Class BillingTests
     End Sub
 
     <Fact>
+    Public Sub PaperBillingClosesFromAnEmptyUb04ReprocessListThatHasTheFocus()
+        OpenMainOnLetter()
+        App.ClickMenu(Menu.Mn_Bill_Paper)
+        Dim fr = App.OpenForm(Of FrBill)()
+        fr.CmType.SelectedItem = "UB-04"
+        fr.RbReporcess.Checked = True
+        fr.BtSearch.PerformClick()
+        fr.GridClaims.Focus()
+        ' A click on Close takes the focus from the grid and its check column first.
+        fr.BtClose.Focus()
+        fr.BtClose.PerformClick()
+
+        Assert.True(fr.IsDisposed)
+    End Sub
+
+    <Fact>
     Public Sub ClearinghouseResponsesBySftpCountThe999AcksAndRecordTheRejectedClaimOfThe277Report()
         App.OpenMain()
         App.ClearAnswers()

@@ -238,8 +238,11 @@ Public Class bsDataGrid : Inherits DataGrid
         Next
     End Sub
 
+    ' Mono's DataGrid counts the columns it paints when it is laid out or bound, not when they change:
+    ' cleared after its list was dropped, it painted the old count and failed.
     Public Overridable Sub Clear()
         Me.TableStyles(0).GridColumnStyles.Clear()
+        Me.PerformLayout()
     End Sub
 
     Public Overridable Sub AddColumn(ByRef oColumnStyle As DataGridColumnStyle)
@@ -1064,9 +1067,10 @@ Public Class bsDataGrid : Inherits DataGrid
     ''' MyBase.OnKeyDown is not called, so KeyDown subscribers and the base grid's key handling do
     ''' not run here.
     ''' </summary>
-    ' Mono's DataGrid.OnLeave ends the edit on its list manager without asking whether one is bound.
+    ' Mono's DataGrid.OnLeave ends the edit on its list manager without asking whether one is bound,
+    ' and a check column's Abort there takes the current cell's bounds, row 0, which an empty list lacks.
     Protected Overrides Sub OnLeave(ByVal e As System.EventArgs)
-        If Me.ListManager IsNot Nothing Then MyBase.OnLeave(e)
+        If Me.ListManager IsNot Nothing AndAlso Me.ListManager.Count > 0 Then MyBase.OnLeave(e)
     End Sub
 
     ' Mono's DataGrid.OnEnter starts an edit in the cell bounds of row 0, which an empty read-only list lacks.
