@@ -12,7 +12,6 @@ Partial Public Class FrRpt1500
     Private lBrushRules As System.Drawing.Brush
     Private lBrushDataRectangle As System.Drawing.Brush
     Private CurGraphics As Graphics
-    Private nMonoFontScale As Single = 1.0F
     Private dsReportData As DataSet
     Private lcYes As String = "X"
     Private CurRepSet As spReportSettings
@@ -372,10 +371,9 @@ Partial Public Class FrRpt1500
         CurGraphics = e.Graphics
         e.Graphics.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
         e.Graphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
-        ' Mono's libgdiplus takes a printer's Display unit for a point and ignores PageScale (as in
-        ' RepSys.RenderPage): the world transform scales to 0.72 pt, the fonts back by 1/0.72.
-        nMonoFontScale = If(IsPrint AndAlso Type.GetType("Mono.Runtime") IsNot Nothing, 1 / 0.72F, 1.0F)
-        If nMonoFontScale <> 1.0F Then e.Graphics.PageUnit = GraphicsUnit.Point : e.Graphics.ScaleTransform(0.72F, 0.72F)
+        ' Mono's libgdiplus draws every page on the same Graphics (as in RepSys.RenderPage): in
+        ' points, each page sets anew the world transform that scales 1/100 inch to 0.72 pt.
+        If IsPrint AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then e.Graphics.PageUnit = GraphicsUnit.Point : e.Graphics.ResetTransform() : e.Graphics.ScaleTransform(0.72F, 0.72F)
         If ChPrintLayout.Checked Then
             Dim Bm As Image, dLY As Integer
             If ClaimType = 1 Then
@@ -547,9 +545,7 @@ Partial Public Class FrRpt1500
         If ChPrintFields.Checked Then
             CurGraphics.FillRectangle(lBrushDataRectangle, oRec)
         End If
-        Using oScaledFont As Font = RepSys.MonoScaledFont(oFont, nMonoFontScale)
-            CurGraphics.DrawString(sText, If(oScaledFont, oFont), lBrushData, nLence, lStringFormat)
-        End Using
+        CurGraphics.DrawString(sText, oFont, lBrushData, nLence, lStringFormat)
         If ChPrintFields.Checked Then
             CurGraphics.DrawRectangle(Main.PN.PnAqua, oRec)
             CurGraphics.DrawRectangle(Main.PN.PnRed, oRecA)
@@ -624,9 +620,7 @@ Partial Public Class FrRpt1500
         If IsPrint Then
             ' The X mark is shifted 4 form units up and left before scaling, so it lands near the
             ' given point rather than hanging below and to the right of it.
-            Using oScaledFont As Font = RepSys.MonoScaledFont(Main.FN.FnArial14, nMonoFontScale)
-                CurGraphics.DrawString(lcYes, If(oScaledFont, Main.FN.FnArial14), lBrushDataPrint, (nX - 4) * CurRepSet.KX + CurRepSet.LX, (nY - 4) * CurRepSet.KY + CurRepSet.LY)
-            End Using
+            CurGraphics.DrawString(lcYes, Main.FN.FnArial14, lBrushDataPrint, (nX - 4) * CurRepSet.KX + CurRepSet.LX, (nY - 4) * CurRepSet.KY + CurRepSet.LY)
         Else
             CurGraphics.DrawString(lcYes, Main.FN.FnArial14, lBrushDataPreview, (nX - 4) * CurRepSet.KX + CurRepSet.LX, (nY - 4) * CurRepSet.KY + CurRepSet.LY)
         End If

@@ -9,7 +9,6 @@ Public Class RepSys
     Public Pages As ArrayList
     Public CurrentPage As RepSysPage
     Public IsPreview As Boolean
-    Private nMonoFontScale As Single = 1.0F
     Public FootDefA As String
     Public FootDefB As String
     Public FootDefC As String
@@ -724,27 +723,17 @@ Public Class RepSys
     ''' into Pages and runs up to ENDPage. If drawing throws, the message is shown and HasMorePages
     ''' keeps its default False, so the job ends at that page.
     ''' </summary>
-    ''' <summary>
-    ''' The font to draw at Mono's print scale (see RenderPage): a new font that the caller disposes
-    ''' after drawing, or Nothing at scale 1, where the font itself is drawn.
-    ''' </summary>
-    Friend Shared Function MonoScaledFont(ByVal oFont As Font, ByVal nScale As Single) As Font
-        If nScale = 1.0F Then Return Nothing
-        Return New Font(oFont.FontFamily, oFont.SizeInPoints * nScale, oFont.Style, GraphicsUnit.Point)
-    End Function
-
     Private Sub RenderPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs)
         Try
             Dim page As RepSysPage
             page = Pages(CurrentPageNumberForRender - 1)
             e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
             e.Graphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
-            ' Mono's libgdiplus takes a printer's Display unit for a point and ignores PageScale: the
-            ' 1/100 inch is scaled to 0.72 pt by the world transform, and the fonts back by 1/0.72.
-            nMonoFontScale = If(Not IsPreview AndAlso Type.GetType("Mono.Runtime") IsNot Nothing, 1 / 0.72F, 1.0F)
-            If nMonoFontScale <> 1.0F Then e.Graphics.PageUnit = GraphicsUnit.Point : e.Graphics.ScaleTransform(0.72F, 0.72F)
+            ' Mono's libgdiplus loses text laid out in a printer's Display unit, ignores PageScale and
+            ' draws every page on the same Graphics: in points, each page sets anew the world transform
+            ' that scales 1/100 inch to 0.72 pt, and the fonts print at the preview's size.
+            If Not IsPreview AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then e.Graphics.PageUnit = GraphicsUnit.Point : e.Graphics.ResetTransform() : e.Graphics.ScaleTransform(0.72F, 0.72F)
             _RenderCurrentPage(e.Graphics, page)
-            nMonoFontScale = 1.0F
 
             ' After the last page the counter returns to FirstPageNumber, which PrintInit sets to
             ' 1. A preview that renders the document again then starts from page 1.
@@ -906,9 +895,7 @@ Public Class RepSys
         ' past the previous one.
         loStringFormat.SetTabStops(0.0F, at)
 
-        Using loScaledFont As Font = MonoScaledFont(loFont, nMonoFontScale)
-            loGraphics.DrawString(cText, If(loScaledFont, loFont), loFillBrush, loRect, loStringFormat)
-        End Using
+        loGraphics.DrawString(cText, loFont, loFillBrush, loRect, loStringFormat)
 
         loFillBrush = Nothing
 
