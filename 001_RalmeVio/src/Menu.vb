@@ -325,6 +325,7 @@ Class Menu : Implements IDisposable
             Case Mn_TDo : Main.TD.ShowHide()
             Case Mn_TDoAdd : Main.TD.AddShow()
             Case Mn_TDoPrint
+                If Not Main.IsInstalledPrinters() Then Exit Sub
                 Main.WaitShow()
                 Dim FrPT As New FrPrintToDo
                 Main.RF.Run(FrPT)
