@@ -207,16 +207,13 @@ Public Class OperationsTests
     End Sub
 
     <Fact>
-    Public Sub PrintTasksOfTheDayToThePrinter()
+    Public Sub PrintTasksOfTheDayToThePrinterOnAFreshPractice()
         App.OpenMain() : App.ClearAnswers()
         Dim text = "Task " & NewTag()
         AddTask(text)
-        ' The PDF printer and Letter paper chosen in Reports Setup, as a user does first.
+        ' No printer chosen yet: the menu names the default one and opens Reports Setup, where the user picks PDF and Letter.
+        RalmeVio.Main.SI.DefPrinterName = ""
         App.OnForm(Function(f) TypeOf f Is FrReportsSetup AndAlso ChoosePrinter(DirectCast(f, FrReportsSetup)))
-        App.ClickMenu(Menu.Mn_RepSetup)
-        Dim setup = App.OpenForm(Of FrReportsSetup)()
-        If setup IsNot Nothing Then ChoosePrinter(setup)
-        App.ClearAnswers()
         App.ClickMenu(Menu.Mn_TDoPrint)
         Dim fr = App.OpenForm(Of FrPrintToDo)()
         fr.RbDay.Checked = True

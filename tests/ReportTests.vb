@@ -7,8 +7,8 @@ Public Class ReportTests
 
     Private Shared ReadOnly PdfFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
 
-    ''' <summary>Prints the open RepSys preview (its Print button, OK in the print dialog) and returns the PDF's text.</summary>
-    Friend Shared Function PrintPreview(Optional ByVal mark As String = Nothing) As String
+    ''' <summary>Prints the open RepSys preview (its Print button, OK in the print dialog) and returns the PDF's text (pdftotext's -layout, or -bbox: its words with their boxes).</summary>
+    Friend Shared Function PrintPreview(Optional ByVal mark As String = Nothing, Optional ByVal pdftotext As String = "-layout") As String
         Dim preview = App.OpenForm(Of FrPreviewRepSys)()
         Assert.NotNull(preview)
         Directory.CreateDirectory(PdfFolder)
@@ -22,11 +22,11 @@ Public Class ReportTests
         Dim title = If(mark, preview.Text.Trim)
         preview.BtPrint.PerformClick()
         preview.Close()
-        Return PrintedPdf(title, before)
+        Return PrintedPdf(title, before, pdftotext)
     End Function
 
     ''' <summary>The text of the PDF with this title printed since the PDF folder held the files before.</summary>
-    Friend Shared Function PrintedPdf(ByVal title As String, ByVal before As List(Of String)) As String
+    Friend Shared Function PrintedPdf(ByVal title As String, ByVal before As List(Of String), Optional ByVal pdftotext As String = "-layout") As String
         ' Other programs print to the same folder: the report's PDF is the new one with its title.
         For i = 1 To 100
             Threading.Thread.Sleep(200)
@@ -34,7 +34,7 @@ Public Class ReportTests
                 before.Add(pdf)
                 Threading.Thread.Sleep(300)
                 Dim txt = pdf & ".txt"
-                Process.Start("pdftotext", "-layout """ & pdf & """ """ & txt & """").WaitForExit()
+                Process.Start("pdftotext", pdftotext & " """ & pdf & """ """ & txt & """").WaitForExit()
                 Dim text = If(File.Exists(txt), File.ReadAllText(txt), "")
                 File.Delete(txt)
                 If text.Replace(" ", "").Contains(title.Replace(" ", "")) Then
@@ -235,19 +235,30 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub AgingPutsAProvidersOpenBalancesInTheirDaysColumnOnAFreshPracticesFirstPaper()
+    Public Sub AgingPutsAProvidersOpenBalancesInTheirDaysColumnOnAFreshPracticesFirstPaperAtThePreviewsSizeOnBothPages()
         ' A fresh practice: the printer chosen (App's Start), the paper left at Reports Setup's "Default", entry 0.
         App.OpenMain() : App.ClearAnswers()
         RalmeVio.Main.SI.DefPrinterPage = 0
-        Dim idProv = AddClaim("Rptaging", Today.AddDays(-45), 150D, 123.45D)(0)
+        Dim ids = AddClaim("Rptaging", Today.AddDays(-45), 150D, 123.45D)
+        ' Two pages: the provider's 44 more claims, each with its DOS.
+        For i = 1 To 44
+            Insert("CLAIMS", "ID", NewId(), "IDPATIENT", ids(2), "IDRENDPROV", ids(0), "DOS", Today.AddDays(-i), "FILEDATE", Today.AddDays(-i), "TOTALCHARG", 10D, "BALANCE", 10D)
+        Next
         App.ClickMenu(Menu.Mn_RptAging)
         Dim setup = App.OpenForm(Of FrRptAging)()
         setup.RbIsInsurance.Checked = True : setup.ChIsDOS.Checked = False
-        setup.CmProvider.Value = idProv
+        setup.CmProvider.Value = ids(0)
         setup.BtOk.PerformClick()
-        Dim text = PrintPreview()
+        Dim pdf = PrintPreview(Nothing, "-bbox")
+        Dim words = String.Join(" ", Text.RegularExpressions.Regex.Matches(pdf, ">([^<>]*)</word>").Cast(Of Text.RegularExpressions.Match)().Select(Function(m) m.Groups(1).Value))
         ' The balance, then the same amount in the 30-59 days column (the 1-29 days one stays empty).
-        Assert.Matches("Rptaging, Amy.*123\.45\s+123\.45", text)
+        Assert.Matches("Rptaging, Amy.*123\.45\s+123\.45", words)
+        ' Page 2 draws "Page:" in the same box as page 1, and no box cuts a header or a DOS short (45 dates with their year).
+        Dim pages = Text.RegularExpressions.Regex.Matches(pdf, "<word ([^>]*)>Page:</word>").Cast(Of Text.RegularExpressions.Match)().Select(Function(m) m.Groups(1).Value).ToList()
+        Assert.Equal(2, pages.Count)
+        Assert.Equal(pages(0), pages(1))
+        Assert.Equal(2, Text.RegularExpressions.Regex.Matches(words, " 1-29 days ").Count)
+        Assert.InRange(Text.RegularExpressions.Regex.Matches(words, "\b\d\d/\d\d/\d{4}\b").Count, 45, 49)
         ' The preview drew its page: no GDI+ error box.
         Assert.Empty(App.Messages)
     End Sub
