@@ -186,23 +186,23 @@ Partial Public Class EB5010
             Claim_CLM.sClaimId = rwClaim("CLAIMSNTXT").ToString.Trim
             Claim_CLM.rwBilledInsur = rwBilledInsur 'vallac12
             Claim_CLM.nClaimFreqCode = CInt(rwClaim("IDCLMFREQ"))
-            ' 1/1/1900 is the stored value for no date and produces no DTP. HOSPFROM, HOSPTO and
-            ' XRAYDATE are converted without a DBNull test, so those columns must always hold a
-            ' date.
-            If CDate(rwClaim("HOSPFROM")) <> #1/1/1900# Then
+            ' 1/1/1900 and 12/30/1899 are the stored values for no date and produce no DTP. HOSPFROM,
+            ' HOSPTO and XRAYDATE are converted without a DBNull test, so those columns must always
+            ' hold a date.
+            If DateToEmptyString(CDate(rwClaim("HOSPFROM"))) <> "" Then
                 oDateHospFrom_DTP = New Section_DTP(MyParent, "oDateHospFrom_DTP")
                 oDateHospFrom_DTP.nType = DTP_Type.Admission
                 oDateHospFrom_DTP.dDate = CDate(rwClaim("HOSPFROM"))
             End If
-            If CDate(rwClaim("HOSPTO")) <> #1/1/1900# Then
+            If DateToEmptyString(CDate(rwClaim("HOSPTO"))) <> "" Then
                 oDateHospTo_DTP = New Section_DTP(MyParent, "oDateHospTo_DTP")
                 oDateHospTo_DTP.nType = DTP_Type.Discharge
                 oDateHospTo_DTP.dDate = CDate(rwClaim("HOSPTO"))
             End If
-            ' LOCDATE, ACUTEMAN, LASTSEEN and CURRILLNES may be DBNull. Both DBNull and 1/1/1900
-            ' mean no date.
+            ' LOCDATE, ACUTEMAN, LASTSEEN and CURRILLNES may be DBNull. DBNull, 1/1/1900 and
+            ' 12/30/1899 mean no date.
             If Not TypeOf rwClaim("LOCDATE") Is System.DBNull Then
-                If CDate(rwClaim("LOCDATE")) <> #1/1/1900# Then
+                If DateToEmptyString(CDate(rwClaim("LOCDATE"))) <> "" Then
                     oDateAccident_DTP = New Section_DTP(MyParent, "oDateAccident_DTP")
                     oDateAccident_DTP.nType = DTP_Type.LocDate
                     oDateAccident_DTP.dDate = CDate(rwClaim("LOCDATE"))
@@ -217,27 +217,27 @@ Partial Public Class EB5010
             'bm3 12.009 c end
 
             If Not TypeOf rwClaim("ACUTEMAN") Is System.DBNull Then
-                If CDate(rwClaim("ACUTEMAN")) <> #1/1/1900# Then
+                If DateToEmptyString(CDate(rwClaim("ACUTEMAN"))) <> "" Then
                     oDateAcuteMan_DTP = New Section_DTP(MyParent, "oDateAcuteMan_DTP")
                     oDateAcuteMan_DTP.nType = DTP_Type.DateAcuteMan
                     oDateAcuteMan_DTP.dDate = CDate(rwClaim("ACUTEMAN"))
                 End If
             End If
             If Not TypeOf rwClaim("LASTSEEN") Is System.DBNull Then
-                If CDate(rwClaim("LASTSEEN")) <> #1/1/1900# Then
+                If DateToEmptyString(CDate(rwClaim("LASTSEEN"))) <> "" Then
                     oDateLastSeen_DTP = New Section_DTP(MyParent, "oDateLastSeen_DTP")
                     oDateLastSeen_DTP.nType = DTP_Type.DateLastSeen
                     oDateLastSeen_DTP.dDate = CDate(rwClaim("LASTSEEN"))
                 End If
             End If
             If Not TypeOf rwClaim("CURRILLNES") Is System.DBNull Then
-                If CDate(rwClaim("CURRILLNES")) <> #1/1/1900# Then
+                If DateToEmptyString(CDate(rwClaim("CURRILLNES"))) <> "" Then
                     oDateCurIllness_DTP = New Section_DTP(MyParent, "oDateCurIllness_DTP")
                     oDateCurIllness_DTP.nType = DTP_Type.DateCurIllness
                     oDateCurIllness_DTP.dDate = CDate(rwClaim("CURRILLNES"))
                 End If
             End If
-            If CDate(rwClaim("XRAYDATE")) <> #1/1/1900# Then
+            If DateToEmptyString(CDate(rwClaim("XRAYDATE"))) <> "" Then
                 oXRayDate_DTP = New Section_DTP(MyParent, "oXRayDate_DTP")
                 oXRayDate_DTP.nType = DTP_Type.XRayDate
                 oXRayDate_DTP.dDate = CDate(rwClaim("XRAYDATE"))

@@ -81,8 +81,8 @@ Public Class FrRFA
         ' The name is written as "Last, First MI". When all three boxes are empty this is just ",
         ' ".
         pdfFormFields.SetField("Name Last First Middle", Me.TxLastName.Text.Trim & ", " & Me.TxFirstName.Text.Trim & " " & Me.TxMI.Text.Trim)
-        ' #12/30/1899# means no date of injury, and it is written as an empty field.
-        pdfFormFields.SetField("Date of Injury MMDDYYYY", IIf(DateOfInjury <> #12/30/1899#, DateOfInjury.ToString("MM/dd/yyyy"), "").ToString)
+        ' #12/30/1899# or #1/1/1900# means no date of injury, and it is written as an empty field.
+        pdfFormFields.SetField("Date of Injury MMDDYYYY", IIf(DateToEmptyString(DateOfInjury) <> "", DateOfInjury.ToString("MM/dd/yyyy"), "").ToString)
         pdfFormFields.SetField("Date of Birth MMDDYYYY", Me.TxDoB.Value.ToString("MM/dd/yyyy"))
         pdfFormFields.SetField("Employer", Me.TxEmployer.Text.Trim)
         pdfFormFields.SetField("Claim Number", ClaimNumber)

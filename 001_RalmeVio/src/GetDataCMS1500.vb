@@ -42,11 +42,11 @@ Public Class GetDataCMS1500
     End Function
 
     ''' <summary>
-    ''' DBNull or Nothing return 1/1/1900, the "no date" value every date check in this class
-    ''' compares against.
+    ''' DBNull, Nothing and the stored empty date 12/30/1899 return 1/1/1900, the "no date" value
+    ''' every date check in this class compares against.
     ''' </summary>
     Private Shared Function SafeDate(ByVal val As Object) As Date
-        If IsDBNull(val) OrElse val Is Nothing Then Return #1/1/1900#
+        If IsDBNull(val) OrElse val Is Nothing OrElse CDate(val) = #12/30/1899# Then Return #1/1/1900#
         Return CDate(val)
     End Function
 
