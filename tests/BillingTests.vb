@@ -19,7 +19,7 @@ Public Class BillingTests
     End Function
 
     ''' <summary>A clearinghouse row (FrMedicare's table) pointing its SFTP settings at this machine.</summary>
-    Private Shared Function AddClearinghouse(ByVal code As String, ByVal folder As String) As Integer
+    Friend Shared Function AddClearinghouse(ByVal code As String, ByVal folder As String) As Integer
         Return AddRow("MEDICARE", "CODE", code, "RECEIVER", "RECV" & code, "RECEIVERID", "R" & code, "SUBMITTER", "S" & code, "ISA07VALUE", "ZZ",
                       "ISFTPACTIVE", 1, "FTPHOST", "127.0.0.1", "FTPUSERNAME", "ralmevio-sftp", "FTPPASSWORD", "ralmevio", "FTPPORT", "22", "FTPSENDTOFOLDER", folder)
     End Function
@@ -115,7 +115,7 @@ Public Class BillingTests
     End Sub
 
     ''' <summary>The 837 that FrBill ELECTRONIC's EB5010 writes for all the claims it lists for this clearinghouse, as segments.</summary>
-    Private Shared Function Export837(ByVal idMed As Integer, ByVal claims As Integer) As List(Of String)
+    Friend Shared Function Export837(ByVal idMed As Integer, ByVal claims As Integer) As List(Of String)
         Dim fr As New FrBill(FrBill.BillTypeEnum.ELECTRONIC)
         fr.Show()
         fr.CmMedicare.Value = idMed

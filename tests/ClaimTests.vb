@@ -227,6 +227,30 @@ Public Class ClaimTests : Implements IDisposable
     End Sub
 
     <Fact>
+    Public Sub AClaimAtAFacilityWhosePlaceOfServiceDemandsHospitalDatesIsAskedForThemOnSave()
+        App.OpenMain()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idClaim = BillingTests.AddClaim(0, tag, "99213", 60D)
+        Dim idPatient = CInt(App.Scalar("select IDPATIENT from CLAIMS where ID=" & idClaim))
+        Dim idServPl = BillingTests.AddRow("SERVPL", "CODE", "H" & tag.Substring(0, 1), "NAME", "Ward " & tag, "ISHSPDTMND", 1)
+        seeded.AddRange({"CLAIMS where IDPATIENT=" & idPatient, "TRANSACT where IDPATIENT=" & idPatient, "SERVPL where ID=" & idServPl})
+        ' What the claim window asks for first: a file date, an ICD-10 diagnosis, a primary.
+        App.Scalar("update CLAIMS set FILEDATE=curdate(), IDDIAGNOS1=(select min(ID) from DIAGNOS where VER=10 and not ISINACTIVE) where ID=" & idClaim)
+        App.Scalar("update INSURDETAILS set INSTYPE='Primary' where IDPATIENT=" & idPatient)
+        App.Scalar("update FACILITY set IDSERVPL=" & idServPl & " where ID=(select IDFACILITY from CLAIMS where ID=" & idClaim & ")")
+        App.ClearAnswers()
+        Dim f As New FrClaimEdit(idClaim, idPatient, True, 0)
+        f.Show()
+        Application.DoEvents()
+        Try
+            f.BtSave.PerformClick()
+        Finally
+            f.Dispose()
+        End Try
+        Assert.Equal("Facility's Type of Service is Ward " & tag & ", please enter Hospitalized dates", String.Join("|", App.Messages))
+    End Sub
+
+    <Fact>
     Public Sub NewUB04ClaimFromTheClaimsListIsSavedWithItsServiceLine()
         Dim idPatient As Integer
         SeedClaim(idPatient)

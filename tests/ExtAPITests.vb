@@ -1,4 +1,6 @@
 Imports System.ComponentModel
+Imports System.IO
+Imports System.Reflection
 Imports Xunit
 Imports ExtAPI
 
@@ -19,6 +21,57 @@ Public Class ExtAPITests
 
         bl.ApplySort(lastName, ListSortDirection.Descending)
         Assert.Equal({"Zane", "Moss", "Adler"}, list.Select(Function(p) p.LastName).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub AClaimAddedThroughExtApiPrintsAndBillsNoEmptyDates()
+        App.Start()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 4).ToUpper()
+        Dim idMed = BillingTests.AddClearinghouse("XA" & tag, "")
+        ' The patient, payer, provider, facility and procedure BillingTests makes for a claim; the claim is the caller's.
+        Dim idSeed = BillingTests.AddClaim(idMed, tag, "99213", 90D)
+        App.Scalar("DELETE FROM TRANSACT WHERE IDCLAIMS=" & idSeed)
+        App.Scalar("DELETE FROM CLAIMS WHERE ID=" & idSeed)
+        App.Scalar("UPDATE INSURDETAILS SET INSTYPE='Primary' WHERE IDINSUR=(SELECT ID FROM INSUR WHERE CODE='I" & tag & "')")
+        ' The README's caller, run beside the program's conf.ini.
+        App.WriteConf(Directory.GetCurrentDirectory(), App.DefaultDatabase)
+        Dim api As New RalmeVio.ZENTEVELExtAPI
+        Assert.True(api.Login("demo", "demo"), api.ErrorMessage)
+        File.Delete(Path.Combine(Directory.GetCurrentDirectory(), "conf.ini"))
+        Dim claim As New blClaims.drClaim With {.PAN = tag, .DOS = #11/3/2026#, .RenderingProviderCode = "D" & tag, .InsurCode = "I" & tag,
+            .FacilityCode = "F" & tag, .Diagnosis1 = "J10.1", .IsICD10Claim = True}
+        claim.ProcedureLines.Add(New blProcedureLines.drProcedureLine With {.ProcCode = "99213", .ServiceFrom = #11/3/2026#, .ServiceTo = #11/3/2026#,
+            .UnitsCharge = 90D, .UnitsDays = 1, .IsDiagnos1 = True, .IdServicePlace = CInt(App.Scalar("SELECT MIN(ID) FROM SERVPL WHERE CODE='11'"))})
+        Assert.True(api.AddClaimWithPAN(claim), api.ErrorMessage)
+
+        ' Billing > Paper in the program, as its demo user: the CMS-1500 data of its form.
+        Assert.True(App.Login("demo", "demo"))
+        App.Scalar("UPDATE INSUR SET BILLTYPE='PAPER' WHERE CODE='I" & tag & "'")
+        Dim data As RalmeVio.RptCMS1500Data = Nothing
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot RalmeVio.FrRpt1500 Then Return False
+                       data = CType(GetType(RalmeVio.FrRpt1500).GetField("aClaimsDataCMS1500", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), RalmeVio.RptCMS1500Data())(0)
+                       f.BeginInvoke(New Action(Sub() CType(f, RalmeVio.FrRpt1500).BtClose.PerformClick()))
+                       Return True
+                   End Function)
+        Dim fr As New RalmeVio.FrBill(RalmeVio.FrBill.BillTypeEnum.PAPER)
+        fr.Show()
+        fr.CmProvider.SelectedIndex = 0
+        fr.BtSearch.PerformClick()
+        For Each r As DataRowView In CType(fr.GridClaims.DataSource, DataView)
+            r.Row("_SELECT") = claim.Id.Equals(r("ID"))
+        Next
+        fr.BtPrint.PerformClick()
+        fr.Close()
+        Assert.NotNull(data)
+        For Each d In {data.dCurrIllness, data.dFirstDate, data.dUnFrom, data.dUnTo, data.dHospFrom, data.dHospTo, data.dAcuteMan}
+            Assert.Equal(#1/1/1900#, d)
+        Next
+
+        App.Scalar("UPDATE INSUR SET BILLTYPE='ELECTRONIC' WHERE CODE='I" & tag & "'")
+        Dim segs = BillingTests.Export837(idMed, 1)
+        Assert.Contains(segs, Function(x) x.StartsWith("CLM*"))
+        Assert.DoesNotContain(segs, Function(x) x.StartsWith("DTP*") AndAlso (x.EndsWith("18991230") OrElse x.EndsWith("19000101")))
     End Sub
 
 End Class
