@@ -332,7 +332,7 @@ Partial Public Class FrClaimEdit
             If Not IsNothing(rwServPl) Then
                 ' Hospital dates are demanded only when both are empty. Either one being filled
                 ' satisfies the check.
-                If CBool(rwServPl("ISHSPDTMND")) And TxHospFrom.Value = #1/1/1900# And TxHospTo.Value = #1/1/1900# Then
+                If CBool(rwServPl("ISHSPDTMND")) And DateToEmptyString(TxHospFrom.Value) = "" And DateToEmptyString(TxHospTo.Value) = "" Then
                     MessageBox.Show(String.Format("Facility's Type of Service is {0}, please enter Hospitalized dates", CStr(rwServPl("NAME")).Trim()), Main.C_MED, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     TxHospFrom.Focus()
                     Return False

@@ -482,8 +482,9 @@ Partial Public Class FrClaimEdit
         If CmProvider.Value = 0 Then AddErrorField(sErrors, "Rendering Provider")
         If FlowLayoutPanelServices.Controls.Count = 0 Then AddErrorField(sErrors, "Procedure")
 
-        ' CheckFacility is applied only when no hospitalization start date is entered.
-        If TxHospFrom.Value = #1/1/1900# Then
+        ' CheckFacility is applied only when no hospitalization start date is entered (a cleared box
+        ' holds 12/30/1899, an untouched one 1/1/1900).
+        If DateToEmptyString(TxHospFrom.Value) = "" Then
             If CheckFacility() = False Then Return False
         End If
         If IsOverlaping() = True Then Return True
