@@ -100,13 +100,14 @@ Public Class ReportFormsTests
                        Return True
                    End Function)
         App.OnForm(Function(f)
-                       If Not TypeOf f Is FrRptUB04ServiceLines OrElse App.Messages.Count < 2 Then Return False
+                       If Not TypeOf f Is FrRptUB04ServiceLines OrElse App.Messages.Count < 1 Then Return False
                        f.Close()
                        Return True
                    End Function)
         App.ClickMenu(Menu.Mn_RptUB04)
 
-        Assert.StartsWith("Report generated at", App.Messages(0))
+        ' Then the file opens in the spreadsheet program (excel.exe), with no "Excel is missing".
+        Assert.StartsWith("Report generated at", App.Messages.Single())
         Dim file = Directory.GetFiles(dir, "melvenia_ub04_report_*.xlsx").Single()
         Using wb As New ClosedXML.Excel.XLWorkbook(file)
             Dim ws = wb.Worksheet("UB-04 Report")

@@ -254,9 +254,10 @@ Public Class ReportTests
         ' The balance, then the same amount in the 30-59 days column (the 1-29 days one stays empty).
         Assert.Matches("Rptaging, Amy.*123\.45\s+123\.45", words)
         ' Page 2 draws "Page:" in the same box as page 1, and no box cuts a header or a DOS short (45 dates with their year).
-        Dim pages = Text.RegularExpressions.Regex.Matches(pdf, "<word ([^>]*)>Page:</word>").Cast(Of Text.RegularExpressions.Match)().Select(Function(m) m.Groups(1).Value).ToList()
+        Dim pages = Text.RegularExpressions.Regex.Matches(pdf, "<word ([^>]*)>Page:</word>").Cast(Of Text.RegularExpressions.Match)().Select(Function(m) Text.RegularExpressions.Regex.Matches(m.Groups(1).Value, "[\d.]+").Cast(Of Text.RegularExpressions.Match)().Select(Function(n) CDbl(n.Value)).ToList()).ToList()
         Assert.Equal(2, pages.Count)
-        Assert.Equal(pages(0), pages(1))
+        ' The same box within a point (its right-aligned page number's glyph moves it a little).
+        For k = 0 To 3 : Assert.InRange(pages(1)(k) - pages(0)(k), -1.0, 1.0) : Next
         Assert.Equal(2, Text.RegularExpressions.Regex.Matches(words, " 1-29 days ").Count)
         Assert.InRange(Text.RegularExpressions.Regex.Matches(words, "\b\d\d/\d\d/\d{4}\b").Count, 45, 49)
         ' The preview drew its page: no GDI+ error box.
