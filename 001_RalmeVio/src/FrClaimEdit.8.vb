@@ -197,7 +197,7 @@ Partial Public Class FrClaimEdit
             Dim DateValue As DateTime = CType(value, DateTime)
             ' A value equal to either empty date (12/30/1899 or the claim window's 1/1/1900)
             ' normalizes to an empty string, so it compares equal to NULL, Nothing or a blank field.
-            If DateValue = New DateTime(1899, 12, 30) OrElse DateValue = New DateTime(1900, 1, 1) Then Return ""
+            If DateToEmptyString(DateValue) = "" Then Return ""
             ' Only the date part is compared. For example, 2024-03-05 08:00 and 2024-03-05 17:30
             ' both become "2024-03-05" and give no change.
             Return DateValue.ToString("yyyy-MM-dd")

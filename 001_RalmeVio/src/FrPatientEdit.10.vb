@@ -682,7 +682,7 @@ Partial Public Class FrPatientEdit
         ' date passes.
         RecallDate = #12/30/1899#
 
-        If TxRecall.Value <= Date.Today And TxRecall.Value <> #12/30/1899# And TxRecall.Value <> #1/1/1900# Then
+        If TxRecall.Value <= Date.Today And DateToEmptyString(TxRecall.Value) <> "" Then
 
             ToolTip.Show(Space(29) & "Warning!! " & vbCrLf & vbCrLf & "Recall date must be greater than today's date. " & vbCrLf & vbCrLf & Space(24) & "Please try again", Me, 220, 400, 5000)
             ToolTip.BackColor = Color.Yellow

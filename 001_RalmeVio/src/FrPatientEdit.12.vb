@@ -174,7 +174,7 @@ Partial Public Class FrPatientEdit
             If CmSex.Text.Trim.Length = 0 Then AddErrorField("Sex")
 
             ' WE ARE NOT ALLOWING USER TO LEAVE DOB FIELD EMPTY
-            If TxDOB.Value = #1/1/1900# OrElse TxDOB.Value = #12/30/1899# Then
+            If DateToEmptyString(TxDOB.Value) = "" Then
                 AddErrorField("DOB")
             Else
                 If TxDOB.Value.CompareTo(Date.Now.Date) > 0 Then
