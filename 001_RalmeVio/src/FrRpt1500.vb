@@ -371,9 +371,7 @@ Partial Public Class FrRpt1500
         CurGraphics = e.Graphics
         e.Graphics.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
         e.Graphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
-        ' Mono's libgdiplus draws every page on the same Graphics (as in RepSys.RenderPage): in
-        ' points, each page sets anew the world transform that scales 1/100 inch to 0.72 pt.
-        If IsPrint AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then e.Graphics.PageUnit = GraphicsUnit.Point : e.Graphics.ResetTransform() : e.Graphics.ScaleTransform(0.72F, 0.72F)
+        If IsPrint Then RepSys.SetMonoPrintScale(e.Graphics)
         If ChPrintLayout.Checked Then
             Dim Bm As Image, dLY As Integer
             If ClaimType = 1 Then

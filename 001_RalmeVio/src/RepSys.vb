@@ -719,6 +719,17 @@ Public Class RepSys
     End Sub
 
     ''' <summary>
+    ''' Sets a printed page's Graphics to draw 1/100 inch under Mono, whose libgdiplus loses text laid
+    ''' out in a printer's Display unit, ignores PageScale and draws every page on the same Graphics:
+    ''' in points, each page sets anew the world transform that scales 1/100 inch to 0.72 pt, and the
+    ''' fonts print at the preview's size. Elsewhere the Graphics is left as it is.
+    ''' </summary>
+    Friend Shared Sub SetMonoPrintScale(ByVal oGraphics As Graphics)
+        If Type.GetType("Mono.Runtime") Is Nothing Then Exit Sub
+        oGraphics.PageUnit = GraphicsUnit.Point : oGraphics.ResetTransform() : oGraphics.ScaleTransform(0.72F, 0.72F)
+    End Sub
+
+    ''' <summary>
     ''' Called once per printed page by the PrintDocument. CurrentPageNumberForRender is 1-based
     ''' into Pages and runs up to ENDPage. If drawing throws, the message is shown and HasMorePages
     ''' keeps its default False, so the job ends at that page.
@@ -729,10 +740,7 @@ Public Class RepSys
             page = Pages(CurrentPageNumberForRender - 1)
             e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
             e.Graphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
-            ' Mono's libgdiplus loses text laid out in a printer's Display unit, ignores PageScale and
-            ' draws every page on the same Graphics: in points, each page sets anew the world transform
-            ' that scales 1/100 inch to 0.72 pt, and the fonts print at the preview's size.
-            If Not IsPreview AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then e.Graphics.PageUnit = GraphicsUnit.Point : e.Graphics.ResetTransform() : e.Graphics.ScaleTransform(0.72F, 0.72F)
+            If Not IsPreview Then SetMonoPrintScale(e.Graphics)
             _RenderCurrentPage(e.Graphics, page)
 
             ' After the last page the counter returns to FirstPageNumber, which PrintInit sets to
