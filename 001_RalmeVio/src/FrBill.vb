@@ -649,12 +649,12 @@ Public Class FrBill
         btOpenFolder.Visible = (openFolderPath.Trim.Length > 0)
         AddHandler btOpenFolder.Click, Sub()
                                            Try
-                                               ' The folder is created if missing so Process.Start
-                                               ' can open it in the shell.
+                                               ' The folder is created if missing so explorer.exe
+                                               ' can open it.
                                                If Not System.IO.Directory.Exists(openFolderPath) Then
                                                    System.IO.Directory.CreateDirectory(openFolderPath)
                                                End If
-                                               Process.Start(openFolderPath)
+                                               Process.Start("explorer.exe", """" & openFolderPath & """")
                                            Catch ex As Exception
                                                MsgBox("Unable to open responses folder: " & ex.Message, MsgBoxStyle.Exclamation, title)
                                            End Try

@@ -103,8 +103,8 @@ Public Class FrDocuments
             If Main.WM.CreateWordObject() Then
 
                 ' GetDirectoryName drops the trailing separator, so it is added back.
-                ' "C:\Tpl\Letter.doc" is saved as "C:\TPL\" and "LETTER.DOC".
-                Main.US.LsPathFileWordTemplates = IO.Path.GetDirectoryName(sFileName).Trim.ToUpper & "\"
+                ' "C:\Tpl\Letter.doc" is saved as "C:\Tpl\" (the folder keeps its case) and "LETTER.DOC".
+                Main.US.LsPathFileWordTemplates = IO.Path.GetDirectoryName(sFileName).Trim & "\"
                 Main.US.LsSavedFileWordTemplate = IO.Path.GetFileName(sFileName).Trim.ToUpper
                 Main.US.SaveSettings()
 
@@ -226,9 +226,9 @@ Public Class FrDocuments
     End Sub
 
     Private Sub TxTemplatesPathLostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxTemplatesPath.LostFocus
-        ' The comparison ignores case, and the path is stored upper-cased like in EditItem.
+        ' The comparison ignores case, and the path is stored in its case, as in EditItem.
         If TxTemplatesPath.Text.Trim.ToUpper <> Main.US.LsPathFileWordTemplates.Trim.ToUpper Then
-            Main.US.LsPathFileWordTemplates = TxTemplatesPath.Text.Trim.ToUpper
+            Main.US.LsPathFileWordTemplates = TxTemplatesPath.Text.Trim
             Main.US.SaveSettings()
 
             ReLoadData()

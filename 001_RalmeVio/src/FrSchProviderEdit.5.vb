@@ -322,10 +322,8 @@ Partial Public Class FrSchProviderEdit
             Dim sUrl As String = Me.TxMeetingLink.Text.Trim()
             If sUrl.Length > 0 Then
                 Try
-                    ' The box text goes to Process.Start unchanged. On .NET Framework this opens
-                    ' through the shell, so a web address goes to the default browser, and any
-                    ' failure shows the message instead.
-                    Diagnostics.Process.Start(sUrl)
+                    ' The box text goes to the browser unchanged, and any failure shows the message instead.
+                    Diagnostics.Process.Start("IExplore.exe", sUrl)
                 Catch
                     MsgBox("Could not open meeting link.", Main.CStl(MsgBoxStyle.Exclamation), "Telehealth")
                 End Try
