@@ -178,4 +178,37 @@ Public Class ReportFormsTests
         Assert.EndsWith("Dora.DOC", CStr(App.Scalar("SELECT SAVEDPATH FROM PATDOCS WHERE IDPAT = " & idPat)).Trim)
         Assert.Contains("Patient DataRptdocument :", ReportTests.PrintedPdf("Rptdocument", pdfs))
     End Sub
+
+    <Fact>
+    Public Sub DocumentCreatorReopenedAfterATemplatesEditListsItsTemplates()
+        App.OpenMain() : App.ClearAnswers()
+        Dim dir = TestEnv.NewFolder("tpl")
+        File.WriteAllText(Path.Combine(dir, "Letter.DOC"), "")
+        RalmeVio.Main.US.LsPathFileWordTemplates = dir & "\"
+        ' Edit on the folder's template (given to explorer.exe), then Close; Document Creator opened again.
+        Dim edited As String() = Nothing
+        App.OnForm(Function(f)
+                       Dim docs = TryCast(f, FrDocuments)
+                       If docs Is Nothing Then Return False
+                       docs.BeginInvoke(Sub()
+                                            docs.GrTemplates.SelectRow(0)
+                                            edited = TestEnv.OpenedBy("explorer.exe", Sub() docs.BtEdit.PerformClick())
+                                            docs.BtClose.PerformClick()
+                                        End Sub)
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_TemplateDocument)
+        Assert.Equal({Path.Combine(dir, "Letter.DOC")}, edited)
+        Dim listed = -1
+        App.OnForm(Function(f)
+                       Dim docs = TryCast(f, FrDocuments)
+                       If docs Is Nothing Then Return False
+                       listed = DirectCast(docs.GrTemplates.DataSource, DataView).Count
+                       docs.BtClose.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_TemplateDocument)
+        Assert.Equal(1, listed)
+        Assert.Empty(App.Messages)
+    End Sub
 End Class
