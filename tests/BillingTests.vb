@@ -239,6 +239,53 @@ Public Class BillingTests
         Assert.Equal(1, CInt(App.Scalar("SELECT PROCESSED FROM CLAIMS WHERE ID=" & idClaim)))
     End Sub
 
+    <Fact>
+    Public Sub StatementsAddToAnEmptyListEnablesPrintAndPrintsTheAddedClaims()
+        OpenMainOnLetter()
+        ' No patient balance yet: the claims other tests left open are paid off, so the list opens empty.
+        App.Scalar("UPDATE CLAIMS SET BALANCE=0")
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idMed = AddClearinghouse("SA" & tag, "")
+        Dim ids = {AddClaim(idMed, tag & "A", "99213", 41.5D), AddClaim(idMed, tag & "B", "99214", 52.75D)}
+        Dim printEnabled As New List(Of Boolean)
+        Dim texts As List(Of String) = Nothing
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrStatements Then Return False
+                       Dim fs = CType(f, FrStatements)
+                       printEnabled.Add(fs.BtPrint.Enabled)
+                       fs.BeginInvoke(New Action(Sub()
+                                                     fs.BtAdd.PerformClick()
+                                                     printEnabled.Add(fs.BtPrint.Enabled)
+                                                     fs.BtPrint.PerformClick()
+                                                     If fs.DialogResult = DialogResult.None Then fs.BtClose.PerformClick()
+                                                 End Sub))
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrStatementsAdd Then Return False
+                       Dim fa = CType(f, FrStatementsAdd)
+                       For Each r As DataRowView In CType(fa.Grid1.DataSource, DataView)
+                           r.Row("_SELECT") = ids.Contains(CInt(r("CLAIMSID")))
+                       Next
+                       fa.BeginInvoke(New Action(Sub() fa.BtOk.PerformClick()))
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrPreviewRepSys OrElse Not f.Enabled Then Return False
+                       texts = PageTexts(CType(f, FrPreviewRepSys))
+                       f.Close()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Statements)
+
+        Assert.Equal("There are no opened claims.", String.Join("|", App.Messages))
+        Assert.Equal({False, True}, printEnabled)
+        Assert.NotNull(texts)
+        Assert.Contains(texts, Function(t) t.Contains("Pat" & tag & "A"))
+        Assert.Contains(texts, Function(t) t.Contains("Pat" & tag & "B"))
+        Assert.Contains(texts, Function(t) t.Contains("52.75"))
+    End Sub
+
     Private Shared Function PageTexts(ByVal preview As FrPreviewRepSys) As List(Of String)
         Dim rep = CType(GetType(FrPreviewRepSys).GetField("oRepSys", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(preview), RepSys)
         Return rep.Pages.Cast(Of RepSysPage)().SelectMany(Function(p) p.Texts.Cast(Of RepSysText)()).Select(Function(t) t.Text.Trim()).ToList()

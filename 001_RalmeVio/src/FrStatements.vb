@@ -254,6 +254,7 @@ Partial Public Class FrStatements
                     dvData.Table.Rows.Add(drNew)
                 End If
             Next
+            Call SetControls()
         End If
 
         f.Dispose()
