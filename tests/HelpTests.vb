@@ -35,6 +35,49 @@ Public Class HelpTests
         Assert.Null(App.OpenForm(Of FrOnboarding)())
     End Sub
 
+    <Fact>
+    Public Sub SetupWizardProcedureCodesArePickedInANewClaimsServiceLine()
+        App.OpenMain()
+        App.ClearAnswers()
+        RalmeVio.Main.DM.LoadalProcCode() ' the claim window's pick list, as FrMain loads it at start
+        Dim codes As New List(Of String)
+        App.OnForm(Function(f)
+                       Dim fr = TryCast(f, FrOnboarding)
+                       If fr Is Nothing Then Return False
+                       Dim box = Function(name As String) GetType(FrOnboarding).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fr)
+                       Dim list = CType(box("ClProcCodes"), CheckedListBox)
+                       For i = 0 To list.Items.Count - 1 ' three codes not on file yet
+                           Dim code = list.Items(i).ToString().Split(" "c)(0)
+                           If codes.Count < 3 AndAlso CLng(App.Scalar("SELECT COUNT(*) FROM PROCCODE WHERE CODE='" & code & "'")) = 0 Then
+                               list.SetItemChecked(i, True)
+                               codes.Add(code)
+                           End If
+                       Next
+                       For i = 1 To 5 ' company, facility, provider, procedure codes, finish
+                           CType(box("BtNext"), Button).PerformClick()
+                       Next
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_SetupWizard)
+        Dim idPatient = BillingTests.AddRow("PATIENT1", "LASTNAME", "Wiz", "FIRSTNAME", "Pat", "PAN", "W" & codes(0))
+        BillingTests.AddRow("PATIENT2", "ID", idPatient, "DOB", New Date(1970, 1, 2), "SEX", "F")
+
+        Dim claim As New FrClaimEdit(0, idPatient, True, 0)
+        Try
+            claim.Show()
+            Dim line = CType(claim.FlowLayoutPanelServices.Controls(0), CtlServiceLine)
+            For Each code In codes
+                Dim idProc = CInt(App.Scalar("SELECT ID FROM PROCCODE WHERE CODE='" & code & "'"))
+                line.CmProcCode.Value = idProc
+                Assert.Equal(idProc, line.CmProcCode.Value)
+            Next
+        Finally
+            claim.Dispose()
+        End Try
+        Assert.Equal(3, codes.Count)
+        Assert.Empty(App.Messages)
+    End Sub
+
     ''' <summary>Online Support and Online Manual start the browser (IExplore.exe, as the code names it) with their page.</summary>
     <Fact>
     Public Sub OnlineSupportAndManualOpenTheirPagesInTheBrowser()

@@ -1017,6 +1017,7 @@ Partial Public Class FrOnboarding
             Catch
             End Try
         Next
+        Main.DM.LoadalProcCode(Nothing, -1, True)
     End Sub
 
 #End Region
