@@ -89,6 +89,7 @@ Public Class FrProvidersRep
     Private Function LoadData() As Boolean
 
         dvPhys = DM.Phys.GetDataView(True)
+        dvPhys.Table.TableName = "PHYS"
         dvPhys.Table.Columns.Add("_SELECT", System.Type.GetType("System.Boolean"))
         If dvPhys Is Nothing Then Return False
         ' Every row starts unchecked so the CBool test in BtOk_Click never meets a null _SELECT

@@ -101,6 +101,7 @@ Public Class FrReferringPhysician
     Private Function LoadData() As Boolean
 
         dvPhys = DM.Phys.GetDataView(True)
+        dvPhys.Table.TableName = "PHYS"
         dvPhys.Table.Columns.Add("_SELECT", GetType(Boolean))
 
         If dvPhys Is Nothing Then

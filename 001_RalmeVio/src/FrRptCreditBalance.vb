@@ -32,6 +32,7 @@ Public Class FrRptCreditBalance
   '-------------------------------------------------------------------------
   Private Function LoadData() As Boolean
     dvPhys = DM.Phys.GetDataView(True)
+    dvPhys.Table.TableName = "PHYS"
 
     ' The _SELECT column holds the check state that BtOk_Click reads.
     dvPhys.Table.Columns.Add("_SELECT", GetType(Boolean))
