@@ -455,6 +455,22 @@ Public Class ReportTests
         Next
     End Sub
 
+    ''' <summary>Ticks the rows of a select-mode grid whose ID is given by a click on their check box where the grid shows it, as a user does.</summary>
+    Private Shared Sub ClickRows(ByVal grid As bsDataGrid, ByVal ParamArray ids() As Integer)
+        Dim dv = DirectCast(grid.DataSource, DataView)
+        Dim shown = DirectCast(GetType(DataGrid).GetProperty("CurrentTableStyle", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(grid), DataGridTableStyle)
+        Dim col = shown.GridColumnStyles.IndexOf(shown.GridColumnStyles("_SELECT"))
+        For row = 0 To dv.Count - 1
+            If Not ids.Contains(CInt(dv(row)("ID"))) Then Continue For
+            grid.CurrentCell = New DataGridCell(row, 1)
+            Dim cell = grid.GetCellBounds(row, col)
+            Dim e As New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
+            For Each m In {"OnMouseDown", "OnMouseUp", "OnClick"}
+                GetType(bsDataGrid).GetMethod(m, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {e})
+            Next
+        Next
+    End Sub
+
     <Fact>
     Public Sub FloatingCreditPrintsTheOpenCreditsOfAProvidersPatients()
         Prepare()
@@ -462,7 +478,7 @@ Public Class ReportTests
         Insert("COPAY", "ID", ids(1), "IDPATIENT", ids(2), "AMOUNT", 75D, "BALANCE", 25.5D, "DATE", #5/5/2032#)
         App.ClickMenu(Menu.Mn_RptCreditBalance)
         Dim setup = App.OpenForm(Of FrRptCreditBalance)()
-        SelectRows(setup, "dvPhys", ids(0))
+        ClickRows(setup.Grid1, ids(0))
         setup.BtOk.PerformClick()
         Dim text = PrintPreview("Rptcredit")
         HasLine(text, "Rptcredit, Amy", #5/5/2032#.ToShortDateString())
@@ -509,16 +525,19 @@ Public Class ReportTests
     Public Sub ProvidersAndReferringPhysiciansPrintTheChosenOnes()
         Prepare()
         Dim idProv = AddClaim("Rptprovs", #6/6/2032#, 100D, 100D)(0)
+        AddClaim("Rptprovsnot", #6/6/2032#, 100D, 100D)
         Dim idRef = NewId()
         Insert("PHYS", "ID", idRef, "CODE", "F" & idRef, "LASTNAME", "Refrptphys", "FIRSTNAME", "Bo", "PROVREF", 1)
         App.ClickMenu(Menu.Mn_RptProviders)
         Dim setup As Form = App.OpenForm(Of FrProvidersRep)()
-        SelectRows(setup, "dvPhys", idProv)
+        ClickRows(DirectCast(setup, FrProvidersRep).Grid1, idProv)
         DirectCast(setup, FrProvidersRep).BtOk.PerformClick()
-        Assert.Contains("DocRptprovs", PrintPreview("DocRptprovs"))
+        Dim text = PrintPreview("DocRptprovs")
+        Assert.Contains("DocRptprovs", text)
+        Assert.DoesNotContain("DocRptprovsnot", text)
         App.ClickMenu(Menu.Mn_RptReferringPhysician)
         setup = App.OpenForm(Of FrReferringPhysician)()
-        SelectRows(setup, "dvPhys", idRef)
+        ClickRows(DirectCast(setup, FrReferringPhysician).Grid1, idRef)
         DirectCast(setup, FrReferringPhysician).BtOk.PerformClick()
         Assert.Contains("Refrptphys", PrintPreview("Refrptphys"))
     End Sub
