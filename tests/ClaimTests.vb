@@ -250,6 +250,65 @@ Public Class ClaimTests : Implements IDisposable
         Assert.Equal("Facility's Type of Service is Ward " & tag & ", please enter Hospitalized dates", String.Join("|", App.Messages))
     End Sub
 
+    ''' <summary>Types into a claim window's date box and leaves it, as a user does: blanks clear it.</summary>
+    Private Shared Sub TypeDate(ByVal box As bsMask.bsDateTextBox, ByVal text As String)
+        box.Text = text
+        GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New ComponentModel.CancelEventArgs()})
+    End Sub
+
+    ''' <summary>A claim of BillingTests.AddClaim with what the claim window asks for: a file date, an ICD-10 diagnosis, a place of service, a primary.</summary>
+    Private Function SeedWindowClaim(ByRef idPatient As Integer) As Integer
+        App.OpenMain()
+        Dim idClaim = BillingTests.AddClaim(0, Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper(), "99213", 60D)
+        idPatient = CInt(App.Scalar("select IDPATIENT from CLAIMS where ID=" & idClaim))
+        seeded.AddRange({"CLAIMS where IDPATIENT=" & idPatient, "TRANSACT where IDPATIENT=" & idPatient})
+        App.Scalar("update CLAIMS set FILEDATE=curdate(), IDDIAGNOS1=(select min(ID) from DIAGNOS where VER=10 and not ISINACTIVE) where ID=" & idClaim)
+        App.Scalar("update TRANSACT set IDSERVPL=(select min(ID) from SERVPL where CODE='11') where IDCLAIMS=" & idClaim)
+        App.Scalar("update INSURDETAILS set INSTYPE='Primary' where IDPATIENT=" & idPatient)
+        RalmeVio.Main.DM.LoadalProcCode(Nothing, -1, True)
+        App.ClearAnswers()
+        Return idClaim
+    End Function
+
+    <Fact>
+    Public Sub ClearedHospitalizationDatesAtAnOfficeFacilitySaveWithNoMessage()
+        Dim idPatient As Integer
+        Dim idClaim = SeedWindowClaim(idPatient)
+        App.Scalar("update CLAIMS set HOSPFROM='2026-12-08', HOSPTO='2026-12-12' where ID=" & idClaim)
+        App.Scalar("update FACILITY set IDSERVPL=(select min(ID) from SERVPL where CODE='11') where ID=(select IDFACILITY from CLAIMS where ID=" & idClaim & ")")
+        Dim f As New FrClaimEdit(idClaim, idPatient, True, 0)
+        f.Show()
+        Application.DoEvents()
+        Try
+            TypeDate(f.TxHospFrom, "  /  /    ")
+            TypeDate(f.TxHospTo, "  /  /    ")
+            f.BtSave.PerformClick()
+        Finally
+            f.Dispose()
+        End Try
+        Assert.Equal("", String.Join("|", App.Messages))
+        Assert.Equal(0L, CLng(App.Scalar("select count(*) from CLAIMS where year(HOSPFROM) > 1900 and ID=" & idClaim)))
+    End Sub
+
+    <Fact>
+    Public Sub ALastSeenDateTypedThenClearedSavesAClaimWithNoFacility()
+        Dim idPatient As Integer
+        Dim idClaim = SeedWindowClaim(idPatient)
+        App.Scalar("update CLAIMS set IDFACILITY=0, BOX19='before' where ID=" & idClaim)
+        Dim f As New FrClaimEdit(idClaim, idPatient, True, 0)
+        f.Show()
+        Application.DoEvents()
+        Try
+            TypeDate(f.TxLastSeen, "12/01/2026")
+            TypeDate(f.TxLastSeen, "  /  /    ")
+            f.TxBox19.Text = "after"
+            f.BtSave.PerformClick()
+        Finally
+            f.Dispose()
+        End Try
+        Assert.Equal("after", CStr(App.Scalar("select trim(BOX19) from CLAIMS where ID=" & idClaim)))
+    End Sub
+
     <Fact>
     Public Sub NewUB04ClaimFromTheClaimsListIsSavedWithItsServiceLine()
         Dim idPatient As Integer

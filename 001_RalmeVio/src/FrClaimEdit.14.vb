@@ -311,8 +311,8 @@ Partial Public Class FrClaimEdit
     ''' </summary>
     Private Function CheckData(ByVal IsBtPrint As Boolean) As Boolean
 
-        ' 1/1/1900 is the empty-date value used throughout this form.
-        If TxFileDate.Value = #1/1/1900# Then
+        ' An empty date is 1/1/1900 as this form loads it, or 12/30/1899 once a typed date is cleared.
+        If DateToEmptyString(TxFileDate.Value) = "" Then
             MsgBox("File Date is missing")
             TxFileDate.Focus()
             Return False
@@ -323,7 +323,7 @@ Partial Public Class FrClaimEdit
             If IsInActiveDiagnos() Then Return False
         End If
 
-        If CmSpinalManipulationInfo.Value > 0 And TxAcuteMan.Value = #1/1/1900# Then
+        If CmSpinalManipulationInfo.Value > 0 And DateToEmptyString(TxAcuteMan.Value) = "" Then
             MsgBox("ACUTE MAN date is missing for CONDITION selected")
             TxAcuteMan.Focus()
             Return False
@@ -337,7 +337,7 @@ Partial Public Class FrClaimEdit
             ' Hospitalization dates with an office or home place of service produce a warning
             ' only. Answering Yes continues with the remaining checks.
             If sFacilityServPlaceCode = "11" Or sFacilityServPlaceCode = "12" Then 'office/home
-                If TxHospFrom.Value <> #1/1/1900# Or TxHospTo.Value <> #1/1/1900# Then
+                If DateToEmptyString(TxHospFrom.Value) <> "" Or DateToEmptyString(TxHospTo.Value) <> "" Then
                     If MsgBox("Hospitalization date cannot be used for office/home Place of Service/Facility, continue anyway?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     Else
                         TxHospFrom.Focus()
@@ -445,7 +445,7 @@ Partial Public Class FrClaimEdit
 
         ' A Last Seen date needs a facility. The message is shown as a timed tooltip rather than a
         ' message box.
-        If CmFacility.Value <= 0 AndAlso TxLastSeen.Value <> #1/1/1900# Then
+        If CmFacility.Value <= 0 AndAlso DateToEmptyString(TxLastSeen.Value) <> "" Then
             TxLastSeen.Focus()
             ToolTip.BackColor = System.Drawing.Color.Green
             ToolTip.Show("Last Seen date cannot be saved without a facility", Me, 500, 130, 5000)
@@ -458,8 +458,8 @@ Partial Public Class FrClaimEdit
 
 
         'check if Condition/State/Date are filled
-        If Not Main.SI.IsDisCheckPatient AndAlso Not (CmClaimsCondition.Value = Main.C_ID_EMPTY And CmState.Value = Main.C_ID_EMPTY And TxLocDate.Value = #1/1/1900#) AndAlso
-           (CmClaimsCondition.Value = Main.C_ID_EMPTY Or CmState.Value = Main.C_ID_EMPTY Or TxLocDate.Value = #1/1/1900#) Then
+        If Not Main.SI.IsDisCheckPatient AndAlso Not (CmClaimsCondition.Value = Main.C_ID_EMPTY And CmState.Value = Main.C_ID_EMPTY And DateToEmptyString(TxLocDate.Value) = "") AndAlso
+           (CmClaimsCondition.Value = Main.C_ID_EMPTY Or CmState.Value = Main.C_ID_EMPTY Or DateToEmptyString(TxLocDate.Value) = "") Then
             ToolTip.Show(Space(31) & "Warning!! " & vbCrLf & vbCrLf & "Condition, State and Date fields must be all filled. " & vbCrLf & vbCrLf & Space(22) & "Are you sure you want to save?", Me, 400, 190, 5000)
             ToolTip.BackColor = System.Drawing.Color.Yellow
 
@@ -470,7 +470,7 @@ Partial Public Class FrClaimEdit
                 CmState.Focus()
             End If
 
-            If TxLocDate.Value = #1/1/1900# Then
+            If DateToEmptyString(TxLocDate.Value) = "" Then
                 TxLocDate.Focus()
                 Return False
             End If

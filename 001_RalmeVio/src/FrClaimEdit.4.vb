@@ -57,11 +57,11 @@ Partial Public Class FrClaimEdit : Inherits bsFormRf
     End Function
 
     Private Function HasAnyAccidentSectionData() As Boolean
-        Return TxCasualityNumber.Text.Trim <> "" OrElse TxLocDate.Value <> #1/1/1900# OrElse CmState.Value <> Main.C_ID_EMPTY
+        Return TxCasualityNumber.Text.Trim <> "" OrElse DateToEmptyString(TxLocDate.Value) <> "" OrElse CmState.Value <> Main.C_ID_EMPTY
     End Function
 
     Private Function IsAccidentSectionComplete() As Boolean
-        Return TxCasualityNumber.Text.Trim <> "" AndAlso TxLocDate.Value <> #1/1/1900# AndAlso CmState.Value <> Main.C_ID_EMPTY
+        Return TxCasualityNumber.Text.Trim <> "" AndAlso DateToEmptyString(TxLocDate.Value) <> "" AndAlso CmState.Value <> Main.C_ID_EMPTY
     End Function
 
     Private Function IsWorkersCompIndicatorContext() As Boolean
@@ -83,7 +83,7 @@ Partial Public Class FrClaimEdit : Inherits bsFormRf
         ' This also requires the claims condition to be employment. If only the insurance type
         ' triggers the workers' comp context, the header stays orange even with all three fields
         ' filled.
-        Return TxCasualityNumber.Text.Trim <> "" AndAlso TxLocDate.Value <> #1/1/1900# AndAlso CmState.Value <> Main.C_ID_EMPTY AndAlso Main.DM.Clacon.oEmployment IsNot Nothing AndAlso CmClaimsCondition.Value = Main.DM.Clacon.oEmployment.ID
+        Return TxCasualityNumber.Text.Trim <> "" AndAlso DateToEmptyString(TxLocDate.Value) <> "" AndAlso CmState.Value <> Main.C_ID_EMPTY AndAlso Main.DM.Clacon.oEmployment IsNot Nothing AndAlso CmClaimsCondition.Value = Main.DM.Clacon.oEmployment.ID
     End Function
 
     Private Function GetWorkersCompAccidentTooltipText() As String
@@ -107,7 +107,7 @@ Partial Public Class FrClaimEdit : Inherits bsFormRf
             missingFields.Add("WC State")
         End If
 
-        If TxLocDate.Value = #1/1/1900# Then
+        If DateToEmptyString(TxLocDate.Value) = "" Then
             missingFields.Add("WC Date")
         End If
 
@@ -168,9 +168,9 @@ Partial Public Class FrClaimEdit : Inherits bsFormRf
     End Function
 
     Private Function IsIllnessDateUsed(ByVal oDate As RalmeVio.bsMask.bsDateTextBox) As Boolean
-        ' A value of 1/1/1900 means no date has been entered. This applies to every date field in
-        ' these sections.
-        Return oDate.Value <> #1/1/1900#
+        ' An empty date (1/1/1900 as loaded, 12/30/1899 once a typed date is cleared) means no date
+        ' has been entered. This applies to every date field in these sections.
+        Return DateToEmptyString(oDate.Value) <> ""
     End Function
 
     Private Function IsIllnessQualifierUsed(ByVal nQualifierId As Integer) As Boolean
@@ -221,17 +221,17 @@ Partial Public Class FrClaimEdit : Inherits bsFormRf
     End Sub
 
     Private Function HasAnyHospitalizationSectionData() As Boolean
-        Return TxHospFrom.Value <> #1/1/1900# OrElse TxHospTo.Value <> #1/1/1900# OrElse TxUnableFrom.Value <> #1/1/1900# OrElse TxUnableTo.Value <> #1/1/1900# OrElse Tx10d.Text.Trim <> "" OrElse TxBox19.Text.Trim <> "" OrElse CmClaimFreqCodes.Value <> 0 OrElse TxClaimStatusRef.Text.Trim <> ""
+        Return DateToEmptyString(TxHospFrom.Value) <> "" OrElse DateToEmptyString(TxHospTo.Value) <> "" OrElse DateToEmptyString(TxUnableFrom.Value) <> "" OrElse DateToEmptyString(TxUnableTo.Value) <> "" OrElse Tx10d.Text.Trim <> "" OrElse TxBox19.Text.Trim <> "" OrElse CmClaimFreqCodes.Value <> 0 OrElse TxClaimStatusRef.Text.Trim <> ""
     End Function
 
     Private Function HasInvalidHospitalizationSectionData() As Boolean
-        If TxHospTo.Value <> #1/1/1900# AndAlso TxHospFrom.Value = #1/1/1900# Then
+        If DateToEmptyString(TxHospTo.Value) <> "" AndAlso DateToEmptyString(TxHospFrom.Value) = "" Then
             Return True
         End If
 
-        ' The comparison runs only when both dates are set, so the 1/1/1900 empty value never
-        ' counts as an earlier date.
-        If TxHospFrom.Value <> #1/1/1900# AndAlso TxHospTo.Value <> #1/1/1900# AndAlso TxHospTo.Value < TxHospFrom.Value Then
+        ' The comparison runs only when both dates are set, so an empty value never counts as an
+        ' earlier date.
+        If DateToEmptyString(TxHospFrom.Value) <> "" AndAlso DateToEmptyString(TxHospTo.Value) <> "" AndAlso TxHospTo.Value < TxHospFrom.Value Then
             Return True
         End If
 
@@ -241,15 +241,15 @@ Partial Public Class FrClaimEdit : Inherits bsFormRf
     Private Function GetHospitalizationSectionTooltipText() As String
         Dim oProblems As New List(Of String)
 
-        If TxHospTo.Value <> #1/1/1900# AndAlso TxHospFrom.Value = #1/1/1900# Then
+        If DateToEmptyString(TxHospTo.Value) <> "" AndAlso DateToEmptyString(TxHospFrom.Value) = "" Then
             oProblems.Add("Hospitalized To date requires From date")
-        ElseIf TxHospFrom.Value <> #1/1/1900# AndAlso TxHospTo.Value <> #1/1/1900# AndAlso TxHospTo.Value < TxHospFrom.Value Then
+        ElseIf DateToEmptyString(TxHospFrom.Value) <> "" AndAlso DateToEmptyString(TxHospTo.Value) <> "" AndAlso TxHospTo.Value < TxHospFrom.Value Then
             oProblems.Add("Hospitalized To date cannot be earlier than From date")
         End If
 
-        If TxUnableTo.Value <> #1/1/1900# AndAlso TxUnableFrom.Value = #1/1/1900# Then
+        If DateToEmptyString(TxUnableTo.Value) <> "" AndAlso DateToEmptyString(TxUnableFrom.Value) = "" Then
             oProblems.Add("Unable To date requires From date")
-        ElseIf TxUnableFrom.Value <> #1/1/1900# AndAlso TxUnableTo.Value <> #1/1/1900# AndAlso TxUnableTo.Value < TxUnableFrom.Value Then
+        ElseIf DateToEmptyString(TxUnableFrom.Value) <> "" AndAlso DateToEmptyString(TxUnableTo.Value) <> "" AndAlso TxUnableTo.Value < TxUnableFrom.Value Then
             oProblems.Add("Unable To date cannot be earlier than From date")
         End If
 
