@@ -378,7 +378,7 @@ Partial Public Class FrClaimEdit
         rwClaims("CONDINDEX") = CmSpinalManipulationInfo.Value
         rwClaims("BOX10D") = Me.Tx10d.Text
         rwClaims("BOX19") = Me.TxBox19.Text
-        rwClaims("ISXRAYS") = (TxXRayDate.Value = #1/1/1900#)
+        rwClaims("ISXRAYS") = (DateToEmptyString(TxXRayDate.Value) = "")
         rwClaims("XRAYDATE") = Me.TxXRayDate.Value
         If selectdIPIId > 0 Then
             rw = Main.DM.GetFirstRow("INSURDETAILS where ID = " & selectdIPIId.ToString)
@@ -491,15 +491,15 @@ Partial Public Class FrClaimEdit
         ' blank text or C_ID_EMPTY keeps the stored default, while the current illness date is
         ' always overwritten.
         PatDef = Main.DM.GetPatientDefData(Me.IdPatient)
-        If Me.TxLastSeen.Value <> #1/1/1900# Then
+        If DateToEmptyString(Me.TxLastSeen.Value) <> "" Then
             PatDef.LastSeen = Me.TxLastSeen.Value
         End If
-        If Me.TxAcuteMan.Value <> #1/1/1900# Then
+        If DateToEmptyString(Me.TxAcuteMan.Value) <> "" Then
             PatDef.AcuteMan = Me.TxAcuteMan.Value
         End If
         PatDef.CurIllness = Me.TxCurIllnes.Value
         Main.US.LsClaimCurIllness = Me.TxCurIllnes.Value
-        If Me.TxLocDate.Value <> #1/1/1900# Then
+        If DateToEmptyString(Me.TxLocDate.Value) <> "" Then
             PatDef.LocDate = Me.TxLocDate.Value
         End If
         If Me.TxCasualityNumber.Text.Trim <> "" Then
