@@ -681,6 +681,8 @@ Public Class bsDataGrid : Inherits DataGrid
     ''' </summary>
     Protected Overrides Sub OnMouseDown(ByVal e As System.Windows.Forms.MouseEventArgs)
         Dim hti As HitTestInfo = Me.HitTest(e.X, e.Y)
+        Dim dv As DataView = TryCast(Me.DataSource, DataView)
+        Dim lcSort As String = If(dv Is Nothing OrElse hti.Type <> HitTestType.ColumnHeader, "", dv.Sort)
 
         If Not (hti.Type = HitTestType.Cell AndAlso (Me.CurrentCell.ColumnNumber = hti.Column And Me.CurrentCell.RowNumber = hti.Row)) Then
             If Me.IsUseShiftSelectMode Then
@@ -692,6 +694,16 @@ Public Class bsDataGrid : Inherits DataGrid
             Else
                 MyBase.OnMouseDown(e)
             End If
+        End If
+
+        ' Mono's DataGrid sorts a header descending only when the view hands back the very descriptor it
+        ' sorts on, and a DataView makes a new one each time: it sorted the ascending column ascending again,
+        ' and drew its own (internal) header arrow ascending.
+        If Me.AllowSorting AndAlso lcSort <> "" AndAlso lcSort = dv.Sort AndAlso lcSort.ToUpper = "[" & Me.TableStyles(0).GridColumnStyles(hti.Column).MappingName.ToUpper & "]" Then
+            dv.Sort = lcSort & " DESC"
+            Dim lpArrow As Reflection.PropertyInfo = GetType(DataGridColumnStyle).GetProperty("ArrowDrawingMode", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            lpArrow.SetValue(Me.TableStyles(0).GridColumnStyles(hti.Column), [Enum].ToObject(lpArrow.PropertyType, 2), Nothing)
+            Me.Invalidate()
         End If
     End Sub
 
@@ -1118,6 +1130,18 @@ Public Class bsDataGrid : Inherits DataGrid
         End If
     End Sub
 
+    ' Mono's DataGrid keeps the numbers of the rows selected in the old list (a click on a cell then failed on
+    ' one past the new list's end), and makes cell (0, 0) current without raising CurrentCellChanged, so the
+    ' check column stayed current: a click on row 0's box was a click on the current cell.
+    Protected Overrides Sub OnDataSourceChanged(ByVal e As System.EventArgs)
+        Dim lhSelected As Hashtable = CType(GetType(DataGrid).GetField("selected_rows", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Me), Hashtable)
+        For Each lnRow As Integer In New ArrayList(lhSelected.Keys)
+            If Me.ListManager Is Nothing OrElse lnRow >= Me.ListManager.Count Then lhSelected.Remove(lnRow)
+        Next
+        MyBase.OnDataSourceChanged(e)
+        If Me.IsUseSelectMode AndAlso Me.IsHandleCreated AndAlso Me.CurrentRowIndex >= 0 Then Me.CurrentCell = New DataGridCell(Me.CurrentRowIndex, 1)
+    End Sub
+
     ''' <summary>
     ''' Draws a sort marker over the header of the column the DataView is sorted on. The base paint
     ''' runs first so the marker lands on top. Nothing is drawn when the source is not a DataView,
@@ -1295,6 +1319,8 @@ Public Class bsDataGrid : Inherits DataGrid
                 Not CBool(dv.Item(Me.CurrentRowIndex).Row.Item("_SELECT"))
             Me.IsLastCheckAsSelectAll = False
             dv = Nothing
+            ' Mono's DataGrid redraws a changed row only while its list manager edits one.
+            Me.Invalidate(Me.GetCellBounds(Me.CurrentRowIndex, 0))
 
             e.Handled = True
         End If
