@@ -343,6 +343,35 @@ Public Class BillingTests
     End Sub
 
     <Fact>
+    Public Sub PaperBillingTicksAndClearsTheFirstRowOfAFreshListByClicksOnItsCheckBox()
+        OpenMainOnLetter()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        AddClaim(AddClearinghouse("PT" & tag, ""), tag & "T", "99213", 51D)
+        App.Scalar("UPDATE INSUR SET BILLTYPE='PAPER' WHERE CODE='I" & tag & "T'")
+        App.ClickMenu(Menu.Mn_Bill_Paper)
+        Dim fr = App.OpenForm(Of FrBill)()
+        fr.CmProvider.SelectedIndex = 0
+        fr.BtSearch.PerformClick()
+        Dim row = CType(fr.GridClaims.DataSource, DataView)(0)
+        ' A click as the grid gets it from the display: the left button's press and release on the first row's box.
+        Dim box = fr.GridClaims.GetCellBounds(0, 0)
+        Dim at = New IntPtr((box.Y + box.Height \ 2) << 16 Or (box.X + box.Width \ 2))
+        Dim wndProc = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim click = Sub()
+                        wndProc.Invoke(fr.GridClaims, {Message.Create(fr.GridClaims.Handle, &H201, New IntPtr(1), at)})
+                        wndProc.Invoke(fr.GridClaims, {Message.Create(fr.GridClaims.Handle, &H202, IntPtr.Zero, at)})
+                        Application.DoEvents()
+                    End Sub
+        click()
+        Dim ticked = CBool(row("_SELECT"))
+        click()
+        fr.Close()
+
+        Assert.True(ticked)
+        Assert.False(CBool(row("_SELECT")))
+    End Sub
+
+    <Fact>
     Public Sub PaperBillingClosesFromAnEmptyUb04ReprocessListThatHasTheFocus()
         OpenMainOnLetter()
         App.ClickMenu(Menu.Mn_Bill_Paper)
