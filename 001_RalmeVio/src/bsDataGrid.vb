@@ -702,7 +702,7 @@ Public Class bsDataGrid : Inherits DataGrid
         If Me.AllowSorting AndAlso lcSort <> "" AndAlso lcSort = dv.Sort AndAlso lcSort.ToUpper = "[" & Me.TableStyles(0).GridColumnStyles(hti.Column).MappingName.ToUpper & "]" Then
             dv.Sort = lcSort & " DESC"
             Dim lpArrow As Reflection.PropertyInfo = GetType(DataGridColumnStyle).GetProperty("ArrowDrawingMode", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            lpArrow.SetValue(Me.TableStyles(0).GridColumnStyles(hti.Column), [Enum].ToObject(lpArrow.PropertyType, 2), Nothing)
+            lpArrow.SetValue(Me.TableStyles(0).GridColumnStyles(hti.Column), [Enum].Parse(lpArrow.PropertyType, "Descending"), Nothing)
             Me.Invalidate()
         End If
     End Sub
