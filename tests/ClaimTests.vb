@@ -228,25 +228,13 @@ Public Class ClaimTests : Implements IDisposable
 
     <Fact>
     Public Sub AClaimAtAFacilityWhosePlaceOfServiceDemandsHospitalDatesIsAskedForThemOnSave()
-        App.OpenMain()
+        Dim idPatient As Integer
+        Dim idClaim = SeedWindowClaim(idPatient)
         Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
-        Dim idClaim = BillingTests.AddClaim(0, tag, "99213", 60D)
-        Dim idPatient = CInt(App.Scalar("select IDPATIENT from CLAIMS where ID=" & idClaim))
         Dim idServPl = BillingTests.AddRow("SERVPL", "CODE", "H" & tag.Substring(0, 1), "NAME", "Ward " & tag, "ISHSPDTMND", 1)
-        seeded.AddRange({"CLAIMS where IDPATIENT=" & idPatient, "TRANSACT where IDPATIENT=" & idPatient, "SERVPL where ID=" & idServPl})
-        ' What the claim window asks for first: a file date, an ICD-10 diagnosis, a primary.
-        App.Scalar("update CLAIMS set FILEDATE=curdate(), IDDIAGNOS1=(select min(ID) from DIAGNOS where VER=10 and not ISINACTIVE) where ID=" & idClaim)
-        App.Scalar("update INSURDETAILS set INSTYPE='Primary' where IDPATIENT=" & idPatient)
+        seeded.Add("SERVPL where ID=" & idServPl)
         App.Scalar("update FACILITY set IDSERVPL=" & idServPl & " where ID=(select IDFACILITY from CLAIMS where ID=" & idClaim & ")")
-        App.ClearAnswers()
-        Dim f As New FrClaimEdit(idClaim, idPatient, True, 0)
-        f.Show()
-        Application.DoEvents()
-        Try
-            f.BtSave.PerformClick()
-        Finally
-            f.Dispose()
-        End Try
+        SaveInClaimWindow(idClaim, idPatient)
         Assert.Equal("Facility's Type of Service is Ward " & tag & ", please enter Hospitalized dates", String.Join("|", App.Messages))
     End Sub
 
@@ -270,22 +258,29 @@ Public Class ClaimTests : Implements IDisposable
         Return idClaim
     End Function
 
+    ''' <summary>Opens the claim in its window, does there what edit does, and saves it, as a user does.</summary>
+    Private Shared Sub SaveInClaimWindow(ByVal idClaim As Integer, ByVal idPatient As Integer, Optional ByVal edit As Action(Of FrClaimEdit) = Nothing)
+        Dim f As New FrClaimEdit(idClaim, idPatient, True, 0)
+        f.Show()
+        Application.DoEvents()
+        Try
+            If edit IsNot Nothing Then edit(f)
+            f.BtSave.PerformClick()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ClearedHospitalizationDatesAtAnOfficeFacilitySaveWithNoMessage()
         Dim idPatient As Integer
         Dim idClaim = SeedWindowClaim(idPatient)
         App.Scalar("update CLAIMS set HOSPFROM='2026-12-08', HOSPTO='2026-12-12' where ID=" & idClaim)
         App.Scalar("update FACILITY set IDSERVPL=(select min(ID) from SERVPL where CODE='11') where ID=(select IDFACILITY from CLAIMS where ID=" & idClaim & ")")
-        Dim f As New FrClaimEdit(idClaim, idPatient, True, 0)
-        f.Show()
-        Application.DoEvents()
-        Try
-            TypeDate(f.TxHospFrom, "  /  /    ")
-            TypeDate(f.TxHospTo, "  /  /    ")
-            f.BtSave.PerformClick()
-        Finally
-            f.Dispose()
-        End Try
+        SaveInClaimWindow(idClaim, idPatient, Sub(f)
+                                                  TypeDate(f.TxHospFrom, "  /  /    ")
+                                                  TypeDate(f.TxHospTo, "  /  /    ")
+                                              End Sub)
         Assert.Equal("", String.Join("|", App.Messages))
         Assert.Equal(0L, CLng(App.Scalar("select count(*) from CLAIMS where year(HOSPFROM) > 1900 and ID=" & idClaim)))
     End Sub
@@ -295,17 +290,11 @@ Public Class ClaimTests : Implements IDisposable
         Dim idPatient As Integer
         Dim idClaim = SeedWindowClaim(idPatient)
         App.Scalar("update CLAIMS set IDFACILITY=0, BOX19='before' where ID=" & idClaim)
-        Dim f As New FrClaimEdit(idClaim, idPatient, True, 0)
-        f.Show()
-        Application.DoEvents()
-        Try
-            TypeDate(f.TxLastSeen, "12/01/2026")
-            TypeDate(f.TxLastSeen, "  /  /    ")
-            f.TxBox19.Text = "after"
-            f.BtSave.PerformClick()
-        Finally
-            f.Dispose()
-        End Try
+        SaveInClaimWindow(idClaim, idPatient, Sub(f)
+                                                  TypeDate(f.TxLastSeen, "12/01/2026")
+                                                  TypeDate(f.TxLastSeen, "  /  /    ")
+                                                  f.TxBox19.Text = "after"
+                                              End Sub)
         Assert.Equal("after", CStr(App.Scalar("select trim(BOX19) from CLAIMS where ID=" & idClaim)))
     End Sub
 
