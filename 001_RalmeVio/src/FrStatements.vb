@@ -223,6 +223,9 @@ Partial Public Class FrStatements
 
             Dim drNew As DataRow
 
+            ' Into an empty list the rows are added unbound and the grid bound again, so that it moves its
+            ' current cell off the check column (bsDataGrid.OnDataSourceChanged).
+            If dvData.Count = 0 Then Grid1.DataSource = Nothing
             For Each dr In dvAdd.Table.Rows
 
                 If CBool(dr("_SELECT")) Then
@@ -254,6 +257,7 @@ Partial Public Class FrStatements
                     dvData.Table.Rows.Add(drNew)
                 End If
             Next
+            If Grid1.DataSource Is Nothing Then Grid1.DataSource = dvData
             Call SetControls()
         End If
 
