@@ -240,14 +240,14 @@ Public Class BillingTests
     End Sub
 
     <Fact>
-    Public Sub StatementsAddToAnEmptyListEnablesPrintAndPrintsTheAddedClaims()
+    Public Sub StatementsAddToAnEmptyListEnablesPrintAndPrintsTheClaimsTickedByTheirOwnBoxes()
         OpenMainOnLetter()
         ' No patient balance yet: the claims other tests left open are paid off, so the list opens empty.
         App.Scalar("UPDATE CLAIMS SET BALANCE=0")
         Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
         Dim idMed = AddClearinghouse("SA" & tag, "")
         Dim ids = {AddClaim(idMed, tag & "A", "99213", 41.5D), AddClaim(idMed, tag & "B", "99214", 52.75D)}
-        Dim printEnabled As New List(Of Boolean)
+        Dim printEnabled As New List(Of Boolean), marks As New List(Of String)
         Dim texts As List(Of String) = Nothing
         App.OnForm(Function(f)
                        If TypeOf f IsNot FrStatements Then Return False
@@ -256,6 +256,11 @@ Public Class BillingTests
                        fs.BeginInvoke(New Action(Sub()
                                                      fs.BtAdd.PerformClick()
                                                      printEnabled.Add(fs.BtPrint.Enabled)
+                                                     ' Each click on a row's box changes that row alone: the first row clears, the second, the first ticks again.
+                                                     For Each i In {0, 1, 0}
+                                                         ClickCheckBox(fs.Grid1, i)
+                                                         marks.Add(String.Join(" ", CType(fs.Grid1.DataSource, DataView).Cast(Of DataRowView)().Select(Function(r) r("_SELECT"))))
+                                                     Next
                                                      fs.BtPrint.PerformClick()
                                                      If fs.DialogResult = DialogResult.None Then fs.BtClose.PerformClick()
                                                  End Sub))
@@ -280,10 +285,20 @@ Public Class BillingTests
 
         Assert.Equal("There are no opened claims.", String.Join("|", App.Messages))
         Assert.Equal({False, True}, printEnabled)
+        Assert.Equal({"False True", "False False", "True False"}, marks)
         Assert.NotNull(texts)
         Assert.Contains(texts, Function(t) t.Contains("Pat" & tag & "A"))
-        Assert.Contains(texts, Function(t) t.Contains("Pat" & tag & "B"))
-        Assert.Contains(texts, Function(t) t.Contains("52.75"))
+        Assert.DoesNotContain(texts, Function(t) t.Contains("Pat" & tag & "B"))
+    End Sub
+
+    ''' <summary>A click as the grid gets it from the display: the left button's press and release on this row's box.</summary>
+    Private Shared Sub ClickCheckBox(ByVal grid As DataGrid, ByVal row As Integer)
+        Dim box = grid.GetCellBounds(row, 0)
+        Dim at = New IntPtr((box.Y + box.Height \ 2) << 16 Or (box.X + box.Width \ 2))
+        Dim wndProc = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+        wndProc.Invoke(grid, {Message.Create(grid.Handle, &H201, New IntPtr(1), at)})
+        wndProc.Invoke(grid, {Message.Create(grid.Handle, &H202, IntPtr.Zero, at)})
+        Application.DoEvents()
     End Sub
 
     Private Shared Function PageTexts(ByVal preview As FrPreviewRepSys) As List(Of String)
@@ -400,18 +415,9 @@ Public Class BillingTests
         fr.CmProvider.SelectedIndex = 0
         fr.BtSearch.PerformClick()
         Dim row = CType(fr.GridClaims.DataSource, DataView)(0)
-        ' A click as the grid gets it from the display: the left button's press and release on the first row's box.
-        Dim box = fr.GridClaims.GetCellBounds(0, 0)
-        Dim at = New IntPtr((box.Y + box.Height \ 2) << 16 Or (box.X + box.Width \ 2))
-        Dim wndProc = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim click = Sub()
-                        wndProc.Invoke(fr.GridClaims, {Message.Create(fr.GridClaims.Handle, &H201, New IntPtr(1), at)})
-                        wndProc.Invoke(fr.GridClaims, {Message.Create(fr.GridClaims.Handle, &H202, IntPtr.Zero, at)})
-                        Application.DoEvents()
-                    End Sub
-        click()
+        ClickCheckBox(fr.GridClaims, 0)
         Dim ticked = CBool(row("_SELECT"))
-        click()
+        ClickCheckBox(fr.GridClaims, 0)
         fr.Close()
 
         Assert.True(ticked)
