@@ -100,7 +100,8 @@ Public Class FrPatient
     Me.Cursor = Cursors.Default
     ' Layout is repeated here because the client size is only final once the form is shown.
     AdjustPatientFinderLayout()
-    TxPAN.Focus()
+    ' Mono raises no Enter for this first focus, so the placeholder is cleared as TxPAN_Enter would.
+    If TxPAN.Focus() Then ClearSearchPlaceholder()
   End Sub
 
   ''' <summary>
