@@ -66,6 +66,29 @@ Public Class PatientTests
     End Sub
 
     <Fact>
+    Public Sub PatientFinderSearchesANameTypedAsItOpens()
+        App.OpenMain() : App.ClearAnswers()
+        Dim pan = SetupTests.NewCode("P")
+        App.ClickMenu(Menu.Mn_Patient_List)
+        Dim list = App.OpenForm(Of FrPatient)()
+        list.BtAdd.PerformClick()
+        FillRequired(App.OpenForm(Of FrPatientEdit)(), pan)
+        Save(App.OpenForm(Of FrPatientEdit)())
+        list.Close()
+        App.ClickMenu(Menu.Mn_Patient_List)
+        list = App.OpenForm(Of FrPatient)()
+        Try
+            list.TxPAN.AppendText("Last" & pan)
+            list.BtFind.PerformClick()
+            Application.DoEvents()
+            Assert.Equal("Last" & pan, list.TxPAN.Text)
+            Assert.Equal({CInt(App.Scalar("SELECT ID FROM PATIENT1 WHERE TRIM(PAN)='" & pan & "'"))}, Enumerable.Range(0, list.Grid1.RowCount).Select(Function(r) CInt(list.Grid1(r, 0))))
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PatientSavesItsInsuranceNotesAndRecall()
         App.OpenMain() : App.ClearAnswers()
         Dim pan = SetupTests.NewCode("P")
