@@ -1,6 +1,6 @@
 ''' <summary>
-''' Lists the *.TXT files of the templates folder, previews the selected one and, on OK, opens the
-''' note editor for the patient with that template.
+''' Lists the .TXT files (in any case) of the templates folder, previews the selected one and, on
+''' OK, opens the note editor for the patient with that template.
 ''' </summary>
 Public Class FrSelectTemplate
     Inherits bsFormRf
@@ -289,7 +289,8 @@ Public Class FrSelectTemplate
             If Not IsFolderExist(US.LsPathFileWordTemplates) Then
                 US.LsPathFileWordTemplates = ExePath
             End If
-            asFiles = System.IO.Directory.GetFiles(US.LsPathFileWordTemplates, "*.TXT")
+            ' Any case, as FrNotesTemplateEdit saves "Name.txt": a "*.TXT" pattern takes only its own case here.
+            asFiles = Array.FindAll(System.IO.Directory.GetFiles(US.LsPathFileWordTemplates), Function(s) System.IO.Path.GetExtension(s).ToUpper = ".TXT")
         Catch ex As Exception
             ' Any failure while listing gives an empty list instead of an error.
             asFiles = Nothing
