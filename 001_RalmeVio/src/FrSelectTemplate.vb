@@ -194,12 +194,12 @@ Public Class FrSelectTemplate
     End Sub
 
     Private Function SaveData() As Boolean
-        ' Note.FileName is stored trimmed and upper-cased, and GridInit also compares names in
-        ' upper case, so reselecting a template ignores case.
+        ' Note.FileName is stored trimmed, in the file's own case that FrNoteEdit opens it by; GridInit
+        ' compares names in upper case, so reselecting a template ignores case.
         Note.IdPatient = IdPatient
 
         If Grid1.SelectedRows.Count > 0 Then
-            Note.FileName = CType(Grid1.SelectedRows(0).DataBoundItem, arFiles.drFile).Name.Trim().ToUpper()
+            Note.FileName = CType(Grid1.SelectedRows(0).DataBoundItem, arFiles.drFile).Name.Trim()
 
             Dim frNoteEdit As New FrNoteEdit(Note, IdPatient)
             RF.Run(frNoteEdit)
