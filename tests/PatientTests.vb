@@ -186,4 +186,50 @@ Public Class PatientTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AddNewNoteListsATemplateSavedThroughItsAddButtonAndMakesANoteFromIt()
+        App.OpenMain() : App.ClearAnswers()
+        Dim pan = SetupTests.NewCode("P")
+        Dim folder = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "tpl" & pan)).FullName
+        RalmeVio.Main.US.LsPathFileWordTemplates = folder & "\"
+        App.ClickMenu(Menu.Mn_Patient_List)
+        Dim list = App.OpenForm(Of FrPatient)()
+        Try
+            list.BtAdd.PerformClick()
+            Dim ed = App.OpenForm(Of FrPatientEdit)()
+            FillRequired(ed, pan)
+            Save(ed)
+            Application.DoEvents()
+            list.TxPAN.Text = pan
+            list.BtFind.PerformClick()
+            Application.DoEvents()
+            list.BtEdit.PerformClick()
+            ed = App.OpenForm(Of FrPatientEdit)()
+            SetupTests.ClickButton(ed, "Notes")
+            App.OpenForm(Of FrNotes)().BtAdd.PerformClick()
+            Dim pick = App.OpenForm(Of FrSelectTemplate)()
+            pick.BtAdd.PerformClick()
+            Dim tpl = App.OpenForm(Of FrNotesTemplateEdit)()
+            tpl.TxFileName.Text = "Visit" : tpl.TxNote.Text = "Visit" : tpl.TxPreview.Text = "Seen " & pan
+            tpl.BtSave.PerformClick()
+            Application.DoEvents()
+            Assert.Equal({"Visit.txt"}, pick.Grid1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CType(r.DataBoundItem, arFiles.drFile).Name))
+            pick.Grid1.SelectRow(0)
+            pick.BtSave.PerformClick()
+            Dim note = App.OpenForm(Of FrNoteEdit)()
+            Assert.Equal("Seen " & pan, note.TxPreview.Text.Trim)
+            note.BtSave.PerformClick()
+            Application.DoEvents()
+            Dim id = CInt(App.Scalar("SELECT ID FROM PATIENT1 WHERE TRIM(PAN)='" & pan & "'"))
+            Assert.Equal("Visit", CStr(App.Scalar("SELECT TRIM(CODE) FROM NOTES WHERE IDPATIENT=" & id)))
+            Assert.Empty(App.Messages)
+        Finally
+            For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(o) TypeOf o Is FrNotes OrElse TypeOf o Is FrPatientEdit).ToList()
+                f.Close()
+            Next
+            list.Close()
+            IO.Directory.Delete(folder, True)
+        End Try
+    End Sub
+
 End Class
