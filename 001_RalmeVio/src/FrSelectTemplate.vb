@@ -1,6 +1,6 @@
 ''' <summary>
-''' Lists the *.TXT files of the templates folder, previews the selected one and, on OK, opens the
-''' note editor for the patient with that template.
+''' Lists the .TXT files (in any case) of the templates folder, previews the selected one and, on
+''' OK, opens the note editor for the patient with that template.
 ''' </summary>
 Public Class FrSelectTemplate
     Inherits bsFormRf
@@ -194,12 +194,12 @@ Public Class FrSelectTemplate
     End Sub
 
     Private Function SaveData() As Boolean
-        ' Note.FileName is stored trimmed and upper-cased, and GridInit also compares names in
-        ' upper case, so reselecting a template ignores case.
+        ' Note.FileName is stored trimmed, in the file's own case that FrNoteEdit opens it by; GridInit
+        ' compares names in upper case, so reselecting a template ignores case.
         Note.IdPatient = IdPatient
 
         If Grid1.SelectedRows.Count > 0 Then
-            Note.FileName = CType(Grid1.SelectedRows(0).DataBoundItem, arFiles.drFile).Name.Trim().ToUpper()
+            Note.FileName = CType(Grid1.SelectedRows(0).DataBoundItem, arFiles.drFile).Name.Trim()
 
             Dim frNoteEdit As New FrNoteEdit(Note, IdPatient)
             RF.Run(frNoteEdit)
@@ -289,7 +289,8 @@ Public Class FrSelectTemplate
             If Not IsFolderExist(US.LsPathFileWordTemplates) Then
                 US.LsPathFileWordTemplates = ExePath
             End If
-            asFiles = System.IO.Directory.GetFiles(US.LsPathFileWordTemplates, "*.TXT")
+            ' Any case, as FrNotesTemplateEdit saves "Name.txt": a "*.TXT" pattern takes only its own case here.
+            asFiles = Array.FindAll(System.IO.Directory.GetFiles(US.LsPathFileWordTemplates), Function(s) System.IO.Path.GetExtension(s).ToUpper = ".TXT")
         Catch ex As Exception
             ' Any failure while listing gives an empty list instead of an error.
             asFiles = Nothing
