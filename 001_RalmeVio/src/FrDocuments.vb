@@ -270,9 +270,8 @@ Public Class FrDocuments
             ' fallback is kept in the settings object.
             If Not Main.IsFolderExist(Main.US.LsPathFileWordTemplates) Then Main.US.LsPathFileWordTemplates = Main.ExePath
             TxTemplatesPath.Text = Main.US.LsPathFileWordTemplates
-            ' "*.DOC" is matched case-insensitively, and a three-letter extension pattern also
-            ' returns longer extensions, so "Letter.docx" is listed too.
-            Files = System.IO.Directory.GetFiles(TxTemplatesPath.Text, "*.DOC")
+            ' Files whose extension is .DOC or .DOCX in any case are listed, so "Letter.docx" is too.
+            Files = Array.FindAll(System.IO.Directory.GetFiles(TxTemplatesPath.Text), Function(f) {".DOC", ".DOCX"}.Contains(System.IO.Path.GetExtension(f).ToUpper))
         Catch ex As Exception
             ' Any listing failure leaves an empty table rather than an error, so the grid still
             ' binds. The function returns True on every path.
