@@ -183,9 +183,11 @@ Public Class ReportFormsTests
     Public Sub DocumentCreatorReopenedAfterATemplatesEditListsItsTemplates()
         App.OpenMain() : App.ClearAnswers()
         Dim dir = TestEnv.NewFolder("tpl")
-        File.WriteAllText(Path.Combine(dir, "Letter.DOC"), "")
+        For Each name In {"Letter.DOC", "referral.doc", "notes.txt"}
+            File.WriteAllText(Path.Combine(dir, name), "")
+        Next
         RalmeVio.Main.US.LsPathFileWordTemplates = dir & "\"
-        ' Edit on the folder's template (given to explorer.exe), then Close; Document Creator opened again.
+        ' Edit on the folder's first template (given to explorer.exe), then Close; Document Creator opened again.
         Dim edited As String() = Nothing
         App.OnForm(Function(f)
                        Dim docs = TryCast(f, FrDocuments)
@@ -199,16 +201,16 @@ Public Class ReportFormsTests
                    End Function)
         App.ClickMenu(Menu.Mn_TemplateDocument)
         Assert.Equal({Path.Combine(dir, "Letter.DOC")}, edited)
-        Dim listed = -1
+        Dim listed As String() = Nothing
         App.OnForm(Function(f)
                        Dim docs = TryCast(f, FrDocuments)
                        If docs Is Nothing Then Return False
-                       listed = DirectCast(docs.GrTemplates.DataSource, DataView).Count
+                       listed = DirectCast(docs.GrTemplates.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CStr(r("NAME"))).ToArray
                        docs.BtClose.PerformClick()
                        Return True
                    End Function)
         App.ClickMenu(Menu.Mn_TemplateDocument)
-        Assert.Equal(1, listed)
+        Assert.Equal({"Letter", "referral"}, listed)
         Assert.Empty(App.Messages)
     End Sub
 End Class
