@@ -193,12 +193,7 @@ Public Class BillingTests
                        fu.BeginInvoke(New Action(Sub() fu.BtSave.PerformClick()))
                        Return True
                    End Function)
-        App.OnForm(Function(f)
-                       If TypeOf f IsNot FrPreviewRepSys OrElse Not f.Enabled Then Return False
-                       texts = PageTexts(CType(f, FrPreviewRepSys))
-                       f.Close()
-                       Return True
-                   End Function)
+        OnPreview(Sub(t) texts = t)
         App.ClickMenu(Menu.Mn_Statements)
 
         Assert.Equal("", String.Join("|", App.Messages))
@@ -275,12 +270,7 @@ Public Class BillingTests
                        fa.BeginInvoke(New Action(Sub() fa.BtOk.PerformClick()))
                        Return True
                    End Function)
-        App.OnForm(Function(f)
-                       If TypeOf f IsNot FrPreviewRepSys OrElse Not f.Enabled Then Return False
-                       texts = PageTexts(CType(f, FrPreviewRepSys))
-                       f.Close()
-                       Return True
-                   End Function)
+        OnPreview(Sub(t) texts = t)
         App.ClickMenu(Menu.Mn_Statements)
 
         Assert.Equal("There are no opened claims.", String.Join("|", App.Messages))
@@ -299,6 +289,16 @@ Public Class BillingTests
         wndProc.Invoke(grid, {Message.Create(grid.Handle, &H201, New IntPtr(1), at)})
         wndProc.Invoke(grid, {Message.Create(grid.Handle, &H202, IntPtr.Zero, at)})
         Application.DoEvents()
+    End Sub
+
+    ''' <summary>Hands the texts of the print preview's pages to read when it shows, and closes it.</summary>
+    Private Shared Sub OnPreview(ByVal read As Action(Of List(Of String)))
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrPreviewRepSys OrElse Not f.Enabled Then Return False
+                       read(PageTexts(CType(f, FrPreviewRepSys)))
+                       f.Close()
+                       Return True
+                   End Function)
     End Sub
 
     Private Shared Function PageTexts(ByVal preview As FrPreviewRepSys) As List(Of String)

@@ -11,20 +11,12 @@ Public Class HelpTests
         App.OpenMain()
         App.ClearAnswers()
         Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
-        App.OnForm(Function(f)
-                       Dim fr = TryCast(f, FrOnboarding)
-                       If fr Is Nothing Then Return False
-                       Dim box = Function(name As String) CType(GetType(FrOnboarding).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fr), Control)
-                       box("TxPracticeName").Text = "Practice " & tag
-                       box("TxPracticeState").Text = "IL"
-                       box("TxFacilityName").Text = "Clinic " & tag
-                       box("TxProvFirst").Text = "Ann" : box("TxProvLast").Text = "Wiz" & tag : box("TxProvNPI").Text = "1234567893"
-                       For i = 1 To 5 ' company, facility, provider, procedure codes, finish
-                           CType(box("BtNext"), Button).PerformClick()
-                       Next
-                       Return True
-                   End Function)
-        App.ClickMenu(Menu.Mn_SetupWizard)
+        RunSetupWizard(Sub(box)
+                           box("TxPracticeName").Text = "Practice " & tag
+                           box("TxPracticeState").Text = "IL"
+                           box("TxFacilityName").Text = "Clinic " & tag
+                           box("TxProvFirst").Text = "Ann" : box("TxProvLast").Text = "Wiz" & tag : box("TxProvNPI").Text = "1234567893"
+                       End Sub)
 
         Assert.Empty(App.Messages)
         Assert.Equal("Practice " & tag, CStr(App.Scalar("SELECT TRIM(NAME) FROM SYSINFO")))
@@ -41,24 +33,16 @@ Public Class HelpTests
         App.ClearAnswers()
         RalmeVio.Main.DM.LoadalProcCode() ' the claim window's pick list, as FrMain loads it at start
         Dim codes As New List(Of String)
-        App.OnForm(Function(f)
-                       Dim fr = TryCast(f, FrOnboarding)
-                       If fr Is Nothing Then Return False
-                       Dim box = Function(name As String) GetType(FrOnboarding).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fr)
-                       Dim list = CType(box("ClProcCodes"), CheckedListBox)
-                       For i = 0 To list.Items.Count - 1 ' three codes not on file yet
-                           Dim code = list.Items(i).ToString().Split(" "c)(0)
-                           If codes.Count < 3 AndAlso CLng(App.Scalar("SELECT COUNT(*) FROM PROCCODE WHERE CODE='" & code & "'")) = 0 Then
-                               list.SetItemChecked(i, True)
-                               codes.Add(code)
-                           End If
-                       Next
-                       For i = 1 To 5 ' company, facility, provider, procedure codes, finish
-                           CType(box("BtNext"), Button).PerformClick()
-                       Next
-                       Return True
-                   End Function)
-        App.ClickMenu(Menu.Mn_SetupWizard)
+        RunSetupWizard(Sub(box)
+                           Dim list = CType(box("ClProcCodes"), CheckedListBox)
+                           For i = 0 To list.Items.Count - 1 ' three codes not on file yet
+                               Dim code = list.Items(i).ToString().Split(" "c)(0)
+                               If codes.Count < 3 AndAlso CLng(App.Scalar("SELECT COUNT(*) FROM PROCCODE WHERE CODE='" & code & "'")) = 0 Then
+                                   list.SetItemChecked(i, True)
+                                   codes.Add(code)
+                               End If
+                           Next
+                       End Sub)
         Dim idPatient = BillingTests.AddRow("PATIENT1", "LASTNAME", "Wiz", "FIRSTNAME", "Pat", "PAN", "W" & codes(0))
         BillingTests.AddRow("PATIENT2", "ID", idPatient, "DOB", New Date(1970, 1, 2), "SEX", "F")
 
@@ -76,6 +60,21 @@ Public Class HelpTests
         End Try
         Assert.Equal(3, codes.Count)
         Assert.Empty(App.Messages)
+    End Sub
+
+    ''' <summary>Opens the setup wizard from its menu, lets fill set its controls (found by name), and clicks Next through its five steps.</summary>
+    Private Shared Sub RunSetupWizard(ByVal fill As Action(Of Func(Of String, Control)))
+        App.OnForm(Function(f)
+                       Dim fr = TryCast(f, FrOnboarding)
+                       If fr Is Nothing Then Return False
+                       Dim box = Function(name As String) CType(GetType(FrOnboarding).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fr), Control)
+                       fill(box)
+                       For i = 1 To 5 ' company, facility, provider, procedure codes, finish
+                           CType(box("BtNext"), Button).PerformClick()
+                       Next
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_SetupWizard)
     End Sub
 
     ''' <summary>Online Support and Online Manual start the browser (IExplore.exe, as the code names it) with their page.</summary>
