@@ -255,4 +255,23 @@ Public Class PatientTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PatientSexListRowsFitTheirTextAndAPickClearsTheMandatoryColor()
+        App.OpenMain() : App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_Patient_List)
+        Dim list = App.OpenForm(Of FrPatient)()
+        Try
+            list.BtAdd.PerformClick()
+            Dim ed = App.OpenForm(Of FrPatientEdit)()
+            Assert.True(ed.CmSex.ItemHeight >= TextRenderer.MeasureText("F", ed.CmSex.Font).Height)
+            FillRequired(ed, SetupTests.NewCode("P"))
+            Assert.NotEqual(RalmeVio.Main.ColorMandatoriField, ed.CmSex.BackColor)
+            ed.CmSex.SelectedIndex = 2
+            Assert.Equal(RalmeVio.Main.ColorMandatoriField, ed.CmSex.BackColor)
+            ed.Close()
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
 End Class

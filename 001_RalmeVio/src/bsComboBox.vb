@@ -50,10 +50,29 @@ Public Class bsComboBox
     End Sub
 
     ''' <summary>
-    ''' Picking an item or typing changes the text, so the mark follows it.
+    ''' Picking an item or typing changes the text, so the mark follows it. Mono raises no
+    ''' TextChanged for a pick in a DropDownList, hence SelectedIndexChanged too.
     ''' </summary>
     Protected Overrides Sub OnTextChanged(e As EventArgs)
         MyBase.OnTextChanged(e)
         If IsMandatory Or IsGreenEmptyAlways Then RefreshBackColor()
     End Sub
+
+    Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
+        MyBase.OnSelectedIndexChanged(e)
+        If IsMandatory Or IsGreenEmptyAlways Then RefreshBackColor()
+    End Sub
+
+    ''' <summary>
+    ''' Like Windows, a list drawn normally keeps the row height of its font; Mono would keep the
+    ''' designer's smaller value and draw no text in the rows.
+    ''' </summary>
+    Public Shadows Property ItemHeight() As Integer
+        Get
+            Return MyBase.ItemHeight
+        End Get
+        Set(value As Integer)
+            If DrawMode <> DrawMode.Normal Then MyBase.ItemHeight = value
+        End Set
+    End Property
 End Class
