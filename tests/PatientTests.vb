@@ -255,4 +255,25 @@ Public Class PatientTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PatientFinderDrawsItsListAtOnceAfterASave()
+        App.OpenMain() : App.ClearAnswers()
+        App.ClickMenu(Menu.Mn_Patient_List)
+        Dim list = App.OpenForm(Of FrPatient)()
+        Try
+            list.BtAdd.PerformClick()
+            FillRequired(App.OpenForm(Of FrPatientEdit)(), SetupTests.NewCode("P"))
+            Save(App.OpenForm(Of FrPatientEdit)())
+            Application.DoEvents()
+            Dim g = list.Grid1
+            Assert.Equal(RalmeVio.Main.IdAddedPatient, CInt(g(g.CurrentRowIndex, 0)))
+            ' A grid drawn blank shows its back colour and border alone; headers and rows draw their text.
+            Dim bmp As New Drawing.Bitmap(g.Width, g.Height)
+            g.DrawToBitmap(bmp, g.ClientRectangle)
+            Assert.True(Enumerable.Range(0, g.Width * g.Height).Select(Function(i) bmp.GetPixel(i Mod g.Width, i \ g.Width)).Distinct().Count() > 2)
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
 End Class

@@ -1340,6 +1340,8 @@ Public Class FrPatient
     Grid1.DataSource = Nothing
     LoadData()
 
+    ' Unbound again: Mono paints nothing when GridInit binds the view LoadData bound.
+    Grid1.DataSource = Nothing
     Grid1.Clear()
     ' Columns are rebuilt after reloading. The saved widths are applied last so they win over
     ' ResizeColumns.
