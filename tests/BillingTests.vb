@@ -281,6 +281,54 @@ Public Class BillingTests
         Assert.DoesNotContain(texts, Function(t) t.Contains("Pat" & tag & "B"))
     End Sub
 
+    <Fact>
+    Public Sub StatementsAddCheckAllDrawsEveryBoxTickedThenEmpty()
+        OpenMainOnLetter()
+        App.Scalar("UPDATE CLAIMS SET BALANCE=0")
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idMed = AddClearinghouse("CA" & tag, "")
+        For Each s In {"A", "B", "C"}
+            AddClaim(idMed, tag & s, "99213", 20D)
+        Next
+        ' Each row's box as the screen shows it: X where it has dark (ticked) pixels.
+        Dim drawn As New List(Of String)
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrStatementsAdd Then Return False
+                       Dim fa = CType(f, FrStatementsAdd)
+                       Dim look = Sub()
+                                      For i = 1 To 5 : Application.DoEvents() : Threading.Thread.Sleep(50) : Next
+                                      Dim box = fa.Grid1.RectangleToScreen(fa.Grid1.GetCellBounds(0, 0))
+                                      Using bmp As New Drawing.Bitmap(box.Width, box.Height * 3), g = Drawing.Graphics.FromImage(bmp)
+                                          g.CopyFromScreen(box.Location, Drawing.Point.Empty, bmp.Size)
+                                          drawn.Add(String.Concat(Enumerable.Range(0, 3).Select(Function(r) If(Enumerable.Range(0, box.Width * box.Height).Any(Function(k) bmp.GetPixel(k Mod box.Width, r * box.Height + k \ box.Width).GetBrightness() < 0.3), "X", "_"))))
+                                      End Using
+                                  End Sub
+                       fa.BeginInvoke(New Action(Sub()
+                                                     ' As a click does, the button takes the focus from the grid.
+                                                     fa.BtCheckAll.Focus()
+                                                     look()
+                                                     fa.BtCheckAll.PerformClick()
+                                                     look()
+                                                     fa.BtCheckAll.PerformClick()
+                                                     look()
+                                                     fa.BtCancel.PerformClick()
+                                                 End Sub))
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrStatements Then Return False
+                       Dim fs = CType(f, FrStatements)
+                       fs.BeginInvoke(New Action(Sub()
+                                                     fs.BtAdd.PerformClick()
+                                                     fs.BtClose.PerformClick()
+                                                 End Sub))
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Statements)
+
+        Assert.Equal({"___", "XXX", "___"}, drawn)
+    End Sub
+
     ''' <summary>A click as the grid gets it from the display: the left button's press and release on this row's box.</summary>
     Private Shared Sub ClickCheckBox(ByVal grid As DataGrid, ByVal row As Integer)
         Dim box = grid.GetCellBounds(row, 0)

@@ -205,6 +205,8 @@ Public Class bsDataGrid : Inherits DataGrid
                 Me.IsLastCheckAsSelectAll = True
             End If
         End With
+        ' Mono's DataGrid redraws a changed row only while its list manager edits one.
+        Me.Invalidate()
     End Sub
 
     ''' <summary>
