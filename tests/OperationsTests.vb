@@ -219,7 +219,7 @@ Public Class OperationsTests
         fr.RbDay.Checked = True
         fr.TxDate.Value = Today
         fr.BtOk.PerformClick()
-        Assert.Contains("Tasks List", PrintPreview(text))
+        Assert.Contains("Tasks List", ReportTests.PrintPreview(text))
     End Sub
 
     Private Shared Function ChoosePrinter(ByVal setup As FrReportsSetup) As Boolean
@@ -228,36 +228,6 @@ Public Class OperationsTests
         setup.CmPaper.SelectRow("US Letter")
         setup.BtClose.PerformClick()
         Return True
-    End Function
-
-    ''' <summary>Prints the open report preview (its Print button, OK in the print dialog) to the PDF printer and returns the text of the new PDF that holds the given text.</summary>
-    Private Shared Function PrintPreview(ByVal match As String) As String
-        Dim preview = App.OpenForm(Of FrPreviewRepSys)()
-        Assert.NotNull(preview)
-        Dim folder = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
-        IO.Directory.CreateDirectory(folder)
-        Dim before = IO.Directory.GetFiles(folder).ToList()
-        App.OnForm(Function(f)
-                       Dim ok = TryCast(f.AcceptButton, IButtonControl)
-                       If ok Is Nothing Then Return False
-                       ok.PerformClick()
-                       Return True
-                   End Function)
-        preview.BtPrint.PerformClick()
-        preview.Close()
-        For i = 1 To 100
-            Threading.Thread.Sleep(200)
-            For Each pdf In IO.Directory.GetFiles(folder, "*.pdf").Except(before)
-                before.Add(pdf)
-                Threading.Thread.Sleep(300)
-                Dim txt = pdf & ".txt"
-                Process.Start("pdftotext", "-layout """ & pdf & """ """ & txt & """").WaitForExit()
-                Dim pdfText = If(IO.File.Exists(txt), IO.File.ReadAllText(txt), "")
-                IO.File.Delete(txt)
-                If pdfText.Contains(match) Then IO.File.Delete(pdf) : Return pdfText
-            Next
-        Next
-        Throw New Xunit.Sdk.XunitException("no PDF printed with " & match & ": " & String.Join("|", App.Messages))
     End Function
 
 End Class

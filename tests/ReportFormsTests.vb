@@ -168,7 +168,8 @@ Public Class ReportFormsTests
                        save.BtPrint.PerformClick()
                        Return True
                    End Function)
-        Dim pdfs = Directory.GetFiles(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")).ToList()
+        Directory.CreateDirectory(ReportTests.PdfFolder)
+        Dim pdfs = Directory.GetFiles(ReportTests.PdfFolder).ToList()
         App.ClickMenu(Menu.Mn_TemplateDocument)
 
         Dim text = File.ReadAllText(doc)

@@ -5,7 +5,7 @@ Imports Xunit
 ''' <summary>Jobs F: the Reports menu's reports, printed (RepSys to the CUPS PDF printer) or shown (Telerik stand-in viewer).</summary>
 Public Class ReportTests
 
-    Private Shared ReadOnly PdfFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
+    Friend Shared ReadOnly PdfFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
 
     ''' <summary>Prints the open RepSys preview (its Print button, OK in the print dialog) and returns the PDF's text (pdftotext's -layout, or -bbox: its words with their boxes).</summary>
     Friend Shared Function PrintPreview(Optional ByVal mark As String = Nothing, Optional ByVal pdftotext As String = "-layout") As String
