@@ -39,10 +39,22 @@ Public Class PatientTests
             list.BtAdd.PerformClick()
             Dim ed = App.OpenForm(Of FrPatientEdit)()
             FillRequired(ed, pan)
+            ' The Sex list's rows fit their text, and a pick sets the mandatory colour.
+            Assert.True(ed.CmSex.ItemHeight >= TextRenderer.MeasureText("F", ed.CmSex.Font).Height)
+            Assert.NotEqual(RalmeVio.Main.ColorMandatoriField, ed.CmSex.BackColor)
+            ed.CmSex.SelectedIndex = 2
+            Assert.Equal(RalmeVio.Main.ColorMandatoriField, ed.CmSex.BackColor)
+            ed.CmSex.SelectedIndex = 1
             Save(ed)
             Application.DoEvents()
             Assert.Empty(App.Messages)
             Dim id = CInt(App.Scalar("SELECT ID FROM PATIENT1 WHERE TRIM(PAN)='" & pan & "'"))
+            ' The list is drawn at once, the saved patient current: a grid drawn blank shows its back colour and border alone.
+            Dim g = list.Grid1
+            Assert.Equal(id, CInt(g(g.CurrentRowIndex, 0)))
+            Dim bmp As New Drawing.Bitmap(g.Width, g.Height)
+            g.DrawToBitmap(bmp, g.ClientRectangle)
+            Assert.True(Enumerable.Range(0, g.Width * g.Height).Select(Function(i) bmp.GetPixel(i Mod g.Width, i \ g.Width)).Distinct().Count() > 2)
             Assert.Equal("M", CStr(App.Scalar("SELECT SEX FROM PATIENT2 WHERE ID=" & id)))
 
             list.TxPAN.Text = pan
@@ -252,46 +264,6 @@ Public Class PatientTests
             Next
             list.Close()
             IO.Directory.Delete(folder, True)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub PatientSexListRowsFitTheirTextAndAPickClearsTheMandatoryColor()
-        App.OpenMain() : App.ClearAnswers()
-        App.ClickMenu(Menu.Mn_Patient_List)
-        Dim list = App.OpenForm(Of FrPatient)()
-        Try
-            list.BtAdd.PerformClick()
-            Dim ed = App.OpenForm(Of FrPatientEdit)()
-            Assert.True(ed.CmSex.ItemHeight >= TextRenderer.MeasureText("F", ed.CmSex.Font).Height)
-            FillRequired(ed, SetupTests.NewCode("P"))
-            Assert.NotEqual(RalmeVio.Main.ColorMandatoriField, ed.CmSex.BackColor)
-            ed.CmSex.SelectedIndex = 2
-            Assert.Equal(RalmeVio.Main.ColorMandatoriField, ed.CmSex.BackColor)
-            ed.Close()
-        Finally
-            list.Close()
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub PatientFinderDrawsItsListAtOnceAfterASave()
-        App.OpenMain() : App.ClearAnswers()
-        App.ClickMenu(Menu.Mn_Patient_List)
-        Dim list = App.OpenForm(Of FrPatient)()
-        Try
-            list.BtAdd.PerformClick()
-            FillRequired(App.OpenForm(Of FrPatientEdit)(), SetupTests.NewCode("P"))
-            Save(App.OpenForm(Of FrPatientEdit)())
-            Application.DoEvents()
-            Dim g = list.Grid1
-            Assert.Equal(RalmeVio.Main.IdAddedPatient, CInt(g(g.CurrentRowIndex, 0)))
-            ' A grid drawn blank shows its back colour and border alone; headers and rows draw their text.
-            Dim bmp As New Drawing.Bitmap(g.Width, g.Height)
-            g.DrawToBitmap(bmp, g.ClientRectangle)
-            Assert.True(Enumerable.Range(0, g.Width * g.Height).Select(Function(i) bmp.GetPixel(i Mod g.Width, i \ g.Width)).Distinct().Count() > 2)
-        Finally
-            list.Close()
         End Try
     End Sub
 
