@@ -302,6 +302,7 @@ Public Class arPatGroups
       _Code = Old_Code
       _Name = Old_Name
       _FullName = Old_FullName
+      IsEditing = False
     End Sub
 
     Public Sub EndEdit() Implements System.ComponentModel.IEditableObject.EndEdit
@@ -603,6 +604,7 @@ Public Class arPatients
         Items(Count).RecallNote = ""
       End If
       If InsDetPriRow Is Nothing Then
+        Items(Count).InsuranceIdPri = ""
         Items(Count).GroupPri = ""
       Else
         Items(Count).InsuranceIdPri = CType(InsDetPriRow.Item("IDNO"), String)
@@ -869,6 +871,7 @@ Public Class arPatients
       _FullName = Old_FullName
       _PAN = Old_PAN
       _Amount = Old_Amount
+      IsEditing = False
     End Sub
     Public Sub EndEdit() Implements System.ComponentModel.IEditableObject.EndEdit
       IsEditing = False
