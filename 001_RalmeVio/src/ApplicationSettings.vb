@@ -17,7 +17,7 @@ Class ApplicationSettings : Inherits System.Collections.DictionaryBase
             Return False
         End If
         Try
-            Dim readerFile As New System.IO.StreamReader(File)
+            Using readerFile As New System.IO.StreamReader(File)
             Dim cLine As String
             Do
                 cLine = readerFile.ReadLine
@@ -38,6 +38,7 @@ Class ApplicationSettings : Inherits System.Collections.DictionaryBase
                 End If
             Loop Until cLine Is Nothing
             readerFile.Close()
+            End Using
             bKeyChanged = True
         Catch ex As Exception
             bKeyChanged = False
