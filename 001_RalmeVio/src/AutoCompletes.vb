@@ -66,6 +66,7 @@ Public Class AutoCompletes
 		If AutoComplete.Id <> 0 Then
 			DM.Execute("delete from AUTOCOMPL where ID=" + AutoComplete.Id.ToString)
 		End If
+		Return True
 	End Function
 
 	Public Function SaveAutoComplete(AutoComplete As arAutoCompletes.drAutoComplete) As Boolean
