@@ -94,13 +94,13 @@ Partial Public Class UB04
                 ' tertiary and the IDINSURDET case.
                 oInsuredInfo_SBR.nPayerResponsibility = PayerResponsibility.Primary_SBR_P
                 oInsuredInfo_SBR.nInsuranceReasonCode = 0
-                If Not (rowInsur1 Is Nothing) Then
+                If Not (currRowInsInfo Is Nothing) Then
                     ' The employer name is filled only on this path. The secondary SBR never gets
                     ' it.
-                    oInsuredInfo_SBR.sName = rowInsur1("EMPLOYER").ToString.Trim
-                    MyParent.LoadDataRelationSection_SBR(oInsuredInfo_SBR, rowInsur1, Insur_rowInsurance)
-                    If CInt(rowInsur1.Item("IDRSNCODE")) > 0 Then
-                        oInsuredInfo_SBR.nInsuranceReasonCode = rowInsur1.Item("IDRSNCODE")
+                    oInsuredInfo_SBR.sName = currRowInsInfo("EMPLOYER").ToString.Trim
+                    MyParent.LoadDataRelationSection_SBR(oInsuredInfo_SBR, currRowInsInfo, Insur_rowInsurance)
+                    If CInt(currRowInsInfo.Item("IDRSNCODE")) > 0 Then
+                        oInsuredInfo_SBR.nInsuranceReasonCode = currRowInsInfo.Item("IDRSNCODE")
                     Else
                         oInsuredInfo_SBR.nInsuranceReasonCode = 0
                     End If
