@@ -116,6 +116,7 @@ Public Class Checks
 			End If
 			DM.Execute("delete from CHECKSPM where ID=" + Check.Id.ToString)
 			DM.Execute("delete from CHECKS where ID=" + Check.Id.ToString)
+			Return True
 		End If
 	End Function
 
@@ -128,6 +129,7 @@ Public Class Checks
 			Dim IdCheck As Integer = CInt(dv(n)("ID"))
 			CalcBalance(IdCheck)
 		Next
+		Return True
 	End Function
 
 	Public Sub CalcBalance(IdCheck As Integer)
