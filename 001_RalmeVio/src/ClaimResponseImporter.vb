@@ -642,7 +642,9 @@ Public Class ClaimResponseImporter
             SqlText(fileHash) & "', NOW(), " & _
             If(idClaim > 0, "1", "0") & ", 0)"
 
-        Main.DM.Execute(sql)
+        If Not Main.DM.Execute(sql) Then
+            Throw New Exception("Could not insert claim response event")
+        End If
     End Sub
 
     Private Shared Sub InsertImportRecord(ByVal fileName As String, ByVal fileHash As String, ByVal parsed As Integer, ByVal rejected As Integer, ByVal unmatched As Integer)
