@@ -30,6 +30,7 @@ Public Class ClaimsSerialNumbers
         Dim command As MySql.Data.MySqlClient.MySqlCommand = Nothing
         Dim commandInsert As MySql.Data.MySqlClient.MySqlCommand = Nothing
         Dim reader As MySql.Data.MySqlClient.MySqlDataReader = Nothing
+        Dim lRowRead As Boolean = False
 
         cTableInitialized = cTable
         Dim rnd As Random = New Random()
@@ -41,6 +42,7 @@ Public Class ClaimsSerialNumbers
             If reader.Read() Then
                 nOldPKValue = reader.GetInt32(0)
                 nOldGUIDValue = reader.GetInt32(1)
+                lRowRead = True
                 reader.Close()
                 reader = Nothing
                 command.Dispose()
@@ -58,6 +60,13 @@ Public Class ClaimsSerialNumbers
             End If
         Catch ex As Exception
             Main.ms(ex.Message, "R1")
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            reader = Nothing
+            If command IsNot Nothing Then command.Dispose()
+            command = Nothing
+            If commandInsert IsNot Nothing Then commandInsert.Dispose()
+            commandInsert = Nothing
         End Try
 
         ' Update the last PK used
@@ -68,15 +77,21 @@ Public Class ClaimsSerialNumbers
             Else
                 commandInsert = New MySql.Data.MySqlClient.MySqlCommand("update " + cTable + " set P_KEY=" + (nOldPKValue + 1).ToString() + ", GUID=" + MyGuid.ToString() + " where P_KEY=" + nOldPKValue.ToString() + " and GUID=" + nOldGUIDValue.ToString, DM.GetConnection)
             End If
-            commandInsert.ExecuteNonQuery()
+            ' An update that matches nothing lost the key to another station; the key is read again.
+            If commandInsert.ExecuteNonQuery() = 0 AndAlso lRowRead Then
+                Return _reservePKeys(cTable)
+            End If
             commandInsert.Dispose()
             commandInsert = Nothing
-            DM.CloseConnection()
 
         Catch ex As Exception
             Main.ms(ex.Message)
             ' Only a failed update returns -1. A failed read is shown and the update still runs.
             Return -1
+        Finally
+            If commandInsert IsNot Nothing Then commandInsert.Dispose()
+            commandInsert = Nothing
+            DM.CloseConnection()
         End Try
 
         Return nOldPKValue
