@@ -154,7 +154,13 @@ Public Class ClearinghouseSftpClient
                     End If
 
                     Using target = File.Open(localFilePath, FileMode.CreateNew, FileAccess.Write, FileShare.None)
-                        sftp.DownloadFile(item.FullName, target)
+                        Try
+                            sftp.DownloadFile(item.FullName, target)
+                        Catch
+                            target.Close()
+                            File.Delete(localFilePath)
+                            Throw
+                        End Try
                     End Using
 
                     downloadedFiles.Add(localFilePath)
