@@ -338,7 +338,7 @@ Public Class spCmbTrnsCodes : Inherits bsCombo
         For I = 0 To C.Count - 1
             R = DT.NewRow
             R("ID") = C(I).Id
-            R("ORDER") = I.ToString("05")
+            R("ORDER") = I.ToString("D5")
             R("NAME") = C(I).Name
             R("CODE") = C(I).Code
             DT.Rows.Add(R)
@@ -416,7 +416,7 @@ Public Class spCmbTrnsReCodes : Inherits bsCombo
         For I = 0 To C.Count - 1
             R = DT.NewRow
             R("ID") = C(I).Id
-            R("ORDER") = I.ToString("05")
+            R("ORDER") = I.ToString("D5")
             R("NAME") = C(I).Name
             R("CODE") = C(I).Code
             DT.Rows.Add(R)
