@@ -88,6 +88,17 @@ Public Class ConvertCSV
 				End Try
 				If sChar = "" Then
 					IsDelimiterFull = False
+					If Not sValue = "" Then
+						If dtInsurs.Columns.Count - 1 < nCol Then
+							dtInsurs.Columns.Add("C" & nCol.ToString)
+						End If
+						If dtInsurs.Rows.Count - 1 < nRow Then
+							Dim drr As DataRow = dtInsurs.NewRow
+							dtInsurs.Rows.Add(drr)
+						End If
+						dtInsurs.Rows(nRow).Item(nCol) = sValue
+						sValue = ""
+					End If
 				Else
 					Dim lAsc As Integer = Asc(sChar)
 					Select Case lAsc
@@ -117,7 +128,7 @@ Public Class ConvertCSV
 								sValue = ""
 							End If
 							sValue = ""
-							nRow += 1
+							If dtInsurs.Rows.Count - 1 >= nRow Then nRow += 1
 							nCol = 0
 							' A line end always closes quoting, so a quoted value cannot run over
 							' several lines.
@@ -225,6 +236,7 @@ Public Class ConvertCSV
 			nRow = 0
 			sChar = ""
 			sValue = ""
+			Try
 			Do While IsDelimiterFull
 				Try
 					sChar = bReader.ReadChar()
@@ -234,6 +246,17 @@ Public Class ConvertCSV
 				End Try
 				If sChar = "" Then
 					IsDelimiterFull = False
+					If Not sValue = "" Then
+						If dtPatients.Columns.Count - 1 < nCol Then
+							dtPatients.Columns.Add("C" & nCol.ToString)
+						End If
+						If dtPatients.Rows.Count - 1 < nRow Then
+							Dim drr As DataRow = dtPatients.NewRow
+							dtPatients.Rows.Add(drr)
+						End If
+						dtPatients.Rows(nRow).Item(nCol) = sValue
+						sValue = ""
+					End If
 				Else
 					Dim lAsc As Integer = Asc(sChar)
 					Select Case lAsc
@@ -278,7 +301,7 @@ Public Class ConvertCSV
 								sValue = ""
 							End If
 							sValue = ""
-							nRow += 1
+							If dtPatients.Rows.Count - 1 >= nRow Then nRow += 1
 							nCol = 0
 							IsQuotes = False
 						Case 44	'Zapatka
@@ -344,11 +367,13 @@ Public Class ConvertCSV
 					End Select
 				End If
 			Loop
+			Finally
 			bReader.Close()
 			stram.Close()
 			bReader = Nothing
 			stram.Dispose()
 			stram = Nothing
+			End Try
 
 			' nCount is the last row index. Row 0 is the header, so patients are rows 1 to nCount.
 			nCount = dtPatients.Rows.Count - 1
@@ -601,7 +626,7 @@ Public Class ConvertCSV
 	''' </summary>
 	Public Function SavePatient(ByVal Pat As arPatients.drPatient) As Boolean
 		Dim dvPat As DataView = DM.GetData("select * from PATIENT1 where trim(upper(PAN))='" & MySql.Data.MySqlClient.MySqlHelper.EscapeString(Pat.PAN.Trim.ToUpper) & "'")
-		If dvPat.Count > 0 Then
+		If dvPat.Count > 0 AndAlso Pat.PAN.Trim <> "" Then
 			Pat.Id = dvPat.Item(0).Item("ID")
 			IsPatientNew = False
 			Return True
@@ -873,6 +898,7 @@ Public Class ConvertCSV
 		If dvPriorAut.Count > 0 Then
 			nId = dvPriorAut.Item(0).Item("ID")
 		Else
+			nId = CInt(PK.GetNewId())
 			Dim sSQL As String = "insert into PRIORAUT " &
 			  "(ID, IDPATIENT, CODE,MAXVISITS, MAXDATE, VISITED, ISDISABLED , DESCRP) " &
 			  "values (?,?,?,?,?,?,?,?)"
@@ -988,6 +1014,7 @@ Public Class ConvertCSV
 		If dvDiag.Count > 0 Then
 			nId = dvDiag.Item(0).Item("ID")
 		Else
+			nId = CInt(PK.GetNewId())
 			Dim sSQL As String = "insert into DIAGNOS " &
 			  "(ID, CODE, INFORMAL,NAME,CSTATUS, SCUT, ISINACTIVE) " &
 			  "values (?,?,?,?,?,?,?)"
@@ -1073,6 +1100,7 @@ Public Class ConvertCSV
 		If dvModif.Count > 0 Then
 			nId = dvModif.Item(0).Item("ID")
 		Else
+			nId = CInt(PK.GetNewId())
 			Dim sSQL As String = "insert into MODIFIER " &
 			  "(ID,CODE,NAME,UNITADJ,UNITADJPER) " &
 			  "values (?,?,?,?,?)"
