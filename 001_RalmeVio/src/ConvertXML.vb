@@ -121,6 +121,7 @@ Public Class ConvertXML
                 For Each dr In dt.Rows
                     InsurP = Nothing
                     InsurP2 = Nothing
+                    IdInsur = 0
                     Pan = dr("Account_Number")
                     ' "000123" becomes "123". The same stripped value is used for both the lookup
                     ' and the stored PAN.
@@ -157,7 +158,7 @@ Public Class ConvertXML
                     tr("CITY") = CStr(dr("Patient_City"))
                     Dim idState As Integer = DM.States.GetIdByCode(dr("Patient_State"))
                     tr("IDSTATE") = idState
-                    tr("ZIPCODE") = CStr(dr("Patient_Zip_Code")).TrimStart(New Char() {"0"c})
+                    tr("ZIPCODE") = CStr(dr("Patient_Zip_Code"))
                     tr("HOMEPHONE") = MyParent.GetPhone(dr("Patient_Phone_Number"))
                     tr("DATE") = Today
                     Dim strGRTemp As String
@@ -172,7 +173,7 @@ Public Class ConvertXML
                     tr("GRADDRESS2") = CStr(dr("Guarantor_Address_2"))
                     tr("GRCITY") = CStr(dr("Guarantor_City"))
                     tr("GRIDSTATE") = DM.States.GetIdByCode(dr("Guarantor_State"))
-                    tr("GRZIPCODE") = CStr(dr("Guarantor_Zip_Code")).TrimStart(New Char() {"0"c})
+                    tr("GRZIPCODE") = CStr(dr("Guarantor_Zip_Code"))
 
                     Dim DOSStr As String = dr("Date_Of_Service")
                     strMaritalCode = dr("Patient_Marital_Status_Code")
@@ -253,7 +254,7 @@ Public Class ConvertXML
                                 InsurP("FIRSTNAM") = FullNameParts(1)
                             End If
                             Dim strInsurBirthDateTemp As String = dr("Insurance_1_Birthdate")
-                            If (strInsurBirthDateTemp.Trim.Length = 6) Then
+                            If (strInsurBirthDateTemp.Trim.Length = 8) Then
                                 InsurP("DOB") = New Date(Integer.Parse(strInsurBirthDateTemp.Substring(4, 4)), Integer.Parse(strInsurBirthDateTemp.Substring(0, 2)), Integer.Parse(strInsurBirthDateTemp.Substring(2, 2)))
                             Else
                                 InsurP("DOB") = #12/30/1899#
@@ -308,7 +309,7 @@ Public Class ConvertXML
                                 InsurP2("FIRSTNAM") = FullNameParts(1)
                             End If
                             Dim strInsurBirthDateTemp As String = dr("Insurance_2_Birthdate")
-                            If (strInsurBirthDateTemp.Trim.Length = 6) Then
+                            If (strInsurBirthDateTemp.Trim.Length = 8) Then
                                 InsurP2("DOB") = New Date(Integer.Parse(strInsurBirthDateTemp.Substring(4, 4)), Integer.Parse(strInsurBirthDateTemp.Substring(0, 2)), Integer.Parse(strInsurBirthDateTemp.Substring(2, 2)))
                             Else
                                 InsurP2("DOB") = #12/30/1899#
@@ -420,7 +421,7 @@ Public Class ConvertXML
                             If (TotalCharge > 0) Then
                                 ' The total is written here with SQL because the claim row was
                                 ' saved before any charges were added up.
-                                DM.Execute("UPDATE CLAIMS SET TOTALCHARG=" & TotalCharge.ToString() & " WHERE ID=" & IdClaim.ToString())
+                                DM.Execute("UPDATE CLAIMS SET TOTALCHARG=" & TotalCharge.ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE ID=" & IdClaim.ToString())
                             Else
                                 ShowError("Warning: Claim for Patient :" + PatientFIO + " has zero balance")
                             End If
@@ -448,6 +449,7 @@ Public Class ConvertXML
             End Try
         End If
 
+        Return True
     End Function
 
     ''' <summary>
@@ -615,7 +617,7 @@ Public Class ConvertXML
         ' A new insurer gets its ID from PK.GetNewId before being saved.
         row("ID") = PK.GetNewId
         row("ADDRESS") = Insur.Address
-        row("ADDRESS") = Insur.Address2
+        row("ADDRESS2") = Insur.Address2
         row("CITY") = Insur.City
         row("CODE") = Insur.Code
         row("IDSTATE") = Insur.IdState
