@@ -18,15 +18,15 @@ Public Class CtlPaynAdjServiceLine
         LbProcedure.Text = dp.ProcCode.ToString
         LbCharge.Text = dp.Charge.ToString("$ #######0.00")
         LbBalance.Text = dp.Balance.ToString("$ #######0.00")
-        TxAmount.Value = dp.Amount
         ' The balance at load is the baseline for each edit. With balance 100, typing 30 then 40
         ' shows 60, not 30.
         BalanceOriginal = dp.Balance
+        TxAmount.Value = dp.Amount
         Return True
     End Function
 
     Public Function SaveData() As Boolean
-        dp.Balance -= dp.Amount
+        dp.Balance = BalanceOriginal - dp.Amount
         Return True
     End Function
 
@@ -44,11 +44,11 @@ Public Class CtlPaynAdjServiceLine
     End Sub
 
     Private Sub TxAmount_ValueChanged() Handles TxAmount.ValueChanged
-        ' A larger amount is kept if the user confirms; No caps it at dp.Balance.
-        If TxAmount.Value > dp.Balance Then
-            Dim msg = "Amount cannot be greater than $ " & dp.Balance.ToString("#,###,##0.00") & ", continue anyway?"
+        ' A larger amount is kept if the user confirms; No caps it at BalanceOriginal.
+        If TxAmount.Value > BalanceOriginal Then
+            Dim msg = "Amount cannot be greater than $ " & BalanceOriginal.ToString("#,###,##0.00") & ", continue anyway?"
             If MsgBox(msg, MsgBoxStyle.YesNo) = MsgBoxResult.No Then
-                TxAmount.Value = dp.Balance
+                TxAmount.Value = BalanceOriginal
                 TxAmount.Focus()
             End If
         End If
