@@ -185,12 +185,12 @@ Public Class CtlServiceLine
             ChIsSupervising.Checked = dp.IsSupervising
             CmRenderingProvider.Value = dp.IdRenderingProvider
             BtToggle.Text = "+"
-            ' Y selects Yes and N selects No. Any other stored value selects the blank item.
-            Select Case (dp.Hospice.Trim.ToUpper.Equals("Y"))
+            ' Y or Yes selects Yes, and N or No selects No. Any other stored value selects the blank item.
+            Select Case (dp.Hospice.Trim.ToUpper.Equals("Y") OrElse dp.Hospice.Trim.ToUpper.Equals("YES"))
                 Case True
                     CmIsHospice.SelectedIndex = 1
                 Case False
-                    Select Case (dp.Hospice.Trim.ToUpper.Equals("N"))
+                    Select Case (dp.Hospice.Trim.ToUpper.Equals("N") OrElse dp.Hospice.Trim.ToUpper.Equals("NO"))
                         Case True
                             CmIsHospice.SelectedIndex = 2
                         Case False
@@ -972,8 +972,13 @@ Public Class CtlServiceLine
                 Dim nModifierUnitAdjustment As Decimal = GetSelectedModifierUnitAdjustment()
                 ' For anesthesia, the procedure's UNIT value replaces the entered units when it is
                 ' above 0. The UNITADJ of all four modifiers is then added. For example, UNIT 5
-                ' with adjustments 1 and 2 gives 8 units, and a rate of 60 gives 480.00.
-                If CDec(rwProcCode("UNIT")) > 0 Then nUnits = CDec(rwProcCode("UNIT"))
+                ' with adjustments 1 and 2 gives 8 units, and a rate of 60 gives 480.00. Otherwise
+                ' the adjustment applied last time is taken out of the entered units first.
+                If CDec(rwProcCode("UNIT")) > 0 Then
+                    nUnits = CDec(rwProcCode("UNIT"))
+                Else
+                    nUnits = nUnits - LastAppliedModifierUnitAdjustment
+                End If
                 nUnits = nUnits + nModifierUnitAdjustment
                 LastAppliedModifierUnitAdjustment = nModifierUnitAdjustment
                 Dim nInsuranceRate As Decimal = 0
@@ -1050,7 +1055,7 @@ Public Class CtlServiceLine
         If CmProcCode.Value = 0 Then AddErrorField(sEmpyFields, "Procedure")
 
         If sEmpyFields.Length > 0 Then
-            ToggleLine()
+            ToggleLine(True)
             MessageBox.Show("You left the following fields empty: " & sEmpyFields & "." & vbCr & _
                             " Please fill them in before saving patient data.", Main.C_MED, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
