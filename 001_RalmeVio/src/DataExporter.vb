@@ -41,12 +41,12 @@ Public Class DataExporter
 
 	Private Function WriteData() As Boolean
 		Dim sLine As String = ""
-		For n As Integer = 0 To dv.Table.Rows.Count - 1
+		For n As Integer = 0 To dv.Count - 1
 			sLine = ""
 			For c As Integer = 0 To dv.Table.Columns.Count - 1
 				' Every value is trimmed and quoted. Header order follows the dtColNames rows;
 				' data order follows the table's columns.
-				sLine += """" + dv.Table.Rows(n)(c).ToString.Trim + """"
+				sLine += """" + dv(n)(c).ToString.Trim.Replace("""", """""") + """"
 				If c < dv.Table.Columns.Count - 1 Then
 					sLine += ","
 				Else
