@@ -349,7 +349,7 @@ Partial Public Class UB04
 
             ' The CLIA REF X4 is written only when the claim has a lab line and the rendering
             ' provider has a CLIA ID.
-            If rwphysRend("CLIAID").ToString.Trim <> "" And IsLab Then
+            If rwphysRend IsNot Nothing AndAlso rwphysRend("CLIAID").ToString.Trim <> "" And IsLab Then
                 CliaId = New Section(MyParent, "oCliaId")
                 CliaId.Value.Add("REF*X4*" + rwphysRend("CLIAID").ToString.Trim + "~")
             End If
@@ -408,7 +408,7 @@ Partial Public Class UB04
                 oAmbulanceCertification_CR1.Miles = rw("MILES")
                 oAmbulanceCertification_CR1.RoundTripDesc = rw("ROUNDDESC").ToString.Trim
                 oAmbulanceCertification_CR1.StretcherDesc = rw("STRETDESC").ToString.Trim
-                oAmbulanceCertification_CR1.IsCompany = rwphysRend("ISCOMPANY")
+                If rwphysRend IsNot Nothing Then oAmbulanceCertification_CR1.IsCompany = rwphysRend("ISCOMPANY")
 
                 oChiropracticCertification_CR2 = New Section_CR2(MyParent, "oChiropracticCertification_CR2")
                 If rw("IDNATCOND") > 0 Then
@@ -435,7 +435,7 @@ Partial Public Class UB04
                 If rw("IDAMBCOND5") > 0 Then
                     oConditionsIndicator_CRC.Cond5Code = (New arAmbCondCodes)(rw("IDAMBCOND5") - 1).Code.ToString
                 End If
-                oConditionsIndicator_CRC.IsCompany = rwphysRend("ISCOMPANY")
+                If rwphysRend IsNot Nothing Then oConditionsIndicator_CRC.IsCompany = rwphysRend("ISCOMPANY")
 
                 Dim IsPat1 As Boolean = False
                 Dim IsPat2 As Boolean = False
