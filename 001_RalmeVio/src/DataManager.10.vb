@@ -199,7 +199,7 @@ Partial Friend Class DataManager
                 Case Else
                     ' An unknown type key only shows Er453. The loop goes on and the row adds
                     ' nothing to the result.
-                    ShowError("Er453 - Check Payment Id : " & dtPaymentList.Item(i).Item("ID").ToString & ", Type:" & csType & ", Patient : " & DM.Patient.GetFullName(CInt(dtPat.Item(0).Item("ID"))))
+                    ShowError("Er453 - Check Payment Id : " & dtPaymentList.Item(i).Item("ID").ToString & ", Type:" & csType & ", Patient : " & If(dtPat IsNot Nothing AndAlso dtPat.Count > 0, DM.Patient.GetFullName(CInt(dtPat.Item(0).Item("ID"))), IdPatient.ToString))
             End Select
         Next i
         ' Each later test overrides the earlier ones, so the order of these lines sets their
@@ -452,15 +452,15 @@ Partial Friend Class DataManager
                     End If
                     Dim cmd As New MySqlCommand(cs, GetConnection)
                     cmd.ExecuteNonQuery()
+                    ' The bill flag and processed date are set only once the entry is written.
+                    SetClaimPaynAdjBillFlag(IdClaim, PnbType2)
+                    SetClaimProcessedDate(IdClaim)
                 End If
             End If
         Catch ex As Exception
             ' Errors, including a claim ID with no row, are only shown and then swallowed.
             Main.mse(ex.Message)
         End Try
-        ' The bill flag and processed date are set even when the entry could not be written.
-        SetClaimPaynAdjBillFlag(IdClaim, PnbType2)
-        SetClaimProcessedDate(IdClaim)
     End Sub
 
     ''' <summary>
