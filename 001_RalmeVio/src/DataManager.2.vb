@@ -121,6 +121,14 @@ Partial Class DataManager
                         param.MySqlDbType = MySqlDbType.Int32
                     Case "SYSTEM.UINT32"
                         param.MySqlDbType = MySqlDbType.UInt32
+                    Case "SYSTEM.INT64"
+                        param.MySqlDbType = MySqlDbType.Int64
+                    Case "SYSTEM.UINT64"
+                        param.MySqlDbType = MySqlDbType.UInt64
+                    Case "SYSTEM.DOUBLE"
+                        param.MySqlDbType = MySqlDbType.Double
+                    Case "SYSTEM.SINGLE"
+                        param.MySqlDbType = MySqlDbType.Float
                     Case "SYSTEM.DECIMAL"
                         param.MySqlDbType = MySqlDbType.Decimal
                     Case "SYSTEM.DATETIME"
@@ -310,6 +318,7 @@ line1:
             Catch ex As Exception
                 DbConnection = Nothing
                 ShowError("Error MySql driver!" + vbCr + vbCr + ex.ToString + vbCr + vbCr + trGetStack())
+                Return Nothing
             End Try
 
         End If
@@ -416,6 +425,9 @@ line1:
             insert.Append(" ( ")
             For c = 0 To dt.Columns.Count - 1
 
+                If IsDBNull(dt.Rows(i)(c)) Then
+                    insert.Append("NULL")
+                Else
                 Select Case dt.Columns(c).DataType.ToString.ToUpper.Trim
                     Case "SYSTEM.INT32"
                         insert.Append(dt.Rows(i)(c).ToString)
@@ -428,7 +440,10 @@ line1:
 
                     Case "SYSTEM.STRING"
                         insert.Append("'" + dt.Rows(i)(c).ToString.Replace("'", "''") + "'")
+                    Case Else
+                        insert.Append("'" + dt.Rows(i)(c).ToString.Replace("'", "''") + "'")
                 End Select
+                End If
                 If c <> dt.Columns.Count - 1 Then
                     insert.Append(",")
                 End If
