@@ -280,7 +280,7 @@ Partial Class DataManager
         If dr Is Nothing Then
             Return 0
         End If
-        If CBool(dr.Item("ISUB04")) Then
+        If Not IsDBNull(dr.Item("ISUB04")) AndAlso CBool(dr.Item("ISUB04")) Then
             MsgBox("You cannot repeat a UB-04 Claim at the moment")
             Return 0
         End If
@@ -542,7 +542,7 @@ Partial Class DataManager
                 "ISPAYNREC=" & bts(pay_rec).ToString & "," &
                 "ISPATRESP=" & bts(pat_res).ToString &
                 " where ID = " & IdClaim.ToString)
-        dv.Dispose()
+        If dv IsNot Nothing Then dv.Dispose()
         dv = Nothing
     End Sub 'CalcClaimPaynAdjFlags
 
@@ -673,8 +673,8 @@ Partial Class DataManager
                                       Balance As Decimal,
                                       PatPort As Decimal) As Boolean
         Return Execute("update CLAIMS set " &
-                       "BALANCE=" & Balance.ToString & ", " &
-                       "PATPORT=" & PatPort.ToString &
+                       "BALANCE=" & Balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " &
+                       "PATPORT=" & PatPort.ToString(System.Globalization.CultureInfo.InvariantCulture) &
                        " where ID = " & IdClaim.ToString)
     End Function 'SaveClaimBalances
 
