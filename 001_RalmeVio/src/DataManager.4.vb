@@ -376,7 +376,7 @@ Partial Class DataManager
     Friend Function GetInsuranceChargesForMonth(ByVal IdInsur As Integer, ByVal IdProvider As Integer, ByVal nYear As Integer, ByVal nMonth As Integer) As Decimal
         Dim sSQL As String
         sSQL = "SELECT SUM(TOTALCHARG) FROM CLAIMS " +
-               "LEFT JOIN ( " +
+               "INNER JOIN ( " +
                "SELECT PATIENT2.ID FROM PATIENT2 " +
                "LEFT JOIN INSURDETAILS PINS ON PATIENT2.ID=PINS.IDPATIENT AND UPPER(TRIM(PINS.INSTYPE))='PRIMARY' AND PINS.ISACTIVE " +
                " LEFT JOIN INSURDETAILS SINS ON PATIENT2.ID=SINS.IDPATIENT AND UPPER(TRIM(SINS.INSTYPE))='SECONDARY' AND SINS.ISACTIVE " +
