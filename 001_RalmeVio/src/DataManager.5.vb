@@ -22,7 +22,7 @@ Partial Friend Class DataManager
         Dim L As New arPatients
         For i = 0 To dv.Count - 1
             Dim dr As DataRowView = dv(i)
-            L.AddPatient(CInt(dr("ID")), CStr(dr("LASTNAME")).Trim, CStr(dr("FIRSTNAME")).Trim, CStr(dr("PAN")).Trim)
+            L.AddPatient(CInt(dr("ID")), CStr(dr("LASTNAME")).Trim, CStr(dr("FIRSTNAME")).Trim, dr("PAN").ToString.Trim)
         Next
         dv.Table.Clear()
         dv.Dispose()
@@ -135,7 +135,7 @@ Partial Friend Class DataManager
         ' Only patients found in CLAIMS reach this loop. Patients without claims keep their old
         ' BALANCE.
         For i = 0 To l.Count - 1
-            DM.Execute("update PATIENT2 set BALANCE=" + l(i).Balance.ToString + " where ID=" + l(i).Id.ToString)
+            DM.Execute("update PATIENT2 set BALANCE=" + l(i).Balance.ToString(System.Globalization.CultureInfo.InvariantCulture) + " where ID=" + l(i).Id.ToString)
             CType(lo, FrReindex).ProgBarRefresh(i + 1, l.Count)
         Next
 
@@ -145,7 +145,7 @@ Partial Friend Class DataManager
     Friend Function UpdatePatientBalance(IdPatient As Integer) As Boolean
         If IdPatient < 1 Then Return False
         Dim dec As Decimal = DM.GetDataSum("select sum(BALANCE) as SUMBALANCE from CLAIMS where IDPATIENT=" + IdPatient.ToString)
-        DM.Execute("update PATIENT2 set BALANCE=" + dec.ToString + " where ID=" + IdPatient.ToString)
+        DM.Execute("update PATIENT2 set BALANCE=" + dec.ToString(System.Globalization.CultureInfo.InvariantCulture) + " where ID=" + IdPatient.ToString)
         Return True
     End Function
     Friend Function GetPatientDefData(IdPatient As Integer) As arPatDefaults.drPatDefault
