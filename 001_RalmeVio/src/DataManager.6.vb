@@ -37,11 +37,11 @@ Partial Friend Class DataManager
                 Dim pType As Integer = CInt(dsP(i).Item("PNBTYPE2"))
                 Select Case pnbType
                     Case CN_PAYMENT_1
-                        ' Stores the PNBTYPE2 code of the payment row, not an amount. The
+                        ' Stores the AMOUNT of the payment row. The
                         ' inner Select has no Case Else, so an unlisted code leaves
                         ' LastPayerName from an earlier row while this field and LastPaidDate
                         ' move on.
-                        row.LastPayerAmount = pType
+                        row.LastPayerAmount = CDec(dsP(i).Item("AMOUNT"))
                         ' Paid totals every payment row, whoever the payer is.
                         row.Paid += CDec(dsP(i).Item("AMOUNT"))
                         Select Case pType
@@ -58,9 +58,9 @@ Partial Friend Class DataManager
                         End Select
                         row.LastPaidDate = CDate(dsP(i).Item("PNBDATE"))
                     Case CN_BILLED_2
-                        ' Same as for payments: this holds the PNBTYPE2 code, and an unlisted
+                        ' Same as for payments: this holds the row's AMOUNT, and an unlisted
                         ' code keeps the previous LastBilledName.
-                        row.LastBilledAmount = pType
+                        row.LastBilledAmount = CDec(dsP(i).Item("AMOUNT"))
                         Select Case pType
                             Case CN_PRIMARY_1
                                 row.LastBilledName = "Primary"
