@@ -655,7 +655,7 @@ Partial Friend Class DataManager
     Friend Function GetPmType(nId As Int32) As String
         Dim o As New arPMTypes
         If nId = 0 Then Return ""
-        If nId >= o.Count Then Return ""
+        If nId > o.Count Then Return ""
         Return o(nId - 1).Name.Trim
     End Function
 
