@@ -250,10 +250,10 @@ Partial Friend Class DataManager
                                 Case "INT"
                                     Main.DM.Execute("UPDATE " & cCurrTable & " SET " & dvTableStruct(l)("Field").ToString & " = 0 WHERE " & dvTableStruct(l)("Field").ToString & " IS NULL;")
                                 Case "DATETIME"
-                                    Main.DM.Execute("UPDATE " & cCurrTable & " SET " & dvTableStruct(l)("Field").ToString & " = '" & CType(New DateTime(1899, 12, 30), String) & "' WHERE " & dvTableStruct(l)("Field").ToString & " IS NULL;")
+                                    Main.DM.Execute("UPDATE " & cCurrTable & " SET " & dvTableStruct(l)("Field").ToString & " = '" & New DateTime(1899, 12, 30).ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "' WHERE " & dvTableStruct(l)("Field").ToString & " IS NULL;")
                                     ' Zero-like '0001-01-01' dates are rewritten to the same empty
                                     ' date as NULL dates.
-                                    Main.DM.Execute("UPDATE " & cCurrTable & " SET " & dvTableStruct(l)("Field").ToString & " = '" & CType(New DateTime(1899, 12, 30), String) & "' WHERE " & dvTableStruct(l)("Field").ToString & " = '0001-01-01';")
+                                    Main.DM.Execute("UPDATE " & cCurrTable & " SET " & dvTableStruct(l)("Field").ToString & " = '" & New DateTime(1899, 12, 30).ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "' WHERE " & dvTableStruct(l)("Field").ToString & " = '0001-01-01';")
                             End Select
                         Next l
                     End If
@@ -342,6 +342,7 @@ Partial Friend Class DataManager
         Dim lResult As Decimal = 0
         Dim dvData As DataView
         dvData = GetData(cSQLcommand)
+        If dvData Is Nothing Then Return lResult
 
         ' The result is 0 when there are no rows or the first cell is NULL. Only the first column
         ' of the first row is read.
@@ -357,6 +358,7 @@ Partial Friend Class DataManager
         Dim lResult As Integer = 0
         Dim dvData As DataView
         dvData = GetData(cSQLcommand)
+        If dvData Is Nothing Then Return lResult
 
         If dvData.Table.Rows.Count = 0 Then Return lResult
         If TypeOf (dvData.Table.Rows(0).Item(0)) Is System.DBNull Then Return lResult
@@ -370,6 +372,7 @@ Partial Friend Class DataManager
         Dim lResult As Boolean = False
         Dim dvData As DataView
         dvData = GetData(cSQLcommand)
+        If dvData Is Nothing Then Return lResult
 
         If dvData.Table.Rows.Count = 0 Then Return lResult
         If TypeOf (dvData.Table.Rows(0).Item(0)) Is System.DBNull Then Return lResult
@@ -383,6 +386,7 @@ Partial Friend Class DataManager
         Dim lResult As String = ""
         Dim dvData As DataView
         dvData = GetData(cSQLcommand)
+        If dvData Is Nothing Then Return lResult
 
         If dvData.Table.Rows.Count = 0 Then Return lResult
         If TypeOf (dvData.Table.Rows(0).Item(0)) Is System.DBNull Then Return lResult
@@ -527,6 +531,7 @@ Partial Friend Class DataManager
             Try
                 dtData.Columns.Add(rdrData.GetName(I), rdrData.GetFieldType(I))
             Catch ex As DuplicateNameException
+                dtData.Columns.Add("", rdrData.GetFieldType(I))
             Catch ex As Exception
             End Try
         Next
