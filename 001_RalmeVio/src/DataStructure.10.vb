@@ -322,11 +322,11 @@ Partial Public Class DataStructure
                   Case "DATE"
                      fldDefaultValue = "'1899-12-30'"
                   Case "DATETIME"
-                     fldDefaultValue = Chr(34) & Chr(34)
+                     fldDefaultValue = "'1899-12-30 00:00:00'"
                   Case "TIME"
-                     fldDefaultValue = Chr(34) & Chr(34)
+                     fldDefaultValue = "'00:00:00'"
                   Case "TIMESTAMP"
-                     fldDefaultValue = Chr(34) & Chr(34)
+                     fldDefaultValue = "NULL"
                   Case "INT"
                      fldDefaultValue = "0"
                   Case "TEXT"
@@ -335,9 +335,9 @@ Partial Public Class DataStructure
 
                FldName.ToUpper.Trim()
 
-               ' With no WHERE clause this sets every existing row, so a new column holds its
-               ' default value instead of NULL.
-               Sql = "update " & TableName & " set " & FldName & " = " & fldDefaultValue
+               ' Only rows that are still NULL are set, so a new column holds its
+               ' default value instead of NULL and existing values are kept.
+               Sql = "update " & TableName & " set " & FldName & " = " & fldDefaultValue & " where " & FldName & " is null"
 
                ReindexLog("DEFAULT-START table=" & TableName & " column=" & FldName & " sql=" & Sql)
                Exec = ExecExclusively(Sql)
