@@ -896,7 +896,7 @@ Partial Public Class DataStructure
                 _dda("B2", "D Divorced")
                 _dda("B2", "U Unknown")
                 _dda("B2", "M Married")
-                _dda("B2", "X Widowed")
+                _dda("B2", "W Widowed")
                 _dda("B2", "P Life Partner")
                 _dda("B2", "X Legally Separated")
                 _dda("B2", "S Single")
