@@ -650,9 +650,12 @@ Partial Public Class DataStructure
                     cRow("FIELDLEN") = 0
                     cRow("FIELDDEC") = 0
                 ' For an unrecognised type a message is shown, and the row is still added with
-                ' FIELDTYPE, FIELDLEN and FIELDDEC left unset.
+                ' its base type as FIELDTYPE and FIELDLEN and FIELDDEC set to 0.
                 Case Else
                     Main.mse("Er427:" & atype.ToString)
+                    cRow("FIELDTYPE") = atype
+                    cRow("FIELDLEN") = 0
+                    cRow("FIELDDEC") = 0
             End Select
 
             dsColumns.Tables(0).Rows.Add(cRow)
