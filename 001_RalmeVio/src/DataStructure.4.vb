@@ -233,6 +233,8 @@ Partial Public Class DataStructure
                     Main.DM.Execute("UPDATE PATINS SET CODE = '53' WHERE UPPER(TRIM(NAME)) = 'LIFE PARTNER'")
 
                     Main.DM.Execute("DELETE FROM PATINS WHERE TRIM(CODE) = ''")
+                    ds.Tables(0).Clear()
+                    ad.Fill(ds, TableName)
 
                     ' Same as above: duplicate or null CODE values in the loaded rows make this
                     ' throw.
@@ -270,6 +272,7 @@ Partial Public Class DataStructure
                                 End With
                             Catch ex As Exception
                                 Main.tr("Er439: " & ex.Message.ToString.Trim)
+                                Return False
                             End Try
                         End If
 
@@ -394,6 +397,7 @@ Partial Public Class DataStructure
                                     End With
                                 Catch ex As Exception
                                     Main.tr("Er440: " & ex.Message.ToString.Trim)
+                                    Return False
                                 End Try
                             End If
 
