@@ -375,10 +375,22 @@ Partial Public Class DataStructure
             Dim NewId As Integer = Main.PK.GetNewId
             id = NewId
 
-            If Main.DM.SysInfo.GetDataView(True).Count = 0 Then
+            Dim dvSysInfo As DataView = Main.DM.SysInfo.GetDataView(True)
+            If dvSysInfo.Count = 0 Then
                 Return True
             End If
 
+            ' Electronic insurers with no link get a default row under the new key, holding the
+            ' receiver, submitter and type that SYSINFO keeps for the default row.
+            If Main.DM.GetDataCount("select count(*) from INSUR where IDMEDICARE=0 and BILLTYPE='Electronic'") > 0 Then
+                Dim rw As DataRow = Main.DM.Medicare.GetNewRow
+                For Each sFld As String In {"RECEIVER", "RECEIVERID", "SUBMITTER", "TYPE"}
+                    rw(sFld) = dvSysInfo(0)(sFld)
+                Next
+                rw("ID") = NewId
+                rw("DEFMED") = True
+                GetInsertCommand("MEDICARE", rw, NewId, Main.DM.GetConnection).ExecuteNonQuery()
+            End If
             Main.DM.Execute("update INSUR set IDMEDICARE=" + NewId.ToString + " where IDMEDICARE=0 and BILLTYPE='Electronic'")
         Else
             ' Uses the first Medicare row flagged DEFMED. If none is flagged, id stays 0 and INSUR
