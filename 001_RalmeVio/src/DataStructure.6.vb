@@ -53,12 +53,12 @@ Partial Public Class DataStructure
 
         dv = DM.GetData("select ID,CODE,SCUT from PROCCODE")
         For i = 0 To dv.Count - 1
-            ' CODE keeps the first five characters and SCUT is taken from the fifth character on,
-            ' so "99213XY" becomes CODE "99213" and SCUT "3XY".
+            ' CODE keeps the first five characters and SCUT is taken from the sixth character on,
+            ' so "99213XY" becomes CODE "99213" and SCUT "XY".
             If CStr(dv(i).Item("CODE")).Trim.Length > 5 Then
                 id = CInt(dv(i).Item("ID"))
                 code = CStr(dv(i).Item("CODE")).Trim.Substring(0, 5)
-                scut = CStr(dv(i).Item("CODE")).Trim.Substring(4)
+                scut = CStr(dv(i).Item("CODE")).Trim.Substring(5)
                 DM.Execute("update PROCCODE set CODE='" + code.Replace("'", "''") + "', SCUT='" + scut.Replace("'", "''") + "' where ID=" + id.ToString)
                 CType(lo, FrReindex).ProgBarRefresh(i + 1, dv.Count)
             End If
@@ -131,8 +131,8 @@ Partial Public Class DataStructure
     End Function
 
     Private Sub FixDiagnosCode(Id As Integer, Code As String)
-        ' Codes shorter than three characters are left untouched.
-        If Code.Trim.Length < 3 Then
+        ' Codes of three characters or fewer are left untouched: a dot after the third would end them.
+        If Code.Trim.Length <= 3 Then
             Return
         End If
         ' The dot goes after the third character, e.g. "E119" becomes "E11.9".
@@ -250,7 +250,7 @@ Partial Public Class DataStructure
         For i As Integer = 0 To dv.Count - 1
             Dim rwClaim = dv(i)
             Dim full_name As String = CStr(rwClaim.Item("LASTNAME")).Trim + ", " + CStr(rwClaim.Item("FIRSTNAME")).Trim + " PAN:" + CStr(rwClaim.Item("PAN")).Trim
-            Dim dosstr As String = CDate(rwClaim.Item("DOS")).ToShortDateString
+            Dim dosstr As String = If(TypeOf rwClaim.Item("DOS") Is DBNull, "", CDate(rwClaim.Item("DOS")).ToShortDateString)
             If CInt(rwClaim.Item("IDFACILITY")) < 0 Then
                 tr("Check Claim: " + dosstr + " , Facility for patient: " + full_name)
             End If
@@ -528,9 +528,9 @@ Partial Public Class DataStructure
 
         If total > 0 Then Return True
 
-        Dim streamIn As Stream = RM.GetFileAsStream("icd9gem.txt")
+        Using streamIn As Stream = RM.GetFileAsStream("icd9gem.txt")
 
-        Dim reader As StreamReader = New StreamReader(streamIn)
+        Using reader As StreamReader = New StreamReader(streamIn)
 
         Dim dt As New DataTable
         Dim da As New MySql.Data.MySqlClient.MySqlDataAdapter
@@ -568,6 +568,8 @@ Partial Public Class DataStructure
         If Not dt.GetChanges Is Nothing AndAlso dt.GetChanges.Rows.Count > 0 Then da.Update(dt.GetChanges)
         ' P_KEY is set past the last ID used so later keys do not collide with the loaded rows.
         DM.Execute("UPDATE P_KEY SET P_KEY=" + id.ToString)
+        End Using
+        End Using
 
         Return True
     End Function
