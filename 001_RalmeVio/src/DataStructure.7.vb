@@ -33,6 +33,9 @@ Partial Public Class DataStructure
             ' Progress is reported as rows done out of the total, starting at 1.
             CType(lo, FrReindex).ProgBarRefresh(i + 1, tbl.Count)
         Next
+        If Box11Branches And Not IsBox11New Then
+            DM.Execute("update INSUR set ABCD11BLNK=IS11BLANK where (IDMODIF<0 or IDMEDICARE<0)")
+        End If
         ' Both flags are cleared after one pass, so the Box 11 copy runs once per setting.
         IsBox11New = False
         Box11Branches = False
