@@ -355,11 +355,11 @@ Partial Public Class DataStructure
             nID = CInt(drDeleted(i)("ID"))
             nIdClaims = CInt(drDeleted(i)("IDCLAIMS"))
             nIdPatient = CInt(drDeleted(i)("IDPATIENT"))
-            If nIdPatient > 0 Then
+            If nIdPatient > 0 AndAlso oPatientsDt.Select("ID = " + CStr(nIdPatient)).Length > 0 Then
 
                 Dim drRow As DataRow
-                ' Expects a PATIENT1 row for every positive IDPATIENT here. An empty Select result
-                ' leaves no element 0 to read.
+                ' Reached only when PATIENT1 has a row for this IDPATIENT, so element 0 is
+                ' present.
                 drRow = oPatientsDt.Select("ID = " + CStr(nIdPatient))(0)
                 Dim rowDHCF As DataRow = drRow
                 Dim strPatientFirstName As String = CStr(rowDHCF.Item("FIRSTNAME")).Trim
