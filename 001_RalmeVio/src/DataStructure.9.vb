@@ -252,7 +252,7 @@ Partial Public Class DataStructure : Implements IDisposable
                 ' row; later slots are ignored. Example: IDTR1=12, IDTR2=0, IDTR3=40 gives one
                 ' detail row, for transaction 12.
                 For indDet = 1 To 6
-                    If CInt(row(String.Format("IDTR" & indDet.ToString))) <= 0 Then Exit For
+                    If IsDBNull(row(String.Format("IDTR" & indDet.ToString))) OrElse CInt(row(String.Format("IDTR" & indDet.ToString))) <= 0 Then Exit For
                     IdTr = 0
 
                     IdTr = CInt(row(String.Format("IDTR" & indDet.ToString)))
@@ -292,11 +292,17 @@ Partial Public Class DataStructure : Implements IDisposable
                 t1 = MySqlDbType.Decimal
             Case "INT"
                 t1 = MySqlDbType.Int32
-            ' BIT and TINYINT both bind as Int16, and every date and time kind binds as Date.
+            ' BIT and TINYINT both bind as Int16, and each date and time kind binds as its own type.
             Case "BIT", "TINYINT"
                 t1 = MySqlDbType.Int16
-            Case "DATE", "DATETIME", "TIME", "TIMESTAMP"
+            Case "DATE"
                 t1 = MySqlDbType.Date
+            Case "DATETIME"
+                t1 = MySqlDbType.DateTime
+            Case "TIMESTAMP"
+                t1 = MySqlDbType.Timestamp
+            Case "TIME"
+                t1 = MySqlDbType.Time
             Case Else
                 Call Main.mse("Er521:" & lcType)
                 t1 = MySqlDbType.String
