@@ -31,6 +31,7 @@ Public Class DbfFixer
         ' FileShare.ReadWrite lets the stream open while another handle has the file. The caller
         ' must still have closed the table.
         File = New FileStream(sFilePath, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Try
         nFileLength = File.Seek(0, SeekOrigin.End) 'finding out the length of file
 
         ' Header fields are little-endian: the row count is at offset 4 (4 bytes), the header
@@ -39,10 +40,10 @@ Public Class DbfFixer
         nNumOfRowInHeader = Read4() ' Read the number of row the DBF file
         nHeaderLen = Read2() ' Read length of header
         nOneRowLen = Read2() ' Read length one row
-        ' Gives the rows the file body can hold. The division gives a Double that is rounded to
-        ' the Integer: (1001 - 200) / 80 = 10.0125 gives 10, so a few trailing bytes do not count
+        ' Gives the rows the file body can hold. Integer division drops the remainder:
+        ' (1001 - 200) \ 80 gives 10, so the trailing bytes of a partial row do not count
         ' as a row.
-        nNumOfRowReal = (nFileLength - nHeaderLen) / nOneRowLen
+        nNumOfRowReal = (nFileLength - nHeaderLen) \ nOneRowLen
 
         ' If the DBF file is corrupted
         If nFileLength > 0 AndAlso nNumOfRowInHeader > 0 AndAlso nNumOfRowInHeader <> nNumOfRowReal Then
@@ -53,7 +54,9 @@ Public Class DbfFixer
             Write4(nNumOfRowReal)
         End If
 
-        File.Close()
+        Finally
+            File.Close()
+        End Try
         ' Returns True whenever the file exists, whether or not the count was changed.
         Return True
     End Function '--------------------------------------------------------------------------------------------------------------
