@@ -27,8 +27,11 @@ Public Class DbfIndexer
         ' The write order fixes the layout: a 1024-byte header, a 512-byte tag directory, then
         ' three 512-byte blocks per tag. Two tags give 1024 + 512 + 2*1536 = 4608 bytes.
         If CreateOpenCDXFile() = False Then Return False
-        If SaveHeader() = False Then Return False
-        If SaveTagsAndBloks() = False Then Return False
+        ' A failed write still closes the file before False is returned.
+        If SaveHeader() = False OrElse SaveTagsAndBloks() = False Then
+            CloseCDXFile()
+            Return False
+        End If
         If CloseCDXFile() = False Then Return False
         Return True
     End Function
@@ -45,13 +48,15 @@ Public Class DbfIndexer
         ' stored uppercase.
         sExpr = sExpr.Trim.ToLower
         sTag = sTag.Trim.ToUpper
+        If sTag.Length > 10 Then mse("Tag too long!") : Exit Sub
 
-        ' The used space is 25 plus, for each tag already added, its name length plus 3. Past 512
+        ' The used space is 25 plus, for each tag already added and the new one, its name length plus 3. Past 512
         ' the new tag is not added.
         Dim UsedLen As Integer = 25 : Dim i As Integer
         For i = 0 To arTag.Count - 1
             UsedLen = UsedLen + CStr(arTag(i)).Length + 3
         Next
+        UsedLen = UsedLen + sTag.Length + 3
         If UsedLen > 512 Then mse("To many tags!") : Exit Sub
 
         arExpr.Add(sExpr)
@@ -63,6 +68,7 @@ Public Class DbfIndexer
     Private Function CreateTagsAndBloks() As Boolean
         Dim i As Integer : Dim sTag As String : Dim sExpr As String : Dim sFldType As String : Dim nExprFldLen As Integer
         BlkTags = New CDXBlkTags
+        arBlk1.Clear() : arBlk2.Clear() : arBlk3.Clear()
         _FillBlkTags(BlkTags)
 
         For i = 0 To arTag.Count - 1
@@ -179,15 +185,15 @@ Public Class DbfIndexer
     Private Function SaveTagsAndBloks() As Boolean
         Dim i As Integer : Dim Blk1 As CDXBlk1 : Dim Blk2 As CDXBlk2 : Dim Blk3 As CDXBlk3
 
-        _SaveBlkTags(BlkTags)
+        If _SaveBlkTags(BlkTags) = False Then Return False
 
         For i = 0 To arTag.Count - 1
             Blk1 = arBlk1(i)
             Blk2 = arBlk2(i)
             Blk3 = arBlk3(i)
-            _SaveBlk1(Blk1)
-            _SaveBlk2(Blk2)
-            _SaveBlk3(Blk3)
+            If _SaveBlk1(Blk1) = False Then Return False
+            If _SaveBlk2(Blk2) = False Then Return False
+            If _SaveBlk3(Blk3) = False Then Return False
         Next
         Return True
     End Function
@@ -214,7 +220,7 @@ Public Class DbfIndexer
     End Function
 
     Private Function SaveHeader() As Boolean
-        _SaveBlkHeader(BlkHeader)
+        If _SaveBlkHeader(BlkHeader) = False Then Return False
         Return True
 
     End Function
