@@ -85,7 +85,7 @@ Public Class DiagCodes
         Row = Main.DM.GetDataRow("select *,CONCAT(trim(SCUT),trim(CODE)) as SCUTCODE " & _
              "from DIAGNOS where ID=" & Id.ToString)
         ' An unknown Id yields a new, unfilled drDiagCode, never Nothing. Every column read below
-        ' must be non-null, since CStr, CBool and CInt fail on DBNull.
+        ' except VER must be non-null, since CStr, CBool and CInt fail on DBNull.
         DiagCode = New arDiagCodes.drDiagCode
         If Not Row Is Nothing Then
             DiagCode.Id = CInt(Row("ID"))
@@ -99,7 +99,7 @@ Public Class DiagCodes
             DiagCode.IsInActive = CBool(Row("ISINACTIVE"))
             DiagCode.IsUserDiagnos = CBool(Row("ISUSERDIAG"))
 
-            DiagCode.Ver = CInt(Row("VER"))
+            DiagCode.Ver = If(IsDBNull(Row("VER")), 0, CInt(Row("VER")))
 
             ' Only "I" sets Status; "C" and any other value leave it unchanged.
             Select Case DiagCode.Cstatus
@@ -269,6 +269,7 @@ Public Class DiagCodes
             Return True
         Catch e As Exception
             Main.mse("Er456:" & e.ToString)
+            FullDataset = Nothing
         End Try
         Return False
     End Function
