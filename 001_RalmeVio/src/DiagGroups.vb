@@ -105,6 +105,7 @@ Public Class DiagGroups
         If DiagGroup.Id <> 0 Then
             Main.DM.Execute("delete from DIAGGROUP where ID=" & DiagGroup.Id.ToString)
         End If
+        Return True
     End Function
 
     '<summary>
@@ -218,7 +219,7 @@ Public Class DiagGroups
         cmd.ExecuteNonQuery()
 
         'delete row in FullDataset
-        If Not FullDataset Is Nothing Then
+        If Not FullDataset Is Nothing AndAlso FullDataset.Tables.Count > 0 Then
             ' Walks backwards so RemoveAt does not shift unvisited rows. It stops at the first
             ' match because IDs are unique.
             For i As Integer = FullDataset.Tables(0).Rows.Count - 1 To 0 Step -1
@@ -280,7 +281,7 @@ Public Class DiagGroups
             Dim cmd As MySqlCommand = Main.DS.GetInsertCommand("DIAGGROUP", rw, Id, Main.DM.GetConnection)
             cmd.ExecuteNonQuery()
             'add row to FullDataset 
-            If Not FullDataset Is Nothing Then
+            If Not FullDataset Is Nothing AndAlso FullDataset.Tables.Count > 0 Then
                 ' A row from GetRowById(0) already belongs to this table and can be added. A row
                 ' belonging to another table cannot be added, so it is copied with ImportRow.
                 If FullDataset.Tables(0) Is rw.Table Then
@@ -296,7 +297,7 @@ Public Class DiagGroups
             ' Rows.Find needs a primary key on the table.
             SetPrimaryKey("ID")
             'update row in FullDataset
-            If Not FullDataset Is Nothing Then
+            If Not FullDataset Is Nothing AndAlso FullDataset.Tables.Count > 0 Then
                 rwf = FullDataset.Tables(0).Rows.Find(CurId)
                 ' The database update has already run. Returning 0 signals only that the cached
                 ' row was not found.
