@@ -95,7 +95,7 @@ Partial Public Class EB5010
             oInsuredInfo_SBR = New Section_SBR(MyParent, "oInsuredInfo_SBR")
 
             ' Only SECONDARY takes its fields from the secondary row. Primary, tertiary and any
-            ' other type index all take the primary row and primary responsibility.
+            ' other type index take their own policy row and primary responsibility.
             If typeIndex = SECONDARY Then
                 oInsuredInfo_SBR.nPayerResponsibility = EB5010.PayerResponsibility.Secondary_SBR_S
                 ' A reason code of zero or below is stored as 0.
@@ -110,12 +110,12 @@ Partial Public Class EB5010
             Else
                 oInsuredInfo_SBR.nPayerResponsibility = EB5010.PayerResponsibility.Primary_SBR_P
                 oInsuredInfo_SBR.nInsuranceReasonCode = 0
-                If (rowInsPri IsNot Nothing) Then
+                If (rowInsThis IsNot Nothing) Then
                     ' The employer name is filled only on the non-secondary path.
-                    oInsuredInfo_SBR.sName = rowInsPri("EMPLOYER").ToString.Trim
-                    MyParent.LoadDataRelationSection_SBR(oInsuredInfo_SBR, rowInsPri, rowIns)
-                    If CInt(rowInsPri("IDRSNCODE")) > 0 Then
-                        oInsuredInfo_SBR.nInsuranceReasonCode = rowInsPri("IDRSNCODE")
+                    oInsuredInfo_SBR.sName = rowInsThis("EMPLOYER").ToString.Trim
+                    MyParent.LoadDataRelationSection_SBR(oInsuredInfo_SBR, rowInsThis, rowIns)
+                    If CInt(rowInsThis("IDRSNCODE")) > 0 Then
+                        oInsuredInfo_SBR.nInsuranceReasonCode = rowInsThis("IDRSNCODE")
                     Else
                         oInsuredInfo_SBR.nInsuranceReasonCode = 0
                     End If
@@ -423,9 +423,8 @@ Partial Public Class EB5010
         ''' would advance the counter further and renumber them.
         ''' </summary>
         Public Sub Write(ByRef EW As ExportDataWriter)
-            ' Both branches write the same segments in the same order. This one also writes the
-            ' weight PAT, which the other branch never writes, and the two differ in their marker
-            ' text.
+            ' Both branches write the same segments in the same order, the weight PAT included,
+            ' and the two differ in their marker text.
             If Not Main.SI.IsHLParentId Then
                 If oInsuredSys_HL IsNot Nothing Then
                     nHLSectionCount += 1
@@ -537,6 +536,10 @@ Partial Public Class EB5010
 
                 If oInsuredInfo_SBR IsNot Nothing Then
                     oInsuredInfo_SBR.Write(EW)
+                End If
+
+                If oWeight_PAT IsNot Nothing Then
+                    oWeight_PAT.Write(EW)
                 End If
 
                 If oInsuredName_NM1 IsNot Nothing Then
