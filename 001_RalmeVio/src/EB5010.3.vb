@@ -173,13 +173,14 @@ Partial Public Class EB5010
         Public oClaimSuppInfo_PWK As Section_PWK
 
         ''' <summary>
-        ''' Only the parent link is set here. Every segment field, Claim_CLM included, stays Nothing
+        ''' Only the parent link and the name are set here. Every segment field, Claim_CLM included, stays Nothing
         ''' until filled. So a claim without a referring provider, facility, ambulance data or
         ''' secondary insurance leaves those fields unset, and readers must check for Nothing before
         ''' use.
         ''' </summary>
         Public Sub New(ByVal lMyParent As ElectronicFileData, ByVal sNameObj As String)
             MyParent = lMyParent
+            NameObj = sNameObj
         End Sub
 
     End Class
