@@ -827,6 +827,8 @@ Partial Public Class EB5010
                             oRendProvData.Value.Add(CStr(rwPhys3("LASTNAME")).Trim + "*")
                             If CStr(rwPhys3("FIRSTNAME")).Trim <> "" Then
                                 oRendProvData.Value.Add(CStr(rwPhys3("FIRSTNAME")).Trim + "*") ' m2 begin 
+                            Else
+                                oRendProvData.Value.Add("*")
                             End If
                             oRendProvData.Value.Add(CStr(rwPhys3("MIDDLENAME")).Trim)
 
