@@ -114,7 +114,7 @@ Partial Public Class EB5010
 
                         ServiceData_SV1.IsUseNDC = True
                         ServiceData_SV1.NDCNumber = rowProc("NDCNO").ToString.Trim
-                        ServiceData_SV1.NDCUnits = rowProc("NDCUNITS").ToString.Trim
+                        ServiceData_SV1.NDCUnits = rwService("NDCUNITS").ToString.Trim
 
                         ' The prescription number reference is sent only for procedures that use
                         ' NDC and only when RXNO is not blank.
@@ -353,6 +353,8 @@ Partial Public Class EB5010
                             oRenderingProvider.Value.Add(CType(rwRenderingPhys("LASTNAME"), String).Trim + "*")
                             If CType(rwRenderingPhys("FIRSTNAME"), String).Trim <> "" Then
                                 oRenderingProvider.Value.Add(CType(rwRenderingPhys("FIRSTNAME"), String).Trim + "*")
+                            Else
+                                oRenderingProvider.Value.Add("*")
                             End If
                             ' The three separators end the middle-name element and leave prefix
                             ' and suffix empty before the ID qualifier.
@@ -466,13 +468,12 @@ Partial Public Class EB5010
                 IdOrdProv = DM.GetDataFieldInt("SELECT IDORDPROV FROM CLAIMS WHERE ID = " & IdClaim)
                 If IdOrdProv > 0 Then
                     Dim rwPhys As DataRow = DM.Phys.GetRowById(IdOrdProv)
-                    ' When the ordering physician row is not found, the method returns here, and
-                    ' none of the sections below are built.
-                    If rwPhys Is Nothing Then Exit Sub
-
-                    oOrdProviderPhone_PER = New Section_PER(MyParent, "oOrdProviderPhone_PER")
-                    oOrdProviderPhone_PER.cContactName = rwPhys("LASTNAME").ToString.Trim + " " + rwPhys("FIRSTNAME").ToString.Trim()
-                    oOrdProviderPhone_PER.cContactPhone = rwPhys("PHONE").ToString.Trim
+                    ' When the ordering physician row is not found, no contact segment is built.
+                    If rwPhys IsNot Nothing Then
+                        oOrdProviderPhone_PER = New Section_PER(MyParent, "oOrdProviderPhone_PER")
+                        oOrdProviderPhone_PER.cContactName = rwPhys("LASTNAME").ToString.Trim + " " + rwPhys("FIRSTNAME").ToString.Trim()
+                        oOrdProviderPhone_PER.cContactPhone = rwPhys("PHONE").ToString.Trim
+                    End If
                 End If
 
                 'DTP segment - CMN Recertification date
