@@ -207,13 +207,13 @@ Partial Public Class EB5010
             Return DM.GetDataFieldDec(str)
         End Function
         ''' <summary>
-        ''' Reads one detail row's amount rather than a sum. Because the PAYNADJ filter sits in
+        ''' Sums the detail amounts, like GetPrimaryAdjustment. Because the PAYNADJ filter sits in
         ''' WHERE, rows without a PAYNADJ match are dropped, so the left join acts as an inner join.
         ''' </summary>
         Public Function GetServiceLineAdjustment(ByVal IdTransact As Integer) As Decimal
             Dim sSql As String
 
-            sSql = "SELECT IFNULL(PAYDET.AMOUNT,0.00) AS ADJAMOUNT FROM PAYNADJDETAILS PAYDET " &
+            sSql = "SELECT IFNULL(SUM(PAYDET.AMOUNT),0.00) AS ADJAMOUNT FROM PAYNADJDETAILS PAYDET " &
                    "LEFT JOIN PAYNADJ ON PAYNADJ.ID = PAYDET.IDPAYNADJ " &
                    "WHERE IDTRANSACT = " & IdTransact.ToString & " AND PAYNADJ.PNBTYPE = 3 AND PAYNADJ.PNBTYPE2 = 1 "
             Return DM.GetDataFieldDec(sSql)
@@ -474,7 +474,12 @@ Partial Public Class EB5010
             ' delay element out.
             Select Case nDelayCode
                 Case 11
-                    EW.Write("**********11")
+                    If nConditionReleated = DM.Clacon.oAutoAccident.ID OrElse nConditionReleated = DM.Clacon.oAnotherParty.ID OrElse
+                       nConditionReleated = DM.Clacon.oOtherAccident.ID OrElse nConditionReleated = DM.Clacon.oEmployment.ID Then
+                        EW.Write("*********11")
+                    Else
+                        EW.Write("**********11")
+                    End If
             End Select
             EW.Write("~")
 
