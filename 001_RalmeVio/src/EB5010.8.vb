@@ -176,7 +176,7 @@ Partial Public Class EB5010
                 Case EntityIdentifierCode.ReferringProvider 'DoctorCode
                     sNM1 = "NM1*DN*1*"
                     sNM1 = sNM1 & cLastName & "*"
-                    If cFirstName.Trim.Length > 0 Then sNM1 = sNM1 & "" & cFirstName & "*"
+                    If cFirstName.Trim.Length > 0 Then sNM1 = sNM1 & "" & cFirstName & "*" Else sNM1 = sNM1 & "*"
 
                     If cMiddleName.Trim.Length > 0 Then
                         sNM1 = sNM1 & "" & cMiddleName & "*"
@@ -208,7 +208,7 @@ Partial Public Class EB5010
                 Case EntityIdentifierCode.SupervisingProvider 'PROVIDER 1146
                     sNM1 = "NM1*DQ*1*"
                     sNM1 = sNM1 & cLastName & "*"
-                    If cFirstName.Trim.Length > 0 Then sNM1 = sNM1 & "" & cFirstName & "*"
+                    If cFirstName.Trim.Length > 0 Then sNM1 = sNM1 & "" & cFirstName & "*" Else sNM1 = sNM1 & "*"
 
                     If cMiddleName.Trim.Length > 0 Then
                         sNM1 = sNM1 & "" & cMiddleName & "*"
