@@ -74,7 +74,7 @@ Partial Public Class EB_Clearinghouse
                     oBillingProviderData_NM1.nCodeID = CodeID.BillingProviderEIN
                 End If
 
-                If CStr(rowPhys("BILLNPI")).Trim() <> "" And CStr(rowPhys("PROVNPI")).Trim() <> "" Then
+                If CStr(rowPhys("BILLNPI")).Trim() <> "" Then
                     cNPI = CStr(rowPhys("BILLNPI")).Trim()
                 Else
                     cNPI = CStr(rowPhys("PROVNPI")).Trim()
@@ -334,6 +334,7 @@ Partial Public Class EB_Clearinghouse
         Public NameObj As String = ""
         Public Sub New(ByVal lMyParent As ElectronicFileData, ByVal sNameObj As String)
             MyParent = lMyParent
+            NameObj = sNameObj
         End Sub
     End Class
 
