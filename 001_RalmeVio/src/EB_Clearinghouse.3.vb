@@ -73,8 +73,8 @@ Partial Public Class EB_Clearinghouse
 
             oInsuredInfo_SBR = New Section_SBR(MyParent, "oInsuredInfo_SBR")
             ' Only SECONDARY is written with the S responsibility and the secondary row. TERTIARY,
-            ' the detail level and every other value take this primary branch and use the primary
-            ' coverage row, whichever row was selected above.
+            ' the detail level and every other value take this primary branch with the coverage row
+            ' selected above.
             If typeIndex = SECONDARY Then
                 oInsuredInfo_SBR.nPayerResponsibility = PayerResponsibility.Secondary_SBR_S
                 If Not drSecondaryIns Is Nothing Then
@@ -90,11 +90,11 @@ Partial Public Class EB_Clearinghouse
                 oInsuredInfo_SBR.nPayerResponsibility = PayerResponsibility.Primary_SBR_P
                 ' For the primary level the insurance type code is always blank.
                 oInsuredInfo_SBR.nInsuranceTypeCode = ""
-                If Not drPrimaryIns Is Nothing Then
-                    oInsuredInfo_SBR.sName = drPrimaryIns("EMPLOYER").ToString.Trim
-                    MyParent.LoadDataRelationSection_SBR(oInsuredInfo_SBR, drPrimaryIns, drInsurer)
-                    If CInt(drPrimaryIns("IDRSNCODE")) > 0 Then
-                        oInsuredInfo_SBR.nInsuranceReasonCode = drPrimaryIns("IDRSNCODE")
+                If Not drClaimIns Is Nothing Then
+                    oInsuredInfo_SBR.sName = drClaimIns("EMPLOYER").ToString.Trim
+                    MyParent.LoadDataRelationSection_SBR(oInsuredInfo_SBR, drClaimIns, drInsurer)
+                    If CInt(drClaimIns("IDRSNCODE")) > 0 Then
+                        oInsuredInfo_SBR.nInsuranceReasonCode = drClaimIns("IDRSNCODE")
                     Else
                         oInsuredInfo_SBR.nInsuranceReasonCode = 0
                     End If
@@ -407,6 +407,7 @@ Partial Public Class EB_Clearinghouse
     Partial Public Class ClaimData
         Public Sub New(ByVal lMyParent As ElectronicFileData, ByVal sNameObj As String)
             MyParent = lMyParent
+            NameObj = sNameObj
         End Sub
 
 
