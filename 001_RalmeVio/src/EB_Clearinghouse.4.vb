@@ -721,6 +721,8 @@ Partial Public Class EB_Clearinghouse
                         oRendProvData.Value.Add(CStr(rwRender.Item("LASTNAME")).Trim & "*")
                         If CStr(rwRender.Item("FIRSTNAME")).Trim <> "" Then
                             oRendProvData.Value.Add(CStr(rwRender.Item("FIRSTNAME")).Trim & "*")
+                        Else
+                            oRendProvData.Value.Add("*")
                         End If
                         oRendProvData.Value.Add(CStr(rwRender.Item("MIDDLENAME")).Trim & "***")
                     End If
