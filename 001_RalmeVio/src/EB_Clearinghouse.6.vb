@@ -95,7 +95,7 @@ Partial Public Class EB_Clearinghouse
 
                         ServiceData_SV1.IsUseNDC = True
                         ServiceData_SV1.NDCNumber = rwProcCode("NDCNO").ToString().Trim()
-                        ServiceData_SV1.NDCUnits = rwProcCode("NDCUNITS").ToString().Trim
+                        ServiceData_SV1.NDCUnits = rwService("NDCUNITS").ToString().Trim
                     End If
 
                     ' Only SECONDARY builds the payer-paid SVD, CAS and paid-date DTP parts. Other
@@ -331,6 +331,8 @@ Partial Public Class EB_Clearinghouse
                             oRenderingProvider.Value.Add(CStr(rwRendPhys.Item("LASTNAME")).Trim & "*")
                             If CStr(rwRendPhys.Item("FIRSTNAME")).Trim <> "" Then
                                 oRenderingProvider.Value.Add(CStr(rwRendPhys.Item("FIRSTNAME")).Trim & "*")
+                            Else
+                                oRenderingProvider.Value.Add("*")
                             End If
                             oRenderingProvider.Value.Add(CStr(rwRendPhys.Item("MIDDLENAME")).Trim & "***")
                         End If
@@ -611,9 +613,8 @@ Partial Public Class EB_Clearinghouse
         End Function
 
         Public Function GetServiceLineAdjustment(ByVal IdTransact As Integer) As Decimal
-            ' Unlike GetPrimaryAdjustment, this query selects individual detail amounts without
-            ' SUM.
-            Dim sqlPayment As String = "SELECT IFNULL(PAYDET.AMOUNT,0.00) AS ADJAMOUNT" & _
+            ' Like GetPrimaryAdjustment, this query sums the detail amounts.
+            Dim sqlPayment As String = "SELECT IFNULL(SUM(PAYDET.AMOUNT),0.00) AS ADJAMOUNT" & _
                 " FROM PAYNADJDETAILS PAYDET LEFT JOIN PAYNADJ ON PAYNADJ.ID = PAYDET.IDPAYNADJ" & _
                 " WHERE IDTRANSACT = " & IdTransact.ToString & _
                 " AND PAYNADJ.PNBTYPE = 3" & _
