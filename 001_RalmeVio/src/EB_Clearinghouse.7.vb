@@ -145,6 +145,7 @@ Partial Public Class EB_Clearinghouse
                 EW.Write("N*") : EW.Write("Y*")
                 If bIsMMedSurg Then : EW.Write("C") : Else : EW.Write("B") : End If
             End If
+            Dim bRelatedCause As Boolean = True
             Select Case nConditionReleated
                 Case DM.Clacon.oAutoAccident.ID
                     EW.Write("*AA")
@@ -157,11 +158,12 @@ Partial Public Class EB_Clearinghouse
                 Case DM.Clacon.oAnotherParty.ID : EW.Write("*AP")
                 Case DM.Clacon.oOtherAccident.ID : EW.Write("*OA")
                 Case DM.Clacon.oEmployment.ID : EW.Write("*EM")
+                Case Else : bRelatedCause = False
             End Select
             Select Case nDelayCode
-                ' Ten separators push delay code 11 ten elements further along. Any other delay
-                ' code writes nothing.
-                Case 11 : EW.Write("**********11")
+                ' Delay code 11 goes in CLM20, nine separators after a related cause in CLM11 and
+                ' ten after CLM10. Any other delay code writes nothing.
+                Case 11 : EW.Write(If(bRelatedCause, "*********11", "**********11"))
             End Select
             EW.Write("~")
         End Sub
@@ -578,14 +580,14 @@ Partial Public Class EB_Clearinghouse
                 Case EntityIdentifierCode.Patient
                     sData = "NM1*" & "QC" & "*1*"
                     sData = sData & cLastName & "*"
-                    If cFirstName.Trim.Length > 0 Then sData = sData & cFirstName & "*"
+                    If cFirstName.Trim.Length > 0 Then sData = sData & cFirstName & "*" Else sData = sData & "*"
                     If cMiddleName.Trim.Length > 0 Then sData = sData & cMiddleName & "*" Else sData = sData & "*"
                     sData = sData & "**MI*" & cID & "~"
                     EW.Write(sData)
                 Case EntityIdentifierCode.ReferringProvider
                     sData = "NM1*" & "DN" & "*1*"
                     sData = sData & cLastName & "*"
-                    If cFirstName.Trim.Length > 0 Then sData = sData & cFirstName & "*"
+                    If cFirstName.Trim.Length > 0 Then sData = sData & cFirstName & "*" Else sData = sData & "*"
                     If cMiddleName.Trim.Length > 0 Then sData = sData & cMiddleName & "*" Else sData = sData & "*"
                     Select Case nCodeID
                         Case CodeID.BillingProviderEIN
@@ -610,7 +612,7 @@ Partial Public Class EB_Clearinghouse
                 Case EntityIdentifierCode.SupervisingProvider
                     sData = "NM1*" & "DQ" & "*1*"
                     sData = sData & cLastName & "*"
-                    If cFirstName.Trim.Length > 0 Then sData = sData & cFirstName & "*"
+                    If cFirstName.Trim.Length > 0 Then sData = sData & cFirstName & "*" Else sData = sData & "*"
                     If cMiddleName.Trim.Length > 0 Then sData = sData & cMiddleName & "*" Else sData = sData & "*"
                     ' The XX qualifier is always written, even when there is no NPI to follow it.
                     sData = sData & "**XX"
