@@ -644,10 +644,11 @@ Partial Public Class EB_Clearinghouse
 
 
         ''' <summary>
-        ''' Only the parent is kept. NameObj stays empty.
+        ''' Keeps the parent and the name.
         ''' </summary>
         Public Sub New(ByVal lMyParent As EB_Clearinghouse.ElectronicFileData, sNameObj As String)
             MyParent = lMyParent
+            NameObj = sNameObj
         End Sub
 
     End Class
