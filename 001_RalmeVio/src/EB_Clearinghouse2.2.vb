@@ -39,6 +39,7 @@ Partial Public Class EB_Clearinghouse2
         ''' </summary>
         Public Sub New(lMyParent As ElectronicFileData, sNameObj As String)
             MyParent = lMyParent
+            NameObj = sNameObj
         End Sub
     End Class
 
