@@ -119,7 +119,7 @@ Partial Public Class EB_Clearinghouse2
                         ' When the insurer sets ISNOTSBR, the relationship is sent blank and no
                         ' PATINS lookup is made.
                         If Not CBool(drInsurDB.Item("ISNOTSBR")) Then
-                            idPatiense = CInt(drInsurPri.Item("IDPATINS"))
+                            idPatiense = CInt(drInsurSec.Item("IDPATINS"))
                             Try
                                 sPatience = Main.DM.GetDataRow("SELECT NAME FROM PATINS WHERE ID = " & idPatiense)("NAME").ToString
                             Catch ex As Exception
@@ -147,11 +147,11 @@ Partial Public Class EB_Clearinghouse2
                 oInsuredInfo_SBR.nInsuranceTypeCode = EB_Clearinghouse2.InsuranceTypeCode.Unknown
 
 
-                If drInsurPri IsNot Nothing Then
+                If drInsurCurr IsNot Nothing Then
                     ' The employer name is filled only in this branch; secondary claims leave
                     ' sName unset.
-                    oInsuredInfo_SBR.sName = drInsurPri.Item("EMPLOYER").ToString.Trim
-                    If CBool(drInsurPri.Item("ASSAME")) Then ' 3 - Assame as Patient Primary
+                    oInsuredInfo_SBR.sName = drInsurCurr.Item("EMPLOYER").ToString.Trim
+                    If CBool(drInsurCurr.Item("ASSAME")) Then ' 3 - Assame as Patient Primary
                         oInsuredInfo_SBR.IsNotSameAsPatient = False
                         oInsuredInfo_SBR.nRelationship = EB_Clearinghouse2.RelationshipType.SameAsPatient
                     Else
@@ -159,7 +159,7 @@ Partial Public Class EB_Clearinghouse2
                         Dim sPatience As String = ""
                         oInsuredInfo_SBR.IsNotSameAsPatient = True
                         If Not CBool(drInsurDB.Item("ISNOTSBR")) Then
-                            idPatiense = CInt(drInsurPri.Item("IDPATINS"))
+                            idPatiense = CInt(drInsurCurr.Item("IDPATINS"))
                             Try
                                 sPatience = Main.DM.GetDataRow("SELECT NAME FROM PATINS WHERE ID = " & idPatiense)("NAME").ToString
                             Catch ex As Exception
@@ -551,6 +551,7 @@ Partial Public Class EB_Clearinghouse2
 
         Public Sub New(ByVal lMyParent As EB_Clearinghouse2.ElectronicFileData, ByVal sNameObj As String)
             MyParent = lMyParent
+            NameObj = sNameObj
         End Sub
 
     End Class
