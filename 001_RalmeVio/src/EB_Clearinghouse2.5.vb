@@ -209,7 +209,7 @@ Partial Public Class EB_Clearinghouse2
 
             If typeIndex = Main.SECONDARY Then
                 oDatePrimaryPaid_DTP = New Section_DTP(MyParent, "oDatePrimaryPaid_DTP")
-                Dates = Main.DM.GetData("select PNBDATE from PAYNADJ where PNBTYPE=1 and PNBTYPE2=1 and IDCLAIMS = " & IdClaim.ToString)
+                Dates = Main.DM.GetData("select max(PNBDATE) as PNBDATE from PAYNADJ where PNBTYPE=1 and PNBTYPE2=1 and IDCLAIMS = " & IdClaim.ToString)
                 If Dates.Table.Rows.Count = 1 Then
                     If Not TypeOf (Dates.Table.Rows(0).Item("PNBDATE")) Is System.DBNull Then
                         oDatePrimaryPaid_DTP.nType = DTP_Type.PrimaryPaid
@@ -440,12 +440,12 @@ Partial Public Class EB_Clearinghouse2
 
                             If rwClaimInsPri IsNot Nothing Then
 
-                                If rwClaimInsSec.Item("ASSAME") Then
+                                If Not CBool(rwClaimInsSec.Item("ASSAME")) Then
                                     Dim IdPatInsur As Integer = 0
                                     Dim PatInsurNAME As String = ""
                                     oSecondaryMedigap_SBR.IsNotSameAsPatient = True
                                     If Not CBool(rwInsurPri.Item("ISNOTSBR")) Then
-                                        IdPatInsur = rwClaimInsPri.Item("IDPATINS")
+                                        IdPatInsur = rwClaimInsSec.Item("IDPATINS")
                                         Try
                                             PatInsurNAME = Main.DM.GetDataRow("SELECT NAME FROM PATINS WHERE ID = " & IdPatInsur)("NAME").ToString
                                         Catch ex As Exception
@@ -473,7 +473,7 @@ Partial Public Class EB_Clearinghouse2
                         Case Main.SECONDARY
                             If rwClaimInsSec IsNot Nothing Then
 
-                                If rwClaimInsSec.Item("ASSAME") Then
+                                If Not CBool(rwClaimInsPri.Item("ASSAME")) Then
                                     Dim IdPatInsur As Integer = 0
                                     Dim PatInsurNAME As String = ""
                                     oSecondaryMedigap_SBR.IsNotSameAsPatient = True
@@ -521,7 +521,7 @@ Partial Public Class EB_Clearinghouse2
                         Dim sRelation As String
                         If Not CBool(rwInsur.Item("ISNOTSBR")) Then
                             oSecondaryMedigap_SBR.IsPrimaryMedicare = True
-                            sRelation = Main.DM.PatIns.GetNameById(rwClaimInsSec.Item("IDPATINS")).ToUpper.Trim
+                            sRelation = Main.DM.PatIns.GetNameById(rwClaimInsPri.Item("IDPATINS")).ToUpper.Trim
                             If rwClaimInsPri.Item("ASSAME") Then
                                 oSecondaryMedigap_SBR.IsNotSameAsPatient = False
                             Else
@@ -736,7 +736,7 @@ Partial Public Class EB_Clearinghouse2
                         oRendProvData.Value.Add("1*")
                     End If
                     oRendProvData.Value.Add(CStr(rwNew2.Item("LASTNAME")).Trim & "*")
-                    If CStr(rwNew2.Item("FIRSTNAME")).Trim <> "" Then oRendProvData.Value.Add(CStr(rwNew2.Item("FIRSTNAME")).Trim & "*")
+                    If CStr(rwNew2.Item("FIRSTNAME")).Trim <> "" Then oRendProvData.Value.Add(CStr(rwNew2.Item("FIRSTNAME")).Trim & "*") Else oRendProvData.Value.Add("*")
                     oRendProvData.Value.Add(CStr(rwNew2.Item("MIDDLENAME")).Trim & "***")
                     If CStr(rwNew2.Item("PROVNPI")).Trim <> "" Then
                         If ID33str = "" Then
