@@ -457,8 +457,7 @@ Partial Public Class EB_Clearinghouse2
 
                     ServiceData_SV1.cProcCode = CType(rwProcCode("CODE"), String).Trim
 
-                    ' The CTP units come from the service row's NDCUNITS, while SV1.NDCUnits comes
-                    ' from the procedure code row.
+                    ' The CTP and SV1 units come from the service row's NDCUNITS.
                     If CBool(rwProcCode("ISUSENDC")) Then
                         '
                         oNDCData_LIN = New Section_LIN(MyParent, "oNDCData_LIN")
@@ -474,7 +473,7 @@ Partial Public Class EB_Clearinghouse2
 
                         ServiceData_SV1.IsUseNDC = True
                         ServiceData_SV1.NDCNumber = rwProcCode("NDCNO").ToString.Trim
-                        ServiceData_SV1.NDCUnits = rwProcCode("NDCUNITS").ToString.Trim
+                        ServiceData_SV1.NDCUnits = rwService("NDCUNITS").ToString.Trim
                     End If
 
                     '
@@ -515,7 +514,7 @@ Partial Public Class EB_Clearinghouse2
                             'Is Used only for Secondary Claim
                             oDatePrimaryPaid_DTP = New Section_DTP(MyParent, "oDatePrimaryPaid_DTP")
 
-                            Dim DVPrimaryPayment As DataView = Main.DM.GetData("select PNBDATE from PAYNADJ where PNBTYPE=1 and PNBTYPE2=1 and IDCLAIMS = " & IdClaim.ToString)
+                            Dim DVPrimaryPayment As DataView = Main.DM.GetData("select max(PNBDATE) as PNBDATE from PAYNADJ where PNBTYPE=1 and PNBTYPE2=1 and IDCLAIMS = " & IdClaim.ToString)
                             ' just one row should be 
                             If DVPrimaryPayment.Table.Rows.Count = 1 Then
                                 If TypeOf DVPrimaryPayment.Table.Rows(0)("PNBDATE") Is DBNull Then
@@ -692,6 +691,8 @@ Partial Public Class EB_Clearinghouse2
 
                         If CType(rwPhys("FIRSTNAME"), String).Trim <> "" Then
                             oRenderingProvider.Value.Add(CType(rwPhys("FIRSTNAME"), String).Trim + "*")
+                        Else
+                            oRenderingProvider.Value.Add("*")
                         End If
                         oRenderingProvider.Value.Add(CType(rwPhys("MIDDLENAME"), String).Trim + "***")
 
