@@ -355,6 +355,7 @@ Partial Public Class EB_Clearinghouse2
             End If
 
             ' -------------------------------- 10
+            Dim bRelatedCause As Boolean = True
             Select Case nConditionReleated
                 Case DM.Clacon.oAutoAccident.ID
                     EW.Write("*AA") 'Yes/No Condition or Response Code - Automobile Accident Indicator
@@ -371,13 +372,15 @@ Partial Public Class EB_Clearinghouse2
                     EW.Write("*OA") 'Related Causes Code - Other Accident
                 Case DM.Clacon.oEmployment.ID
                     EW.Write("*EM") 'Related Causes Code - Employment
+                Case Else
+                    bRelatedCause = False
             End Select
 
             ' Only delay code 11 is written. Every other value, including the default of -1, adds
             ' nothing.
             Select Case nDelayCode
                 Case 11
-                    EW.Write("**********11") ' Code 1-28 CLM20 - Claim delay reason code
+                    EW.Write(If(bRelatedCause, "*********11", "**********11")) ' Code 1-28 CLM20 - Claim delay reason code
             End Select
 
 
