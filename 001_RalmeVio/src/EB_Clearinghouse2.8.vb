@@ -51,6 +51,8 @@ Partial Public Class EB_Clearinghouse2
                     ' follows.
                     If cFirstName.Trim.Length > 0 Then
                         cWr &= cFirstName & "*"
+                    Else
+                        cWr &= "*"
                     End If
                     If cMiddleName.Trim.Length > 0 Then
                         cWr &= cMiddleName & "*"
@@ -66,6 +68,8 @@ Partial Public Class EB_Clearinghouse2
                     cWr &= cLastName & "*"
                     If cFirstName.Trim.Length > 0 Then
                         cWr &= cFirstName & "*"
+                    Else
+                        cWr &= "*"
                     End If
                     If cMiddleName.Trim.Length > 0 Then
                         cWr &= cMiddleName & "*"
@@ -103,6 +107,8 @@ Partial Public Class EB_Clearinghouse2
                     cWr &= cLastName & "*"
                     If cFirstName.Trim.Length > 0 Then
                         cWr &= cFirstName & "*"
+                    Else
+                        cWr &= "*"
                     End If
                     If cMiddleName.Trim.Length > 0 Then
                         cWr &= cMiddleName & "*"
@@ -757,6 +763,9 @@ Partial Public Class EB_Clearinghouse2
         Sub Write(ByRef EW As ExportDataWriter)
 
             If nType <> EntityIdentifierCode.NoValue Then
+                If nType = REF_Type.ClaimId_6R AndAlso Not (IsUseIdStartLetter = True And Me.ProvCodeId.Trim <> "") Then
+                    Exit Sub
+                End If
                 MyParent.SectionCount += 1
                 EW.WriteSec("--- " & MyParent.SectionCount.ToString & ". Section REF: " & Me.NameObj & " ---")
                 'REF* for everything else
