@@ -108,7 +108,7 @@ Partial Public Class EB_Clearinghouse2
             ' of segments written so far. It is lowered by one before being written here, and the
             ' SE write itself adds one back.
             EW.SECount -= 1
-            EW.WriteSec("--- " & EW.SECount.ToString & ". Section SE: " & NameObj & " ---")
+            EW.WriteSec("--- " & MyParent.SectionCount.ToString & ". Section SE: " & NameObj & " ---")
             EW.Write("SE*")
             EW.Write(EW.SECount.ToString & "*")
             ' Must match the control number that the ST before it wrote, so no other ST may be
