@@ -84,7 +84,7 @@ Public Class EP_Clearinghouse
                             Try
                                 CheckNo = wFields(2)
                             Catch ex As Exception
-                                MsgBox("Check # " + wFields(2) + " is missing or invalid", MsgBoxStyle.Exclamation, "Electronic Payment")
+                                MsgBox("Check # is missing or invalid", MsgBoxStyle.Exclamation, "Electronic Payment")
                                 res = False
                             End Try
                         Case "REF"
@@ -137,8 +137,10 @@ Public Class EP_Clearinghouse
                                     End If
                                     If TaxId.Length > 0 Then
                                         ProvNPIorTAXID = "TAXID='" + SqlQuote(TaxId) + "' AND "
+                                        rwProv = DM.GetFirstRow("PHYS WHERE " + ProvNPIorTAXID + " PROVIDER ORDER BY ID")
+                                    Else
+                                        rwProv = GetProviderByNPI(NPI)
                                     End If
-                                    rwProv = DM.GetFirstRow("PHYS WHERE " + ProvNPIorTAXID + " PROVIDER ORDER BY ID")
                                     If rwProv Is Nothing Then
                                         Throw New Exception()
                                     End If
@@ -157,6 +159,10 @@ Public Class EP_Clearinghouse
         Catch ex As UnauthorizedAccessException
             MsgBox("It is impossible to open " + fullFileName + " file due to security or I/O error.", MsgBoxStyle.Exclamation, "ViewEB")
             Return False
+        Finally
+            If Not reader Is Nothing Then
+                reader.Dispose()
+            End If
         End Try
         ' This fallback runs only when REF*2U gave no payer. It matches the N1*PR name, then the
         ' N3 address, both trimmed and upper-cased. A failure here is only traced and does not
@@ -174,8 +180,21 @@ Public Class EP_Clearinghouse
                 tr(ex.Message)
             End Try
         End If
-        reader.Dispose()
         Return res
+    End Function
+    ''' <summary>
+    ''' The first provider whose rendering or billing NPI is this N1*PE NPI; Nothing when none is.
+    ''' </summary>
+    Private Function GetProviderByNPI(ByVal sNPI As String) As DataRow
+        Dim dt As New DataTable
+        Using cmd As New MySql.Data.MySqlClient.MySqlCommand("SELECT * FROM PHYS WHERE (PROVNPI = @NPI OR BILLNPI = @NPI) AND PROVIDER ORDER BY ID LIMIT 1", DM.GetConnection())
+            cmd.Parameters.AddWithValue("@NPI", sNPI)
+            Using da As New MySql.Data.MySqlClient.MySqlDataAdapter(cmd)
+                da.Fill(dt)
+            End Using
+        End Using
+        If dt.Rows.Count = 0 Then Return Nothing
+        Return dt.Rows(0)
     End Function
     Public Function GetClaimsData(ByVal fullFileName As String, ByVal lIsWriteOff As Boolean) As epClaim
         Dim Claims As New epClaim
@@ -234,7 +253,10 @@ Public Class EP_Clearinghouse
                 Case "NM1"
                     If wArr(1).Equals("TT") Then
                         Claims.ItemLast.NextPayerName = wArr(3)         'Payer name
-                        Claims.ItemLast.NextPayerId = CInt(wArr(9))
+                        Dim nextPayerIdValue As Integer
+                        If wArr.Length > 9 AndAlso Integer.TryParse(wArr(9), nextPayerIdValue) Then
+                            Claims.ItemLast.NextPayerId = nextPayerIdValue
+                        End If
                     End If
                     If wArr(1).Equals("QC") Then
                         If wArr(2).Equals("1") Then
@@ -265,7 +287,7 @@ Public Class EP_Clearinghouse
                             arr = wArr(1).Split("^")
                         End If
                         Dim unity As Decimal
-                        If wArr.Length = 5 Then
+                        If wArr.Length > 5 Then
                             If wArr(5) = "" Then
                                 wArr(5) = 1.ToString
                             End If
