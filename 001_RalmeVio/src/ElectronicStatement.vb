@@ -98,9 +98,6 @@ Public Class ElectronicStatement
             End If
         End Get
     End Property
-    Public Class drElectronicStatement
-        Public Property Id As Integer = 0
-    End Class
     Public Sub RefreshItem(ByVal nId As Integer)
         Dim i As Integer
         ' Only the first statement with a matching Id is refreshed.
@@ -123,4 +120,8 @@ Public Class ElectronicStatement
         Return True
     End Function
 
+End Class
+
+Public Class drElectronicStatement
+    Public Property Id As Integer = 0
 End Class
