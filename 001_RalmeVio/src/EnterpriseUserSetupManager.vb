@@ -412,6 +412,7 @@ Friend Class EnterpriseUserSetupManager
         If template Is Nothing Then Return False
         If Not template.Table.Columns.Contains(ProviderAllColumn) OrElse
            Not template.Table.Columns.Contains(ProviderIdsColumn) Then Return False
+        If TypeOf template(ProviderAllColumn) Is System.DBNull Then Return False
         Return True
     End Function
 
