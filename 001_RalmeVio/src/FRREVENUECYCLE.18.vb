@@ -235,14 +235,14 @@ Partial Public Class FrRevenueCycle
             GetInsurAlertDays = o
             Exit Function
         End If
-        o.AlertDays = CInt(row("alertdays"))
-        o.IdInsur = CInt(row("id"))
+        o.AlertDays = If(IsDBNull(row("alertdays")), 0, CInt(row("alertdays")))
+        o.IdInsur = If(IsDBNull(row("id")), 0, CInt(row("id")))
         GetInsurAlertDays = o
     End Function
 
     Private Sub bgw_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgw.RunWorkerCompleted
         Try
-            Dim opentiming = TryCast(e.Result, RcOpenTiming)
+            Dim opentiming As RcOpenTiming = Nothing
             Dim uiFinalizeStopwatch = Stopwatch.StartNew()
             Dim stepStopwatch = Stopwatch.StartNew()
 
@@ -255,6 +255,7 @@ Partial Public Class FrRevenueCycle
                 Exit Sub
             End If
 
+            opentiming = TryCast(e.Result, RcOpenTiming)
             ProgressBar1.Value = 0
             LbStatus.Text = "Ready"
             IsLoaded = True
