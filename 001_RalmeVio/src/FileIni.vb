@@ -56,7 +56,7 @@ Public Class FileIni
 
     ''' <summary>
     ''' The old file is deleted before the new one is created, so a failure after the delete leaves
-    ''' no file. Write errors are only shown, so the save still returns True.
+    ''' no file. Write errors are shown and make the save return False.
     ''' </summary>
     Public Function SaveINI(sFileFullName As String) As Boolean
         ' ----- Save File ------------------------------------------------------------------------------------------------------------------------------------
@@ -93,6 +93,7 @@ Public Class FileIni
             FileReader.Close()
             FileReader = Nothing
         Catch ex As Exception
+            If FileReader IsNot Nothing Then FileReader.Close()
             FileReader = Nothing
             ' Entries added before a read error stay in the list.
             Return False
@@ -141,6 +142,8 @@ Public Class FileIni
             FileWriter.WriteLine("")
         Catch ex As Exception
             Main.mse(ex.ToString())
+            CloseIniFile()
+            Return False
         End Try
 
         Return True
