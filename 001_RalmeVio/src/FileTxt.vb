@@ -59,9 +59,10 @@ Public Class FileTxt
             End While
             TextReader.Close()
         Catch ex As Exception
-            ' A read error is only shown. ReadFile still returns True and IsLoaded is not changed.
+            ' A read error is shown and ReadFile returns False. IsLoaded is not changed.
             MsgBox(CS_NOTFOUND + FilePath + FileName, vbCritical, CS_SYSTEMERROR)
             If TextReader IsNot Nothing Then TextReader.Close()
+            Return False
         End Try
 
         ' Closing an already closed reader is harmless.
@@ -92,6 +93,7 @@ Public Class FileTxt
         Catch ex As Exception
             MsgBox(CS_NOTFOUND + FilePath + FileName, vbCritical, CS_SYSTEMERROR)
             If TextWriter IsNot Nothing Then TextWriter.Close()
+            Return False
         End Try
         If TextWriter IsNot Nothing Then TextWriter.Close()
         Return True
