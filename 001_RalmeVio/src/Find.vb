@@ -133,7 +133,7 @@ Public Class Find
             For j = 0 To FindColumns1.Count - 1
                 sFldName = CStr(FindColumns1.Item(j)).Trim.ToUpper
                 ' Both sides are uppercased, so matching ignores case.
-                sFldValue = CStr(drv(sFldName)).Trim.ToUpper
+                sFldValue = If(IsDBNull(drv(sFldName)), "", CStr(drv(sFldName))).Trim.ToUpper
                 ' Empty search text matches at index 0, so the first row in range is selected.
                 If sFldValue.IndexOf(s) > -1 Or sFldValue.IndexOf(sSinDash) > -1 Then
                     Grid.SelectRow(i)
@@ -169,7 +169,7 @@ Public Class Find
             drv = dvData.Item(i)
             For j = 0 To FindColumns2.Count - 1
                 sFldName = CStr(FindColumns2.Item(j)).Trim.ToUpper
-                sFldValue = CStr(drv(sFldName)).Trim.ToUpper
+                sFldValue = If(IsDBNull(drv(sFldName)), "", CStr(drv(sFldName))).Trim.ToUpper
                 If sFldValue.IndexOf(s) > -1 Or sFldValue.IndexOf(sSinDash) > -1 Then
                     Grid.SelectRow(i)
                     Return True
