@@ -118,9 +118,12 @@ Partial Public Class FrAbout
         Dim iconPath As String = ResolveHeaderIconPath()
         If iconPath <> "" Then
             ' Image.FromFile keeps the file locked until the image is disposed. The New Bitmap
-            ' copy is what stays on screen, so src can be disposed at the end of Using.
+            ' copy, or its crop, is what stays on screen, so src can be disposed at the end of Using.
             Using src As Image = Image.FromFile(iconPath)
-                PcHeaderIcon.Image = CropTransparentImage(New Bitmap(src))
+                Dim full As New Bitmap(src)
+                Dim cropped As Bitmap = CropTransparentImage(full)
+                If cropped IsNot full Then full.Dispose()
+                PcHeaderIcon.Image = cropped
                 PcHeaderIcon.BringToFront()
             End Using
         End If
