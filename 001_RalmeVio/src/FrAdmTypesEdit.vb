@@ -75,17 +75,15 @@ Public Class FrAdmTypesEdit
         End If
 
         rwAdmType.Item("ID") = CurID
-        ' The row gets the text untrimmed; only the checks use trimmed values.
-        rwAdmType.Item("Code") = TxCode.Text
+        ' The row gets the code trimmed, as the checks use it; the name is kept as typed.
+        rwAdmType.Item("Code") = Trim(TxCode.Text)
         rwAdmType.Item("NAME") = TxName.Text
 
-        If Mode = C_NEW Then
-            ' The duplicate check runs only when adding, against the trimmed code.
-            If DM.AdmTypes.ValueIsNotUnique("CODE", Trim(TxCode.Text), 0) Then
-                MsgBox("Code " & Trim(TxCode.Text) & "  already exist, please enter another", CStl(MsgBoxStyle.Exclamation), "Save New Code")
-                TxCode.Focus()
-                Exit Sub
-            End If
+        ' The duplicate check runs when adding or editing, against the trimmed code, skipping this row.
+        If DM.AdmTypes.ValueIsNotUnique("CODE", Trim(TxCode.Text), CurID) Then
+            MsgBox("Code " & Trim(TxCode.Text) & "  already exist, please enter another", CStl(MsgBoxStyle.Exclamation), "Save New Code")
+            TxCode.Focus()
+            Exit Sub
         End If
 
         ' The id returned from the save is kept for GetAdmTypeId.
