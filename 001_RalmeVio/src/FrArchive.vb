@@ -54,12 +54,14 @@ Public Class FrArchive
             Main.ms("table : " & OriginalTable & " does not exist")
             Exit Sub
         End If
-        ' The archive columns are brought in line first, because the INSERT below lists the
-        ' archive columns and the live columns separately and the two lists must have the same
-        ' count.
+        ' The archive columns are brought in line first, because the INSERT below names the live
+        ' columns on both sides, so each of them must also exist in the archive.
         If CheckTableExist(archivetable) Then
 
-            ModiStruTable(OriginalTable, archivetable)
+            If Not ModiStruTable(OriginalTable, archivetable) Then
+                Main.ms("table : " & archivetable & " structure could not be aligned")
+                Exit Sub
+            End If
         Else
             Main.DM.Execute("create table " & archivetable & " LIKE " & OriginalTable.Trim)
         End If
@@ -67,7 +69,7 @@ Public Class FrArchive
 
         ' The LEFT JOIN with ca.id IS NULL skips rows already archived, so a repeated run does not
         ' insert duplicates.
-        Main.DM.Execute("INSERT INTO " & archivetable & " ( " & Main.DS.GetTableColumnsCommaSeparated(archivetable, "") & " )  " &
+        Main.DM.Execute("INSERT INTO " & archivetable & " ( " & Main.DS.GetTableColumnsCommaSeparated(OriginalTable, "") & " )  " &
                "SELECT " & Main.DS.GetTableColumnsCommaSeparated(OriginalTable, "C.") & " FROM " & OriginalTable & " c " &
                " LEFT JOIN " & archivetable & " ca ON (ca.id = c.id ) " &
                " WHERE ca.id IS NULL " & GetTableFilter(OriginalTable))
@@ -255,10 +257,12 @@ Public Class FrArchive
                                 dflt = """"""
                             Case "TIMESTAMP"
                                 dflt = """"""
-                            Case "INT"
+                            Case "INT", "BIGINT", "SMALLINT", "MEDIUMINT", "FLOAT", "DOUBLE"
                                 dflt = "0"
                             Case "TEXT"
                                 dflt = "''"
+                            Case Else
+                                dflt = "NULL"
                         End Select
 
                         sqlF = "update " & ArchiveTable & " set " & wfld & " = " & dflt
@@ -318,30 +322,31 @@ Public Class FrArchive
             End If
         End If
         Me.Cursor = Cursors.Default
+        formrestore.Dispose()
     End Sub
 
     Private Sub CheckStruOnRestore()
-        If CheckTableExist("CLAIMS") Then
+        If CheckTableExist("CLAIMS_ARCHIVE") Then
             ModiStruTable("CLAIMS", "CLAIMS_ARCHIVE")
         Else
             Main.DM.Execute("create table CLAIMS_ARCHIVE LIKE CLAIMS")
         End If
-        If CheckTableExist("PAYNADJ") Then
+        If CheckTableExist("PAYNADJ_ARCHIVE") Then
             ModiStruTable("PAYNADJ", "PAYNADJ_ARCHIVE")
         Else
             Main.DM.Execute("create table PAYNADJ_ARCHIVE LIKE PAYNADJ")
         End If
-        If CheckTableExist("PAYNADJDETAILS") Then
+        If CheckTableExist("PAYNADJDETAILS_ARCHIVE") Then
             ModiStruTable("PAYNADJDETAILS", "PAYNADJDETAILS_ARCHIVE")
         Else
             Main.DM.Execute("create table PAYNADJDETAILS_ARCHIVE LIKE PAYNADJDETAILS")
         End If
-        If CheckTableExist("TRANSACT") Then
+        If CheckTableExist("TRANSACT_ARCHIVE") Then
             ModiStruTable("TRANSACT", "TRANSACT_ARCHIVE")
         Else
             Main.DM.Execute("create table TRANSACT_ARCHIVE LIKE TRANSACT")
         End If
-        If CheckTableExist("UBPROCS") Then
+        If CheckTableExist("UBPROCS_ARCHIVE") Then
             ModiStruTable("UBPROCS", "UBPROCS_ARCHIVE")
         Else
             Main.DM.Execute("create table UBPROCS_ARCHIVE LIKE UBPROCS")
@@ -351,28 +356,30 @@ Public Class FrArchive
 
     Private Function GetRestoreSQL(ByVal sourceTable As String, ByVal targetTable As String, ByVal idClaims As String) As String
         Return "INSERT INTO " & targetTable & " ( " & Main.DS.GetTableColumnsCommaSeparated(targetTable, "") & " )  " &
-                   "SELECT " & Main.DS.GetTableColumnsCommaSeparated(sourceTable, "C.") & " FROM " & sourceTable & " c " &
+                   "SELECT " & Main.DS.GetTableColumnsCommaSeparated(targetTable, "C.") & " FROM " & sourceTable & " c " &
                    " LEFT JOIN " & targetTable & " ca ON (ca.id = c.id ) " &
-                   " WHERE C.ID IN ( " & idClaims & " )"
+                   " WHERE C.ID IN ( " & idClaims & " ) AND ca.id IS NULL "
 
     End Function
     Private Function GetRestoreSQL(ByVal sourceTable As String, ByVal targetTable As String) As String
         Return "INSERT INTO " & targetTable & " ( " & Main.DS.GetTableColumnsCommaSeparated(targetTable, "") & " )  " &
-                   "SELECT " & Main.DS.GetTableColumnsCommaSeparated(sourceTable, "C.") & " FROM " & sourceTable & " c " &
-                   " LEFT JOIN " & targetTable & " ca ON (ca.id = c.id ) "
+                   "SELECT " & Main.DS.GetTableColumnsCommaSeparated(targetTable, "C.") & " FROM " & sourceTable & " c " &
+                   " LEFT JOIN " & targetTable & " ca ON (ca.id = c.id ) " &
+                   " WHERE ca.id IS NULL "
 
     End Function
     ''' <summary>
-    ''' idClaims is a comma-separated ID list placed directly inside IN ( ); the same list is
-    ''' matched against the ID column of each of the five tables.
+    ''' idClaims is a comma-separated ID list placed directly inside IN ( ); claims are matched on
+    ''' their ID, and dependent rows through IDCLAIMS or, for PAYNADJDETAILS, IDPAYNADJ.
     ''' </summary>
     Private Sub RestoreData(ByVal idClaims As String)
 
         Dim sql1 As String = GetRestoreSQL("CLAIMS_ARCHIVE", "CLAIMS", idClaims)
-        Dim sql2 As String = GetRestoreSQL("PAYNADJ_ARCHIVE", "PAYNADJ", idClaims)
-        Dim sql3 As String = GetRestoreSQL("PAYNADJDETAILS_ARCHIVE", "PAYNADJDETAILS", idClaims)
-        Dim sql4 As String = GetRestoreSQL("TRANSACT_ARCHIVE", "TRANSACT", idClaims)
-        Dim sql5 As String = GetRestoreSQL("UBPROCS_ARCHIVE", "UBPROCS", idClaims)
+        Dim payIds As String = "SELECT ID FROM PAYNADJ_ARCHIVE WHERE IDCLAIMS IN (" & idClaims & ")"
+        Dim sql2 As String = GetRestoreSQL("PAYNADJ_ARCHIVE", "PAYNADJ", payIds)
+        Dim sql3 As String = GetRestoreSQL("PAYNADJDETAILS_ARCHIVE", "PAYNADJDETAILS", "SELECT ID FROM PAYNADJDETAILS_ARCHIVE WHERE IDPAYNADJ IN (" & payIds & ")")
+        Dim sql4 As String = GetRestoreSQL("TRANSACT_ARCHIVE", "TRANSACT", "SELECT ID FROM TRANSACT_ARCHIVE WHERE IDCLAIMS IN (" & idClaims & ")")
+        Dim sql5 As String = GetRestoreSQL("UBPROCS_ARCHIVE", "UBPROCS", "SELECT ID FROM UBPROCS_ARCHIVE WHERE IDCLAIMS IN (" & idClaims & ")")
         ' All copies run before any archive delete, so rows leave the archive only after their
         ' copy has been attempted.
         Main.DM.Execute(sql1)
@@ -381,10 +388,10 @@ Public Class FrArchive
         Main.DM.Execute(sql4)
         Main.DM.Execute(sql5)
         Main.DM.Execute("DELETE FROM CLAIMS_ARCHIVE WHERE ID IN (" & idClaims & ")")
-        Main.DM.Execute("DELETE FROM PAYNADJ_ARCHIVE WHERE ID IN (" & idClaims & ")")
-        Main.DM.Execute("DELETE FROM PAYNADJDETAILS_ARCHIVE WHERE ID IN (" & idClaims & ")")
-        Main.DM.Execute("DELETE FROM TRANSACT_ARCHIVE WHERE ID IN (" & idClaims & ")")
-        Main.DM.Execute("DELETE FROM UBPROCS_ARCHIVE WHERE ID IN (" & idClaims & ")")
+        Main.DM.Execute("DELETE FROM PAYNADJDETAILS_ARCHIVE WHERE IDPAYNADJ IN (" & payIds & ")")
+        Main.DM.Execute("DELETE FROM PAYNADJ_ARCHIVE WHERE IDCLAIMS IN (" & idClaims & ")")
+        Main.DM.Execute("DELETE FROM TRANSACT_ARCHIVE WHERE IDCLAIMS IN (" & idClaims & ")")
+        Main.DM.Execute("DELETE FROM UBPROCS_ARCHIVE WHERE IDCLAIMS IN (" & idClaims & ")")
 
 
     End Sub
