@@ -217,10 +217,12 @@ Partial Public Class FrAutoCodes
             Case 0
                 Dim form As New FrAutoCodeEdit(0, False)
                 If form.ShowDialog() = Windows.Forms.DialogResult.OK Then Me.ReLoadData()
+                form.Dispose()
 
             Case 1
                 Dim form As New FrAutoCodeEdit(0, True)
                 If form.ShowDialog() = Windows.Forms.DialogResult.OK Then Me.ReLoadData()
+                form.Dispose()
 
             Case 2
                 Dim form As New FrAutoCodesEditUB(0)
@@ -297,18 +299,21 @@ Partial Public Class FrAutoCodes
                 If (id = 0) Then Exit Sub
                 Dim form As New FrAutoCodeEdit(id, False)
                 If form.ShowDialog() = Windows.Forms.DialogResult.OK Then Me.ReLoadData()
+                form.Dispose()
 
             Case 1
                 id = Me.GridCMS_ICD10.GetSelectedId
                 If (id = 0) Then Exit Sub
                 Dim form As New FrAutoCodeEdit(id, True)
                 If form.ShowDialog() = Windows.Forms.DialogResult.OK Then Me.ReLoadData()
+                form.Dispose()
 
             Case 2
                 id = Me.GridUB_ICD10.GetSelectedId
                 If (id = 0) Then Exit Sub
                 Dim form As New FrAutoCodesEditUB(id)
                 If (form.ShowDialog() = Windows.Forms.DialogResult.OK) Then Me.ReLoadData()
+                form.Dispose()
 
             Case 3
 
@@ -715,9 +720,14 @@ Partial Public Class FrAutoCodes
         AddHandler Me.LstTemplates.SelectedIndexChanged, AddressOf Me.LstTemplates_SelectedIndexChanged
 
         ' Setting the index raises SelectedIndexChanged, which loads the first template's detail.
+        ' When the index is already 0 no event is raised, so the detail is loaded directly.
         ' An empty list clears the panel instead.
         If (dt.Rows.Count > 0) Then
-            Me.LstTemplates.SelectedIndex = 0
+            If (Me.LstTemplates.SelectedIndex = 0) Then
+                Me.LoadVisitTemplateDetail(Me.GetSelectedVisitTemplateId())
+            Else
+                Me.LstTemplates.SelectedIndex = 0
+            End If
         Else
             Me.ClearTemplateDetail()
         End If
@@ -754,11 +764,15 @@ Partial Public Class FrAutoCodes
         End Using
 
         Using brush As SolidBrush = New SolidBrush(titleColor)
-            e.Graphics.DrawString(title, New Font("Segoe UI", 8, FontStyle.Bold), brush, e.Bounds.Left + 8, e.Bounds.Top + 6)
+            Using titleFont As Font = New Font("Segoe UI", 8, FontStyle.Bold)
+                e.Graphics.DrawString(title, titleFont, brush, e.Bounds.Left + 8, e.Bounds.Top + 6)
+            End Using
         End Using
 
         Using brush As SolidBrush = New SolidBrush(If(isSelected, Color.FromArgb(255, 235, 145), Color.FromArgb(90, 90, 90)))
-            e.Graphics.DrawString(code, New Font("Segoe UI", 7), brush, e.Bounds.Left + 8, e.Bounds.Top + 22)
+            Using codeFont As Font = New Font("Segoe UI", 7)
+                e.Graphics.DrawString(code, codeFont, brush, e.Bounds.Left + 8, e.Bounds.Top + 22)
+            End Using
         End Using
 
         e.DrawFocusRectangle()
