@@ -90,6 +90,7 @@ Public Class FrAutoCompleteEdit
     End Sub
 
     Private Function LoadData() As Boolean
+        If AutoComplete Is Nothing Then Return False
         FillTxText(TxShortcut, AutoComplete.Shortcut, 10)
         TxPreview.Text = AutoComplete.Text
         Return True
