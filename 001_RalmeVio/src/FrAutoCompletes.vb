@@ -41,6 +41,7 @@ Public Class FrAutoCompletes
         IsLoaded = True
         SetControls()
         RePos()
+        ResumeLayout()
 
         Main.WaitDelete()
         '--------------------------------------------------------------------------------------------------
