@@ -161,7 +161,6 @@ Public Class FrBackup
         Try
             mb.Export()
             RefreshTimer.Start()
-            Main.DM.Execute("UPDATE SYSINFO SET LASTBACKUP = '" & Now.ToString("MM/dd/yyyy hh:mm") & "'")
         Catch ex As Exception
             RefreshTimer.Stop()
             MsgBox("Error occured while starting export process: " & ex.Message, MsgBoxStyle.Exclamation, "")
@@ -199,7 +198,6 @@ Public Class FrBackup
         Dim IsFirstTime As Boolean = True
         Dim zp As ZipFile
         While True
-            zp = New ZipFile(file2Zip)
             If ZipFile.CheckZipPassword(file2Zip, Pwd) Then
                 InvalidPwd = False
                 Exit While
@@ -216,6 +214,7 @@ Public Class FrBackup
 
             IsFirstTime = False
         End While
+        zp = New ZipFile(file2Zip)
         '========================
         Dim e1 As ZipEntry = New ZipEntry
         Dim extractDir As String = System.IO.Path.GetFullPath(System.IO.Path.GetTempPath())
@@ -231,8 +230,11 @@ Public Class FrBackup
                 file2Zip = System.IO.Path.GetTempPath() & e1.FileName
             Catch ex As Exception
                 MsgBox(ex.Message)
+                zp.Dispose()
+                Exit Sub
             End Try
         Next
+        zp.Dispose()
         '========================
         Try
             backup.Enabled = False
@@ -333,7 +335,9 @@ Public Class FrBackup
             Dim zip As ZipFile = New ZipFile
 
             If TxPwd.Text.Trim.Length > 0 Then
-                zip.AddFile(tmpFilePath, "").Password = TxPwd.Text.Trim
+                Dim ze As ZipEntry = zip.AddFile(tmpFilePath, "")
+                ze.Encryption = Ionic.Zip.EncryptionAlgorithm.WinZipAes256
+                ze.Password = TxPwd.Text.Trim
             Else
                 zip.AddFile(tmpFilePath, "")
             End If
@@ -341,7 +345,8 @@ Public Class FrBackup
             LbStatus.Text = "Compressing your data into a zip file"
 
             zip.Encryption = Ionic.Zip.EncryptionAlgorithm.WinZipAes256
-            zip.Save(file2Zip.Substring(0, file2Zip.Length - 4) & ".zip")
+            zip.Save(System.IO.Path.ChangeExtension(file2Zip, ".zip"))
+            Main.DM.Execute("UPDATE SYSINFO SET LASTBACKUP = '" & Now.ToString("MM/dd/yyyy hh:mm") & "'")
 
             If System.IO.File.Exists(tmpFilePath) Then
                 System.IO.File.Delete(tmpFilePath)
