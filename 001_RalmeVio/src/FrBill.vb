@@ -407,7 +407,7 @@ Public Class FrBill
         Else
             ' Single quotes are doubled because the text goes inside a single-quoted RowFilter
             ' literal, so O'Neil becomes O''Neil.
-            searchText = TxSearchClaims.Text.Trim.Replace("'", "''")
+            searchText = System.Text.RegularExpressions.Regex.Replace(TxSearchClaims.Text.Trim.Replace("'", "''"), "[\[\]\*%]", "[$0]")
         End If
 
         If GridClaims Is Nothing OrElse GridClaims.DataSource Is Nothing OrElse Not (TypeOf GridClaims.DataSource Is DataView) Then
@@ -1708,7 +1708,7 @@ Public Class FrBill
                 "join PATIENT2 on CLAIMS.IDPATIENT=PATIENT2.ID " &
                 "left join INSURDETAILS PINS on PINS.ID = CLAIMS.IDINSURPRI " &
                 "left join INSURDETAILS SINS on SINS.ID = CLAIMS.IDINSURSEC " &
-                "left join INSURDETAILS TINS on (TINS.ID = CLAIMS.IDINSURTER AND NOT CLAIMS.ISTERBILL AND CLAIMS.ISSECBILL AND CLAIMS.ISPRIBILL) " &
+                "left join INSURDETAILS TINS on (TINS.ID = CLAIMS.IDINSURTER ) " &
                 "left join TRANSACT on CLAIMS.ID = TRANSACT.IDCLAIMS where CLAIMS.IDRENDPROV " & sSQLPrv & " and CLAIMS.ISUB04 AND NOT ISNOTBILL AND CLAIMS.IDINSUR > 0 AND CLAIMS.ISSECBILL AND CLAIMS.ISSECPAID " & sSQLAddParam & " and TINS.IDINSUR in (select ID from INSUR where trim(upper(BILLTYPE))='PAPER') " &
                 " group by 1,2,3,4,5,6,7,8,9,10,11,12,13,14,15 "
 
@@ -1744,7 +1744,7 @@ Public Class FrBill
                 "left join INSURDETAILS SINS on CLAIMS.IDINSURSEC = SINS.ID " &
                 "left join INSURDETAILS TINS on CLAIMS.IDINSURTER = TINS.ID " &
                 "left join TRANSACT on CLAIMS.ID = TRANSACT.IDCLAIMS " &
-                "where CLAIMS.IDRENDPROV " & sSQLPrv & " and CLAIMS.ISUB04" & sSQLAddParam & " AND NOT ISNOTBILL AND CLAIMS.IDINSUR > 0 AND NOT CLAIMS.ISINDBILL AND CLAIMS.BALANCE <> 0 " &
+                "where CLAIMS.IDRENDPROV " & sSQLPrv & " and CLAIMS.ISUB04" & sSQLAddParam & " AND NOT ISNOTBILL AND CLAIMS.IDINSUR > 0 " &
                 "and IINS.IDINSUR in (select ID from INSUR where trim(upper(BILLTYPE))='PAPER') " &
                 "GROUP BY 1,2,3,4,5,6,7,8,9,10,11,12,13,14,15 "
 
