@@ -147,7 +147,7 @@ Public Class FrBillTypes
         Me.Close()
     End Sub
 
-    Private Sub Grid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub Grid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Grid1.KeyPress
 
         Select Case e.KeyChar
             Case Chr(13)
@@ -157,7 +157,7 @@ Public Class FrBillTypes
 
     End Sub
 
-    Private Sub Grid1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Grid1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Grid1.DoubleClick
         If Grid1.IsSomeSelected() Then
             Cursor = Cursors.WaitCursor
             EditItem()
