@@ -71,7 +71,7 @@ Public Class FrChecks
     End Sub
 
     Private Sub BtPrintReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtPrintReport.Click
-        Dim F As New FrChecksListSelectDate
+        Using F As New FrChecksListSelectDate
         If F.ShowDialog = Windows.Forms.DialogResult.OK Then
             Dim Report As New RptChecksList
             Report.DateFrom = F.TxFrom.Value
@@ -80,6 +80,7 @@ Public Class FrChecks
             frm.MdiParent = Main.oFrMain
             frm.Show()
         End If
+        End Using
     End Sub
     Private Function LoadData() As Boolean
         Return True
