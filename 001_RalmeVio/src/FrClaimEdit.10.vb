@@ -103,7 +103,7 @@ Partial Public Class FrClaimEdit
         If sameInsurance <= 0 Then Return targets
 
         ' Reduced to 1/0 so it compares with the query's IF(IFNULL(ISUB04,0),1,0).
-        Dim isMedicaid As Integer = If(CBool(rwClaims("ISUB04")), 1, 0)
+        Dim isMedicaid As Integer = If(Not IsDBNull(rwClaims("ISUB04")) AndAlso CBool(rwClaims("ISUB04")), 1, 0)
         Dim renderingProvider As Integer = GetDataRowInt(rwClaims, "IDRENDPROV")
         Dim facility As Integer = GetDataRowInt(rwClaims, "IDFACILITY")
         Dim sourceClaimPattern As ClaimBillingPattern = GetClaimBillingPattern(IdClaim)
