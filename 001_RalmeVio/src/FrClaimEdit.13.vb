@@ -47,6 +47,10 @@ Partial Public Class FrClaimEdit : Inherits bsFormRf
         If (IdPatient = 0) Then
             IdPatient = GetDataRowInt(rwClaims, "IDPATIENT")
             PatDef = Main.DM.GetPatientDefData(GetDataRowInt(rwClaims, "IDPATIENT"))
+            CmPriorAut.IdPatient = IdPatient
+            CmPriorAut.ReLoadData()
+            CmCoPay.SetIdPatient(IdPatient)
+            CmCoPay.ReloadData()
         Else
             PatDef = Main.DM.GetPatientDefData(IdPatient)
         End If
@@ -510,8 +514,8 @@ Partial Public Class FrClaimEdit : Inherits bsFormRf
                 ' now look for overlapping of this service:
                 For nProcOthers = 0 To dv.Count - 1
                     drTemp = dv.Item(nProcOthers)
-                    sANESFROM = CStr(drTemp("ANESFROM"))
-                    sANESTO = CStr(drTemp("ANESTO"))
+                    sANESFROM = CStr(drTemp("ANESFROM")).PadRight(5)
+                    sANESTO = CStr(drTemp("ANESTO")).PadRight(5)
                     dtServFromO = CDate(drTemp("SERVFROM"))
                     ' Stored anesthesia times are read by position as "HH:mm", hours at 0-1 and
                     ' minutes at 3-4. A blank "  :  " value gives 0 through Val, so the other
