@@ -24,13 +24,13 @@ Partial Public Class FrClaimEdit
         End If
 
 
-        IdPhysProv = CType(rwPatient2("IDPHYSPROV"), Integer)
+        If rwPatient2 IsNot Nothing Then IdPhysProv = CType(rwPatient2("IDPHYSPROV"), Integer)
         CmProvider.Value = IdPhysProv
 
         ' This must come after CmProvider.Value is set, because LoadRendProvData reads the
         ' rendering provider from that combo to pick the facility.
         If Mode = Main.C_NEW Then LoadRendProvData()
-        CmReferring.Value = CType(rwPatient2("IDPHYSREF"), Integer)
+        If rwPatient2 IsNot Nothing Then CmReferring.Value = CType(rwPatient2("IDPHYSREF"), Integer)
 
         If IdClaim = 0 Then
             ' In edit mode the combos are filtered by the claim's date of service. Otherwise the
@@ -100,6 +100,7 @@ Partial Public Class FrClaimEdit
             nDefaultModifier1D = 0
             rwIns = Nothing
         Else
+            rwIns = Nothing
             If IdClaim = 0 Then
                 ' Independent insurance takes precedence. When an independent row exists, the
                 ' primary, secondary and tertiary combos are set to 0 and only CmInsurance gets a
@@ -365,48 +366,48 @@ Partial Public Class FrClaimEdit
                 CmDiagnosA.Focus()
                 Return False
             End If
-            If CmDiagnosB.Value > 0 And CmDiagnosB.Value = 0 Then
+            If CmDiagnosB.Value > 0 And CmDiagnosA.Value = 0 Then
+                CmDiagnosA.Focus()
+                Return False
+            End If
+            If CmDiagnosC.Value > 0 And CmDiagnosB.Value = 0 Then
                 CmDiagnosB.Focus()
                 Return False
             End If
-            If CmDiagnosC.Value > 0 And CmDiagnosC.Value = 0 Then
+            If CmDiagnosD.Value > 0 And CmDiagnosC.Value = 0 Then
                 CmDiagnosC.Focus()
                 Return False
             End If
-            If CmDiagnosD.Value > 0 And CmDiagnosD.Value = 0 Then
+            If CmDiagnosE.Value > 0 And CmDiagnosD.Value = 0 Then
                 CmDiagnosD.Focus()
                 Return False
             End If
-            If CmDiagnosE.Value > 0 And CmDiagnosE.Value = 0 Then
+            If CmDiagnosF.Value > 0 And CmDiagnosE.Value = 0 Then
                 CmDiagnosE.Focus()
                 Return False
             End If
-            If CmDiagnosF.Value > 0 And CmDiagnosF.Value = 0 Then
+            If CmDiagnosG.Value > 0 And CmDiagnosF.Value = 0 Then
                 CmDiagnosF.Focus()
                 Return False
             End If
-            If CmDiagnosG.Value > 0 And CmDiagnosG.Value = 0 Then
+            If CmDiagnosH.Value > 0 And CmDiagnosG.Value = 0 Then
                 CmDiagnosG.Focus()
                 Return False
             End If
-            If CmDiagnosH.Value > 0 And CmDiagnosH.Value = 0 Then
+            If CmDiagnosI.Value > 0 And CmDiagnosH.Value = 0 Then
                 CmDiagnosH.Focus()
                 Return False
             End If
-            If CmDiagnosI.Value > 0 And CmDiagnosI.Value = 0 Then
+            If CmDiagnosJ.Value > 0 And CmDiagnosI.Value = 0 Then
                 CmDiagnosI.Focus()
                 Return False
             End If
-            If CmDiagnosJ.Value > 0 And CmDiagnosJ.Value = 0 Then
+            If CmDiagnosK.Value > 0 And CmDiagnosJ.Value = 0 Then
                 CmDiagnosJ.Focus()
                 Return False
             End If
-            If CmDiagnosK.Value > 0 And CmDiagnosK.Value = 0 Then
+            If CmDiagnosL.Value > 0 And CmDiagnosK.Value = 0 Then
                 CmDiagnosK.Focus()
-                Return False
-            End If
-            If CmDiagnosL.Value > 0 And CmDiagnosL.Value = 0 Then
-                CmDiagnosL.Focus()
                 Return False
             End If
         Else
@@ -468,6 +469,7 @@ Partial Public Class FrClaimEdit
                 Return False
             ElseIf CmState.Value = Main.C_ID_EMPTY Then
                 CmState.Focus()
+                Return False
             End If
 
             If DateToEmptyString(TxLocDate.Value) = "" Then
@@ -487,7 +489,8 @@ Partial Public Class FrClaimEdit
         If DateToEmptyString(TxHospFrom.Value) = "" Then
             If CheckFacility() = False Then Return False
         End If
-        If IsOverlaping() = True Then Return True
+        ' An overlap only warns; the checks below still run.
+        IsOverlaping()
 
         If Not Main.CheckDateForFuture(TxFirstDate.Value, True) Then
             TxFirstDate.Focus()
