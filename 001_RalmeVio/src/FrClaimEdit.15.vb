@@ -188,6 +188,8 @@ Partial Public Class FrClaimEdit
             DirectCast(e.Control, CtlServiceLine).TxDateFrom.Value = nLastFromDate
             DirectCast(e.Control, CtlServiceLine).TxDateFrom.Focus()
          End If
+         nLastFromDate = Max(DirectCast(e.Control, CtlServiceLine).TxDateFrom.Value, nLastFromDate)
+         LsDtClaimServ1 = nLastFromDate
       Else
          ' Keeps the latest from-date seen; LsDtClaimServ1 later seeds the visit template date
          ' dialog.
@@ -320,7 +322,7 @@ Partial Public Class FrClaimEdit
    '</summary>
    Private Sub BtSuppInfo_Click(sender As Object, e As EventArgs) Handles BtSuppInfo.Click
 
-      Dim lFrm As New FrClaimSuppInfo
+      Using lFrm As New FrClaimSuppInfo
       If rwClaims IsNot Nothing Then
          ' Prefilled only when a claim row exists.
          lFrm.CmPWKAttachmentReportType.Value = GetDataRowInt(rwClaims, "IDPWKREPTYPE")
@@ -337,6 +339,7 @@ Partial Public Class FrClaimEdit
 
          End If
       End If
+      End Using
 
    End Sub
 
@@ -351,7 +354,7 @@ Partial Public Class FrClaimEdit
       ' Runs only after loading, while the user is on the combo and a template is chosen. Value
       ' changes made from code while another control has focus do not open the dialog.
       If IsLoaded AndAlso Me.ActiveControl Is CmAutoCodes AndAlso CmAutoCodes.Value > 0 Then
-         Dim lFrm As New FrAutoCodesSelectDate(LsDtClaimServ1)
+         Using lFrm As New FrAutoCodesSelectDate(LsDtClaimServ1)
          If lFrm.ShowDialog() = DialogResult.OK Then
             Dim lDFrom = lFrm.TxFrom.Value
             Dim lDTo = lFrm.TxTo.Value
@@ -371,6 +374,7 @@ Partial Public Class FrClaimEdit
                ApplyVisitTemplate(CmAutoCodes.Value, lDFrom, lDTo, result = MsgBoxResult.Yes)
             End If
          End If
+         End Using
       End If
    End Sub
 
@@ -382,6 +386,7 @@ Partial Public Class FrClaimEdit
       Try
          Dim frm = New FrAutoCodes With {.StartPosition = FormStartPosition.CenterScreen}
          frm.ShowDialog(Me)
+         frm.Dispose()
       Catch ex As Exception
          MsgBox("Could not open Visit Template editor: " & ex.Message, MsgBoxStyle.Critical)
       End Try
@@ -487,7 +492,12 @@ Partial Public Class FrClaimEdit
          ' Either replace all existing lines or just add
          If replaceExistingLines Then
             ' With replace, a template with no lines leaves the claim with no service lines.
+            Dim lOldLines(FlowLayoutPanelServices.Controls.Count - 1) As Control
+            FlowLayoutPanelServices.Controls.CopyTo(lOldLines, 0)
             FlowLayoutPanelServices.Controls.Clear()
+            For Each lOld As Control In lOldLines
+               lOld.Dispose()
+            Next
          End If
 
          For i As Integer = 0 To dsL.Count - 1
