@@ -237,7 +237,12 @@ Partial Public Class FrClaimEdit
         If replaceExistingLines Then
             ' Lines are cleared only after the query returns, so the existing lines survive when
             ' it fails.
+            Dim oldCtls(FlowLayoutPanelServices.Controls.Count - 1) As Control
+            FlowLayoutPanelServices.Controls.CopyTo(oldCtls, 0)
             FlowLayoutPanelServices.Controls.Clear()
+            For Each oldCtl As Control In oldCtls
+                oldCtl.Dispose()
+            Next
         End If
 
         For i As Integer = 0 To dv.Count - 1
@@ -362,8 +367,9 @@ Partial Public Class FrClaimEdit
     ''' Opens the form modally for the current IdClaim, so this form waits until it closes.
     ''' </summary>
     Private Sub BtCMN_Click(sender As Object, e As EventArgs) Handles BtCMN.Click
-        Dim f As FrCMS484 = New FrCMS484(IdClaim)
-        f.ShowDialog()
+        Using f As FrCMS484 = New FrCMS484(IdClaim)
+            f.ShowDialog()
+        End Using
     End Sub
 
 End Class
