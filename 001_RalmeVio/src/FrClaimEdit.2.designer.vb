@@ -73,6 +73,7 @@ Partial Class FrClaimEdit
             Else
                 IsNeedClose = True
             End If
+            frSelect.Dispose()
         End If
         PatientFullName = Main.DM.Patient.GetFullName(IdPatient)
         TxPatientName.Text = PatientFullName
