@@ -609,7 +609,9 @@ Partial Public Class FrClaimEdit
         Using bg As New SolidBrush(gb.BackColor)
             e.Graphics.FillRectangle(bg, headerRect)
         End Using
-        TextRenderer.DrawText(e.Graphics, displayTitle, New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold), headerRect, headerColor, TextFormatFlags.VerticalCenter)
+        Using headerFont As New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold)
+            TextRenderer.DrawText(e.Graphics, displayTitle, headerFont, headerRect, headerColor, TextFormatFlags.VerticalCenter)
+        End Using
     End Sub
 
 End Class
