@@ -194,7 +194,9 @@ Partial Public Class FrClaimEdit
             BtAdd.Enabled = False
             BtSave.Enabled = False
         End If
-        BtPaynAdj.Enabled = Main.SC.GetRight("ENPAYNADJ").CanEdit
+        If Not (Main.SC.GetRight("ENPAYNADJ").CanEdit) Then
+            BtPaynAdj.Enabled = False
+        End If
         If rwPatient2 Is Nothing Then
             BtPrint.Enabled = False
         Else
@@ -246,6 +248,7 @@ Partial Public Class FrClaimEdit
         If result = DialogResult.Cancel Then
             Medicaid_Lab_Params = tempMedicaid_Lab_Params
         End If
+        f.Dispose()
     End Sub
 
     Private Sub BtSave_Click(sender As Object, e As EventArgs) Handles BtSave.Click
@@ -304,7 +307,12 @@ Partial Public Class FrClaimEdit
             Main.RF.RefreshData(Main.RF.C_Claims, 1)
             IdClaim = 0
             IdPatient = 0
+            Dim oldLines(FlowLayoutPanelServices.Controls.Count - 1) As Control
+            FlowLayoutPanelServices.Controls.CopyTo(oldLines, 0)
             FlowLayoutPanelServices.Controls.Clear()
+            For Each oldLine As Control In oldLines
+                oldLine.Dispose()
+            Next
             dvTransact = Nothing
             PatDef.CurIllness = TxCurIllnes.Value
             Main.US.LsClaimCurIllness = TxCurIllnes.Value
@@ -460,9 +468,9 @@ Partial Public Class FrClaimEdit
                     Exit Sub
                 End If
             End If
-            LbIsNotBill.Visible = False
-            IsNotInsurBill = False
         Next
+        LbIsNotBill.Visible = False
+        IsNotInsurBill = False
     End Sub
 
     Private Sub BtAddClick(sender As Object, e As EventArgs) Handles BtAdd.Click
@@ -497,6 +505,7 @@ Partial Public Class FrClaimEdit
             Dim pnAdj As New FrPatPaynAdj(IdClaim, IdPatient)
             If Modal Then
                 Main.RF.RunModal(pnAdj)
+                pnAdj.Dispose()
             Else
                 Main.RF.Run(pnAdj)
             End If
