@@ -109,10 +109,10 @@ Partial Public Class FrClaimEdit
             Dim OriginalLine As ClaimBillingServiceLineSnapshot = GetSnapshotLineByIndex(Me.OriginalClaimBillingSnapshot, LineIndex)
             Dim CurrentLine As ClaimBillingServiceLineSnapshot = Nothing
             ' Match by TRANSACT.ID first, so a line whose position moved between snapshots is
-            ' still compared with itself. Fall back to position only when the id is 0 or no longer
-            ' present.
+            ' still compared with itself. Fall back to position only when the id is 0; a line
+            ' whose id is no longer present is treated as removed.
             If OriginalLine IsNot Nothing AndAlso OriginalLine.TransactId > 0 Then CurrentLine = GetSnapshotLineByTransactId(CurrentSnapshot, OriginalLine.TransactId)
-            If CurrentLine Is Nothing Then CurrentLine = GetSnapshotLineByIndex(CurrentSnapshot, LineIndex)
+            If CurrentLine Is Nothing AndAlso (OriginalLine Is Nothing OrElse OriginalLine.TransactId <= 0) Then CurrentLine = GetSnapshotLineByIndex(CurrentSnapshot, LineIndex)
             ' A line that exists on only one side is skipped, so added or removed lines produce no
             ' change entries.
             If OriginalLine Is Nothing OrElse CurrentLine Is Nothing Then Continue For
