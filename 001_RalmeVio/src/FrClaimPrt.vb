@@ -68,10 +68,10 @@ Public Class FrClaimPrt
         RbCMS_Ter.Enabled = IsTertiary AndAlso IsHCFA1500 AndAlso ChIsHCFA1500.Checked
         RbCMS_Ind.Enabled = IsIndependent AndAlso IsHCFA1500 AndAlso ChIsHCFA1500.Checked
         'radiobuttons to choose insurance for report UB04
-        RbUB_Pri.Enabled = IsPrimary AndAlso Not IsHCFA1500 AndAlso Not ChIsHCFA1500.Checked
-        RbUB_Sec.Enabled = IsSecondary AndAlso Not IsHCFA1500 AndAlso Not ChIsHCFA1500.Checked
-        RbUB_Ter.Enabled = IsTertiary AndAlso Not IsHCFA1500 AndAlso Not ChIsHCFA1500.Checked
-        RbUB_Ind.Enabled = IsIndependent AndAlso Not IsHCFA1500 AndAlso Not ChIsHCFA1500.Checked
+        RbUB_Pri.Enabled = IsPrimary AndAlso Not IsHCFA1500 AndAlso ChIsUB04.Checked
+        RbUB_Sec.Enabled = IsSecondary AndAlso Not IsHCFA1500 AndAlso ChIsUB04.Checked
+        RbUB_Ter.Enabled = IsTertiary AndAlso Not IsHCFA1500 AndAlso ChIsUB04.Checked
+        RbUB_Ind.Enabled = IsIndependent AndAlso Not IsHCFA1500 AndAlso ChIsUB04.Checked
 
     End Sub
     Private Sub BtPrint_Click(sender As Object, e As EventArgs) Handles BtPrint.Click
