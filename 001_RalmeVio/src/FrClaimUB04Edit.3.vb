@@ -107,6 +107,7 @@ Partial Public Class FrClaimUB04Edit
 
         Main.WaitDelete()
 
+        Me.ResumeLayout(False)
     End Sub
 
     Private Sub FormShown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
@@ -181,7 +182,7 @@ Partial Public Class FrClaimUB04Edit
             BtSaveAdd.Enabled = False
         End If
 
-        BtPaynAdj.Enabled = Main.SC.GetRight("ENPAYNADJ").CanAccess()
+        BtPaynAdj.Enabled = BtPaynAdj.Enabled AndAlso Main.SC.GetRight("ENPAYNADJ").CanAccess()
         If IsReadOnly Then
             TxFileDate.Enabled = False
             BtSmPatient.Enabled = False
@@ -564,6 +565,7 @@ Partial Public Class FrClaimUB04Edit
         ' Takes back the row the dialog exposes after it closes and uses it as the claim's value
         ' codes from then on.
         rwValueCodes = EvForm.rwUB04CodeValues
+        EvForm.Dispose()
     End Sub
 
     Private Sub BtPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtPrint.Click
@@ -579,6 +581,7 @@ Partial Public Class FrClaimUB04Edit
         End If
         If Not CheckData() Then
             Me.Cursor = System.Windows.Forms.Cursors.Default
+            Main.WaitDelete()
             Exit Sub
         End If
 
@@ -604,6 +607,7 @@ Partial Public Class FrClaimUB04Edit
 
         PrF.BringToFront()
         PrF.ShowDialog()
+        PrF.Dispose()
 
     End Sub
 
