@@ -140,7 +140,7 @@ Partial Public Class FrClaimUB04Edit
         rwPriIns = DM.GetInsDetRowByType(IdPatient, PRIMARY)
         rwSecIns = DM.GetInsDetRowByType(IdPatient, SECONDARY)
         rwTerIns = DM.GetInsDetRowByType(IdPatient, TERTIARY)
-        IdPhysProv = rwPatient2("IDPHYSPROV")
+        If rwPatient2 Is Nothing Then IdPhysProv = 0 Else IdPhysProv = rwPatient2("IDPHYSPROV")
         If Mode = C_EDIT Then
             CmInsurance.IsEditMode = True
             CmInsurance.IdPatient = IdPatient
@@ -195,6 +195,7 @@ Partial Public Class FrClaimUB04Edit
             nDefaultModifier1C = 0
             rwIns = Nothing
         Else
+            rwIns = Nothing
             If Not (rwPriIns Is Nothing) Then
                 ' OrElse means rwClaims is read only in edit mode. There, insurer defaults are
                 ' copied only while the claim has neither IDINSURDET nor IDINSURPRI, so a saved
@@ -224,8 +225,8 @@ Partial Public Class FrClaimUB04Edit
             If Not (rwTerIns Is Nothing) Then
                 CmInsuranceTer.Value = rwTerIns("ID")
             End If
-            ' When the block above is skipped, rwIns is not reassigned here and keeps whatever it
-            ' held before, so the default modifier comes from that row.
+            ' rwIns is the primary insurer row loaded just above for this patient, or Nothing, so
+            ' the default modifier comes from that row.
             If rwIns Is Nothing Then
                 nDefaultModifier1A = 0
                 nDefaultModifier1B = 0
@@ -433,6 +434,7 @@ Partial Public Class FrClaimUB04Edit
     Public Sub AddProcLine()
         Dim CForm As New FrUB04ProcEdit(Me)
         RF.RunModal(CForm)
+        CForm.Dispose()
     End Sub
 
     Private Sub DeleteProcLine()
@@ -468,6 +470,7 @@ Partial Public Class FrClaimUB04Edit
         If GridTransact Is Nothing OrElse GridTransact.CurrentRowIndex < 0 Then Return
         Dim CForm As New FrUB04ProcEdit(Me, dvTransact(GridTransact.CurrentRowIndex), GridTransact.CurrentRowIndex)
         RF.RunModal(CForm)
+        CForm.Dispose()
     End Sub
 
     Private Function LoadDataTransact() As Boolean
