@@ -47,7 +47,7 @@ Partial Public Class FrClaimUB04Edit
         If Me.IsLoaded Then
             ' Reacts only while the combo has focus, so values set in code don't open the dialog.
             If Me.ActiveControl Is Me.CmAutoCodes AndAlso Me.CmAutoCodes.Value > 0 Then
-                Dim frmtmp As New FrAutoCodesSelectDate(LsDtClaimServ1)
+                Using frmtmp As New FrAutoCodesSelectDate(LsDtClaimServ1)
                 Dim dFrom, dTo As Date
                 Dim nLines As Integer = dvTransact.Count
                 If frmtmp.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -70,6 +70,7 @@ Partial Public Class FrClaimUB04Edit
                         ApplyAutoCodes(Me.CmAutoCodes.Value, dFrom, dTo, resp = MsgBoxResult.Yes)
                     End If
                 End If
+                End Using
             End If
         End If
     End Sub
@@ -131,9 +132,9 @@ Partial Public Class FrClaimUB04Edit
             For i As Integer = 0 To dvTransact.Count - 1
                 dt = CDate(dvTransact(i)("SERVFROM"))
                 ' Year and day are kept. A day missing from the target month, such as the 31st
-                ' moved to month 2, makes New Date throw. The month item must convert to a number
-                ' from 1 to 12.
-                dvTransact(i)("SERVFROM") = New Date(Year(dt), CInt(mnth), dt.Day)
+                ' moved to month 2, becomes the last day of that month. The month item must
+                ' convert to a number from 1 to 12.
+                dvTransact(i)("SERVFROM") = New Date(Year(dt), CInt(mnth), Math.Min(dt.Day, Date.DaysInMonth(Year(dt), CInt(mnth))))
             Next
         End If
     End Sub
