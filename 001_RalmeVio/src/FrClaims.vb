@@ -86,6 +86,7 @@ Public Class FrClaims
         BuildModernHeader()
         ApplyClaimsSearchLayout()
         Main.WaitDelete()
+        Me.ResumeLayout(False)
     End Sub
 
     ''' <summary>
@@ -487,7 +488,7 @@ Public Class FrClaims
         If rwOrig Is Nothing Then Exit Sub
         IdPatient = rwOrig.Item("IDPATIENT")
 
-        If rwOrig.Item("ISUB04") Then
+        If Not IsDBNull(rwOrig.Item("ISUB04")) AndAlso rwOrig.Item("ISUB04") Then
             'UB04 claim
             Dim rwRepeatedUB = DM.Claims.GetRowById(IdRepClaim)
             ' ID is set to 0 and then replaced with SaveRow's result, so the copy gets its own id.
@@ -558,6 +559,7 @@ Public Class FrClaims
             Dim F2 As New FrClaimEdit(IdClaim, IdPatient, rwRepeated.Item("ISICD10"), 0)
             F2.IsRepeatClaim = True
             F2.ShowDialog()
+            F2.Dispose()
         ElseIf result = Windows.Forms.DialogResult.OK Then
             DOS = F.TxDOS.Value
 
@@ -581,6 +583,7 @@ Public Class FrClaims
         Else
             DM.Claims.DeleteRowById(rwRepeated.Item("ID"))
         End If
+        F.Dispose()
     End Sub
 
     Private Sub BtRepeatProc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtRepeatProc.Click
@@ -611,6 +614,8 @@ Public Class FrClaims
 
         LoadData()
 
+        dvClaims.Sort = sSort
+
         For i As Integer = 0 To dvClaims.Count - 1
             If CInt(dvClaims(i)("ID")) = IdAddedClaim Then
                 nCurRowIdx = i
@@ -618,7 +623,6 @@ Public Class FrClaims
             End If
         Next
 
-        dvClaims.Sort = sSort
         Grid1.DataSource = dvClaims
         Grid1.SelectRow(nCurRowIdx)
         Grid1.Refresh()
@@ -1060,6 +1064,8 @@ Public Class FrClaims
 
         Dim dv As DataView = DM.GetData(SqlCommand)
 
+        If dv Is Nothing Then Exit Sub
+
         ' Letters A to F mark the non-blank diagnosis slots: DIAG1, DIAG2 and DIAG4 filled give
         ' "ABD".
         For i As Integer = 0 To dv.Count - 1
@@ -1072,8 +1078,6 @@ Public Class FrClaims
             If dv(i).Item("diag6").ToString.Trim.Length > 0 Then pointer = pointer + "F"
             dv(i).Item("DiagnosisPointer") = pointer
         Next
-
-        If dv Is Nothing Then Exit Sub
 
         If dv.Count = 0 Then
             MsgBox("No data matches your search criteria")
