@@ -68,7 +68,7 @@ Public Class FrCoPay
     BtEdit.Enabled = Main.SC.GetRight("ENPATIENT").CanEdit
     ' With no rows, Delete, Receipt and Edit stay disabled whatever the user's rights. Otherwise
     ' the rights decide again.
-    If dvData.Count = 0 Then
+    If dvData Is Nothing OrElse dvData.Count = 0 Then
       BtDelete.Enabled = False
       BtReceipt.Enabled = False
       BtEdit.Enabled = False
@@ -77,7 +77,7 @@ Public Class FrCoPay
       BtReceipt.Enabled = True
       BtEdit.Enabled = Main.SC.GetRight("ENPATIENT").CanEdit
     End If
-    If dvData.Count > 0 Then
+    If dvData IsNot Nothing AndAlso dvData.Count > 0 Then
       BtView.Enabled = True
       BtRefund.Enabled = True
     Else
@@ -153,10 +153,7 @@ Public Class FrCoPay
     If Grid1.CurrentRowIndex > -1 Then
       nBalance = CDec(Grid1.Item(Grid1.CurrentRowIndex, 3))
 
-      ' The grid row index is used directly on the table's Rows, not on the sorted view. This only
-      ' finds the selected credit while the view's [DATE] sort keeps the table's order, which the
-      ' query's ORDER BY COPAY.DATE provides.
-      Frm = New FrCoPayRefund(CInt(dvData.Table.Rows(Grid1.CurrentRowIndex).Item("ID")), CDec(dvData.Table.Rows(Grid1.CurrentRowIndex).Item("AMOUNT")), IdPatient)
+      Frm = New FrCoPayRefund(CInt(dvData(Grid1.CurrentRowIndex).Item("ID")), CDec(dvData(Grid1.CurrentRowIndex).Item("AMOUNT")), IdPatient)
       Frm.ShowDialog()
 
       If Frm.DialogResult = System.Windows.Forms.DialogResult.OK Then
@@ -329,8 +326,10 @@ Public Class FrCoPay
     Grid1.DataSource = Nothing
     Grid1.Dispose()
     Grid1 = Nothing
-    dvData.Table.Clear()
-    dvData.Dispose()
+    If dvData IsNot Nothing Then
+      dvData.Table.Clear()
+      dvData.Dispose()
+    End If
     dvData = Nothing
   End Sub
 
@@ -341,6 +340,7 @@ Public Class FrCoPay
         ' Get rows in use
         Dim frm As New FrShowDataInUse("COPAY", nId, "Credit")
         frm.ShowDialog()
+        frm.Dispose()
       End If
     End If
   End Sub
