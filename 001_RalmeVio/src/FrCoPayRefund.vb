@@ -96,7 +96,7 @@ Public Class FrCoPayRefund
 
     Private Sub BtEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtEdit.Click
         If dvCopayRefund Is Nothing OrElse dvCopayRefund.Table.Rows.Count = 0 Then Return
-        Dim IdRefund As Integer = CInt(dvCopayRefund.Table.Rows(GridRefund.CurrentRowIndex)("ID"))
+        Dim IdRefund As Integer = CInt(dvCopayRefund(GridRefund.CurrentRowIndex)("ID"))
         Dim fr As New FrRefundEdit(IdRefund, IdCopay, IdPatient)
         Main.RF.RunModal(fr)
         If fr.DialogResult = DialogResult.OK Then
