@@ -806,7 +806,7 @@ Public Class FrDashBoard
         Dim card As Panel = GetActionCard(sender)
         If card Is Nothing Then Exit Sub
 
-        If Not card.Bounds.Contains(card.PointToClient(Cursor.Position)) Then
+        If Not card.ClientRectangle.Contains(card.PointToClient(Cursor.Position)) Then
             RefreshCardState(card)
         End If
     End Sub
@@ -870,7 +870,8 @@ Public Class FrDashBoard
             LoadOtherQueueData(CRCM.dv)
             LoadQuickNumbers()
             UpdateFollowUpAlertBanner()
-        Catch
+        Catch ex As Exception
+            MsgBox("The dashboard figures could not be loaded and may be incomplete." & vbCrLf & ex.Message)
         Finally
             CRCM.Dispose()
         End Try
@@ -962,6 +963,9 @@ Public Class FrDashBoard
     ''' Handles clauses follow the new instances. Positions are set later by LayoutOnboardingHome.
     ''' </summary>
     Private Sub BuildOnboardingHome(readiness As OnboardingReadinessStatus)
+        For ctrlIdx As Integer = PnlOnboarding.Controls.Count - 1 To 0 Step -1
+            PnlOnboarding.Controls(ctrlIdx).Dispose()
+        Next
         PnlOnboarding.Controls.Clear()
         PnlOnboarding.BorderStyle = BorderStyle.None
         PnlOnboarding.BackColor = Color.White
@@ -1101,7 +1105,11 @@ Public Class FrDashBoard
 
         LbOnboardingReady.Location = New Point(34, LbOnboardingBody.Bottom + 6)
         LbOnboardingReady.Size = New Size(Math.Max(280, contentWidth - 290), 22)
-        LbOnboardingReady.Font = New Font("Segoe UI", 9.5, FontStyle.Bold)
+        If LbOnboardingReady.Font.Size <> 9.5! OrElse Not LbOnboardingReady.Font.Bold Then
+            Dim oldReadyFont As Font = LbOnboardingReady.Font
+            LbOnboardingReady.Font = New Font("Segoe UI", 9.5, FontStyle.Bold)
+            oldReadyFont.Dispose()
+        End If
         LbOnboardingReady.ForeColor = Color.FromArgb(44, 56, 72)
         Dim readyBottom As Integer = LbOnboardingReady.Bottom
 
@@ -1185,8 +1193,8 @@ Public Class FrDashBoard
         Dim statusY As Integer = 38
 
         ' Status labels must be numbered from Status_0 with no gaps. The first missing number ends
-        ' the loop, and at most ten lines are placed.
-        For idx As Integer = 0 To 9
+        ' the loop.
+        For idx As Integer = 0 To card.Controls.Count - 1
             Dim statusLabel As Control = Nothing
 
             For Each ctrl As Control In card.Controls
@@ -2134,7 +2142,9 @@ Public Class FrDashBoard
         ' Refresh the onboarding progress card if setup state may have changed in another window.
         ' Only act once the full load has run (lDashboardLoaded = True).
         If lDashboardLoaded Then
+            Dim wasSetupMode As Boolean = PnlOnboarding IsNot Nothing AndAlso PnlOnboarding.Visible
             UpdateOnboardingProgressCard()
+            If wasSetupMode AndAlso Not PnlOnboarding.Visible Then FormNew()
         End If
     End Sub
 
