@@ -21,13 +21,14 @@ Public Class FrDatasetNames
     Private Function LoadData() As Boolean
         ' System schemas are left out; the grid column binds to the SCHEMA_NAME alias, so it must
         ' keep that name.
-        dv = DM.GetData("SELECT trim(SCHEMA_NAME) as SCHEMA_NAME " _
+        Dim dvNew As DataView = DM.GetData("SELECT trim(SCHEMA_NAME) as SCHEMA_NAME " _
                         & " FROM  INFORMATION_SCHEMA.SCHEMATA " _
                         & " WHERE  SCHEMA_NAME NOT IN ('TEST','INFORMATION_SCHEMA','MYSQL')")
         ' Nothing means the query failed, and the grid keeps its earlier data.
-        If dv Is Nothing Then
+        If dvNew Is Nothing Then
             Return False
         End If
+        dv = dvNew
         Return True
     End Function
     ''' <summary>
@@ -59,7 +60,7 @@ Public Class FrDatasetNames
 
     Private Sub BtEdit_Click(sender As Object, e As EventArgs) Handles BtEdit.Click
         ' An empty list leaves nothing selected to open.
-        If (dv.Count > 0) Then
+        If (dv IsNot Nothing AndAlso dv.Count > 0) Then
             Dim sMySQLName As String = ""
             sMySQLName = dv.Item(Grid1.CurrentRow.Index).Item("SCHEMA_NAME").ToString
             Dim FA As New FrDatasetNameEdit(sMySQLName)
