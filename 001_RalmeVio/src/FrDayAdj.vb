@@ -538,7 +538,7 @@ Public Class FrDayAdj
         CmWorkTimeFr.SetValueMunites(rwProvSetup.WorkTimeFr)
         CmWorkTimeTo.SetValueMunites(rwProvSetup.WorkTimeTo)
 
-        If rwProvSetup.IsBreak2 Then
+        If rwProvSetup.IsBreak1 Then
             CmBreak1Fr.SetValueMunites(rwProvSetup.Break1Fr)
             CmBreak1To.SetValueMunites(rwProvSetup.Break1To)
         Else
