@@ -79,6 +79,7 @@ Public Class FrDiagCodeEdit
             Dr = DM.Diagnos2.GetNewRow()
         Else
             Dr = DM.Diagnos2.GetRowById(Id)
+            If Dr Is Nothing Then Exit Sub
         End If
         Dr("CODE") = TxCode.Text.Trim
         Dr("SCUT") = TxSCut.Text.Trim
