@@ -71,11 +71,12 @@ Public Class FrDiagGroup
         Grd.SelectRow(0)
 
         Controls.Add(Grd)
-        ' Child index 0 puts the new grid at the front, above earlier grids and BxGrid, so it is
-        ' the one the user sees.
+        ' Child index 0 puts the new grid at the front, above BxGrid, so it is the one the user
+        ' sees. The grid it replaces is disposed.
         Controls.SetChildIndex(Grd, 0)
         ' Grid1 must point at the newest grid, because BtDeleteGroup_Click reads its RowCount to
         ' decide whether the group is empty.
+        Grid1.Dispose()
         Grid1 = Grd
         Grd = Nothing
     End Sub
