@@ -32,11 +32,19 @@ Public Class FrDiagnosFix : Inherits bsForm
         bgw.RunWorkerAsync()
     End Sub
 
+    Private Sub OnUI(ByVal a As Action)
+        If Me.InvokeRequired AndAlso Me.IsHandleCreated Then
+            Me.Invoke(a)
+        Else
+            a()
+        End If
+    End Sub
+
     Private Sub RunICD9Fix()
         ' The ICD-9 refresh runs only when 22000 or more non-user ICD-9 rows exist; otherwise the
         ' bar is filled and the stage is marked done.
         If DM.GetDataCount("SELECT COUNT(ID) FROM DIAGNOS WHERE VER <> 10 AND NOT ISUSERDIAG") < 22000 Then
-            ProgressBar1.Value = ProgressBar1.Maximum
+            OnUI(Sub() ProgressBar1.Value = ProgressBar1.Maximum)
             IsICD9Done = True
         Else
             FixICD9()
@@ -45,7 +53,7 @@ Public Class FrDiagnosFix : Inherits bsForm
 
     Sub FixICD9()
         Try
-            LbICD9.Text = "In Progress, please wait ..."
+            OnUI(Sub() LbICD9.Text = "In Progress, please wait ...")
             Dim NaM As String
             Dim dta As New DataTable
             Dim ndta As DataSet
@@ -94,10 +102,10 @@ Public Class FrDiagnosFix : Inherits bsForm
 
             Dim chan As DataTable = dta.GetChanges
             If chan IsNot Nothing Then
-                ProgressBar1.Value = 0
+                OnUI(Sub() ProgressBar1.Value = 0)
                 ' The extra 1 keeps Maximum above zero. For example, 1200 changed rows give
                 ' Maximum 1201, and the bar stops at 1000 after two 500-row batches.
-                ProgressBar1.Maximum = chan.Rows.Count + 1
+                OnUI(Sub() ProgressBar1.Maximum = chan.Rows.Count + 1)
             End If
             ' The handler steps the bar by 500 per RowUpdated event, so that step matches this
             ' batch size.
@@ -108,7 +116,7 @@ Public Class FrDiagnosFix : Inherits bsForm
         Catch ex As Exception
             ms(ex.ToString)
         End Try
-        LbICD9.Text = "Completed"
+        OnUI(Sub() LbICD9.Text = "Completed")
         IsICD9Done = True
     End Sub
 
@@ -123,7 +131,7 @@ Public Class FrDiagnosFix : Inherits bsForm
                     "GROUP BY CODE HAVING COUNT(CODE) > 1")
 
         If aav Is Nothing OrElse aav.Count = 0 Then
-            ProgressBar2.Value = ProgressBar2.Maximum
+            OnUI(Sub() ProgressBar2.Value = ProgressBar2.Maximum)
             IsICD10Done = True
         Else
             FixICD10()
@@ -132,7 +140,7 @@ Public Class FrDiagnosFix : Inherits bsForm
   
     Private Sub FixICD10()
         Try
-            LbICD10.Text = "In Progress, please wait ..."
+            OnUI(Sub() LbICD10.Text = "In Progress, please wait ...")
             Dim ms As System.IO.Stream
             Dim NaM As String
             Dim dta As New DataTable
@@ -170,7 +178,7 @@ Public Class FrDiagnosFix : Inherits bsForm
 
                     Dim newcd As String = r("CODE").ToString
                     'move decimal if needed
-                    If Not newcd.Contains(".") AndAlso newcd.Trim.Length >= 3 Then
+                    If Not newcd.Contains(".") AndAlso newcd.Trim.Length > 3 Then
                         newcd = newcd.Insert(3, ".")
                     End If
                     r2("CODE") = newcd
@@ -182,8 +190,8 @@ Public Class FrDiagnosFix : Inherits bsForm
             adapterDiagnos.UpdateBatchSize = 500
             Dim chan As DataTable = dta.GetChanges
             If chan IsNot Nothing Then
-                ProgressBar2.Value = 0
-                ProgressBar2.Maximum = chan.Rows.Count + 1
+                OnUI(Sub() ProgressBar2.Value = 0)
+                OnUI(Sub() ProgressBar2.Maximum = chan.Rows.Count + 1)
             End If
 
             If dta.GetChanges Is Nothing = False AndAlso dta.GetChanges.Rows.Count > 0 Then
@@ -192,35 +200,35 @@ Public Class FrDiagnosFix : Inherits bsForm
         Catch ex As Exception
             ms(ex.ToString)
         End Try
-        LbICD10.Text = "Completed"
+        OnUI(Sub() LbICD10.Text = "Completed")
         IsICD10Done = True
     End Sub
   
     ''' <summary>
     ''' Each pass handles at most one row per duplicated ICD-9 code. A code with three copies needs
-    ''' two passes. Another pass runs only if the current one left queued deletes to flush.
+    ''' two passes. Passes repeat until no duplicated ICD-9 code remains.
     ''' </summary>
     Private Sub FixDupes()
         Do
 
 
             Dim dp As DataView = DM.GetData("SELECT TRIM(CODE) as code FROM DIAGNOS WHERE VER != 10 GROUP BY CODE HAVING COUNT(CODE) > 1")
-            LbDupes.Text = "In Progress, please wait ..."
+            OnUI(Sub() LbDupes.Text = "In Progress, please wait ...")
             Dim stb As New System.Text.StringBuilder
             Dim dt As DataView
-            ProgressBar3.Value = 0
+            OnUI(Sub() ProgressBar3.Value = 0)
             ' The bar is reset every pass because the number of duplicated codes shrinks from pass
             ' to pass.
-            ProgressBar3.Maximum = dp.Count
+            OnUI(Sub() ProgressBar3.Maximum = dp.Count)
             For i = 0 To dp.Count - 1
                 Dim cod As String = dp.Item(i)("CODE").ToString
                 ' ORDER BY 1 DESC puts the highest ID first. That row is the one removed, and the
                 ' next highest is kept.
-                dt = DM.GetData("SELECT ID,CODE FROM DIAGNOS WHERE TRIM(CODE) = '" & MySqlHelper.EscapeString(cod) & "' ORDER BY 1 DESC")
-                If DM.GetDataCount(String.Format("SELECT COUNT(*) FROM CLAIMS WHERE IDDIAGNOS1 = {0} or IDDIAGNOS2 = {0} or IDDIAGNOS3 = {0} or IDDIAGNOS4 = {0} or IDDIAGNOS5 = {0} or IDDIAGNOS6 = {0} ", dt.Item(0).Item(0).ToString)) > 0 Then
+                dt = DM.GetData("SELECT ID,CODE FROM DIAGNOS WHERE VER != 10 AND TRIM(CODE) = '" & MySqlHelper.EscapeString(cod) & "' ORDER BY 1 DESC")
+                If DM.GetDataCount(String.Format("SELECT COUNT(*) FROM CLAIMS WHERE IDDIAGNOS1 = {0} or IDDIAGNOS2 = {0} or IDDIAGNOS3 = {0} or IDDIAGNOS4 = {0} or IDDIAGNOS5 = {0} or IDDIAGNOS6 = {0} ", dt.Item(0).Item(0).ToString)) > 0 OrElse DM.GetDataCount(String.Format("SELECT COUNT(*) FROM TRANSACT WHERE IDDIAGNOS = {0} or IDDIAGNOS2 = {0} or IDDIAGNOS3 = {0} or IDDIAGNOS4 = {0} or IDDIAGNOS5 = {0} or IDDIAGNOS6 = {0} ", dt.Item(0).Item(0).ToString)) > 0 Then
                     ' Querying again by the trimmed code gets the row list that the repointing
                     ' uses.
-                    dt = DM.GetData("SELECT id from DIAGNOS WHERE TRIM(CODE) = '" & MySqlHelper.EscapeString(dt.Item(0)("CODE").ToString.Trim) & "' ORDER BY 1 DESC")
+                    dt = DM.GetData("SELECT id from DIAGNOS WHERE VER != 10 AND TRIM(CODE) = '" & MySqlHelper.EscapeString(dt.Item(0)("CODE").ToString.Trim) & "' ORDER BY 1 DESC")
                     ' With only one row left there is nothing to merge into, so the referenced row
                     ' stays.
                     If dt.Count > 1 Then
@@ -241,7 +249,7 @@ Public Class FrDiagnosFix : Inherits bsForm
                         DM.Execute(" DELETE FROM DIAGNOS WHERE ID = " & dt.Item(0)("ID").ToString)
                     End If
                 Else
-                    ' Rows that no claim references are queued as one multi-statement delete
+                    ' Rows that no claim or transaction references are queued as one multi-statement delete
                     ' instead of being removed one at a time.
                     stb.Append(" DELETE FROM DIAGNOS WHERE ID = " & dt.Item(0).Item(0).ToString & ";")
                 End If
@@ -254,17 +262,17 @@ Public Class FrDiagnosFix : Inherits bsForm
                         stb.Clear()
                     End If
                 End If
-                ProgressBar3.Value += 1
+                OnUI(Sub() ProgressBar3.Value += 1)
             Next
 
             If stb.ToString.Trim.Length > 0 Then
                 DM.Execute(stb.ToString)
-            Else
+            ElseIf dp.Count = 0 Then
                 Exit Do
             End If
         Loop
-        ProgressBar3.Value = ProgressBar3.Maximum
-        LbDupes.Text = "Completed"
+        OnUI(Sub() ProgressBar3.Value = ProgressBar3.Maximum)
+        OnUI(Sub() LbDupes.Text = "Completed")
         IsDupesDone = True
     End Sub
     Private Sub bgw_DoWork(ByVal sender As Object, _
@@ -292,6 +300,10 @@ Handles bgw2.RunWorkerCompleted
     End Sub
 
     Private Sub adapterDiagnos_RowUpdated(sender As Object, e As MySqlRowUpdatedEventArgs)
+        If Me.InvokeRequired Then
+            OnUI(Sub() adapterDiagnos_RowUpdated(sender, e))
+            Return
+        End If
         ' ProgressBar throws when Value exceeds Maximum, so the step is skipped once it would
         ' overshoot.
         If Me.ProgressBar2.Value + 500 <= Me.ProgressBar2.Maximum Then
@@ -302,6 +314,10 @@ Handles bgw2.RunWorkerCompleted
     End Sub
     
     Private Sub adapterDiagnos2_RowUpdated(sender As Object, e As MySqlRowUpdatedEventArgs)
+        If Me.InvokeRequired Then
+            OnUI(Sub() adapterDiagnos2_RowUpdated(sender, e))
+            Return
+        End If
         If Me.ProgressBar1.Value + 500 <= Me.ProgressBar1.Maximum Then
             Me.ProgressBar1.Value += 500
         Else
@@ -317,6 +333,10 @@ Handles bgw2.RunWorkerCompleted
     Private Sub bgw3_RunWorkerCompleted(ByVal sender As Object, _
   ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) _
 Handles bgw3.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message)
+            Return
+        End If
         ProgressBar3.Value = ProgressBar3.Maximum
         MsgBox("Operation Completed, please restart " & C_MED)
     End Sub
