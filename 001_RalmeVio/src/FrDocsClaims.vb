@@ -52,6 +52,7 @@ Partial Public Class FrDocsClaims
 
         Me.RePos()
         Main.WaitDelete()
+        Me.ResumeLayout(False)
     End Sub
 
     Private Sub FormShown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
@@ -64,7 +65,7 @@ Partial Public Class FrDocsClaims
     End Sub
 
     Private Sub SetControls()
-        If Me.dvData.Count = 0 Then
+        If Me.dvData Is Nothing OrElse Me.dvData.Count = 0 Then
             Me.BtNext.Enabled = False
             Me.BtClose.Text = "&Skip"
         End If
@@ -98,10 +99,10 @@ Partial Public Class FrDocsClaims
         Dim sSort As String
         Dim nRow As Integer
 
-        ' The first load sorts by _ORDER at row 0; later loads keep the user's sort and row,
+        ' The first load sorts by [_DOS] at row 0; later loads keep the user's sort and row,
         ' overriding the [_DOS] sort that LoadData sets.
         If Me.dvData Is Nothing Then
-            sSort = "_ORDER"
+            sSort = "[_DOS]"
             nRow = 0
         Else
             sSort = Me.dvData.Sort
@@ -110,7 +111,8 @@ Partial Public Class FrDocsClaims
 
         ' Detach before LoadData replaces dvData; LoadData also makes a new, empty arClaimsProcs.
         Me.Grid1.DataSource = Nothing
-        Me.LoadData()
+        If Not Me.LoadData() Then Return
+        If Not Me.IsGridFilled Then Me.GridInit()
         Me.dvData.Sort = sSort
         Me.Grid1.DataSource = Me.dvData
         Me.Grid1.SelectRow(nRow)
