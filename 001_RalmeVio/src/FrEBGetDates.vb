@@ -34,6 +34,9 @@ Public Class FrEBGetDates
     'Returns: None
     '***********************************************************************************************************
     Private Sub Form_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+        TxDateFrom.Value = DateFrom
+        TxDateTo.Value = DateTo
+        ChSecondary.Checked = bSecondary
         Cursor = Cursors.Default
         TxDateFrom.Focus()
     End Sub
