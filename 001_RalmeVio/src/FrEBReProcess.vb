@@ -96,6 +96,7 @@ Public Class FrEBReProcess
 
         RePos()
         Main.WaitDelete()
+        ResumeLayout(False)
     End Sub
 
     Private Sub FormShown(sender As Object, e As EventArgs) Handles MyBase.Shown
@@ -127,7 +128,7 @@ Public Class FrEBReProcess
         ' Tabs are built in collection order, so the tab index selects the matching claim set for
         ' ItemSelected.
         ClaimsMedicares.SelectedIndex = TbClaims.SelectedIndex
-        If (Main.DM.IsSomeSelected(ClaimsMedicares.ItemSelected.dvClaims)) Then
+        If ClaimsMedicares.ItemSelected IsNot Nothing AndAlso Main.DM.IsSomeSelected(ClaimsMedicares.ItemSelected.dvClaims) Then
             Main.WaitShow()
             DialogResult = Windows.Forms.DialogResult.OK
             IsElectronicClicked = True
@@ -139,7 +140,7 @@ Public Class FrEBReProcess
 
     Private Sub BtPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtPrint.Click
         ClaimsMedicares.SelectedIndex = TbClaims.SelectedIndex
-        If (Main.DM.IsSomeSelected(ClaimsMedicares.ItemSelected.dvClaims)) Then
+        If ClaimsMedicares.ItemSelected IsNot Nothing AndAlso Main.DM.IsSomeSelected(ClaimsMedicares.ItemSelected.dvClaims) Then
             Main.WaitShow()
             ' Ignore tells the caller to print the selected claims.
             DialogResult = Windows.Forms.DialogResult.Ignore
@@ -150,7 +151,9 @@ Public Class FrEBReProcess
     End Sub
 
     Private Sub BtCheckAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtCheckAll.Click
-        CType(TbClaims.SelectedTab, TpEBClaims).Grid1.CheckAll()
+        If TbClaims.SelectedTab IsNot Nothing Then
+            CType(TbClaims.SelectedTab, TpEBClaims).Grid1.CheckAll()
+        End If
     End Sub
 
     Private Sub BtClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtClose.Click
