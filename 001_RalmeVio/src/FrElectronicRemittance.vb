@@ -315,6 +315,9 @@ Public Class FrElectronicRemittance
         If tabStripERA.SelectedIndex = tabStripERA.TabCount - 1 Then
             BtNext.Enabled = False
             BtCancel.Text = "Finish"
+        Else
+            BtNext.Enabled = True
+            BtCancel.Text = "Cancel"
         End If
 
         Select Case tabStripERA.SelectedIndex
