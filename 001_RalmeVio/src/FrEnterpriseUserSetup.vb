@@ -1026,6 +1026,8 @@ Friend Class FrEnterpriseUserSetup
                             Main.C_MED,
                             MessageBoxButtons.OK,
                             MessageBoxIcon.Warning)
+            ClearTemplate()
+            RefreshTemplates()
             Return
         End If
         ' ClearTemplate sets CurrentTemplateId to 0 before RefreshTemplates, so the deleted id is
@@ -1071,6 +1073,7 @@ Friend Class FrEnterpriseUserSetup
         If EnterpriseUserSetupManager.ApplyTemplateToUsers(CurrentTemplateId, userIds, message) Then
             ' Reloading the user rows lets the assignment list show the users' new rights.
             RefreshUsers()
+            RefreshUsage()
             RefreshTemplateAssignments()
             SetAssignmentEditMode(False)
             MessageBox.Show(message,
@@ -1264,14 +1267,15 @@ Friend Class FrEnterpriseUserSetup
     End Function
 
     ''' <summary>
-    ''' Only rows with no error, or whose error is exactly "Template not found", are re-evaluated
-    ''' here. Any other error message is left as it is, together with its status.
+    ''' Only rows with no error, or whose error is exactly "Template not found" or "Template needs
+    ''' Provider Access", are re-evaluated here. Any other error message is left as it is, together
+    ''' with its status.
     ''' </summary>
     Private Sub RefreshImportRowTemplateStatus(row As EnterpriseUserSetupManager.CsvImportRow)
         If row Is Nothing Then Return
 
         Dim errText As String = row.ErrorMessage.Trim()
-        If errText = "" OrElse row.ErrorMessage = "Template not found" Then
+        If errText = "" OrElse row.ErrorMessage = "Template not found" OrElse errText = "Template needs Provider Access" Then
             ' A blank template is valid. The user is then created without one.
             If row.Template.Trim() = "" Then
                 row.Status = "Ready"
