@@ -40,10 +40,9 @@ Public Class FrExtAPITest
         drClaim.Units = 100
         drClaim.CoPay = 99
         drClaim.RenderingProviderCode = "SL"
-        ' CDate parses the string with the current culture settings, so the resulting date depends
-        ' on the machine's regional format.
-        drClaim.AdmissionDate = CDate("07/21/10")
-        drClaim.DischargeDate = CDate("07/21/10")
+        ' A # date literal is always read as month/day/year, whatever the regional settings.
+        drClaim.AdmissionDate = #7/21/2010#
+        drClaim.DischargeDate = #7/21/2010#
         drClaim.InsurCode = "100"
         drClaim.InsurType = ExtAPI.blClaims.drClaim.InsurTypeNum.Primary
         drClaim.IsUB04 = False
@@ -190,5 +189,11 @@ Public Class FrExtAPITest
         dr.DateOfCredit = Today
         dr.PayType = blCredit.PayType.Check
         oZENTEVEL.AddCredit(dr)
+        If oZENTEVEL.IsError Then
+            MsgBox("Checking or adding data failed! Error code:" & oZENTEVEL.ErrorCode.ToString & vbCr & _
+                     "Error message: " & oZENTEVEL.ErrorMessage, MsgBoxStyle.Critical, C_TEST)
+        Else
+            MsgBox("OK, Credit added.", MsgBoxStyle.Information, C_TEST)
+        End If
     End Sub
 End Class
