@@ -299,7 +299,7 @@ Public Class FrFacilityEdit
             TxFacNPI.Enabled = False
             TxFax.Enabled = False
             TxStateNo.Enabled = False
-            lbLocation.Enabled = False
+            TxLocationNo.Enabled = False
             TxPhone.Enabled = False
             TxZip.Enabled = False
             CmServPl.Enabled = False
