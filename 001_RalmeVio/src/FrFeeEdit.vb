@@ -70,11 +70,12 @@ Public Class FrFeeEdit
             ' stops the shared SysInfo from calling a closed form.
             AddHandler DM.SysInfo.DataChanged, AddressOf Me.SysInfoChanged
 
+            ' Set before SetControls, which turns the warning off again where Save is disabled.
+            Me.WarnOnDataChanged = True
             Me.SetControls()
 
             ' Cleared after filling the controls so the loaded values do not count as user edits.
             Me.IsDataChanged = False
-            Me.WarnOnDataChanged = True
 
         End If
 
