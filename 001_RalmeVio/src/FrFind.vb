@@ -69,9 +69,9 @@ Public Class FrFind
       ' Blank input searches nothing and leaves color and option unchanged.
       If Str = "" Then Return
       If Not FI.Find1(Str) Then
-         TxText1.BackColor = ColorNotFound
          SelectNextControl(TxText1, False, True, False, False)
          TxText1.Focus()
+         TxText1.BackColor = ColorNotFound
       Else
          ' A hit unchecks Find from top, so it covers one successful search; this also resets both
          ' colors.
@@ -83,9 +83,9 @@ Public Class FrFind
       Str = TxText2.Text.Trim
       If Str = "" Then Return
       If Not FI.Find2(Str) Then
-         TxText2.BackColor = ColorNotFound
          SelectNextControl(TxText2, False, True, False, False)
          TxText2.Focus()
+         TxText2.BackColor = ColorNotFound
       Else
          ChFindFromTop.Checked = False
       End If
