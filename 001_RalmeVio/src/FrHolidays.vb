@@ -2,6 +2,7 @@ Public Class FrHolidays
     Inherits RalmeVio.bsFormRf
     Private aMonthData As ArrayList               ' Данные по месяцу
     Private MonthCur As Integer = 0
+    Private YearCur As Integer = 0
     Private DateCur As Date
     Private IsEditing As Boolean = False
     Private MouDonw As Boolean
@@ -24,6 +25,10 @@ Public Class FrHolidays
             oCalendar.FirstDayOfWeek = Main.SH.FirstDayOfWeek - 1
         End If
         LoadData()
+        DateCur = oCalendar.SelectionStart
+        MonthCur = DateCur.Month
+        YearCur = DateCur.Year
+        ShowCurDay()
         Me.IsLoaded = True
         SetControls()
         RePos()
@@ -41,15 +46,16 @@ Public Class FrHolidays
         Me.Close()
     End Sub
     ''' <summary>
-    ''' Pending edits are written before the next month's rows replace aMonthData. MonthCur starts
-    ''' at 0, so the first date change always reloads.
+    ''' Pending edits are written before the next month's rows replace aMonthData. MonthCur and
+    ''' YearCur hold the loaded month, so only a move to another month or year reloads.
     ''' </summary>
     Private Sub oCalendar_DateChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles oCalendar.DateChanged
         IsEditing = False
         DateCur = oCalendar.SelectionStart
-        If MonthCur <> DateCur.Month Then                     ' Произошел переход на другой месяц
+        If MonthCur <> DateCur.Month OrElse YearCur <> DateCur.Year Then                     ' Произошел переход на другой месяц
             SaveCurMonth()
             MonthCur = DateCur.Month
+            YearCur = DateCur.Year
             LoadData()
         End If
         ShowCurDay()
@@ -87,7 +93,7 @@ Public Class FrHolidays
                 TxName.Focus()
             Case Else
                 ' Typing a letter on the calendar starts naming the selected day.
-                If Char.ToUpper(e.KeyChar) >= "A"c And Char.ToUpper(e.KeyChar) <= "Z"c Then
+                If TxName.Enabled AndAlso Char.ToUpper(e.KeyChar) >= "A"c And Char.ToUpper(e.KeyChar) <= "Z"c Then
                     TxName.Text = TxName.Text.Trim & e.KeyChar
                     TxName.SelectionStart = TxName.Text.Length
                     TxName.SelectionLength = 0
