@@ -34,6 +34,9 @@ Public Class FrICD9Converter
     Private Sub LoadCodes2()
         ' The panel is cleared before the zero check, so an empty pick leaves no stale results on
         ' screen.
+        For iCtl As Integer = Panel1.Controls.Count - 1 To 0 Step -1
+            Panel1.Controls(iCtl).Dispose()
+        Next
         Panel1.Controls.Clear()
         Dim id As Integer = CmICD9.Value
         If id = 0 Then
@@ -79,11 +82,11 @@ Public Class FrICD9Converter
             Return
         Else
             If dv.Count > 0 Then
-                ' This branch is reached only with several rows. If the first row is approximate
-                ' (character 0) and has scenario "0" (character 3), it is shown as a flat list of
+                ' This branch is reached only with several rows. If the first row has scenario "0"
+                ' (character 3), it is shown as a flat list of
                 ' alternatives joined by "or". FLAGS needs at least 4 characters.
-                If dv(0)("FLAGS").ToString.Trim.Substring(0, 1) = "1" AndAlso dv(0)("FLAGS").ToString.Trim.Substring(3, 1) = "0" Then
-                    'Only approximate codes NO SCENARIOS 
+                If dv(0)("FLAGS").ToString.Trim.Substring(3, 1) = "0" Then
+                    'Codes with NO SCENARIOS 
                     Dim ICD10Id As Integer = 0
                     If dv(0)("FLAGS").ToString.Trim.Substring(0, 1).ToUpper.Trim = "1" Then
                         LbApprox.Text = "Approximate Translation"
