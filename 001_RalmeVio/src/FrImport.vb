@@ -41,16 +41,18 @@ Public Class FrImport
 
     Public Sub Run(ByVal f As String)
 
-        Select Case True
-            Case RbClaims.Checked
-                _LoadType = LoadType.Claims
-            Case RbInsurances.Checked
-                _LoadType = LoadType.Insurances
-            Case RbPatients.Checked
-                _LoadType = LoadType.Patients
-            Case Else
-                _LoadType = LoadType.None
-        End Select
+        OnUi(Sub()
+                 Select Case True
+                     Case RbClaims.Checked
+                         _LoadType = LoadType.Claims
+                     Case RbInsurances.Checked
+                         _LoadType = LoadType.Insurances
+                     Case RbPatients.Checked
+                         _LoadType = LoadType.Patients
+                     Case Else
+                         _LoadType = LoadType.None
+                 End Select
+             End Sub)
 
 
         LoadFile(f)
@@ -102,17 +104,19 @@ Public Class FrImport
             Return False
         End If
 
-        BtFinish.Enabled = True
-        BtFinish.Visible = True
+        OnUi(Sub()
+                 BtFinish.Enabled = True
+                 BtFinish.Visible = True
 
-        BtNext.Visible = False
+                 BtNext.Visible = False
+             End Sub)
 
         Return True
     End Function
 
     Private Function LoadOneLine(ByVal sLine As String) As Boolean
 
-        BtFinish.Enabled = False
+        OnUi(Sub() BtFinish.Enabled = False)
         Select Case _LoadType
             Case LoadType.Patients
                 LoadPatient(sLine)
@@ -122,7 +126,7 @@ Public Class FrImport
                 LoadClaim(sLine)
         End Select
 
-        BtFinish.Enabled = True
+        OnUi(Sub() BtFinish.Enabled = True)
 
         Return True
     End Function
@@ -144,7 +148,7 @@ Public Class FrImport
     Private Sub CopyImportedFileLocally()
         Dim di As New DirectoryInfo(Main.ExePath & "CSV\IMPORTED\")
         If di.Exists Then
-            Main.FileCopy(TxFile.Text.Trim, Main.ExePath & "CSV\IMPORTED\" & Path.GetFileName(TxFile.Text), True)
+            OnUi(Sub() Main.FileCopy(TxFile.Text.Trim, Main.ExePath & "CSV\IMPORTED\" & Path.GetFileName(TxFile.Text), True))
         End If
     End Sub
 
@@ -152,6 +156,14 @@ Public Class FrImport
         If sValue Is Nothing Then Return ""
         Return sValue.Replace("\", "\\").Replace("'", "''")
     End Function
+
+    Private Sub OnUi(ByVal a As Action)
+        If Me.InvokeRequired Then
+            Me.Invoke(a)
+        Else
+            a()
+        End If
+    End Sub
 
 #End Region
 
@@ -169,7 +181,7 @@ Public Class FrImport
 
         'Read Values
         sVars = sLine.Split(cSplitChr)
-        For i As Integer = 0 To sVars.Length - 1
+        For i As Integer = 0 To Math.Min(sVars.Length, sHeader.Length) - 1
             sVal = sVars(i).ToString.Trim
             sHead = sHeader(i).ToString.Trim.ToUpper
             Select Case sHead
@@ -265,10 +277,10 @@ Public Class FrImport
 
             ID = Main.DM.GetDataFieldInt("SELECT ID FROM PATIENT1 WHERE TRIM(UPPER(PAN)) = '" & SqlStr(drPat.PAN.ToString.Trim.ToUpper) & "'")
 
-            drPat.Status = "OK"
+            drPat.Status = "New Patient"
             If ID > 0 Then
                 IsNew = False
-                drPat.Status = "New Patient"
+                drPat.Status = "OK"
             End If
 
             drPat.Id = ID
@@ -344,7 +356,7 @@ Public Class FrImport
 
         'Read Values
         sVars = sLine.Split(cSplitChr)
-        For i As Integer = 0 To sVars.Length - 1
+        For i As Integer = 0 To Math.Min(sVars.Length, sHeader.Length) - 1
             sVal = sVars(i).ToString.Trim
             sHead = sHeader(i).ToString.Trim.ToUpper
             Select Case sHead
@@ -404,7 +416,7 @@ Public Class FrImport
 
         oInsur.Id = Main.DM.Insur.SaveRowById(dr, ID)
 
-        Return ID
+        Return oInsur.Id
     End Function
 
 #End Region
@@ -422,7 +434,7 @@ Public Class FrImport
 
         'Read Values
         sVars = sLine.Split(cSplitChr)
-        For i As Integer = 0 To sVars.Length - 1
+        For i As Integer = 0 To Math.Min(sVars.Length, sHeader.Length) - 1
             sVal = sVars(i).ToString.Trim
             sHead = sHeader(i).ToString.Trim.ToUpper
             Select Case sHead
@@ -548,9 +560,14 @@ Public Class FrImport
 
             Dim sTran() As String = drClaim.Transactions.Split(";")
             Dim arrTrailed As New ArrayList
+            Dim bBadDate As Boolean = False
             For iCount As Integer = 0 To sTran.Length - (sTran.Length Mod 21) - 1 Step 21
                 Dim t As New blClaims.drClaim.Transaction
                 'Dates
+                If Not IsDate(sTran(0 + iCount)) OrElse Not IsDate(sTran(1 + iCount)) Then
+                    bBadDate = True
+                    Exit For
+                End If
                 t.SerivceFrom = CDate(sTran(0 + iCount))
                 t.ServiceTo = CDate(sTran(1 + iCount))
 
@@ -583,7 +600,7 @@ Public Class FrImport
                     t.UnitCharge = 0
                 End If
 
-                totalCharge += t.UnitCharge
+                totalCharge += t.UnitCharge * t.Units
 
                 If sTran(20 + iCount).ToString.Trim = "" Then
                     t.PatientCount = 0
@@ -602,6 +619,12 @@ Public Class FrImport
 
                 arrTrailed.Add(t)
             Next
+
+            If bBadDate Then
+                Log(drClaim.RefId & ";Invalid Service Date")
+                drClaim.Status = "FAILED"
+                Continue For
+            End If
 
 
             If arrTrailed.Count = 0 Then
@@ -666,7 +689,7 @@ Public Class FrImport
 
             ''Save Pickup Amb Trans Addr
             If oPickUp.IsNoAddress = False AndAlso oPickUp.IsPatientAddress = False Then
-                Dim drTAddr As DataRow = Main.DM.GetDataRow("SELECT * FROM AMBTRANSADDR WHERE UPPER(TRIM(REFID)) = '" & SqlStr(oPickUp.RefId) & "'")
+                Dim drTAddr As DataRow = Main.DM.GetDataRow("SELECT * FROM AMBTRANSADDR WHERE UPPER(TRIM(REFID)) = '" & SqlStr(oPickUp.RefId).Trim.ToUpper & "'")
                 Dim drTAddr1 As DataRow
                 If Not (drTAddr Is Nothing) Then
                     drTAddr1 = Main.DM.AmbTransAddr.GetRowById(CInt(drTAddr("ID")))
@@ -690,7 +713,7 @@ Public Class FrImport
 
             ''Save drop off Trans Addr
             If oDropOff.IsNoAddress = False AndAlso oDropOff.IsPatientAddress = False Then
-                Dim drTAddr As DataRow = Main.DM.GetDataRow("SELECT * FROM AMBTRANSADDR WHERE UPPER(TRIM(REFID)) = '" & SqlStr(oDropOff.RefId) & "'")
+                Dim drTAddr As DataRow = Main.DM.GetDataRow("SELECT * FROM AMBTRANSADDR WHERE UPPER(TRIM(REFID)) = '" & SqlStr(oDropOff.RefId).Trim.ToUpper & "'")
                 Dim drTAddr1 As DataRow
                 If Not (drTAddr Is Nothing) Then
                     drTAddr1 = Main.DM.AmbTransAddr.GetRowById(CInt(drTAddr("ID")))
@@ -900,7 +923,7 @@ Public Class FrImport
 #End Region
 
     Private Sub Log(ByVal Logtext As String)
-        LstLog.Items.Insert(0, Logtext)
+        OnUi(Sub() LstLog.Items.Insert(0, Logtext))
     End Sub
 
     Private Sub BtBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtBrowse.Click
@@ -927,9 +950,11 @@ Public Class FrImport
 #Region "Visual Updates"
 
     Private Sub bgw_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgw.DoWork
-        BtCancel.Enabled = False
+        OnUi(Sub() BtCancel.Enabled = False)
 
-        Run(TxFile.Text.Trim)
+        Dim sFile As String = ""
+        OnUi(Sub() sFile = TxFile.Text.Trim)
+        Run(sFile)
     End Sub
 
     Private Sub bgw_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles bgw.ProgressChanged
@@ -937,6 +962,10 @@ Public Class FrImport
     End Sub
 
     Private Sub bgw_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgw.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            Log("Import stopped: " & e.Error.Message)
+            MsgBox("Import stopped: " & e.Error.Message)
+        End If
         SetControls()
         BtNext.Visible = False
 
@@ -984,7 +1013,7 @@ Public Class FrImport
                     dr("LASTNAME") = Pat.LastName
                     dr("FIRSTNAME") = Pat.FirstName
                     dr("DOB") = Pat.DOB.ToShortDateString
-                    dr("STATUS") = "OK"
+                    dr("STATUS") = Pat.Status
 
                     dt.Rows.Add(dr)
                 Next
