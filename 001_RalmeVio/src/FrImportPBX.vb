@@ -73,13 +73,17 @@ Public Class FrImportPBX
     ''' adjustment types by name.
     ''' </summary>
     Private Sub Run()
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(AddressOf Run))
+            Exit Sub
+        End If
         LbStatus.Text = "Adding Facilities ..." : SaveFacilities()
         LbStatus.Text = "Adding Providers ..." : SaveProviders()
         LbStatus.Text = "Adding Other Providers ..." : SaveOtherProviders()
         LbStatus.Text = "Adding Insurances ..." : SaveInsurances()
         LbStatus.Text = "Adding Patients Insurances ..." : SavePatients()
-        LbStatus.Text = "Adding Procedure Codes ..." : SaveProcCodes()
         LbStatus.Text = "Adding Modifiers ..." : SaveModifiers()
+        LbStatus.Text = "Adding Procedure Codes ..." : SaveProcCodes()
         LbStatus.Text = "Adding Adjustment Types ..." : SaveAdjustmentTypes()
 
         If Not ChNoClaims.Checked Then
@@ -414,7 +418,7 @@ Public Class FrImportPBX
                 ' never updated here.
                 If tbl(n)(0).ToString.Trim.Length > 0 AndAlso DM.PriorAut.GetIdByCode(tbl(n)(0).ToString.Trim) <= 0 Then
                     dr = DM.PriorAut.GetNewRow()
-                    dr("IDPATIENT") = tbl(n)("PATIENTID").ToString.Trim
+                    dr("IDPATIENT") = DM.Patient.GetIdByPAN(tbl(n)("PATIENTID").ToString.Trim)
                     dr("CODE") = tbl(n)("PRIORAUTH").ToString.Trim
                     dr("MAXVISITS") = IIf(tbl(n)("TOTALSERIES").ToString.Trim.Length > 0, tbl(n)("TOTALSERIES").ToString.Trim, "0")
                     If tbl(n)("AUTHORIZEDUNTIL").ToString.Trim.Length > 0 Then
@@ -569,8 +573,8 @@ Public Class FrImportPBX
                             dr("IDINSURPRI") = DM.GetDataFieldInt("SELECT ID FROM INSURDETAILS WHERE IDPATIENT = " & dr("IDPATIENT").ToString.Trim & " AND UPPER(TRIM(INSTYPE)) = 'PRIMARY' AND IDINSUR = " & dr("IDINSUR").ToString.Trim)
                         End If
                         If tbl(n)("SECPOLICYID").ToString.Trim.Length > 0 Then
-                            ' The carrier filter uses the IDINSUR set in the primary step.
-                            dr("IDINSURSEC") = DM.GetDataFieldInt("SELECT ID FROM INSURDETAILS WHERE IDPATIENT = " & dr("IDPATIENT").ToString.Trim & " AND UPPER(TRIM(INSTYPE)) = 'SECONDARY' AND IDINSUR = " & dr("IDINSUR").ToString.Trim)
+                            ' The carrier filter uses the carrier of the secondary policy.
+                            dr("IDINSURSEC") = DM.GetDataFieldInt("SELECT ID FROM INSURDETAILS WHERE IDPATIENT = " & dr("IDPATIENT").ToString.Trim & " AND UPPER(TRIM(INSTYPE)) = 'SECONDARY' AND IDINSUR = " & DM.Insur.GetIdByCode(GetCarrierIdByBillId(tbl(n)("SECPOLICYID").ToString)).ToString.Trim)
                         End If
                         dr("IDFACILITY") = DM.Facility.GetIdByCode(tbl(n)("LocationId").ToString.Trim)
                         If tbl(n)("PRIORAUTH").ToString.Trim.Length > 0 Then
@@ -833,12 +837,13 @@ Public Class FrImportPBX
                 row2("CITY") = tbl(n)("CITY").ToString.Trim
                 row2("IDSTATE") = DM.States.GetIdByCode(tbl(n)("STATE").ToString.Trim)
 
-                ' A ZIP longer than 6 characters is read as ZIP+4 with a separator. For example,
+                ' A ZIP longer than 6 characters is read as ZIP+4, with a separator unless it has
+                ' exactly 9 characters. For example,
                 ' "12345-6789" becomes "12345" and "6789". Values of 6 characters or fewer are
                 ' stored whole.
                 If tbl(n)("ZIPCODE").ToString.Trim.Length > 6 Then
                     row2("ZIPCODE") = tbl(n)("ZIPCODE").ToString.Trim.Substring(0, 5)
-                    row2("ZIPEXT") = tbl(n)("ZIPCODE").ToString.Trim.Substring(6)
+                    row2("ZIPEXT") = tbl(n)("ZIPCODE").ToString.Trim.Substring(If(tbl(n)("ZIPCODE").ToString.Trim.Length = 9, 5, 6))
                 Else
                     row2("ZIPCODE") = tbl(n)("ZIPCODE").ToString.Trim
                 End If
@@ -963,7 +968,7 @@ Public Class FrImportPBX
     Private Function GetOldDbConnection() As OleDbConnection
         If oleConn Is Nothing Then
             If TxPassword.Text.Trim.Length > 0 Then
-                oleConn = New OleDbConnection(String.Format("Provider=Microsoft.ACE.OLEDB.12.0;Data Source={0};Persist Security Info=False;Jet OLEDB:Database Password=" + TxPassword.Text.Trim, Tx1.Text.Trim))
+                oleConn = New OleDbConnection(String.Format("Provider=Microsoft.ACE.OLEDB.12.0;Data Source={0};Persist Security Info=False;Jet OLEDB:Database Password={1}", Tx1.Text.Trim, TxPassword.Text.Trim))
             Else
                 oleConn = New OleDbConnection(String.Format("Provider=Microsoft.ACE.OLEDB.12.0;Data Source={0};Persist Security Info=False;", Tx1.Text.Trim))
             End If
@@ -974,7 +979,7 @@ Public Class FrImportPBX
     Private Function GetOldDbConnectionCommon() As OleDbConnection
         If oleConn2 Is Nothing Then
             If TxPassword.Text.Trim.Length > 0 Then
-                oleConn2 = New OleDbConnection(String.Format("Provider=Microsoft.ACE.OLEDB.12.0;Data Source={0};Persist Security Info=False;Jet OLEDB:Database Password=" + TxPassword.Text.Trim, Tx2.Text.Trim))
+                oleConn2 = New OleDbConnection(String.Format("Provider=Microsoft.ACE.OLEDB.12.0;Data Source={0};Persist Security Info=False;Jet OLEDB:Database Password={1}", Tx2.Text.Trim, TxPassword.Text.Trim))
             Else
                 oleConn2 = New OleDbConnection(String.Format("Provider=Microsoft.ACE.OLEDB.12.0;Data Source={0};Persist Security Info=False;", Tx2.Text.Trim))
             End If
