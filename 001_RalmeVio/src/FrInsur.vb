@@ -77,19 +77,21 @@ Public Class FrInsur
     Sub EditItem()
         Dim _Id As Integer = GridInsurs.GetSelectedId()
         If _Id > 0 Then
-            Dim Fr As New FrInsurEdit(_Id)
-            ' The list is reloaded only when the dialog returns OK.
-            If Fr.ShowDialog = DialogResult.OK Then
-                ReLoadData()
-            End If
+            Using Fr As New FrInsurEdit(_Id)
+                ' The list is reloaded only when the dialog returns OK.
+                If Fr.ShowDialog = DialogResult.OK Then
+                    ReLoadData()
+                End If
+            End Using
         End If
     End Sub
     Sub AddItem()
         ' An id of 0 opens the dialog for a new insurer.
-        Dim Fr As New FrInsurEdit(0)
-        If Fr.ShowDialog = DialogResult.OK Then
-            ReLoadData()
-        End If
+        Using Fr As New FrInsurEdit(0)
+            If Fr.ShowDialog = DialogResult.OK Then
+                ReLoadData()
+            End If
+        End Using
     End Sub
     Sub DeleteItem()
         Dim _Id As Integer = GridInsurs.GetSelectedId()
