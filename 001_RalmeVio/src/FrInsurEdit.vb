@@ -640,6 +640,7 @@ Public Class FrInsurEdit
             rwInsur("ANES1500") = fr.ChAnest1500.Checked
             rwInsur("CALCUNITS") = fr.ChUnitsCalc.Checked
         End If
+        fr.Dispose()
     End Sub
     ''' <summary>
     ''' When the zip lookup finds no row, city and state are left as typed.
