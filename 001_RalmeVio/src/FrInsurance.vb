@@ -74,6 +74,10 @@ Public Class FrInsurance
                 Me.Cursor = Cursors.Default
                 Me.Close()
 
+            Else
+
+                Me.Cursor = Cursors.Default
+
             End If
 
         End If
