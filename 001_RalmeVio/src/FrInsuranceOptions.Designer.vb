@@ -500,10 +500,10 @@ Partial Class FrInsuranceOptions
     '
     'ChPrintYinBOX27
     '
-    Me.ChPrintYinBOX27.Location = New System.Drawing.Point(304, 433)
+    Me.ChPrintYinBOX27.Location = New System.Drawing.Point(304, 451)
     Me.ChPrintYinBOX27.Name = "ChPrintYinBOX27"
     Me.ChPrintYinBOX27.Size = New System.Drawing.Size(288, 20)
-    Me.ChPrintYinBOX27.TabIndex = 41
+    Me.ChPrintYinBOX27.TabIndex = 43
     Me.ChPrintYinBOX27.Text = "Print Y instead of X in Box 27"
     '
     'ChIsPrintSSN
