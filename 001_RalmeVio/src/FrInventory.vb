@@ -24,6 +24,14 @@ Public Class FrInventory
 
     Private Sub LoadData()
 
+        For Each rootNd As TreeNode In InventoryTreeView.Nodes
+            For Each catNd As TreeNode In rootNd.Nodes
+                For Each itNd As TreeNode In catNd.Nodes
+                    If itNd.ContextMenuStrip IsNot Nothing Then itNd.ContextMenuStrip.Dispose()
+                Next
+                If catNd.ContextMenuStrip IsNot Nothing Then catNd.ContextMenuStrip.Dispose()
+            Next
+        Next
         InventoryTreeView.Nodes.Clear()
 
         Dim Nd As New TreeNode("My Inventory")
@@ -96,38 +104,42 @@ Public Class FrInventory
     Private Sub AddNewItem(sender As System.Object, e As System.EventArgs)
 
         ' An ID of 0 opens the dialog for a new item in the selected category.
-        Dim FRIIE As New FrInventoryItemEdit(0, InventoryTreeView.SelectedNode.Tag)
-        If FRIIE.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            LoadData()
-        End If
+        Using FRIIE As New FrInventoryItemEdit(0, InventoryTreeView.SelectedNode.Tag)
+            If FRIIE.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                LoadData()
+            End If
+        End Using
 
     End Sub
 
     Private Sub EditItem(sender As System.Object, e As System.EventArgs)
 
         ' The parent node supplies the item's category ID.
-        Dim FRIIE As New FrInventoryItemEdit(InventoryTreeView.SelectedNode.Tag, InventoryTreeView.SelectedNode.Parent.Tag)
-        If FRIIE.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            LoadData()
-        End If
+        Using FRIIE As New FrInventoryItemEdit(InventoryTreeView.SelectedNode.Tag, InventoryTreeView.SelectedNode.Parent.Tag)
+            If FRIIE.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                LoadData()
+            End If
+        End Using
 
     End Sub
 
     Private Sub AddNewCategory(sender As System.Object, e As System.EventArgs)
 
-        Dim FRICE As New FrInventoryCategoryEdit(0)
-        If FRICE.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            LoadData()
-        End If
+        Using FRICE As New FrInventoryCategoryEdit(0)
+            If FRICE.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                LoadData()
+            End If
+        End Using
 
     End Sub
 
     Private Sub EditCategory(sender As System.Object, e As System.EventArgs)
 
-        Dim FRICE As New FrInventoryCategoryEdit(InventoryTreeView.SelectedNode.Tag)
-        If FRICE.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            LoadData()
-        End If
+        Using FRICE As New FrInventoryCategoryEdit(InventoryTreeView.SelectedNode.Tag)
+            If FRICE.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                LoadData()
+            End If
+        End Using
 
     End Sub
 
