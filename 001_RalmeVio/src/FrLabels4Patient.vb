@@ -45,6 +45,7 @@ Public Class FrLabels4Patient
 
 
 
+        Me.ResumeLayout()
         WaitDelete()
     End Sub 'FormNew
     Private Sub FormShown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
