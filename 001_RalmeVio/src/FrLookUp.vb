@@ -64,12 +64,13 @@ Partial Public Class FrLookUp
             Grid1.TopRowIndex = Me.startrowindex
         End If
 
-        If dvData.Count < 1 Then
+        If dvData Is Nothing OrElse dvData.Count < 1 Then
             BtOk.Enabled = False
         End If
 
         Main.WaitDelete()
         RePos()
+        Me.ResumeLayout(False)
     End Sub
 
 
