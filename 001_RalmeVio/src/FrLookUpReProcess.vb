@@ -83,6 +83,7 @@ Partial Public Class FrLookUpReProcess
         LoadTabPages()
         SetControls()
         RePos()
+        Me.ResumeLayout(False)
         Main.WaitDelete()
     End Sub
 
