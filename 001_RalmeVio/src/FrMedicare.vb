@@ -90,6 +90,7 @@ Public Class FrMedicare     'Medicare
   End Sub
 
   Private Sub Grid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Grid1.KeyPress
+    If Grid1.CurrentRowIndex = -1 Then Exit Sub
     If e.KeyChar = ChrW(Keys.Return) Then EditItem()
   End Sub
 
@@ -108,8 +109,8 @@ Public Class FrMedicare     'Medicare
   Private Function LoadData() As Boolean
     dvMedicare = Nothing
     dvMedicare = DM.Medicare.GetDataView
-    dvMedicare.Table.TableName = "MEDICARE"
     If dvMedicare Is Nothing Then Return False
+    dvMedicare.Table.TableName = "MEDICARE"
     dvMedicare.Sort = "[CODE]"
     Return True
   End Function
