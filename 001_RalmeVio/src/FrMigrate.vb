@@ -51,7 +51,7 @@ Public Class FrMigrate
             bw.CancelAsync()
             Return
         End If
-        ' Run2 executes on the BackgroundWorker thread through bw_DoWork.
+        ' bw_DoWork marshals Run2 onto the UI thread, because Run2 works with the form's controls.
         bw.RunWorkerAsync()
 
     End Sub
@@ -96,7 +96,7 @@ Public Class FrMigrate
                     ' D:\Fox\PATIENT.DBF becomes PATIENT. The final 4 characters removed are
                     ' ".DBF".
                     tableName = tableName.Substring(tableName.LastIndexOf("\"c) + 1)
-                    tableName = tableName.Substring(0, tableName.Length - 4)
+                    tableName = tableName.Substring(0, tableName.Length - 4).ToUpper
                     Dim dt As New DataTable
                     ' Fill opens and closes a closed connection on its own, so ConnFox needs no
                     ' explicit Open here. The table is read in full before cancellation is
@@ -118,7 +118,7 @@ Public Class FrMigrate
                 For Each fileName As String In arFoxTables
                     Dim TableName As String = fileName
                     TableName = TableName.Substring(TableName.LastIndexOf("\"c) + 1)
-                    TableName = TableName.Substring(0, TableName.Length - 4)
+                    TableName = TableName.Substring(0, TableName.Length - 4).ToUpper
                     Log("Verifying Table: " & TableName)
                     Dim foxCount As Long = GetDataCountFoxPro(TableName)
                     Dim mySQlCount As Long = GetDataCountMySQL(TableName)
@@ -308,12 +308,14 @@ Public Class FrMigrate
         LbLog.Items.Add(CStr(Now) & " - " & msg)
         ' Selecting the newest entry keeps the log scrolled to the bottom.
         LbLog.SelectedIndex = LbLog.Items.Count - 1
+        ' Run2 runs on the UI thread, so the form is repainted and Cancel is served here.
+        Application.DoEvents()
     End Sub
     Private Function CreateNewTable(ByVal Table As String) As Boolean
         Dim FullFileName As String = Table.ToUpper
         Table = Table.Substring(Table.LastIndexOf("\"c) + 1)
-        ' MySQL tables are created with upper-case names, while the data and verify steps use the
-        ' file name's own case.
+        ' MySQL tables are created with upper-case names, the case the data and verify steps use
+        ' too.
         Table = Table.Substring(0, Table.Length - 4).ToUpper
         Dim sTableStruct As DataSet = GetTableStructure(Table, FullFileName)
         Dim sqlQuery As String = GenerateCreateMySQLTableScript(Table, sTableStruct.Tables(0))
@@ -735,7 +737,7 @@ Public Class FrMigrate
 
                     ' Both DATE and DATETIME become DATE, so any time part is not kept by the
                     ' MySQL column.
-                    Case "DATETIME", "DATE", "133"
+                    Case "DATETIME", "DATE", "133", CInt(OleDbType.DBTimeStamp).ToString
                         MyDicRow("FIELDTYPE") = "DATE"
                         MyDicRow("FIELDLEN") = 0
                         MyDicRow("FIELDDEC") = 0
@@ -770,6 +772,7 @@ Public Class FrMigrate
 
                     Case Else
                         Main.mse("Er427:" & RecName.ToString())
+                        Continue For
 
                 End Select ' end of case rec.name
                 MyReturnDs.Tables(0).Rows.Add(MyDicRow)
@@ -968,7 +971,7 @@ Public Class FrMigrate
 #End Region ' data actions
 
     Private Sub bw_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bw.DoWork
-        Run2()
+        Me.Invoke(New MethodInvoker(AddressOf Run2))
     End Sub
 
     Private Sub FrMigrate_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
