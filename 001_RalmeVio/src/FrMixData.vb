@@ -133,7 +133,6 @@ Public Class FrMixData
 
         If ChProvider.Checked Then
             Cnt = Cnt + DM.GetRecCount("PHYS")
-            Cnt = Cnt + DM.GetRecCount("PATIENT1")
         End If
 
         If ChUsers.Checked Then
@@ -339,7 +338,7 @@ Public Class FrMixData
             Dim Fax As String = GetDemoPhone()
             Dim Phone As String = GetDemoPhone()
 
-            Dim Contact As String = GetDemoPhone()
+            Dim Contact As String = RL.GetRndABCName(3)
 
             DM.Execute("update INSUR set " +
             "ADDRESS='" + Addres + "', " +
