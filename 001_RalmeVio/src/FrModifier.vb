@@ -78,7 +78,7 @@ Public Class FrModifier
     Me.Cursor = Cursors.Default
   End Sub
 
-  Private Sub Grid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+  Private Sub Grid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Grid1.KeyPress
     If e.KeyChar = vbCr Then
       Me.EditItem()
     End If
