@@ -202,6 +202,7 @@ Public Class FrMonthlySum
     ChCoPay.Checked = Params.CoPay
     ChRefund.Checked = Params.Refund
     ChDeductible.Checked = Params.DeductibleBilled
+    ChDeductiblePaid.Checked = Params.DeductiblePaid
     ChVisits.Checked = Params.Visits
     ChNewPatients.Checked = Params.NewPatients
 
