@@ -24,6 +24,7 @@ Public Class FrNetwork
         Me.TxServer.Text = RalmeVio.Main.DbServer
         Me.TxUserId.Text = RalmeVio.Main.DbUserId
         Me.TxPassword.Text = RalmeVio.Main.DbPassWord
+        Me.TxDbPort.Text = RalmeVio.Main.DbPort
 
         Dim oConn As MySql.Data.MySqlClient.MySqlConnection
         ' Built from the stored settings, not the text boxes. It names no database, so schemas can
@@ -40,6 +41,8 @@ Public Class FrNetwork
             ' shows as the text.
             CmDbs.DataSource = RalmeVio.Main.GetMySQLDatabases(oConn)
         Catch ex As Exception
+        Finally
+            oConn.Dispose()
         End Try
         CmDbs.Text = RalmeVio.Main.DbName
 
@@ -91,6 +94,8 @@ Public Class FrNetwork
             Exit Sub
         End If
 
+        ' Kept so that a failed create below puts the old settings back.
+        Dim aOld() As String = {RalmeVio.Main.DbServer, RalmeVio.Main.DbUserId, RalmeVio.Main.DbPassWord, RalmeVio.Main.DbName, RalmeVio.Main.DbPort, RalmeVio.Main.DbPooling}
         RalmeVio.Main.DbServer = Me.TxServer.Text.Trim
         RalmeVio.Main.DbUserId = Me.TxUserId.Text.Trim
         RalmeVio.Main.DbPassWord = Me.TxPassword.Text.Trim
@@ -105,13 +110,16 @@ Public Class FrNetwork
             RalmeVio.Main.DbPooling = "FALSE"
         End If
 
-        Me.IsConnectionOK = True
-        ' Main already holds the new settings here. If this fails, the INI file is not written and
-        ' the dialog stays open.
-        If Not RalmeVio.Main.CheckCreateDataBase("PHBDATA") Then
+        ' Main already holds the new settings here. If this fails, the old settings are put back,
+        ' the INI file is not written and the dialog stays open.
+        If Not RalmeVio.Main.CheckCreateDataBase(RalmeVio.Main.DbName) Then
+            RalmeVio.Main.WaitDelete()
             MsgBox("Cannot create database " & RalmeVio.Main.DbName & ".")
+            RalmeVio.Main.DbServer = aOld(0) : RalmeVio.Main.DbUserId = aOld(1) : RalmeVio.Main.DbPassWord = aOld(2)
+            RalmeVio.Main.DbName = aOld(3) : RalmeVio.Main.DbPort = aOld(4) : RalmeVio.Main.DbPooling = aOld(5)
             Exit Sub
         End If
+        Me.IsConnectionOK = True
         Me.Cursor = Cursors.WaitCursor
 
 
@@ -157,7 +165,7 @@ Public Class FrNetwork
     '==================================================================================================================================
     Private Sub BtTestConnection_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtTestConnection.Click
 
-        If RalmeVio.Main.TestConnection(Me.TxServer.Text, Me.TxUserId.Text, Me.TxPassword.Text, CInt(Me.TxDbPort.Text), Me.ChPooling.Checked) Then
+        If Me._TestConnection() Then
             MsgBox("Connection Succeeded")
             CmDbs.DataSource = RalmeVio.Main.MySQLDatabases
         End If
