@@ -45,6 +45,7 @@ Public Class FrNoteEdit
         LoadData()
         SetControls()
         RePos()
+        ResumeLayout()
         Main.WaitDelete()
     End Sub
     Private Sub FormShown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
@@ -97,9 +98,9 @@ Public Class FrNoteEdit
         If Main.RF.RunModal(frm) = DialogResult.OK Then
             Dim Aux As arAutoCompletes.drAutoComplete = frm.RetAutoCompl
             TxPreview.InsertAutoComplete(Aux)
-            frm.Dispose()
-            frm = Nothing
         End If
+        frm.Dispose()
+        frm = Nothing
     End Sub
     Private Function LoadData() As Boolean
         CmDOS.Items.Clear()
