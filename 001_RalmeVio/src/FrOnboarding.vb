@@ -515,8 +515,7 @@ Partial Public Class FrOnboarding
         y = AddRowHalf(p, y, "State (2-letter)", TxPracticeState, "Email / Contact", TxPracticeEmail, 130)
         y = AddPhoneRowHalf(p, y, "Phone", TxPracticePhone, "Fax", TxPracticeFax)
         ' Handlers are attached during BuildForm, before PreFillData. Setting the zip there fires
-        ' the lookup, which can replace the City loaded just before it. The State loaded
-        ' afterwards is what stays.
+        ' the lookup, and the City and State loaded after it are what stay.
         AddHandler TxPracticeZip.Leave, AddressOf OnPracticeZipLeave
         AddHandler TxPracticeZip.TextChanged, AddressOf OnPracticeZipTextChanged
     End Sub
@@ -671,10 +670,10 @@ Partial Public Class FrOnboarding
                 TxPracticeName.Text = dv(0)("NAME").ToString().Trim()
                 TxPracticeAddr.Text = dv(0)("ADDRESS1").ToString().Trim()
                 TxPracticeAddr2.Text = dv(0)("ADDRESS2").ToString().Trim()
-                TxPracticeCity.Text = dv(0)("CITY").ToString().Trim()
-                ' When the stored zip has 5 digits, this fires OnPracticeZipTextChanged. That can
-                ' overwrite the City set on the line above with the ZIPCODES city.
+                ' When the stored zip has 5 digits, this fires OnPracticeZipTextChanged. The saved
+                ' City, set on the next line, then replaces the ZIPCODES city.
                 TxPracticeZip.Text = dv(0)("ZIP").ToString().Trim()
+                TxPracticeCity.Text = dv(0)("CITY").ToString().Trim()
                 TxPracticePhone.Text = dv(0)("PHONE").ToString().Trim()
                 TxPracticeFax.Text = dv(0)("FAX").ToString().Trim()
                 TxPracticeEmail.Text = dv(0)("EMAIL").ToString().Trim()
@@ -696,8 +695,8 @@ Partial Public Class FrOnboarding
                 Try : SavedFacilityId = CInt(dv(0)("ID")) : Catch : End Try
                 TxFacilityName.Text = dv(0)("FACILITY").ToString().Trim()
                 TxFacilityAddr.Text = dv(0)("ADDRESS").ToString().Trim()
-                TxFacilityCity.Text = dv(0)("CITY").ToString().Trim()
                 TxFacilityZip.Text = dv(0)("ZIP").ToString().Trim()
+                TxFacilityCity.Text = dv(0)("CITY").ToString().Trim()
                 TxFacilityPhone.Text = dv(0)("PHONE").ToString().Trim()
                 Dim facilityStateId As Integer = 0
                 Try : facilityStateId = CInt(dv(0)("IDSTATE")) : Catch : End Try
@@ -725,8 +724,8 @@ Partial Public Class FrOnboarding
                 TxProvTaxonomy.Text = dv(0)("TAXONOMY").ToString().Trim()
                 TxProvAddr.Text = dv(0)("ADDRESS1").ToString().Trim()
                 TxProvAddr2.Text = dv(0)("ADDRESS2").ToString().Trim()
-                TxProvCity.Text = dv(0)("CITY").ToString().Trim()
                 TxProvZip.Text = dv(0)("ZIP").ToString().Trim()
+                TxProvCity.Text = dv(0)("CITY").ToString().Trim()
                 TxProvPhone.Text = dv(0)("PHONE").ToString().Trim()
                 Dim provStateId As Integer = 0
                 Try : provStateId = CInt(dv(0)("IDSTATE")) : Catch : End Try
@@ -845,8 +844,8 @@ Partial Public Class FrOnboarding
                 ' do.
                 Dim rw As DataRow = Main.DM.SysInfo.GetRowAddById(0)
                 ' Runs before the field assignments below, so explicit values such as
-                ' PROVIDER=True win. It also runs on existing rows, so every listed flag the row
-                ' has is reset to False on each save.
+                ' PROVIDER=True win. It runs only on new rows, so flags on existing rows are
+                ' kept.
                 SetKnownBooleanDefaults(rw)
                 rw("NAME") = TxPracticeName.Text.Trim()
                 rw("ADDRESS1") = TxPracticeAddr.Text.Trim()
@@ -882,13 +881,13 @@ Partial Public Class FrOnboarding
             Dim rw As DataRow
             If facilityId > 0 Then
                 rw = Main.DM.Facility.GetRowById(facilityId)
-                If rw Is Nothing Then rw = Main.DM.Facility.GetRowAddById(0)
+                If rw Is Nothing Then rw = Main.DM.Facility.GetRowAddById(0) : SetKnownBooleanDefaults(rw)
             Else
                 rw = Main.DM.Facility.GetRowAddById(0)
+                SetKnownBooleanDefaults(rw)
             End If
 
             If rw Is Nothing Then Return False
-            SetKnownBooleanDefaults(rw)
             rw("FACILITY") = TxFacilityName.Text.Trim()
             ' Example: "Main Street Clinic" gives "MAINS". An empty name gives "NEW".
             rw("CODE") = MakeCode(TxFacilityName.Text.Trim(), 5)
@@ -933,13 +932,13 @@ Partial Public Class FrOnboarding
             Dim rw As DataRow
             If physId > 0 Then
                 rw = Main.DM.Phys.GetRowById(physId)
-                If rw Is Nothing Then rw = Main.DM.Phys.GetRowAddById(0)
+                If rw Is Nothing Then rw = Main.DM.Phys.GetRowAddById(0) : SetKnownBooleanDefaults(rw)
             Else
                 rw = Main.DM.Phys.GetRowAddById(0)
+                SetKnownBooleanDefaults(rw)
             End If
 
             If rw Is Nothing Then Return False
-            SetKnownBooleanDefaults(rw)
             rw("FIRSTNAME") = fName
             rw("LASTNAME") = lName
             rw("MIDDLENAME") = ""
