@@ -63,7 +63,7 @@ Partial Friend Class FrOnboardingReminder
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
         MyBase.OnPaint(e)
         Dim g As Graphics = e.Graphics
-        g.SmoothingMode = SmoothingMode.AntiAlias
+        g.SmoothingMode = SmoothingMode.None
 
         ' -- up-pointing arrow at top (two passes for uniform border) --
         Dim ax As Integer = _arrowTipX
@@ -111,6 +111,7 @@ Partial Friend Class FrOnboardingReminder
         End Using
 
         ' -- info icon --
+        g.SmoothingMode = SmoothingMode.AntiAlias
         Dim circleRect As New RectangleF(14, 34, 24, 24)
         Using dotBrush As New SolidBrush(cAccent)
             g.FillEllipse(dotBrush, circleRect)
