@@ -306,6 +306,7 @@ Public Class FrOptions
     TxAreaCode.Value = Main.SI.AreaCode
     ChIsDiffClaims.Checked = Main.SI.IsDiffClaims
     ChIsDisCheckPatient.Checked = Main.SI.IsDisCheckPatient
+    ChIsHLParentId.Checked = Main.SI.IsHLParentId
     TxWebSite.Text = Main.SI.EDIWebsite
     TxAccountId.Text = Main.SI.EDIAccountId
     TxPassword.Text = Main.SI.EDIPassword
@@ -333,6 +334,8 @@ Public Class FrOptions
     ChSIU.Checked = Main.SI.HL7_IsSIU
 
     TxEHRWebsite.Text = Main.SI.EHRWebSite.Trim
+    TxPrescribeAccountId.Text = Main.SI.MDTB_AccountId
+    TxPrescribeAuthKey.Text = Main.SI.MDTB_AuthKey
     TxPrescribePracticeId.Text = Main.SI.MDTB_PracticeId
     TxPrescribePracticeName.Text = Main.SI.MDTB_PracticeName
     ChClaimAutoCoPay.Checked = Main.SI.IsAutoCopay
