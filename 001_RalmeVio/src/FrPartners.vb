@@ -14,7 +14,7 @@ Class FrPartners
 
         ' An empty or blank stored path is replaced by the default.
         If SI.PartFile.Trim = "" Then
-            SI.PartFile = TempPath & "C:\EXPPARTNER.TXT"
+            SI.PartFile = IO.Path.Combine(TempPath, "EXPPARTNER.TXT")
         End If
         FillTxText(TxPartFile, SI.PartFile, 150)
         FillTxText(TxPartProg, SI.PartProg, 150)
@@ -74,7 +74,11 @@ Class FrPartners
             If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
                 ' The chosen logo stays in this field until Save stores it.
                 sPartnerLogo = OpenFileDialog1.FileName.Trim
+                Dim oldImage As Image = PictureBox1.Image
                 PictureBox1.Image = Image.FromFile(OpenFileDialog1.FileName)
+                If oldImage IsNot Nothing Then
+                    oldImage.Dispose()
+                End If
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -105,9 +109,8 @@ Class FrPartners
             If sPartnerLogo <> "" Then
                 ' Copies the logo next to the program under a fixed name, keeping its extension
                 ' and overwriting any earlier copy; "D:\img\acme.jpg" becomes ExePath &
-                ' "PartLogo.jpg". A name with no dot gives LastIndexOf -1, so the whole path
-                ' becomes the extension.
-                System.IO.File.Copy(Me.sPartnerLogo, Main.ExePath & "PartLogo" & "." & Me.sPartnerLogo.Substring(sPartnerLogo.LastIndexOf(".") + 1), True)
+                ' "PartLogo.jpg". A name with no extension is copied as "PartLogo".
+                System.IO.File.Copy(Me.sPartnerLogo, Main.ExePath & "PartLogo" & System.IO.Path.GetExtension(Me.sPartnerLogo), True)
             End If
             SI.SavePartnerLogoData()
         Catch ex As Exception
@@ -126,6 +129,11 @@ Class FrPartners
     End Sub
 
     Private Sub Form_HandleDestroyed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.HandleDestroyed
+        If Not RecreatingHandle AndAlso PictureBox1.Image IsNot Nothing Then
+            Dim oldImage As Image = PictureBox1.Image
+            PictureBox1.Image = Nothing
+            oldImage.Dispose()
+        End If
 
     End Sub
 
