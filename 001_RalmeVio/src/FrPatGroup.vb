@@ -116,6 +116,7 @@ Public Class FrPatGroup
         If ThisId <= 0 Then Exit Sub
         Dim ChildForm As New FrPatGroupEdit(ThisId, 4)
         If ChildForm.ShowDialog() = DialogResult.OK Then ReLoadData()
+        ChildForm.Dispose()
     End Sub
     Public Sub AddItem()
         Dim ChildForm As New FrPatGroupEdit(0, 4)
