@@ -87,6 +87,7 @@ Public Class FrPatGroupEdit
             Exit Sub
         Else
         End If
+        If rwGroup Is Nothing Then Exit Sub
         rwGroup("ID") = CurID
         rwGroup("CODE") = TxCode.Text
         If GroupType = 9 Then
