@@ -69,8 +69,8 @@ Public Class FrPatInfo
         rwPatient2 = Main.DM.Patient.GetRowById2(IdPatient)
         TxId.Text = IdPatient.ToString()
         TxName.Text = Main.DM.Patient.GetFullName(rwPatient1)
-        TxPAN.Text = rwPatient1("PAN")
-        TxBalance.Text = rwPatient2("BALANCE")
+        TxPAN.Text = rwPatient1("PAN").ToString()
+        TxBalance.Text = rwPatient2("BALANCE").ToString()
         dvClaims = Main.DM.GetData("select " & _
                                 "ID,FILEDATE,DOS,HOSPFROM,HOSPTO,MININUNITS,MINUTCHARG,TOTALCHARG,BALANCE,PATPORT,STATSHOW,EPROCESSED,PAID,PROCESSED,ISNOTBILL,ANESFROM,ANESTO,CHARGES1,CHARGES2,CURRILLNES,FIRSTDATE,IDCLACON,IDFACILITY,IDSTATE,LASTSEEN,LOCALUSE2,MEDCODE,ORIGREF,OUTSIDELAB,UNFROM,UNTO,IDBILLTYPE,IDADMHR,IDADMTYPE " & _
                                         "from CLAIMS where IDPATIENT=" & IdPatient.ToString() & " order by FILEDATE ")
