@@ -70,6 +70,7 @@ Partial Public Class FrPatPaynAdj
         ' IsLoaded ends true even when grid setup failed.
         Me.IsLoaded = True
 
+        Me.ResumeLayout(False)
     End Sub
 
     ''' <summary>
@@ -577,6 +578,7 @@ Partial Public Class FrPatPaynAdj
         IsPressedSaveAdj = True
 
         If Not CheckData() Then
+            IsPressedSaveAdj = False
             Me.Cursor = Cursors.Default
             Return
         End If
@@ -594,6 +596,7 @@ Partial Public Class FrPatPaynAdj
 
         End If
         If Not SaveData(SaveMode) Then
+            IsPressedSaveAdj = False
             Me.Cursor = Cursors.Default
             Return
         End If
@@ -784,12 +787,12 @@ Partial Public Class FrPatPaynAdj
 
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         ' Returning True consumes Enter so it does not reach the base dialog-key handling. On
-        ' Grid1 it rebuilds Grid2, and on Grid2 it opens the edit only when Grid1.CurrentRowIndex
-        ' is above 0.
+        ' Grid1 it rebuilds Grid2, and on Grid2 it opens the edit only when a Grid1 row is
+        ' selected.
         If Me.ActiveControl Is Grid1 AndAlso ((keyData = Keys.Return) Or (keyData = Keys.Return)) Then
             Grid2Init()
             Return True
-        ElseIf Me.ActiveControl Is Grid2 AndAlso ((keyData = Keys.Return) Or (keyData = Keys.Return)) AndAlso Grid1.CurrentRowIndex > 0 Then
+        ElseIf Me.ActiveControl Is Grid2 AndAlso ((keyData = Keys.Return) Or (keyData = Keys.Return)) AndAlso Grid1.CurrentRowIndex <> -1 Then
             Grid2EditItem()
 
             Return True
