@@ -85,6 +85,7 @@ Partial Public Class FrPatPaynAdj
         Else
             Dim FrSetupMW As New FrMerchantWarehouseInfo
             FrSetupMW.ShowDialog()
+            FrSetupMW.Dispose()
         End If
     End Sub
 
@@ -240,14 +241,24 @@ Partial Public Class FrPatPaynAdj
     Private Function SaveData(ByVal nNewFormMode As Integer) As Boolean
 
         Dim IdPayn As Integer = 0
+        If (Me.IsPressedSaveAdj) AndAlso CmTransaction.Value = Main.CN_PAYMENT_1 AndAlso
+            CmPayer.Value = Main.CN_PRIMARY_1 Then
+            Dim dueBefore As Decimal = Val(Me.TxAmountDue.Text)
+            Dim paidBefore As Decimal = Val(Me.TxAmount.Value)
+            Dim respBefore As Decimal = Val(Me.TxPatientResponsibility.Text)
+            If (dueBefore - paidBefore - respBefore) < 0 Then
+                MessageBox.Show(If(respBefore > 0, "Patient Responsibility exceeds remaining balance.", "Payment amount exceeds remaining balance."), "Invalid Amount", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Return False
+            End If
+        End If
         ' IDCOPAY and COPAYAMO are written only for payment and copay transactions. Other
         ' transaction types leave the row's values as loaded.
         If (CmTransaction.Value = Main.CN_PAYMENT_1) Or (CmTransaction.Value = Main.CN_COPAY_5) Then
             rwPaynAdj.Item("IDCOPAY") = CmCoPay.Value
             If CmCoPay.Value > 0 Then
                 Dim sCoPayAmo As String = CType(CmCoPay.ItemsCol3(CmCoPay.SelectedIndex), String).Trim
-                If (sCoPayAmo.Length >= 2) Then
-                    rwPaynAdj.Item("COPAYAMO") = Val(sCoPayAmo.Substring(1))
+                If (sCoPayAmo.Length >= 10) Then
+                    rwPaynAdj.Item("COPAYAMO") = Val(sCoPayAmo.Substring(9))
                 Else
                     rwPaynAdj.Item("COPAYAMO") = Val(sCoPayAmo)
                 End If
