@@ -44,11 +44,15 @@ Partial Public Class FrPatPaynAdj
             ServiceDate = Grid1.Item(Grid1.CurrentRowIndex, 9)
 
             If IdClaim < 1 Then
+                Cursor = Cursors.Default
                 Return False
             End If
 
             dvGrid2PaynAdj = DM.GetData("select paynadj.*, ifnull(trim(i.code),'') as _icode from PAYNADJ  left join insurdetails idet on idet.id = paynadj.idinsurdet  left join insur i on i.id = idet.idinsur  where IDCLAIMS=" & IdClaim.ToString)
-            If dvGrid2PaynAdj Is Nothing Then Return False
+            If dvGrid2PaynAdj Is Nothing Then
+                Cursor = Cursors.Default
+                Return False
+            End If
 
             ' These display columns must exist before Grid2FillPaynAdjColumns writes to them.
             ' _ORDER drives the sort set below.
@@ -181,7 +185,7 @@ Partial Public Class FrPatPaynAdj
                 rwClaim.Item("MDOS") = #1/1/1900#
             End If
             ' UB-04 services show their UB code in place of the procedure code.
-            If Not CBool(rwClaim.Item("ISUB04")) Then          '_PROC
+            If IsDBNull(rwClaim.Item("ISUB04")) OrElse Not CBool(rwClaim.Item("ISUB04")) Then          '_PROC
                 If TypeOf (rwClaim.Item("_PROCCODE")) Is System.DBNull Then
                     rwClaim.Item("_PROC") = ""
                 Else : rwClaim.Item("_PROC") = rwClaim.Item("_PROCCODE")
