@@ -628,12 +628,12 @@ Partial Public Class FrPatPaynAdj
     End Sub
 
     Private Sub SaveAuditTrailData(Action As String)
-        ' IIf always evaluates both branches, so GetSumAmount runs even when details are checked.
+        ' IIf always evaluates both branches, so GetSumAmount runs even when details are unchecked.
         Main.DM.SaveAuditTrailData(
             DataManager.AuditTrailModule.PaynAdj,
             IdPatient,
             Trim(LbDOS.Text),
-            IIf(ChDetails.Checked, CStr(TxAmount.Value), FlowLayoutPaynadj.GetSumAmount).ToString,
+            IIf(ChDetails.Checked, FlowLayoutPaynadj.GetSumAmount, CStr(TxAmount.Value)).ToString,
             Action)
     End Sub
 
