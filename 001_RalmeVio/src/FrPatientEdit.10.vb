@@ -87,7 +87,10 @@ Partial Public Class FrPatientEdit
                 End If
                 ' Reached when the user declines or adding the insurance fails. Returning here
                 ' skips FinishNewClaim, although PrepareNewClaim has already saved.
-                If lTemp < 1 Then Return
+                If lTemp < 1 Then
+                    lCopy = False
+                    Return
+                End If
             End If
         End If
         ' Workers' comp is tested first because its button passes lIsUB04 False, so the UB-04 test
@@ -509,6 +512,8 @@ Partial Public Class FrPatientEdit
             Return
         End If
 
+        If lCopy Then IdPatient = 0
+
         If IsInsTableChanged And FormMode <> C_NEW Then
             SaveInsurance()
             IsInsTableChanged = False
@@ -516,6 +521,7 @@ Partial Public Class FrPatientEdit
 
         If IdPatient = 0 Then
             SaveTempPatient()
+            lCopy = False
         End If
 
         Dim lWork As String
