@@ -264,7 +264,7 @@ Partial Class FrPatientEdit
         Me.BtRefresh.DialogResult = System.Windows.Forms.DialogResult.None
         Me.BtRefresh.Hint = ""
         Me.BtRefresh.ImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.BtRefresh.Location = New System.Drawing.Point(8, 604)
+        Me.BtRefresh.Location = New System.Drawing.Point(8, 82)
         Me.BtRefresh.Name = "BtRefresh"
         Me.BtRefresh.Size = New System.Drawing.Size(25, 25)
         Me.BtRefresh.TabIndex = 106
