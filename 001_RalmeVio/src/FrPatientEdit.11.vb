@@ -11,15 +11,16 @@ Partial Public Class FrPatientEdit
     ''' </summary>
     Private Sub BtICD9Converter_Click(sender As System.Object, e As System.EventArgs) Handles BtICD9Converter.Click
         Dim al As New ArrayList
-        Dim fr As New FrICD9Converter
-        If fr.ShowDialog() = DialogResult.OK Then
-            al = fr.SelectedICD10Codes
-            If al IsNot Nothing AndAlso al.Count <> 0 Then
-                For i = 0 To al.Count - 1
-                    SetICD10Code(al.Item(i).ToString())
-                Next
+        Using fr As New FrICD9Converter
+            If fr.ShowDialog() = DialogResult.OK Then
+                al = fr.SelectedICD10Codes
+                If al IsNot Nothing AndAlso al.Count <> 0 Then
+                    For i = 0 To al.Count - 1
+                        SetICD10Code(al.Item(i).ToString())
+                    Next
+                End If
             End If
-        End If
+        End Using
     End Sub
 
     ''' <summary>
@@ -580,15 +581,17 @@ Partial Public Class FrPatientEdit
     Private Sub AddItem_Transportation()
         ' Id 0 opens the dialog for a new address. The grid reloads only when the dialog returns
         ' OK.
-        Dim fr As New FrAmbAddressEdit(0, IdPatient)
-        If (fr.ShowDialog() <> Windows.Forms.DialogResult.OK) Then Exit Sub
+        Using fr As New FrAmbAddressEdit(0, IdPatient)
+            If (fr.ShowDialog() <> Windows.Forms.DialogResult.OK) Then Exit Sub
+        End Using
         ReLoadTransportation()
     End Sub
 
     Private Sub EditItem_Transportation()
         ' Edits the address selected in the grid. Cancel leaves the grid as it is.
-        Dim fr As New FrAmbAddressEdit(GridTransportation.GetSelectedId(), IdPatient)
-        If (fr.ShowDialog() <> Windows.Forms.DialogResult.OK) Then Exit Sub
+        Using fr As New FrAmbAddressEdit(GridTransportation.GetSelectedId(), IdPatient)
+            If (fr.ShowDialog() <> Windows.Forms.DialogResult.OK) Then Exit Sub
+        End Using
         ReLoadTransportation()
     End Sub
 End Class
