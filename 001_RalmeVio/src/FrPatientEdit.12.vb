@@ -179,6 +179,7 @@ Partial Public Class FrPatientEdit
             Else
                 If TxDOB.Value.CompareTo(Date.Now.Date) > 0 Then
                     MsgBox("Please enter a valid date of birth which should be less than or equal Today!", Main.CStl(vbOKOnly + vbExclamation), "Invalid date-of-birth")
+                    Exit Function
                 End If
             End If
         End If
@@ -309,7 +310,8 @@ Partial Public Class FrPatientEdit
             idClaim = GridClosedClaims.GetSelectedId
             ' ISUB04 on the selected row decides which editor opens: the UB-04 claim editor or the
             ' standard claim editor.
-            If Not CBool(CType(GridClosedClaims.DataSource, DataView)(GridClosedClaims.CurrentRow.Index)("ISUB04")) Then
+            Dim isUB04 = CType(GridClosedClaims.DataSource, DataView)(GridClosedClaims.CurrentRow.Index)("ISUB04")
+            If IsDBNull(isUB04) OrElse Not CBool(isUB04) Then
                 Main.WaitShow()
 
                 Main.RF.Run(New FrClaimEdit(idClaim, IdPatient, False, 0))
@@ -395,6 +397,7 @@ Partial Public Class FrPatientEdit
         Dim dlgResult As DialogResult
 
         dlgResult = frm.ShowDialog(Me)
+        frm.Dispose()
 
         hTableLis = Nothing
 
@@ -605,6 +608,7 @@ Partial Public Class FrPatientEdit
         ' Me.dr after calling AddInsurance to see whether the replacement insurance dialog was
         ' cancelled.
         Me.dr = frm.ShowDialog(Me)
+        frm.Dispose()
 
         hTableLis = Nothing
 
@@ -685,8 +689,6 @@ Partial Public Class FrPatientEdit
             End If
 
         End If
-
-        frm.Dispose()
 
         If IsInsurEdit AndAlso IsLoadedTabSummary Then
             CalcSummary()
