@@ -320,8 +320,10 @@ Partial Public Class EB5010
         ''' </summary>
         Sub Write(ByRef EW As ExportDataWriter)
 
-            ' NoValue writes nothing and does not advance SectionCount.
+            ' NoValue writes nothing and does not advance SectionCount, nor does a 6R without its
+            ' start letter flag and provider code.
             If nType = REF_Type.NoValue Then Exit Sub
+            If nType = REF_Type.ClaimId_6R AndAlso Not (IsUseIdStartLetter And ProvCodeId.Trim() <> "") Then Exit Sub
             MyParent.SectionCount += 1
             EW.WriteSec("--- " & MyParent.SectionCount.ToString & ". Section REF: " & NameObj & " ---")
             EW.Write("REF*")
