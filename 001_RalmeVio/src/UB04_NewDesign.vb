@@ -368,6 +368,7 @@ Partial Public Class UB04
 
         Public Sub Write(ByRef EW As UB04.ExportDataWriter)
             If (nType <> 0) Then
+                If nType = REF_Type.ClaimId_6R AndAlso Not (IsUseIdStartLetter = True And ProvCodeId.Trim() <> "") Then Exit Sub
                 MyParent.SectionCount = MyParent.SectionCount + 1
                 EW.WriteSec("--- " & MyParent.SectionCount.ToString & ". Section REF: " & NameObj & " ---")
                 ' "REF*" is written before the type is examined, so every branch continues from
