@@ -260,11 +260,12 @@ Partial Public Class UB04
                             oRenderingProvider.Value.Add("1*")
                             rend_name = CType(rwPhys("LASTNAME"), String).Trim & "*"
                             oRenderingProvider.Value.Add(rend_name)
-                            ' The first-name element, with its separator, is added only when a
-                            ' first name exists.
+                            ' The first-name element is added empty when there is no first name.
                             If CType(rwPhys("FIRSTNAME"), String).Trim <> "" Then
                                 rend_name = CType(rwPhys("FIRSTNAME"), String).Trim & "*"
                                 oRenderingProvider.Value.Add(rend_name)
+                            Else
+                                oRenderingProvider.Value.Add("*")
                             End If
                             rend_name = CType(rwPhys("MIDDLENAME"), String).Trim & "***"
                             oRenderingProvider.Value.Add(rend_name)
@@ -528,14 +529,13 @@ Partial Public Class UB04
         End Function
 
         ''' <summary>
-        ''' Reads the PNBTYPE 3 adjustment detail for one transaction. Unlike GetPrimaryAdjustment,
-        ''' this query does not use SUM.
+        ''' Sums the PNBTYPE 3 adjustment details for one transaction, like GetPrimaryAdjustment.
         ''' </summary>
         Function GetServiceLineAdjustment(ByVal IdTransact As Integer) As Decimal
             Dim SQLAmounts As String = ""
 
             'ADJUSTMENT AMOUNT QUERY
-            SQLAmounts += "SELECT IFNULL(PAYDET.AMOUNT,0.00) AS ADJAMOUNT "
+            SQLAmounts += "SELECT IFNULL(SUM(PAYDET.AMOUNT),0.00) AS ADJAMOUNT "
             SQLAmounts += "FROM PAYNADJDETAILS PAYDET "
             SQLAmounts += "LEFT JOIN PAYNADJ ON PAYNADJ.ID = PAYDET.IDPAYNADJ "
             SQLAmounts += "WHERE IDTRANSACT = " & IdTransact.ToString & " AND PAYNADJ.PNBTYPE = 3 AND PAYNADJ.PNBTYPE2 = 1 "
