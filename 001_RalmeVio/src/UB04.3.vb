@@ -632,6 +632,8 @@ Partial Public Class UB04
                     s &= Me.cLastName & "*"
                     If Me.cFirstName.Trim.Length > 0 Then
                         s &= Me.cFirstName & "*"
+                    Else
+                        s &= "*"
                     End If
                     If Me.cMiddleName.Trim.Length > 0 Then
                         s &= Me.cMiddleName & "*"
@@ -670,6 +672,8 @@ Partial Public Class UB04
                     s &= Me.cLastName & "*"
                     If Me.cFirstName.Trim.Length > 0 Then
                         s &= Me.cFirstName & "*"
+                    Else
+                        s &= "*"
                     End If
                     If Me.cMiddleName.Trim.Length > 0 Then
                         s &= Me.cMiddleName & "*"
