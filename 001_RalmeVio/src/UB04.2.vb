@@ -73,10 +73,8 @@ Partial Public Class UB04
                     End If
 
                     Dim NPI As String
-                    ' BILLNPI wins only when PROVNPI is also filled. With BILLNPI set and PROVNPI
-                    ' blank, NPI takes the blank PROVNPI.
-                    If CStr(drProvider.Item("BILLNPI")).Trim <> "" And
-                   CStr(drProvider.Item("PROVNPI")).Trim <> "" Then
+                    ' BILLNPI wins when filled, otherwise PROVNPI is used.
+                    If CStr(drProvider.Item("BILLNPI")).Trim <> "" Then
                         NPI = CStr(drProvider.Item("BILLNPI")).Trim
                     Else
                         NPI = CStr(drProvider.Item("PROVNPI")).Trim
@@ -403,6 +401,7 @@ Partial Public Class UB04
 
         Public Sub New(ByVal lMyParent As ElectronicFileData, ByVal sNameObj As String)
             MyParent = lMyParent
+            NameObj = sNameObj
         End Sub
 
     End Class
