@@ -66,9 +66,8 @@ Partial Public Class EB_Clearinghouse2
                 End If
 
                 Dim sProvNPIGr As String
-                ' BILLNPI is used only when PROVNPI is also present. For example, BILLNPI "X" with
-                ' an empty PROVNPI gives an empty value, not "X".
-                If CStr(drProv("BILLNPI")).Trim() <> "" And CStr(drProv("PROVNPI")).Trim() <> "" Then
+                ' BILLNPI is used when filled, otherwise PROVNPI.
+                If CStr(drProv("BILLNPI")).Trim() <> "" Then
                     sProvNPIGr = CStr(drProv("BILLNPI")).Trim()
                 Else
                     sProvNPIGr = CStr(drProv("PROVNPI")).Trim()
