@@ -2,7 +2,7 @@ Imports RalmeVio.EB5010.InsuredData
 Partial Public Class EB5010
     Partial Public Class BillingProvider
         Public Sub New(ByVal lMyParent As ElectronicFileData, ByVal sNameObj As String)
-            NameObj = ""
+            NameObj = sNameObj
             MyParent = lMyParent
         End Sub
         ''' <summary>
@@ -355,7 +355,7 @@ Partial Public Class EB5010
         Public NameObj As String
 
         Public Sub New(ByVal lMyParent As ElectronicFileData, ByVal sNameObj As String)
-            NameObj = ""
+            NameObj = sNameObj
             MyParent = lMyParent
         End Sub
     End Class
