@@ -672,6 +672,7 @@ Partial Public Class EB_Clearinghouse2
 
         Public Sub New(lMyParent As ElectronicFileData, sNameObj As String)
             Me.MyParent = lMyParent
+            NameObj = sNameObj
         End Sub
 
     End Class
