@@ -574,6 +574,7 @@ Partial Public Class UB04
 
         Public Sub New(lMyParent As ElectronicFileData, sNameObj As String)
             MyParent = lMyParent
+            NameObj = sNameObj
         End Sub
 
     End Class
