@@ -1283,7 +1283,7 @@ Public Class GetDataCMS1500
                         rwServ.IsNDC = SafeBool(rwProc("ISUSENDC"))
                         If rwServ.IsNDC Then
                             rwServ.NdcNumber = rwProc("NDCNO").ToString.Trim
-                            rwServ.NdcUnits = rwProc("NDCUNITS").ToString.Trim
+                            rwServ.NdcUnits = rwService("NDCUNITS").ToString.Trim
                             rwServ.NdcMeasurements = rwProc("NDCMEASURE").ToString.Trim
                         End If
                     End If
