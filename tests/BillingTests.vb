@@ -154,6 +154,26 @@ Public Class BillingTests
     End Sub
 
     <Fact>
+    Public Sub ElectronicBillingPutsTheDelayCodeInClm20AfterARelatedCauseAndKeepsAnEmptyFirstName()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idMed = AddClearinghouse("ED" & tag, "")
+        Dim idClaim = AddClaim(idMed, tag & "D", "99213", 90D)
+        ' A Medicaid claim more than 90 days old, caused by another party, rendered by a provider with no first name.
+        App.Scalar("UPDATE CLAIMS SET DOS='2026-01-05', IDCLACON=" & RalmeVio.Main.DM.Clacon.oAnotherParty.ID & " WHERE ID=" & idClaim)
+        App.Scalar("UPDATE INSUR SET PB33=" & RalmeVio.Main.DM.InsTypePB33.IdMedicaid & " WHERE ID=(SELECT IDINSUR FROM CLAIMS WHERE ID=" & idClaim & ")")
+        App.Scalar("UPDATE PHYS SET FIRSTNAME='' WHERE ID=(SELECT IDRENDPROV FROM CLAIMS WHERE ID=" & idClaim & ")")
+        Dim segs = Export837(idMed, 1)
+
+        Dim clm = segs.Single(Function(x) x.StartsWith("CLM*")).Split("*"c)
+        Assert.Equal("AP", clm(11))
+        Assert.Equal("11", clm(20))
+        Dim nm82 = segs.Single(Function(x) x.StartsWith("NM1*82*")).Split("*"c)
+        Assert.Equal("XX", nm82(8))
+    End Sub
+
+    <Fact>
     Public Sub ElectronicRemittancePostsThe835PaymentToTheClaim()
         App.OpenMain()
         App.ClearAnswers()
