@@ -66,12 +66,13 @@ Public Class FrProcGroup
         dvGroupItems.AllowDelete = False
         Grid.DataSource = dvGroupItems
         Grid.SelectRow(0)
-        ' Each call builds a fresh grid at Grid1's bounds and moves it to the front, so it covers
-        ' the earlier grid.
+        ' Each call builds a fresh grid at Grid1's bounds and moves it to the front; the earlier
+        ' grid is disposed.
         Me.Controls.Add(Grid)
         Me.Controls.SetChildIndex(Grid, 0)
         ' Grid1 is repointed here so later code, such as the RowCount check before a group delete,
         ' reads the current group's rows.
+        Grid1.Dispose()
         Grid1 = Grid
 
     End Sub
