@@ -318,11 +318,14 @@ Public Class SetupTests
         Dim day = Date.Today.AddDays(40)
         App.ClickMenu(Menu.Mn_Holiday)
         Dim cal = App.OpenForm(Of FrHolidays)()
+        ' The day the calendar opens on is named before another is chosen.
+        cal.TxName.Text = name & " eve"
         cal.oCalendar.SetDate(day)
         cal.TxName.Text = name
         cal.Close()
         Application.DoEvents()
         Assert.Equal(day, CDate(App.Scalar("SELECT DATE FROM HOLIDAY WHERE TRIM(NAME)='" & name & "'")))
+        Assert.Equal(Date.Today, CDate(App.Scalar("SELECT DATE FROM HOLIDAY WHERE TRIM(NAME)='" & name & " eve'")))
         Assert.Empty(App.Messages)
     End Sub
 

@@ -336,7 +336,8 @@ Public Class SystemTests
         App.OpenMain()
         App.ClearAnswers()
         App.Scalar("DELETE FROM DIAGNOS WHERE CODE='S13D9'")
-        App.Scalar("INSERT INTO DIAGNOS (ID,CODE,NAME,VER,ISUSERDIAG,CSTATUS,INFORMAL,ISINACTIVE,SCUT) VALUES (990001,'S13D9','Dup one',9,1,'C',0,0,''),(990002,'S13D9','Dup two',9,1,'C',0,0,'')")
+        App.Scalar("INSERT INTO DIAGNOS (ID,CODE,NAME,VER,ISUSERDIAG,CSTATUS,INFORMAL,ISINACTIVE,SCUT) VALUES (990001,'S13D9','Dup one',9,1,'C',0,0,''),(990002,'S13D9','Dup two',9,1,'C',0,0,''),(990003,'S13D9','Dup three',9,1,'C',0,0,'')")
+        App.Scalar("INSERT INTO TRANSACT (ID,IDCLAIMS,UNITSDAYS,IDDIAGNOS) VALUES (990011,0,1,990003)")
         Using fr As New FrDiagnosFix
             fr.Show()
             Dim till = Now.AddSeconds(20)
@@ -348,6 +349,7 @@ Public Class SystemTests
 
         Assert.Contains("Operation Completed", App.Messages.Single())
         Assert.Equal("990001", App.Scalar("SELECT GROUP_CONCAT(ID) FROM DIAGNOS WHERE CODE='S13D9'").ToString())
+        Assert.Equal(990001, CInt(App.Scalar("SELECT IDDIAGNOS FROM TRANSACT WHERE ID=990011")))
     End Sub
 
     <Fact>
