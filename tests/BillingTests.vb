@@ -385,8 +385,8 @@ Public Class BillingTests
         Return file835
     End Function
 
-    ''' <summary>Runs the remittance wizard on this file through to its last page, where it posts.</summary>
-    Private Shared Sub Import835(ByVal file835 As String)
+    ''' <summary>Runs the remittance wizard on this file through to its last page, where it posts; returns whether Next is enabled at the end.</summary>
+    Private Shared Function Import835(ByVal file835 As String) As Boolean
         Dim fr As New FrElectronicRemittance
         fr.Show()
         fr.TxFileName.Text = file835
@@ -394,8 +394,9 @@ Public Class BillingTests
             fr.BtNext.PerformClick()
             Application.DoEvents()
         Next
+        Import835 = fr.BtNext.Enabled
         fr.Close()
-    End Sub
+    End Function
 
     <Fact>
     Public Sub ElectronicRemittanceSkipsAnAlreadyImported835File()
@@ -405,7 +406,8 @@ Public Class BillingTests
         Dim idClaim = AddClaim(AddClearinghouse("RD" & tag, ""), tag & "R", "99213", 100D)
         Import835(Write835(tag, tag & "R"))
         App.Messages.Clear()
-        Import835(Write835(tag, tag & "R"))
+        ' The skipped file sends the wizard back to its first page, from which Next goes on again.
+        Assert.True(Import835(Write835(tag, tag & "R")))
 
         Assert.Equal("835 skipped duplicate: era" & tag & ".835", String.Join("|", App.Messages))
         Assert.Equal(80D, CDec(App.Scalar("SELECT SUM(AMOUNT) FROM PAYNADJ WHERE IDCLAIMS=" & idClaim & " AND PNBTYPE=" & CN_PAYMENT_1)))
