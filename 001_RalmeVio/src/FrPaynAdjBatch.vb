@@ -280,9 +280,9 @@ Public Class FrPaynAdjBatch
         Dim dPort As Decimal
 
         If Not CmCoPay.ItemsCol3(CmCoPay.SelectedIndex) Is Nothing Then
-            ' The first character of column 3 is dropped before Val. Val reads the leading number
-            ' and gives 0 when there is none.
-            dPort = Val(CType(CmCoPay.ItemsCol3(CmCoPay.SelectedIndex), String).Substring(1))
+            ' Column 3 reads "Balance $ 12.50"; Val reads the number after its nine-character
+            ' prefix, as the payment window does, and gives 0 when there is none.
+            dPort = Val(CType(CmCoPay.ItemsCol3(CmCoPay.SelectedIndex), String).Substring(9))
 
             TxAmount.Value = dPort
         End If
@@ -388,7 +388,7 @@ Public Class FrPaynAdjBatch
                 dCoPayAmo = 0
             Else
                 bHasCoPay = True
-                dCoPayAmo = Val(CType(CmCoPay.ItemsCol3(CmCoPay.SelectedIndex), String).Substring(1))
+                dCoPayAmo = Val(CType(CmCoPay.ItemsCol3(CmCoPay.SelectedIndex), String).Substring(9))
             End If
         End If
 
