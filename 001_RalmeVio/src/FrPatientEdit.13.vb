@@ -483,10 +483,11 @@ Partial Public Class FrPatientEdit
                     rInsur("WCSTATE") = rw("WCSTATE")
                 End If
 
-                ' With lCopy each policy is saved under ID 0 instead of its own ID; period history
-                ' is written only after a successful save.
+                ' With lCopy each policy is saved under ID 0 instead of its own ID, and its row takes
+                ' the new ID for later saves; period history is written only after a successful save.
                 If lCopy Then
                     If DM.InsurDetails.SaveRowById(rInsur, 0) > 0 Then
+                        rw("ID") = rInsur("ID")
                         SaveDeductiblePeriodHistory(rw, rInsur("ID"))
                     Else
                         MsgBox("Updating Insurance data has failed, please try again later.")
