@@ -413,6 +413,16 @@ Public Class ClaimTests : Implements IDisposable
         f.Show()
         Application.DoEvents()
         Try
+            ' A payment above the amount due is refused before anything is saved.
+            f.BtAdd.PerformClick()
+            f.CmTransaction.Value = RalmeVio.Main.CN_PAYMENT_1
+            f.CmPayer.Value = RalmeVio.Main.CN_PRIMARY_1
+            f.TxAmount.Value = 120D
+            f.TxAmountDue.Value = 100D
+            f.BtSaveAdj.PerformClick()
+            Assert.Contains(App.Messages, Function(m) m.Contains("Payment amount exceeds remaining balance"))
+            Assert.Equal(0L, CLng(App.Scalar("select count(*) from PAYNADJ where IDCLAIMS=" & idClaim)))
+            f.BtClose.PerformClick()
             Post(f, RalmeVio.Main.CN_PAYMENT_1, 120D, RalmeVio.Main.CN_PRIMARY_1)
             Assert.Equal("1 0 1 80.00", CStr(App.Scalar("select concat_ws(' ', ISPRIPAID, PAID, STATSHOW, BALANCE) from CLAIMS where ID=" & idClaim)))
             Post(f, RalmeVio.Main.CN_ADJUSTMENTS_3, 80D, RalmeVio.Main.CN_PRIMARY_1)

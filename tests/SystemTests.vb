@@ -451,6 +451,8 @@ Public Class SystemTests
     Public Sub OptionsSaveTheClearinghouseSiteAndTheNextPanAndRefuseABadEhrAddress()
         App.OpenMain()
         App.ClearAnswers()
+        App.Scalar("UPDATE SYSINFO SET ISHLPARENT=1, MDTBACCOUNTID='41'")
+        RalmeVio.Main.SI.LoadData()
         App.ClickMenu(Menu.Mn_Options)
         Dim fr = App.OpenForm(Of FrOptions)()
         fr.TxWebSite.Text = "https://edi.example.org/s13"
@@ -464,6 +466,8 @@ Public Class SystemTests
         Assert.True(fr.IsDisposed)
         Assert.Equal("https://edi.example.org/s13", CStr(App.Scalar("SELECT EDIWEBSITE FROM SYSINFO")).Trim())
         Assert.Equal(5013, CInt(App.Scalar("SELECT P_KEY FROM PAN_KEY")))
+        ' Settings the user did not touch keep their stored values.
+        Assert.Equal("1 41", CStr(App.Scalar("SELECT CONCAT_WS(' ', ISHLPARENT, TRIM(MDTBACCOUNTID)) FROM SYSINFO")))
     End Sub
 
 End Class
