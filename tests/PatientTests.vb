@@ -148,17 +148,20 @@ Public Class PatientTests
             FillRequired(ed, pan)
             ' FrGetDocFile opens the file picker (a CommonDialog form) as it shows: the picker is cancelled once
             ' its folder thread has listed the one-file folder (Mono's thread throws on a closed picker), the file typed in.
-            Dim ticks = 0
-            App.OnForm(Function(f) f.GetType().FullName.Contains("CommonDialog") AndAlso Threading.Interlocked.Increment(ticks) > 5 AndAlso Close(f))
-            App.OnForm(Function(f)
-                           Dim d = TryCast(f, FrGetDocFile)
-                           If d Is Nothing OrElse Application.OpenForms.Cast(Of Form)().Any(Function(o) o.GetType().FullName.Contains("CommonDialog")) Then Return False
-                           d.TxFile.Text = file : d.TxType.Text = "Lab"
-                           d.BtAdd.PerformClick()
-                           Return True
-                       End Function)
-            ed.TabControl1.SelectedTab = ed.TabPage3 : Application.DoEvents()
-            ed.BtDocAdd.PerformClick()
+            Dim addDoc = Sub(pat As FrPatientEdit)
+                             Dim ticks = 0
+                             App.OnForm(Function(f) f.GetType().FullName.Contains("CommonDialog") AndAlso Threading.Interlocked.Increment(ticks) > 5 AndAlso Close(f))
+                             App.OnForm(Function(f)
+                                            Dim d = TryCast(f, FrGetDocFile)
+                                            If d Is Nothing OrElse Application.OpenForms.Cast(Of Form)().Any(Function(o) o.GetType().FullName.Contains("CommonDialog")) Then Return False
+                                            d.TxFile.Text = file : d.TxType.Text = "Lab"
+                                            d.BtAdd.PerformClick()
+                                            Return True
+                                        End Function)
+                             pat.TabControl1.SelectedTab = pat.TabPage3 : Application.DoEvents()
+                             pat.BtDocAdd.PerformClick()
+                         End Sub
+            addDoc(ed)
             ' Open on it (not a .DOC) gives it to explorer.exe, which opens a file with its program.
             ed.dvDocs(0)("_SELECT") = True
             Assert.Equal({file}, TestEnv.OpenedBy("explorer.exe", Sub() ed.BtOpenDoc.PerformClick()))
@@ -168,6 +171,13 @@ Public Class PatientTests
             Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM PATDOCS WHERE IDPAT=" & id)))
             Assert.Empty(App.Messages)
             If Not ed.IsDisposed Then ed.Close()
+            ' A document added to a copy of the patient goes to the copy, saved as a patient of its own.
+            list.BtCopy.PerformClick()
+            Dim copy = App.OpenForm(Of FrPatientEdit)()
+            addDoc(copy)
+            copy.Close()
+            Dim idCopy = CInt(App.Scalar("SELECT ID FROM PATIENT1 WHERE TRIM(LASTNAME)='Last" & pan & "' AND ID<>" & id))
+            Assert.Equal("1 1", CStr(App.Scalar("SELECT CONCAT_WS(' ', SUM(IDPAT=" & id & "), SUM(IDPAT=" & idCopy & ")) FROM PATDOCS")))
         Finally
             list.Close()
             IO.Directory.Delete(folder, True)
