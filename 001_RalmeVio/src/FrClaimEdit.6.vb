@@ -330,6 +330,7 @@ Partial Public Class FrClaimEdit
         prtDialog.IsIndependent = (CmInsurancePri.Value = 0 AndAlso CmInsurance.Value > 0)
         prtDialog.SetControls()
         prtDialog.ShowDialog()
+        prtDialog.Dispose()
 
     End Sub
 
@@ -340,6 +341,7 @@ Partial Public Class FrClaimEdit
             ' The ambulance data is replaced only on OK. Cancel keeps the previous object.
             Me.oClaimAmbulance = ambDlg.oClaimAmbulance
         End If
+        ambDlg.Dispose()
     End Sub
 
     Private Sub CmDiagnos_KeyPressEnter() Handles CmDiagnos4.KeyPressEnter, CmDiagnos3.KeyPressEnter, CmDiagnos2.KeyPressEnter, CmDiagnos1.KeyPressEnter, CmDiagnos5.KeyPressEnter, CmDiagnos6.KeyPressEnter, _
