@@ -100,6 +100,11 @@ Public Class ClaimTests : Implements IDisposable
             line.TxDateTo.Value = Today
             line.CmServPlace.Value = CInt(App.Scalar("select min(ID) from SERVPL"))
             line.CmProcCode.Value = idProc
+            ' A diagnosis after an empty box is refused.
+            f.CmDiagnosC.Value = CInt(App.Scalar("select max(ID) from DIAGNOS where VER=10 and not ISINACTIVE"))
+            f.BtSave.PerformClick()
+            Assert.Equal(1L, CLng(App.Scalar("select count(*) from CLAIMS where IDPATIENT=" & idPatient)))
+            f.CmDiagnosC.Value = 0
             f.BtSave.PerformClick()
             Application.DoEvents()
         Finally
