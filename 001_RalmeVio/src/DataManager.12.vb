@@ -253,7 +253,7 @@ Partial Friend Class DataManager
         IdClaim = CInt(DrClaim("ID"))
         ' FillClaim runs before the adjustment, balance and patient portion are added below,
         ' so it sees Balance and nAdjustment still at zero.
-        FillClaim(IdClaim, DrClaim, Res, DrPat, CBool(DrClaim("ISSUMDUE")), CDec(DrClaim("SUMDUE")), CBool(DrClaim("ISUB04")))
+        FillClaim(IdClaim, DrClaim, Res, DrPat, CBool(DrClaim("ISSUMDUE")), CDec(DrClaim("SUMDUE")), Not IsDBNull(DrClaim("ISUB04")) AndAlso CBool(DrClaim("ISUB04")))
         Res.nAdjustment += DM.GetClaimAdjustment(IdClaim)
         Res.Balance += CDec(DrClaim("BALANCE"))
         Res.PatPortion += CDec(DrClaim("PATPORT"))
