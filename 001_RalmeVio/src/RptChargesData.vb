@@ -235,7 +235,7 @@ Public Class RptChargesData
 					If CStr(rowData("SERVPL")).Trim = "" Then rowData("SERVPL") = Main.DM.ServPl.GetCodeById(CInt(rowProcData("IDSERVPL")))
 
 					'set procedures
-					If CBool(rowCharge("ISUB04")) Then
+					If Not IsDBNull(rowCharge("ISUB04")) AndAlso CBool(rowCharge("ISUB04")) Then
 						' When ISUB04 is set, the procedure column is filled once, from the first
 						' line, as "( revenue code, HPPS code )", with "n/a" for a blank part,
 						' e.g. "( <rev>, n/a )". Later lines add nothing except " Canceled Visit".
@@ -281,7 +281,7 @@ Public Class RptChargesData
 
 
 					'set diaognos
-					If CBool(rowCharge("ISUB04")) Then
+					If Not IsDBNull(rowCharge("ISUB04")) AndAlso CBool(rowCharge("ISUB04")) Then
 						' With ISUB04 set, only the claim's principal diagnosis is shown, as "n/a"
 						' when its code is blank. It is rewritten for each line with the same
 						' value.
@@ -876,7 +876,7 @@ Public Class RptChargesData
 					If CStr(rowData("SERVPL")).Trim = "" Then rowData("SERVPL") = Main.DM.ServPl.GetCodeById(CInt(rowProcData("IDSERVPL")))
 
 					'set procedures
-					If CBool(rowCharge("ISUB04")) Then
+					If Not IsDBNull(rowCharge("ISUB04")) AndAlso CBool(rowCharge("ISUB04")) Then
 						If CStr(rowData("PROCS")).Trim = "" Then
 							' HPPS/Anesthesia codes
 							If rowProcData("REVCODE").ToString.Trim.Length > 0 Then
@@ -912,7 +912,7 @@ Public Class RptChargesData
 					If CBool(rowProcData("ISCANCELVS")) Then rowData("PROCS") = CStr(rowData("PROCS")) & " Canceled Visit"
 
 					'set diaognos
-					If CBool(rowCharge("ISUB04")) Then
+					If Not IsDBNull(rowCharge("ISUB04")) AndAlso CBool(rowCharge("ISUB04")) Then
 						rowData("DIAGS") = Main.DM.Diagnos.GetCodeById(CInt(rowCharge("IDPRINDIAG")))
 						If rowData("DIAGS").ToString.Trim.Length = 0 Then rowData("DIAGS") = "n/a"
 					Else
