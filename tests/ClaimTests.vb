@@ -354,6 +354,28 @@ Public Class ClaimTests : Implements IDisposable
     End Sub
 
     <Fact>
+    Public Sub ARepeatedUB04ClaimsLineMovedToAShorterMonthTakesItsLastDay()
+        Dim idPatient As Integer
+        Dim idClaim = SeedClaim(idPatient)
+        App.Scalar("update CLAIMS set ISUB04=1 where ID=" & idClaim)
+        App.Scalar("update TRANSACT set ISUB04=1, SERVFROM='2026-10-31', SERVTO='2026-10-31' where IDCLAIMS=" & idClaim)
+        App.ClearAnswers()
+        ' As the claims list's Repeat opens the copy of a UB-04 claim.
+        Dim f As New FrClaimUB04Edit(idClaim, idPatient, True)
+        f.IsRepeatedClaim = True
+        f.Show()
+        Application.DoEvents()
+        Try
+            f.TabUB04.SelectedTab = f.TbProcedures
+            f.CmbMonths.SelectedItem = "2"
+            f.BtChangeMonth.PerformClick()
+            Assert.Equal(New Date(2026, 2, 28), CDate(CType(f.GridTransact.DataSource, DataView)(0)("SERVFROM")))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PaymentAndAdjustmentLowerTheBalanceAndAZeroBalanceHidesTheClaim()
         Dim idPatient As Integer
         Dim idClaim = SeedClaim(idPatient)
