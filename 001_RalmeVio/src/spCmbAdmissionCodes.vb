@@ -272,7 +272,7 @@ Public Class spCmbAmbCondCodes : Inherits bsCombo
     For i As Integer = 0 To aAmbConds.Count - 1
       r = t.NewRow
       r("ID") = aAmbConds.Item(i).Id
-      r("ORDER") = i.ToString("05")
+      r("ORDER") = i.ToString("D5")
       r("NAME") = aAmbConds.Item(i).Name
       r("CODE") = aAmbConds.Item(i).Code
       t.Rows.Add(r)
