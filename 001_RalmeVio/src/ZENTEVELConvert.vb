@@ -814,6 +814,7 @@ Public Class arDiagGroups
             Me._Code = Me.Old_Code
             Me._Name = Me.Old_Name
             Me._PrintCol = Me.Old_PrintCol
+            IsEditing = False
         End Sub
 
         Public Sub EndEdit() Implements IEditableObject.EndEdit
@@ -1048,6 +1049,7 @@ Public Class arFacs
             Me._Code = Me.Old_Code
             Me._Fee = Me.Old_Fee
             Me._Units = Me.Old_Units
+            IsEditing = False
         End Sub
 
         Public Sub EndEdit() Implements IEditableObject.EndEdit
