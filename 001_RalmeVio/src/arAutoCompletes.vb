@@ -174,6 +174,7 @@ Public Class arAutoCompletes : Inherits BindingList(Of arAutoCompletes.drAutoCom
             _Shortcut = Old_Shortcut
             _Text = Old_Text
             _TextGrid = Old_TextGrid
+            IsEditing = False
         End Sub
         Public Sub EndEdit() Implements IEditableObject.EndEdit
             IsEditing = False
