@@ -257,6 +257,7 @@ Public Class arChecks : Inherits BindingList(Of arChecks.drCheck)
             _PayType = Old_PayType
             _Amount = Old_Amount
             _Balance = Old_Balance
+            IsEditing = False
         End Sub
         Public Sub EndEdit() Implements IEditableObject.EndEdit
             IsEditing = False
