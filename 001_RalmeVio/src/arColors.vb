@@ -216,6 +216,7 @@ Public Class arColors : Inherits BindingList(Of arColors.drColor)
             _ColorName = Old_ColorName
             _Brush = Old_Brush
             _Label = Old_Label
+            IsEditing = False
         End Sub
         Public Sub EndEdit() Implements IEditableObject.EndEdit
             IsEditing = False
