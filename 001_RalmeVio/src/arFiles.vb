@@ -246,6 +246,7 @@ Public Class arFiles
             Me._Name = Old_Name
             Me._Path = Old_Path
             Me._Note = Old_Note
+            IsEditing = False
         End Sub
         ' Подтверждение изменений
         Public Sub EndEdit() Implements System.ComponentModel.IEditableObject.EndEdit
