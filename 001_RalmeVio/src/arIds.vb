@@ -158,6 +158,7 @@ Public Class arIds : Inherits BindingList(Of arIds.drId)
         Public Sub CancelEdit() Implements IEditableObject.CancelEdit
             _Id = Old_Id
             _Order = Old_Order
+            IsEditing = False
         End Sub
         Public Sub EndEdit() Implements IEditableObject.EndEdit
             IsEditing = False
