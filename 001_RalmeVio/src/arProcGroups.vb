@@ -256,6 +256,7 @@ Public Class arProcGroups
             Me._Name = Old_Name
             Me._PrintCol = Old_PrintCol
             Me._IsSelected = Old_IsSelected
+            IsEditing = False
         End Sub
         ' Подтверждение изменений
         Public Sub EndEdit() Implements System.ComponentModel.IEditableObject.EndEdit
