@@ -165,6 +165,7 @@ Public Class arProcs
             _IsSalesTax = Old_IsSalesTax
             _Tax = Old_Tax
             _IsCancelVisit = Old_IsCancelVisit
+            IsEditing = False
         End Sub
         Public Sub EndEdit() Implements System.ComponentModel.IEditableObject.EndEdit
             IsEditing = False
