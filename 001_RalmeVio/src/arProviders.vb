@@ -546,6 +546,7 @@ Public Class arProviders
             _Code = Old_Code
             _FirstName = Old_FirstName
             _LastName = Old_LastName
+            IsEditing = False
         End Sub
 
         Public Sub EndEdit() Implements IEditableObject.EndEdit
