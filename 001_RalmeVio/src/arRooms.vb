@@ -116,6 +116,7 @@ Public Class arRooms
             _Name = Old_Name
             _IsProvider = Old_IsProvider
             _IsRoom = Old_IsRoom
+            IsEditing = False
         End Sub
         Public Sub EndEdit() Implements System.ComponentModel.IEditableObject.EndEdit
             IsEditing = False
