@@ -148,6 +148,7 @@ Public Class arUbCodes
             _IdModifier3 = Old_IdModifier3
             _IdUBRev = Old_IdUBRev
             _Description = Old_Description
+            IsEditing = False
         End Sub
         Public Sub EndEdit() Implements System.ComponentModel.IEditableObject.EndEdit
             IsEditing = False
