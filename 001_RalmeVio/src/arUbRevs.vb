@@ -120,6 +120,7 @@ Public Class arUbRevs
             _Name = Old_Name
             _SCut = Old_SCut
             _IsDays = Old_IsDays
+            IsEditing = False
         End Sub
         Public Sub EndEdit() Implements System.ComponentModel.IEditableObject.EndEdit
             IsEditing = False
