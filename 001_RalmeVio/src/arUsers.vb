@@ -227,6 +227,7 @@ Public Class arUsers
 			_LoginPass = Old_LoginPass
 			_MiddleName = Old_MiddleName
 			_DataString = Old_DataString
+			IsEditing = False
 		End Sub
 
 		Public Sub EndEdit() Implements System.ComponentModel.IEditableObject.EndEdit
