@@ -315,6 +315,7 @@ Public Class blClaims
 
         Sub CancelEdit() Implements IEditableObject.CancelEdit
             _Id = Old_Id
+            IsEditing = False
         End Sub
 
         ''' <summary>
