@@ -253,6 +253,7 @@ Public Class blInsurances
             _Country = Old_Country
             _PayorId = Old_PayorId
             _BillingType = Old_BillingType
+            IsEditing = False
         End Sub
 
         ''' <summary>
