@@ -609,6 +609,7 @@ Public Class blPatients
             _HomePhone = Old_HomePhone
             _IsRetired = Old_IsRetired
             _Country = Old_Country
+            IsEditing = False
         End Sub
         
         ''' <summary>
