@@ -367,6 +367,7 @@ Public Class arDiagCodes
             _IsUserDiagnos = Old_IsUserDiagnos   '20240805
             _Ver = Old_Ver
 
+            IsEditing = False
         End Sub
 
         ''' <summary>
@@ -758,6 +759,7 @@ Public Class arUniRecs
             _Bal60Days = Old_Bal60Days
             _Bal90Days = Old_Bal90Days
             _DoS = Old_DoS
+            IsEditing = False
         End Sub
         ''' <summary>
         ''' Keeps the current values and lets the next BeginEdit take a fresh snapshot.
