@@ -417,6 +417,7 @@ Public Class blPatInsurances
             _GrUseZipCodeToSetStateAndCity = Old_GrUseZipCodeToSetStateAndCity
             _IsActive = Old_IsActive
 
+            IsEditing = False
         End Sub
 
         ''' <summary>
