@@ -592,6 +592,7 @@ Public Class blPatients
             _Country = Old_Country
             _GrMiddleName = Old_GrMiddleName
 
+            IsEditing = False
         End Sub
 
         ''' <summary>
