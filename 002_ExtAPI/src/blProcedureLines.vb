@@ -518,6 +518,7 @@ Public Class blProcedureLines
             _IdServiceType = Old_IdServiceType
             _IdRevenueCode = Old_IdRevenueCode
             _IdHPPSCode = Old_IdHPPSCode
+            IsEditing = False
         End Sub
 
         ''' <summary>
