@@ -414,6 +414,7 @@ Public Class blProviders
             _BillingNPI = Old_BillingNPI
             _IsRenderingProvider = Old_IsRenderingProvider
             _ServiceTypeCode = Old_ServiceTypeCode
+            IsEditing = False
         End Sub
 
         ''' <summary>
