@@ -318,6 +318,7 @@ Public Class blSchedulePatients
             _NLock = Old_NLock
             _IdProvider = Old_IdProvider
             _ProviderCode = Old_ProviderCode
+            IsEditing = False
         End Sub
 
         ''' <summary>
