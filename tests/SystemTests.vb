@@ -406,6 +406,27 @@ Public Class SystemTests
     End Sub
 
     <Fact>
+    Public Sub ConverterAddsThePatientsOfACsvFile()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim csv = Path.Combine(Path.GetTempPath(), "s13convert.csv")
+        ' A blank line, and no line end after the last row.
+        File.WriteAllText(csv, "PAN,FIRSTNAME,CITY,SEX,HOMEPHONE,WORKPHONE,LASTNAME" & vbCrLf & "S13C1,Ann,Boston,F,,,Convert" & vbCrLf & vbCrLf &
+                          "S13C2,Bob,Boston,M,,,Convert")
+        Using fr As New FrConverter
+            fr.Show()
+            fr.RbCSV.Checked = True : fr.ChIsImportPatients.Checked = True
+            fr.TxFilePatients.Text = csv
+            fr.BtImport.PerformClick()
+            fr.Close()
+        End Using
+        File.Delete(csv)
+
+        Assert.Equal({"Import completed"}, App.Messages)
+        Assert.Equal(2L, CLng(App.Scalar("SELECT COUNT(*) FROM PATIENT1 WHERE PAN IN ('S13C1','S13C2') AND LASTNAME='Convert'")))
+    End Sub
+
+    <Fact>
     Public Sub ExportWritesTheSelectedInsuranceColumnsToACsvFile()
         App.OpenMain()
         App.ClearAnswers()
