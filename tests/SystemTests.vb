@@ -235,6 +235,9 @@ Public Class SystemTests
         App.OpenMain()
         App.ClearAnswers()
         App.Scalar("ALTER TABLE MODIFIER DROP INDEX INDEX_MODIFIER_ID")
+        ' An unresolved rejection, whose RESOLVEDDATE is empty, and a relationship row with an old code.
+        App.Scalar("INSERT INTO CLAIMRESPONSEEVENTS (CLAIMID, STATUS, ISRESOLVED) VALUES ('REINDEX1', 'REJECTED', 0)")
+        App.Scalar("UPDATE PATINS SET CODE = 'S1' WHERE TRIM(NAME) = 'Spouse'")
         App.OnForm(Function(f)
                        If Not TypeOf f Is FrReindex Then Return False
                        f.BeginInvoke(New Action(AddressOf DirectCast(f, FrReindex).BtOk.PerformClick))
@@ -249,6 +252,8 @@ Public Class SystemTests
 
         Assert.Empty(App.Messages)
         Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM information_schema.statistics WHERE table_schema=DATABASE() AND index_name='INDEX_MODIFIER_ID'")))
+        Assert.Equal("1899-12-30 00:00:00", CStr(App.Scalar("SELECT CAST(RESOLVEDDATE AS CHAR) FROM CLAIMRESPONSEEVENTS WHERE CLAIMID = 'REINDEX1'")))
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM PATINS WHERE TRIM(NAME) = 'Spouse'")))
     End Sub
 
     <Fact>
