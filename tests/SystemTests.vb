@@ -238,6 +238,10 @@ Public Class SystemTests
         ' An unresolved rejection, whose RESOLVEDDATE is empty, and a relationship row with an old code.
         App.Scalar("INSERT INTO CLAIMRESPONSEEVENTS (CLAIMID, STATUS, ISRESOLVED) VALUES ('REINDEX1', 'REJECTED', 0)")
         App.Scalar("UPDATE PATINS SET CODE = 'S1' WHERE TRIM(NAME) = 'Spouse'")
+        ' An electronic insurer with no clearinghouse, while there is none.
+        App.Scalar("DELETE FROM MEDICARE")
+        Dim idIns = RalmeVio.Main.PK.GetNewId()
+        ReportTests.Insert("INSUR", "ID", idIns, "CODE", "EL" & idIns, "NAME", "Electronic payer", "BILLTYPE", "Electronic")
         App.OnForm(Function(f)
                        If Not TypeOf f Is FrReindex Then Return False
                        f.BeginInvoke(New Action(AddressOf DirectCast(f, FrReindex).BtOk.PerformClick))
@@ -254,6 +258,7 @@ Public Class SystemTests
         Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM information_schema.statistics WHERE table_schema=DATABASE() AND index_name='INDEX_MODIFIER_ID'")))
         Assert.Equal("1899-12-30 00:00:00", CStr(App.Scalar("SELECT CAST(RESOLVEDDATE AS CHAR) FROM CLAIMRESPONSEEVENTS WHERE CLAIMID = 'REINDEX1'")))
         Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM PATINS WHERE TRIM(NAME) = 'Spouse'")))
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM INSUR JOIN MEDICARE ON MEDICARE.ID = INSUR.IDMEDICARE WHERE INSUR.ID = " & idIns)))
     End Sub
 
     <Fact>
