@@ -397,22 +397,31 @@ Public Class SystemTests
         App.ClearAnswers()
         Dim txt = Path.Combine(Path.GetTempPath(), "s13patients.txt")
         File.WriteAllLines(txt, {"PAN|FIRSTNAME|LASTNAME|DOB|SEX|CITY", "S13P1|Ann|Importer|01/02/1970|F|Boston"})
-        Using fr As New FrImport
-            fr.Show()
-            fr.TxFile.Text = txt : fr.RbPatients.Checked = True
-            fr.BtNext.PerformClick()
-            Dim till = Now.AddSeconds(20)
-            While Not fr.BtFinish.Visible AndAlso Now < till
-                Application.DoEvents()
-            End While
-            fr.Close()
-        End Using
-        File.Delete(txt)
+        ' Then a claim of that patient: one service line (21 fields) of 2 units at 50.00.
+        Dim line(20) As String
+        line(0) = "03/01/2032" : line(1) = "03/01/2032" : line(17) = "2" : line(18) = "50"
+        Dim claims = Path.Combine(Path.GetTempPath(), "s13claims.txt")
+        File.WriteAllLines(claims, {"PAN|RENDERINGPROVIDERCODE|DIAGNOSIS1|TRANSACTION", "S13P1\S13C1|R1|250.00|" & String.Join(";", line)})
+        For Each f In {txt, claims}
+            Using fr As New FrImport
+                fr.Show()
+                fr.TxFile.Text = f
+                If f = txt Then fr.RbPatients.Checked = True Else fr.RbClaims.Checked = True
+                fr.BtNext.PerformClick()
+                Dim till = Now.AddSeconds(20)
+                While Not fr.BtFinish.Visible AndAlso Now < till
+                    Application.DoEvents()
+                End While
+                fr.Close()
+            End Using
+            File.Delete(f)
+        Next
 
         Assert.Empty(App.Messages)
         Dim id = App.Scalar("SELECT ID FROM PATIENT1 WHERE PAN='S13P1' AND LASTNAME='Importer'").ToString()
         Assert.Equal("Boston", CStr(App.Scalar("SELECT CITY FROM PATIENT2 WHERE ID=" & id)).Trim())
         Assert.Equal(New Date(1970, 1, 2), CDate(App.Scalar("SELECT DOB FROM PATIENT2 WHERE ID=" & id)))
+        Assert.Equal(100D, CDec(App.Scalar("SELECT TOTALCHARG FROM CLAIMS WHERE REFID='S13C1' AND IDPATIENT=" & id)))
     End Sub
 
     <Fact>
