@@ -76,7 +76,7 @@ Public Class FrAdmTypes
     End Sub
 
 
-    Private Sub Grid1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Grid1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Grid1.DoubleClick
         If Grid1.IsSomeSelected() Then
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             EditItem()
@@ -110,7 +110,7 @@ Public Class FrAdmTypes
     End Sub
 
 
-    Private Sub Grid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub Grid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Grid1.KeyPress
         If e.KeyChar = Chr(13) Then EditItem()
     End Sub
 
