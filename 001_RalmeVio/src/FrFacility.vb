@@ -98,7 +98,7 @@ Public Class FrFacility
             Me.Cursor = Cursors.Default
         End If
     End Sub
-    Private Sub Grid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub Grid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles GridFacility.KeyPress
         If e.KeyChar = Chr(13) Then
             EditItem()
         End If
