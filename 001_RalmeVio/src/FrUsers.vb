@@ -79,7 +79,7 @@ Public Class FrUsers
         End If
     End Sub
 
-    Private Sub Grid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub Grid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Grid1.KeyPress
         If e.KeyChar = ChrW(Keys.Return) Then EditItem()
     End Sub
 
