@@ -164,7 +164,7 @@ Public Class FrSelectTemplate
 
     End Sub
 
-    Private Sub Grid1_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub Grid1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Grid1.KeyPress
         If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             Me.Cursor = Cursors.WaitCursor
