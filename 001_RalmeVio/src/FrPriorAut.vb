@@ -100,11 +100,11 @@ Public Class FrPriorAut
         Else
             dvPriorAut = DM.GetData("select PRIORAUT.*, IFNULL(PATIENT1.FIRSTNAME,'') as FIRSTNAME, IFNULL(PATIENT1.LASTNAME,'') as LASTNAME from PRIORAUT LEFT outer JOIN PATIENT1 on PRIORAUT.IDPATIENT=PATIENT1.ID order by CODE")
         End If
-        dvPriorAut.Table.TableName = "PRIORAUT"
 
         If dvPriorAut Is Nothing Then
             Return False
         End If
+        dvPriorAut.Table.TableName = "PRIORAUT"
 
 
         ' These display columns are filled as text for the grid, while the raw fields stay in the
