@@ -213,10 +213,10 @@ Public Class FrProcCode
         ' The displayed CODE is SCUT joined to CODE. For example, SCUT "A" and CODE " 99213" give
         ' "A99213". IFNULL keeps a NULL SCUT from making the whole CONCAT NULL.
         dvProcCode = Main.DM.GetData("SELECT ID,CONCAT(TRIM(IFNULL(SCUT,'')),TRIM(CODE)) AS CODE,NAME,IFNULL(TYPE,'') AS TYPE, INACTIVE FROM PROCCODE ORDER BY CODE,INACTIVE")
-        dvProcCode.Table.TableName = "PROCCODE"
         If dvProcCode Is Nothing Then
             LoadData = False
         Else
+            dvProcCode.Table.TableName = "PROCCODE"
             LoadData = True
         End If
     End Function
