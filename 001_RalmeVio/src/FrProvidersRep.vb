@@ -89,9 +89,9 @@ Public Class FrProvidersRep
     Private Function LoadData() As Boolean
 
         dvPhys = DM.Phys.GetDataView(True)
+        If dvPhys Is Nothing Then Return False
         dvPhys.Table.TableName = "PHYS"
         dvPhys.Table.Columns.Add("_SELECT", System.Type.GetType("System.Boolean"))
-        If dvPhys Is Nothing Then Return False
         ' Every row starts unchecked so the CBool test in BtOk_Click never meets a null _SELECT
         ' value. This loop covers all table rows, not only the filtered ones.
         For Each r As DataRow In dvPhys.Table.Rows
