@@ -101,12 +101,12 @@ Public Class FrReferringPhysician
     Private Function LoadData() As Boolean
 
         dvPhys = DM.Phys.GetDataView(True)
-        dvPhys.Table.TableName = "PHYS"
-        dvPhys.Table.Columns.Add("_SELECT", GetType(Boolean))
 
         If dvPhys Is Nothing Then
             Return False
         End If
+        dvPhys.Table.TableName = "PHYS"
+        dvPhys.Table.Columns.Add("_SELECT", GetType(Boolean))
 
         ' Every row gets False so the CBool test in BtOk_Click never meets DBNull in the new
         ' column.
