@@ -50,6 +50,7 @@ Public Class FrDocuments
         StartFileWatcher()
 
         Main.WaitDelete()
+        ResumeLayout(False)
     End Sub
 
     Private Sub FormShown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
