@@ -37,6 +37,7 @@ Public Class FrInsured
 
 		RePos()
 		Main.WaitDelete()
+		ResumeLayout(False)
 	End Sub
 
 	Private Sub FormShown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
