@@ -39,6 +39,7 @@ Public Class FrLabels4Insurance
 		SetControls()
 		RePos()
 		WaitDelete()
+		Me.ResumeLayout(False)
 	End Sub
 
 	Private Sub FormShown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
@@ -148,6 +149,7 @@ Public Class FrLabels4Insurance
 
 		' RePos runs from FormNew before or without GridInit, when there are no columns to resize.
 		If (Me.IsGridFilled) Then Grid1.ResizeColumns()
+		Me.ResumeLayout(False)
 	End Sub
 
 #End Region
