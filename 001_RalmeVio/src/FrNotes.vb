@@ -50,6 +50,7 @@ Public Class FrNotes
         RePos()
 
         WaitDelete()
+        Me.ResumeLayout(False)
     End Sub
     Private Sub FormShown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         Cursor = Cursors.Default
