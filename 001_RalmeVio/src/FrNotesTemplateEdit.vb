@@ -33,6 +33,7 @@ Public Class FrNotesTemplateEdit
       SetControls()
       RePos()
       WaitDelete()
+      ResumeLayout(False)
    End Sub
    Private Sub FormShown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
       Me.Cursor = Cursors.Default
