@@ -94,6 +94,7 @@ Public Class FrPatient
 
 
     Main.WaitDelete()
+    Me.ResumeLayout(False)
   End Sub
 
   Private Sub FormShown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
