@@ -123,6 +123,7 @@ Public Class FrPayAdjustments
         RePos()
 
         Main.WaitDelete()
+        Me.ResumeLayout(False)
 
     End Sub
 
