@@ -48,6 +48,7 @@ Public Class FrPaynAdjustment
         Call SetControls()
         Call RePos()
         Call Main.WaitDelete()
+        ResumeLayout(False)
 
     End Sub
 
