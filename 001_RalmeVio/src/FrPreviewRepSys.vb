@@ -43,6 +43,7 @@ Public Class FrPreviewRepSys
         FillToScreen()
 
         RePos()
+        ResumeLayout(False)
 
     End Sub
 
