@@ -27,6 +27,7 @@ Public Class FrProvidersRep
         If LoadData() Then GridInit()
         RePos()
         Main.WaitDelete()
+        Me.ResumeLayout(False)
     End Sub
 
     Private Sub FormShown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
