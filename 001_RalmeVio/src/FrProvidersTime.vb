@@ -44,6 +44,7 @@ Public Class FrProvidersTime
         SetControls()
         RePos()
         Main.WaitDelete()
+        ResumeLayout(False)
     End Sub
 
     Private Sub Form_Shown(sender As Object, e As EventArgs) Handles Me.Shown
