@@ -42,6 +42,7 @@ Public Class FrRecall
 
     RePos()
     Main.WaitDelete()
+    ResumeLayout(False)
   End Sub
 
 
