@@ -34,6 +34,7 @@ Public Class FrReferringPhysician
         RePos()
 
         WaitDelete()
+        ResumeLayout(False)
 
     End Sub
 
