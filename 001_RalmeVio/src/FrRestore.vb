@@ -59,6 +59,7 @@ Public Class FrRestore
         Me.RePos()
         Grid1.SelectRow(0)
         Main.WaitDelete()
+        Me.ResumeLayout(False)
     End Sub
     Private Sub Form_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         Grid1.CurrentCell = New DataGridCell(Grid1.CurrentRowIndex, 1)
