@@ -46,6 +46,7 @@ Public Class FrRpChargesSelectProc : Inherits bsFormRf
         RePos()
 
         WaitDelete()
+        ResumeLayout(False)
     End Sub
 
     Private Sub FormShown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
