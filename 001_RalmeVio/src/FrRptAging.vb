@@ -38,6 +38,7 @@ Public Class FrRptAging
         SetControls()
 
         Main.WaitDelete()
+        ResumeLayout(False)
     End Sub
 
     Private Sub Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
