@@ -41,6 +41,7 @@ Public Class FrRptClaimsStatus
         SetControls()
 
         RePos()
+        Me.ResumeLayout(False)
     End Sub
 
 #End Region
