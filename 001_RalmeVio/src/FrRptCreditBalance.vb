@@ -21,6 +21,7 @@ Public Class FrRptCreditBalance
     If LoadData() Then GridInit()
     RePos()
     WaitDelete()
+    ResumeLayout(False)
   End Sub
   '-------------------------------------------------------------------------
   Private Sub FormShown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
