@@ -31,6 +31,7 @@ Public Class FrRptPatDetailSelectPat
     If LoadData() Then GridInit()
     RePos()
     WaitDelete()
+    Me.ResumeLayout(False)
   End Sub
 
   Private Sub FormShown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
