@@ -31,6 +31,7 @@ Public Class FrRptPatientLedger
 
         RePos()
         WaitDelete()
+        ResumeLayout(False)
     End Sub
     Private Sub FormShown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
         If Grid1.CurrentRowIndex >= 0 Then Grid1.CurrentCell = New DataGridCell(Grid1.CurrentRowIndex, 1)
