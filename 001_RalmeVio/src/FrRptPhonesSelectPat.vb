@@ -42,6 +42,7 @@ Public Class FrRptPhonesSelectPat
 
         RePos()
         WaitDelete()
+        Me.ResumeLayout(False)
     End Sub
 
 
