@@ -47,6 +47,7 @@ Public Class FrRptSuperBillSelectPat
         RePos()
 
         WaitDelete()
+        ResumeLayout(False)
 
     End Sub
     Private Sub FormShown(sender As Object, e As EventArgs) Handles MyBase.Shown
