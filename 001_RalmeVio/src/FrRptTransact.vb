@@ -45,6 +45,7 @@ Public Class FrRptTransact
 
         IsLoaded = True
         Main.WaitDelete()
+        ResumeLayout(False)
     End Sub
 
     ''' <summary>
