@@ -27,6 +27,7 @@ Public Class FrSelectDiagnos
         End If
 
         Call WaitDelete()
+        Me.ResumeLayout(False)
 
     End Sub
 
