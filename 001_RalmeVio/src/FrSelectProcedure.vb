@@ -48,6 +48,7 @@ Public Class FrSelectProcedure
         RePos()
 
         Main.WaitDelete()
+        Me.ResumeLayout(False)
     End Sub
     '*======================================================================Function LoadData
     Private Function LoadData() As Boolean
