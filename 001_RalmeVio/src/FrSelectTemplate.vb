@@ -52,6 +52,7 @@ Public Class FrSelectTemplate
         SetControls()
         RePos()
         WaitDelete()
+        Me.ResumeLayout(False)
     End Sub
 
     Private Sub FormShown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
