@@ -131,6 +131,7 @@ Public Class FrShowDataInUse
         End Select
 
         WaitDelete()
+        Me.ResumeLayout(False)
 
     End Sub 'FormNew
 
