@@ -99,6 +99,7 @@ Public Class FrSuperBill : Inherits bsFormRf
 
         SetControls()
         Main.WaitDelete()
+        Me.ResumeLayout(False)
 
     End Sub
     ''' <summary>
