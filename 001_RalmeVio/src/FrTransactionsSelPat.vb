@@ -44,6 +44,7 @@ Public Class FrTransactionsSelPat
         RePos()
 
         WaitDelete()
+        ResumeLayout(False)
     End Sub
 
     ''' <summary>
