@@ -46,6 +46,7 @@ Public Class FrUBCodeEdit
         ' The combo lists are reloaded first, then LoadData sets their values.
         LoadData()
         SetControls()
+        Me.ResumeLayout(False)
     End Sub
 
     Private Sub Form_Load(sender As Object, e As System.EventArgs) Handles Me.Load
