@@ -12,6 +12,7 @@ Public Class FrUBGetClaimType
         Me.Text = "Select Claim Type"
         LoadData()
         SetControls()
+        Me.ResumeLayout(False)
     End Sub
     Private Sub Form_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
         Me.Cursor = System.Windows.Forms.Cursors.Default
