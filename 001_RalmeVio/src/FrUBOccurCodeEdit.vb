@@ -31,6 +31,7 @@ Public Class FrUBOccurCodeEdit
 		End If
 		LoadData()
 		SetControls()
+		Me.ResumeLayout(False)
 	End Sub
 	Private Sub Form_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
 		Me.Cursor = Cursors.Default
