@@ -31,6 +31,7 @@ Public Class FrUBRevEdit
         End If
         LoadData()
         SetControls()
+        Me.ResumeLayout(False)
     End Sub
 #Region "Form Events"
     Private Sub Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
