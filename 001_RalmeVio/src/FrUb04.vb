@@ -45,6 +45,7 @@ Public Class FrUB04
         SetControls()
         RePos()
         WaitDelete()
+        ResumeLayout(False)
     End Sub
     Private Sub FormShown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
         Cursor = Cursors.Default
