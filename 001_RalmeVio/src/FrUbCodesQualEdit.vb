@@ -34,6 +34,7 @@ Public Class FrUbCodesQualEdit
         End If
         LoadData()
         SetControls()
+        Me.ResumeLayout(False)
     End Sub
     Private Sub Form_Shown(sender As Object, e As System.EventArgs)
         Me.Cursor = System.Windows.Forms.Cursors.Default
