@@ -57,6 +57,7 @@ Public Class FrUserEdit
         RePos()
         SetControls()
         ApplyUserRightsUiStyle()
+        ResumeLayout(False)
     End Sub
 
     Private Sub Form_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
