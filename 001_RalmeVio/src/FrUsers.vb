@@ -29,6 +29,7 @@ Public Class FrUsers
         ' GridInit binds dvUsers, so it must run only after LoadData has set it.
         If LoadData() Then GridInit()
         WaitDelete()
+        Me.ResumeLayout(False)
     End Sub
 
     Private Sub FormShown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
