@@ -671,7 +671,7 @@ Partial Public Class EB5010
         End Sub
 
         ''' <summary>
-        ''' SectionCount still advances, but the debug header and SE01 both use SECount.
+        ''' The debug header shows SectionCount, as every other section does; SE01 uses SECount.
         ''' </summary>
         Sub Write(ByRef EW As ExportDataWriter)
             MyParent.SectionCount += 1
@@ -680,7 +680,7 @@ Partial Public Class EB5010
             ' terminator then brings SECount back to N.
             EW.SECount -= 1
 
-            EW.WriteSec("--- " & EW.SECount.ToString & ". Section SE: " & NameObj & " ---")
+            EW.WriteSec("--- " & MyParent.SectionCount.ToString & ". Section SE: " & NameObj & " ---")
             EW.Write("SE*")
             EW.Write(EW.SECount.ToString & "*")
             ' Per the X12 standard, this SE02 value must equal ST02 as written by Section_ST.
