@@ -783,11 +783,10 @@ Partial Public Class EB_Clearinghouse
         Public Sub Write(ByRef EW As ExportDataWriter)
 
             MyParent.SectionCount = MyParent.SectionCount + 1
-            ' SE01 is EW.SECount after this decrement, and the header label uses that same figure
-            ' instead of SectionCount. Each call lowers the count again, so Write must run only
-            ' once per transaction set.
+            ' SE01 is EW.SECount after this decrement. Each call lowers the count again, so Write
+            ' must run only once per transaction set.
             EW.SECount = EW.SECount - 1
-            EW.WriteSec("--- " & EW.SECount.ToString & ". Section SE: " & NameObj & " ---")
+            EW.WriteSec("--- " & MyParent.SectionCount.ToString & ". Section SE: " & NameObj & " ---")
             EW.Write("SE*")
             EW.Write(EW.SECount.ToString & "*")
             ' This is the same cTransactionSetID the ST segment writes. X12 requires the ST02 and
