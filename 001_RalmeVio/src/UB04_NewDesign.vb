@@ -645,11 +645,10 @@ Partial Public Class UB04
 
         Public Sub Write(ByRef EW As UB04.ExportDataWriter)
             MyParent.SectionCount = MyParent.SectionCount + 1
-            ' SE counts with EW.SECount, not the parent's SectionCount. It decrements before both
-            ' the debug header and SE01, so both show the same number. Each call decrements again,
-            ' so Write must run once per transaction.
+            ' SE01 counts with EW.SECount, not the parent's SectionCount. It decrements before SE01,
+            ' and each call decrements again, so Write must run once per transaction.
             EW.SECount = EW.SECount - 1 'Reset to the first header
-            EW.WriteSec("--- " & EW.SECount.ToString & ". Section SE: " & NameObj & " ---")
+            EW.WriteSec("--- " & MyParent.SectionCount.ToString & ". Section SE: " & NameObj & " ---")
             EW.Write("SE*")                             '=========== {}SE* =============
             EW.Write(EW.SECount.ToString() & "*")       'SE01 - Counting all segments
             ' SE02 must equal the ST02 control number written by Section_ST for the same
