@@ -430,6 +430,25 @@ Public Class BillingTests
     End Sub
 
     <Fact>
+    Public Sub ElectronicRemittanceTakesTheProviderOfThePayeeNpi()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        AddRow("PHYS", "CODE", "D" & tag & "Q", "LASTNAME", "Other" & tag, "PROVIDER", 1)
+        AddClaim(AddClearinghouse("RN" & tag, ""), tag & "R", "99213", 100D)
+        App.Scalar("UPDATE PHYS SET PROVNPI='N" & tag & "' WHERE CODE='D" & tag & "R'")
+        Dim file835 = Write835(tag, tag & "R")
+        File.WriteAllText(file835, File.ReadAllText(file835).Replace("N1*PE*Doc*FI*123456789", "N1*PE*Doc*XX*N" & tag))
+        Dim fr As New FrElectronicRemittance
+        fr.Show()
+        fr.TxFileName.Text = file835
+        fr.BtNext.PerformClick()
+        Dim idProvider = fr.CmProvider.Value
+        fr.Close()
+        Assert.Equal(CInt(App.Scalar("SELECT ID FROM PHYS WHERE CODE='D" & tag & "R'")), idProvider)
+    End Sub
+
+    <Fact>
     Public Sub ElectronicBillingSendsThe837FileToTheClearinghouseBySftp()
         App.OpenMain()
         App.ClearAnswers()

@@ -368,6 +368,7 @@ Public Class SystemTests
         App.ClearAnswers()
         App.Scalar("INSERT INTO CLAIMS (ID,IDPATIENT,BALANCE,TOTALCHARG,DOS,ISUB04) VALUES (990101,0,0,50,'2001-02-03',0)")
         App.Scalar("INSERT INTO TRANSACT (ID,IDCLAIMS,UNITSDAYS) VALUES (990101,990101,1)")
+        App.Scalar("INSERT INTO PAYNADJ (ID,IDCLAIMS,AMOUNT) VALUES (990105,990101,50)")
         Using fr As New FrArchive
             fr.Show()
             fr.TxDoS.Value = New Date(2001, 3, 1)
@@ -389,6 +390,7 @@ Public Class SystemTests
         Assert.Equal({"Archive process completed", "Data Restore Process Completed"}, App.Messages)
         Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM CLAIMS WHERE ID=990101")))
         Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM TRANSACT WHERE IDCLAIMS=990101")))
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM PAYNADJ WHERE ID=990105")))
     End Sub
 
     <Fact>
