@@ -154,6 +154,26 @@ Public Class BillingTests
     End Sub
 
     <Fact>
+    Public Sub ElectronicBillingPutsTheDelayCodeInClm20AfterARelatedCauseAndKeepsAnEmptyFirstName()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idMed = AddClearinghouse("ED" & tag, "")
+        Dim idClaim = AddClaim(idMed, tag & "D", "99213", 90D)
+        ' A Medicaid claim more than 90 days old, caused by another party, rendered by a provider with no first name.
+        App.Scalar("UPDATE CLAIMS SET DOS='2026-01-05', IDCLACON=" & RalmeVio.Main.DM.Clacon.oAnotherParty.ID & " WHERE ID=" & idClaim)
+        App.Scalar("UPDATE INSUR SET PB33=" & RalmeVio.Main.DM.InsTypePB33.IdMedicaid & " WHERE ID=(SELECT IDINSUR FROM CLAIMS WHERE ID=" & idClaim & ")")
+        App.Scalar("UPDATE PHYS SET FIRSTNAME='' WHERE ID=(SELECT IDRENDPROV FROM CLAIMS WHERE ID=" & idClaim & ")")
+        Dim segs = Export837(idMed, 1)
+
+        Dim clm = segs.Single(Function(x) x.StartsWith("CLM*")).Split("*"c)
+        Assert.Equal("AP", clm(11))
+        Assert.Equal("11", clm(20))
+        Dim nm82 = segs.Single(Function(x) x.StartsWith("NM1*82*")).Split("*"c)
+        Assert.Equal("XX", nm82(8))
+    End Sub
+
+    <Fact>
     Public Sub ElectronicRemittancePostsThe835PaymentToTheClaim()
         App.OpenMain()
         App.ClearAnswers()
@@ -365,8 +385,8 @@ Public Class BillingTests
         Return file835
     End Function
 
-    ''' <summary>Runs the remittance wizard on this file through to its last page, where it posts.</summary>
-    Private Shared Sub Import835(ByVal file835 As String)
+    ''' <summary>Runs the remittance wizard on this file through to its last page, where it posts; returns whether Next is enabled at the end.</summary>
+    Private Shared Function Import835(ByVal file835 As String) As Boolean
         Dim fr As New FrElectronicRemittance
         fr.Show()
         fr.TxFileName.Text = file835
@@ -374,8 +394,9 @@ Public Class BillingTests
             fr.BtNext.PerformClick()
             Application.DoEvents()
         Next
+        Import835 = fr.BtNext.Enabled
         fr.Close()
-    End Sub
+    End Function
 
     <Fact>
     Public Sub ElectronicRemittanceSkipsAnAlreadyImported835File()
@@ -385,7 +406,8 @@ Public Class BillingTests
         Dim idClaim = AddClaim(AddClearinghouse("RD" & tag, ""), tag & "R", "99213", 100D)
         Import835(Write835(tag, tag & "R"))
         App.Messages.Clear()
-        Import835(Write835(tag, tag & "R"))
+        ' The skipped file sends the wizard back to its first page, from which Next goes on again.
+        Assert.True(Import835(Write835(tag, tag & "R")))
 
         Assert.Equal("835 skipped duplicate: era" & tag & ".835", String.Join("|", App.Messages))
         Assert.Equal(80D, CDec(App.Scalar("SELECT SUM(AMOUNT) FROM PAYNADJ WHERE IDCLAIMS=" & idClaim & " AND PNBTYPE=" & CN_PAYMENT_1)))
@@ -405,6 +427,25 @@ Public Class BillingTests
         Dim errors = fr.LboxErrors.Items.Cast(Of Object)().Select(Function(x) x.ToString()).ToList()
         fr.Close()
         Assert.Contains("Error in patient, PAN: NOPAN" & tag, errors)
+    End Sub
+
+    <Fact>
+    Public Sub ElectronicRemittanceTakesTheProviderOfThePayeeNpi()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        AddRow("PHYS", "CODE", "D" & tag & "Q", "LASTNAME", "Other" & tag, "PROVIDER", 1)
+        AddClaim(AddClearinghouse("RN" & tag, ""), tag & "R", "99213", 100D)
+        App.Scalar("UPDATE PHYS SET PROVNPI='N" & tag & "' WHERE CODE='D" & tag & "R'")
+        Dim file835 = Write835(tag, tag & "R")
+        File.WriteAllText(file835, File.ReadAllText(file835).Replace("N1*PE*Doc*FI*123456789", "N1*PE*Doc*XX*N" & tag))
+        Dim fr As New FrElectronicRemittance
+        fr.Show()
+        fr.TxFileName.Text = file835
+        fr.BtNext.PerformClick()
+        Dim idProvider = fr.CmProvider.Value
+        fr.Close()
+        Assert.Equal(CInt(App.Scalar("SELECT ID FROM PHYS WHERE CODE='D" & tag & "R'")), idProvider)
     End Sub
 
     <Fact>

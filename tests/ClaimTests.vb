@@ -100,6 +100,11 @@ Public Class ClaimTests : Implements IDisposable
             line.TxDateTo.Value = Today
             line.CmServPlace.Value = CInt(App.Scalar("select min(ID) from SERVPL"))
             line.CmProcCode.Value = idProc
+            ' A diagnosis after an empty box is refused.
+            f.CmDiagnosC.Value = CInt(App.Scalar("select max(ID) from DIAGNOS where VER=10 and not ISINACTIVE"))
+            f.BtSave.PerformClick()
+            Assert.Equal(1L, CLng(App.Scalar("select count(*) from CLAIMS where IDPATIENT=" & idPatient)))
+            f.CmDiagnosC.Value = 0
             f.BtSave.PerformClick()
             Application.DoEvents()
         Finally
@@ -349,6 +354,28 @@ Public Class ClaimTests : Implements IDisposable
     End Sub
 
     <Fact>
+    Public Sub ARepeatedUB04ClaimsLineMovedToAShorterMonthTakesItsLastDay()
+        Dim idPatient As Integer
+        Dim idClaim = SeedClaim(idPatient)
+        App.Scalar("update CLAIMS set ISUB04=1 where ID=" & idClaim)
+        App.Scalar("update TRANSACT set ISUB04=1, SERVFROM='2026-10-31', SERVTO='2026-10-31' where IDCLAIMS=" & idClaim)
+        App.ClearAnswers()
+        ' As the claims list's Repeat opens the copy of a UB-04 claim.
+        Dim f As New FrClaimUB04Edit(idClaim, idPatient, True)
+        f.IsRepeatedClaim = True
+        f.Show()
+        Application.DoEvents()
+        Try
+            f.TabUB04.SelectedTab = f.TbProcedures
+            f.CmbMonths.SelectedItem = "2"
+            f.BtChangeMonth.PerformClick()
+            Assert.Equal(New Date(2026, 2, 28), CDate(CType(f.GridTransact.DataSource, DataView)(0)("SERVFROM")))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PaymentAndAdjustmentLowerTheBalanceAndAZeroBalanceHidesTheClaim()
         Dim idPatient As Integer
         Dim idClaim = SeedClaim(idPatient)
@@ -413,6 +440,16 @@ Public Class ClaimTests : Implements IDisposable
         f.Show()
         Application.DoEvents()
         Try
+            ' A payment above the amount due is refused before anything is saved.
+            f.BtAdd.PerformClick()
+            f.CmTransaction.Value = RalmeVio.Main.CN_PAYMENT_1
+            f.CmPayer.Value = RalmeVio.Main.CN_PRIMARY_1
+            f.TxAmount.Value = 120D
+            f.TxAmountDue.Value = 100D
+            f.BtSaveAdj.PerformClick()
+            Assert.Contains(App.Messages, Function(m) m.Contains("Payment amount exceeds remaining balance"))
+            Assert.Equal(0L, CLng(App.Scalar("select count(*) from PAYNADJ where IDCLAIMS=" & idClaim)))
+            f.BtClose.PerformClick()
             Post(f, RalmeVio.Main.CN_PAYMENT_1, 120D, RalmeVio.Main.CN_PRIMARY_1)
             Assert.Equal("1 0 1 80.00", CStr(App.Scalar("select concat_ws(' ', ISPRIPAID, PAID, STATSHOW, BALANCE) from CLAIMS where ID=" & idClaim)))
             Post(f, RalmeVio.Main.CN_ADJUSTMENTS_3, 80D, RalmeVio.Main.CN_PRIMARY_1)

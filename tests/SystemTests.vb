@@ -235,6 +235,13 @@ Public Class SystemTests
         App.OpenMain()
         App.ClearAnswers()
         App.Scalar("ALTER TABLE MODIFIER DROP INDEX INDEX_MODIFIER_ID")
+        ' An unresolved rejection, whose RESOLVEDDATE is empty, and a relationship row with an old code.
+        App.Scalar("INSERT INTO CLAIMRESPONSEEVENTS (CLAIMID, STATUS, ISRESOLVED) VALUES ('REINDEX1', 'REJECTED', 0)")
+        App.Scalar("UPDATE PATINS SET CODE = 'S1' WHERE TRIM(NAME) = 'Spouse'")
+        ' An electronic insurer with no clearinghouse, while there is none.
+        App.Scalar("DELETE FROM MEDICARE")
+        Dim idIns = RalmeVio.Main.PK.GetNewId()
+        ReportTests.Insert("INSUR", "ID", idIns, "CODE", "EL" & idIns, "NAME", "Electronic payer", "BILLTYPE", "Electronic")
         App.OnForm(Function(f)
                        If Not TypeOf f Is FrReindex Then Return False
                        f.BeginInvoke(New Action(AddressOf DirectCast(f, FrReindex).BtOk.PerformClick))
@@ -249,6 +256,9 @@ Public Class SystemTests
 
         Assert.Empty(App.Messages)
         Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM information_schema.statistics WHERE table_schema=DATABASE() AND index_name='INDEX_MODIFIER_ID'")))
+        Assert.Equal("1899-12-30 00:00:00", CStr(App.Scalar("SELECT CAST(RESOLVEDDATE AS CHAR) FROM CLAIMRESPONSEEVENTS WHERE CLAIMID = 'REINDEX1'")))
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM PATINS WHERE TRIM(NAME) = 'Spouse'")))
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM INSUR JOIN MEDICARE ON MEDICARE.ID = INSUR.IDMEDICARE WHERE INSUR.ID = " & idIns)))
     End Sub
 
     <Fact>
@@ -336,7 +346,8 @@ Public Class SystemTests
         App.OpenMain()
         App.ClearAnswers()
         App.Scalar("DELETE FROM DIAGNOS WHERE CODE='S13D9'")
-        App.Scalar("INSERT INTO DIAGNOS (ID,CODE,NAME,VER,ISUSERDIAG,CSTATUS,INFORMAL,ISINACTIVE,SCUT) VALUES (990001,'S13D9','Dup one',9,1,'C',0,0,''),(990002,'S13D9','Dup two',9,1,'C',0,0,'')")
+        App.Scalar("INSERT INTO DIAGNOS (ID,CODE,NAME,VER,ISUSERDIAG,CSTATUS,INFORMAL,ISINACTIVE,SCUT) VALUES (990001,'S13D9','Dup one',9,1,'C',0,0,''),(990002,'S13D9','Dup two',9,1,'C',0,0,''),(990003,'S13D9','Dup three',9,1,'C',0,0,'')")
+        App.Scalar("INSERT INTO TRANSACT (ID,IDCLAIMS,UNITSDAYS,IDDIAGNOS) VALUES (990011,0,1,990003)")
         Using fr As New FrDiagnosFix
             fr.Show()
             Dim till = Now.AddSeconds(20)
@@ -348,6 +359,7 @@ Public Class SystemTests
 
         Assert.Contains("Operation Completed", App.Messages.Single())
         Assert.Equal("990001", App.Scalar("SELECT GROUP_CONCAT(ID) FROM DIAGNOS WHERE CODE='S13D9'").ToString())
+        Assert.Equal(990001, CInt(App.Scalar("SELECT IDDIAGNOS FROM TRANSACT WHERE ID=990011")))
     End Sub
 
     <Fact>
@@ -356,6 +368,7 @@ Public Class SystemTests
         App.ClearAnswers()
         App.Scalar("INSERT INTO CLAIMS (ID,IDPATIENT,BALANCE,TOTALCHARG,DOS,ISUB04) VALUES (990101,0,0,50,'2001-02-03',0)")
         App.Scalar("INSERT INTO TRANSACT (ID,IDCLAIMS,UNITSDAYS) VALUES (990101,990101,1)")
+        App.Scalar("INSERT INTO PAYNADJ (ID,IDCLAIMS,AMOUNT) VALUES (990105,990101,50)")
         Using fr As New FrArchive
             fr.Show()
             fr.TxDoS.Value = New Date(2001, 3, 1)
@@ -377,6 +390,7 @@ Public Class SystemTests
         Assert.Equal({"Archive process completed", "Data Restore Process Completed"}, App.Messages)
         Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM CLAIMS WHERE ID=990101")))
         Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM TRANSACT WHERE IDCLAIMS=990101")))
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM PAYNADJ WHERE ID=990105")))
     End Sub
 
     <Fact>
@@ -385,22 +399,52 @@ Public Class SystemTests
         App.ClearAnswers()
         Dim txt = Path.Combine(Path.GetTempPath(), "s13patients.txt")
         File.WriteAllLines(txt, {"PAN|FIRSTNAME|LASTNAME|DOB|SEX|CITY", "S13P1|Ann|Importer|01/02/1970|F|Boston"})
-        Using fr As New FrImport
-            fr.Show()
-            fr.TxFile.Text = txt : fr.RbPatients.Checked = True
-            fr.BtNext.PerformClick()
-            Dim till = Now.AddSeconds(20)
-            While Not fr.BtFinish.Visible AndAlso Now < till
-                Application.DoEvents()
-            End While
-            fr.Close()
-        End Using
-        File.Delete(txt)
+        ' Then a claim of that patient: one service line (21 fields) of 2 units at 50.00.
+        Dim line(20) As String
+        line(0) = "03/01/2032" : line(1) = "03/01/2032" : line(17) = "2" : line(18) = "50"
+        Dim claims = Path.Combine(Path.GetTempPath(), "s13claims.txt")
+        File.WriteAllLines(claims, {"PAN|RENDERINGPROVIDERCODE|DIAGNOSIS1|TRANSACTION", "S13P1\S13C1|R1|250.00|" & String.Join(";", line)})
+        For Each f In {txt, claims}
+            Using fr As New FrImport
+                fr.Show()
+                fr.TxFile.Text = f
+                If f = txt Then fr.RbPatients.Checked = True Else fr.RbClaims.Checked = True
+                fr.BtNext.PerformClick()
+                Dim till = Now.AddSeconds(20)
+                While Not fr.BtFinish.Visible AndAlso Now < till
+                    Application.DoEvents()
+                End While
+                fr.Close()
+            End Using
+            File.Delete(f)
+        Next
 
         Assert.Empty(App.Messages)
         Dim id = App.Scalar("SELECT ID FROM PATIENT1 WHERE PAN='S13P1' AND LASTNAME='Importer'").ToString()
         Assert.Equal("Boston", CStr(App.Scalar("SELECT CITY FROM PATIENT2 WHERE ID=" & id)).Trim())
         Assert.Equal(New Date(1970, 1, 2), CDate(App.Scalar("SELECT DOB FROM PATIENT2 WHERE ID=" & id)))
+        Assert.Equal(100D, CDec(App.Scalar("SELECT TOTALCHARG FROM CLAIMS WHERE REFID='S13C1' AND IDPATIENT=" & id)))
+    End Sub
+
+    <Fact>
+    Public Sub ConverterAddsThePatientsOfACsvFile()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim csv = Path.Combine(Path.GetTempPath(), "s13convert.csv")
+        ' A blank line, and no line end after the last row.
+        File.WriteAllText(csv, "PAN,FIRSTNAME,CITY,SEX,HOMEPHONE,WORKPHONE,LASTNAME" & vbCrLf & "S13C1,Ann,Boston,F,,,Convert" & vbCrLf & vbCrLf &
+                          "S13C2,Bob,Boston,M,,,Convert")
+        Using fr As New FrConverter
+            fr.Show()
+            fr.RbCSV.Checked = True : fr.ChIsImportPatients.Checked = True
+            fr.TxFilePatients.Text = csv
+            fr.BtImport.PerformClick()
+            fr.Close()
+        End Using
+        File.Delete(csv)
+
+        Assert.Equal({"Import completed"}, App.Messages)
+        Assert.Equal(2L, CLng(App.Scalar("SELECT COUNT(*) FROM PATIENT1 WHERE PAN IN ('S13C1','S13C2') AND LASTNAME='Convert'")))
     End Sub
 
     <Fact>
@@ -449,6 +493,8 @@ Public Class SystemTests
     Public Sub OptionsSaveTheClearinghouseSiteAndTheNextPanAndRefuseABadEhrAddress()
         App.OpenMain()
         App.ClearAnswers()
+        App.Scalar("UPDATE SYSINFO SET ISHLPARENT=1, MDTBACCOUNTID='41'")
+        RalmeVio.Main.SI.LoadData()
         App.ClickMenu(Menu.Mn_Options)
         Dim fr = App.OpenForm(Of FrOptions)()
         fr.TxWebSite.Text = "https://edi.example.org/s13"
@@ -462,6 +508,8 @@ Public Class SystemTests
         Assert.True(fr.IsDisposed)
         Assert.Equal("https://edi.example.org/s13", CStr(App.Scalar("SELECT EDIWEBSITE FROM SYSINFO")).Trim())
         Assert.Equal(5013, CInt(App.Scalar("SELECT P_KEY FROM PAN_KEY")))
+        ' Settings the user did not touch keep their stored values.
+        Assert.Equal("1 41", CStr(App.Scalar("SELECT CONCAT_WS(' ', ISHLPARENT, TRIM(MDTBACCOUNTID)) FROM SYSINFO")))
     End Sub
 
 End Class

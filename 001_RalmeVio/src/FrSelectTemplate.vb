@@ -52,6 +52,7 @@ Public Class FrSelectTemplate
         SetControls()
         RePos()
         WaitDelete()
+        Me.ResumeLayout(False)
     End Sub
 
     Private Sub FormShown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
@@ -164,7 +165,7 @@ Public Class FrSelectTemplate
 
     End Sub
 
-    Private Sub Grid1_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub Grid1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Grid1.KeyPress
         If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             Me.Cursor = Cursors.WaitCursor

@@ -29,6 +29,7 @@ Public Class FrUsers
         ' GridInit binds dvUsers, so it must run only after LoadData has set it.
         If LoadData() Then GridInit()
         WaitDelete()
+        Me.ResumeLayout(False)
     End Sub
 
     Private Sub FormShown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
@@ -79,7 +80,7 @@ Public Class FrUsers
         End If
     End Sub
 
-    Private Sub Grid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub Grid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Grid1.KeyPress
         If e.KeyChar = ChrW(Keys.Return) Then EditItem()
     End Sub
 
