@@ -492,12 +492,7 @@ Partial Public Class FrClaimEdit
          ' Either replace all existing lines or just add
          If replaceExistingLines Then
             ' With replace, a template with no lines leaves the claim with no service lines.
-            Dim lOldLines(FlowLayoutPanelServices.Controls.Count - 1) As Control
-            FlowLayoutPanelServices.Controls.CopyTo(lOldLines, 0)
-            FlowLayoutPanelServices.Controls.Clear()
-            For Each lOld As Control In lOldLines
-               lOld.Dispose()
-            Next
+            ClearServiceLines()
          End If
 
          For i As Integer = 0 To dsL.Count - 1

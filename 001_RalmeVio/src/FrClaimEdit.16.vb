@@ -237,12 +237,7 @@ Partial Public Class FrClaimEdit
         If replaceExistingLines Then
             ' Lines are cleared only after the query returns, so the existing lines survive when
             ' it fails.
-            Dim oldCtls(FlowLayoutPanelServices.Controls.Count - 1) As Control
-            FlowLayoutPanelServices.Controls.CopyTo(oldCtls, 0)
-            FlowLayoutPanelServices.Controls.Clear()
-            For Each oldCtl As Control In oldCtls
-                oldCtl.Dispose()
-            Next
+            ClearServiceLines()
         End If
 
         For i As Integer = 0 To dv.Count - 1
@@ -361,6 +356,16 @@ Partial Public Class FrClaimEdit
             CmDiagnosL.Value = Main.DM.Diagnos.GetIdByCode(sCode)
             Return
         End If
+    End Sub
+
+    Private Sub ClearServiceLines()
+        ' Controls.Clear only detaches the lines, so each one is disposed as well.
+        Dim oldCtls(FlowLayoutPanelServices.Controls.Count - 1) As Control
+        FlowLayoutPanelServices.Controls.CopyTo(oldCtls, 0)
+        FlowLayoutPanelServices.Controls.Clear()
+        For Each oldCtl As Control In oldCtls
+            oldCtl.Dispose()
+        Next
     End Sub
 
     ''' <summary>

@@ -307,12 +307,7 @@ Partial Public Class FrClaimEdit
             Main.RF.RefreshData(Main.RF.C_Claims, 1)
             IdClaim = 0
             IdPatient = 0
-            Dim oldLines(FlowLayoutPanelServices.Controls.Count - 1) As Control
-            FlowLayoutPanelServices.Controls.CopyTo(oldLines, 0)
-            FlowLayoutPanelServices.Controls.Clear()
-            For Each oldLine As Control In oldLines
-                oldLine.Dispose()
-            Next
+            ClearServiceLines()
             dvTransact = Nothing
             PatDef.CurIllness = TxCurIllnes.Value
             Main.US.LsClaimCurIllness = TxCurIllnes.Value
