@@ -407,7 +407,7 @@ Public Class FrBill
         Else
             ' Single quotes are doubled because the text goes inside a single-quoted RowFilter
             ' literal, so O'Neil becomes O''Neil.
-            searchText = System.Text.RegularExpressions.Regex.Replace(TxSearchClaims.Text.Trim.Replace("'", "''"), "[\[\]\*%]", "[$0]")
+            searchText = LikeFilterText(TxSearchClaims.Text.Trim)
         End If
 
         If GridClaims Is Nothing OrElse GridClaims.DataSource Is Nothing OrElse Not (TypeOf GridClaims.DataSource Is DataView) Then

@@ -876,7 +876,7 @@ Public Class FrRapidBulkPosting
         If view Is Nothing Then Return
 
         ' Doubling single quotes keeps the typed text inside the RowFilter string literal.
-        Dim text = System.Text.RegularExpressions.Regex.Replace(txtFilter.Text.Trim().Replace("'", "''"), "[\[\]\*%]", "[$0]")
+        Dim text = LikeFilterText(txtFilter.Text.Trim())
         If text.Length = 0 Then
             view.RowFilter = ""
         Else

@@ -117,7 +117,7 @@ Friend Class FrVisitTemplateDiagnosisLookup
 
         ' Single quotes are doubled because RowFilter uses quoted literals. For example, "o'b"
         ' becomes "o''b". Blank text clears the filter.
-        Dim value As String = System.Text.RegularExpressions.Regex.Replace(Me.TxSearch.Text.Trim().Replace("'", "''"), "[\[\]\*%]", "[$0]")
+        Dim value As String = LikeFilterText(Me.TxSearch.Text.Trim())
         If value.Length = 0 Then
             Me.DvCodes.RowFilter = ""
         Else

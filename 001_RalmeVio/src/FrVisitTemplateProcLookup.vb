@@ -190,7 +190,7 @@ Friend Class FrVisitTemplateProcLookup
         If DvCodes Is Nothing Then Return
         ' Single quotes are doubled because RowFilter wraps the text in quoted string literals, so
         ' a search like "O'Neil" would otherwise break the filter expression.
-        Dim S As String = System.Text.RegularExpressions.Regex.Replace(TxSearch.Text.Trim().Replace("'", "''"), "[\[\]\*%]", "[$0]")
+        Dim S As String = LikeFilterText(TxSearch.Text.Trim())
         If S.Length = 0 Then
             DvCodes.RowFilter = ""
         Else

@@ -98,6 +98,14 @@ Partial Module Main
         Return sFile
     End Function
 
+    ''' <summary>
+    ''' Typed text for a RowFilter LIKE literal: single quotes are doubled, and *, %, [ and ] are
+    ''' bracketed so that they match themselves. "50% [A]" gives "50[%] [[]A[]]".
+    ''' </summary>
+    Friend Function LikeFilterText(sText As String) As String
+        Return System.Text.RegularExpressions.Regex.Replace(sText.Replace("'", "''"), "[\[\]\*%]", "[$0]")
+    End Function
+
     Friend Function CStl(Obj As Object) As MsgBoxStyle
         CStl = CType(Obj, MsgBoxStyle)
     End Function
