@@ -156,7 +156,7 @@ Partial Public Class FrPatientEdit
     Private Sub LoadClosedClaims()
         ' Closed means paid or zero balance; the TRANSACT rows are summed per claim, so DAYS is
         ' the total units/days of its transactions.
-        Dim dv = DM.GetData("SELECT    C.ID,    C.TOTALCHARG,    C.ISUB04,    C.DOS,    SUM(T.UNITSDAYS) AS DAYS,    CONCAT(TRIM(P.LASTNAME),', ',TRIM( P.FIRSTNAME)) AS PROVIDER,    D.CODE as DIAG1,    D2.CODE as DIAG2  FROM    CLAIMS C  LEFT JOIN TRANSACT T ON T.IDCLAIMS = C.ID  LEFT JOIN PHYS P ON P.ID = C.IDRENDPROV  LEFT JOIN DIAGNOS D on D.ID = C.IDDIAGNOS1  LEFT JOIN DIAGNOS D2 on D2.ID = C.IDDIAGNOS2  WHERE    C.IDPATIENT =  " + IdPatient.ToString + " AND(    C.PAID  OR C.BALANCE = 0  )  GROUP BY    IDCLAIMS  ORDER BY    C.DOS, C.TOTALCHARG")
+        Dim dv = DM.GetData("SELECT    C.ID,    C.TOTALCHARG,    C.ISUB04,    C.DOS,    SUM(T.UNITSDAYS) AS DAYS,    CONCAT(TRIM(P.LASTNAME),', ',TRIM( P.FIRSTNAME)) AS PROVIDER,    D.CODE as DIAG1,    D2.CODE as DIAG2  FROM    CLAIMS C  LEFT JOIN TRANSACT T ON T.IDCLAIMS = C.ID  LEFT JOIN PHYS P ON P.ID = C.IDRENDPROV  LEFT JOIN DIAGNOS D on D.ID = C.IDDIAGNOS1  LEFT JOIN DIAGNOS D2 on D2.ID = C.IDDIAGNOS2  WHERE    C.IDPATIENT =  " + IdPatient.ToString + " AND(    C.PAID  OR C.BALANCE = 0  )  GROUP BY    C.ID  ORDER BY    C.DOS, C.TOTALCHARG")
         GridClosedClaims.DataSource = dv
     End Sub
 
@@ -417,6 +417,7 @@ Partial Public Class FrPatientEdit
             ' Missing detail columns and the period table are created before any row is copied.
             EnsureInsuranceColumns()
             Dim rw As DataRow
+            Dim lFailed As Boolean = False
             ' Every row in tbInsurance is written back, not only edited ones.
             For Each rw In tbInsurance.Rows
 
@@ -490,16 +491,20 @@ Partial Public Class FrPatientEdit
                         rw("ID") = rInsur("ID")
                         SaveDeductiblePeriodHistory(rw, rInsur("ID"))
                     Else
+                        lFailed = True
                         MsgBox("Updating Insurance data has failed, please try again later.")
                     End If
                 Else
                     If DM.InsurDetails.SaveRowById(rInsur, rw("ID")) > 0 Then
                         SaveDeductiblePeriodHistory(rw, rw("ID"))
                     Else
+                        lFailed = True
                         MsgBox("Updating Insurance data has failed, please try again later.")
                     End If
                 End If
             Next
+
+            If lFailed Then Exit Sub
 
             ' Deletions run only after all rows are saved.
             For I As Integer = 0 To arDeletedIdInsurDetails.Count - 1
