@@ -140,6 +140,7 @@ Partial Public Class FrPatientEdit
         ' final layout steps are skipped on this path.
         If Me.IsNeedClose Then
             Me.ResumeLayout(False)
+            Main.WaitDelete()
             Exit Sub
         End If
         ' Only an existing record (Id above zero) writes "Open Patient Record". A new patient has
