@@ -412,14 +412,14 @@ Partial Public Class FrPatientEdit
         PnWorkspaceHeader.Size = New Size(ClientSize.Width - (outerMargin * 2), 1)
         LayoutWorkspaceHeaderInternals()
 
-        Dim topSummaryHeight As Integer = Math.Max(56, TextRenderer.MeasureText("$ 0.00", New Font("Segoe UI", 14, FontStyle.Bold)).Height + 32)
+        Dim topSummaryHeight As Integer = Math.Max(56, MeasureBoldSegoeText("$ 0.00", 14).Height + 32)
         Dim metaTop As Integer = Math.Max(104, LbWorkspaceMeta.Bottom + 14)
         ' summaryTop is the final header height. If the balance text measures 25 px,
         ' topSummaryHeight is 57 and summaryTop is max(162, 104 + 57 + 10) = 171.
         Dim summaryTop As Integer = Math.Max(162, metaTop + topSummaryHeight + 10)
-        Dim workflowButtonHeight As Integer = Math.Max(36, TextRenderer.MeasureText("Demographics  DONE", New Font("Segoe UI", 10, FontStyle.Bold)).Height + 14)
+        Dim workflowButtonHeight As Integer = Math.Max(36, MeasureBoldSegoeText("Demographics  DONE", 10).Height + 14)
         Dim workflowStripHeight As Integer = Math.Max(64, workflowButtonHeight + 28)
-        Dim bottomButtonHeight As Integer = Math.Max(30, TextRenderer.MeasureText("Save & Add", New Font("Segoe UI", 9, FontStyle.Bold)).Height + 12)
+        Dim bottomButtonHeight As Integer = Math.Max(30, MeasureBoldSegoeText("Save & Add", 9).Height + 12)
         bottomBarHeight = Math.Max(56, bottomButtonHeight + 18)
         navWidth = 185
 
@@ -456,7 +456,7 @@ Partial Public Class FrPatientEdit
         Dim toolTop As Integer = 18
         Dim toolGap As Integer = 47
         Dim toolControls() As Control = {BtClaims, BtPaynAdj, BtTransactions, BtCoPay, PictureBox1}
-        Dim toolStartX As Integer = PnWorkspaceHeader.Width - 26 - (toolControls.Length * 40) - ((toolControls.Length - 1) * toolGap)
+        Dim toolStartX As Integer = PnWorkspaceHeader.Width - 26 - 40 - ((toolControls.Length - 1) * toolGap)
         For i As Integer = 0 To toolControls.Length - 1
             toolControls(i).Location = New Point(toolStartX + (i * toolGap), toolTop)
             toolControls(i).Size = New Size(40, 40)
@@ -550,6 +550,12 @@ Partial Public Class FrPatientEdit
         ChRetire.Location = New Point(LbWorkspaceMetaDot.Right + 8, metaRowCenter + 3)
         ChRetire.Size = New Size(88, 20)
     End Sub
+
+    Private Function MeasureBoldSegoeText(text As String, emSize As Single) As Size
+        Using measureFont As New Font("Segoe UI", emSize, FontStyle.Bold)
+            Return TextRenderer.MeasureText(text, measureFont)
+        End Using
+    End Function
 
     Private Sub LayoutWorkspaceHeaderInternals()
         If LbWorkspaceAccountValue Is Nothing OrElse LbWorkspacePatientName Is Nothing Then
