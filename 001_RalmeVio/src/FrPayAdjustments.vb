@@ -494,9 +494,11 @@ Public Class FrPayAdjustments
 
         If HasSelectedResult() Then
 
-            Dim fr As New FrElectronicRemittance()
+            Using fr As New FrElectronicRemittance()
 
-            fr.ShowDialog()
+                fr.ShowDialog()
+
+            End Using
 
         End If
 
