@@ -184,9 +184,6 @@ Public Class FrPaynAdjBatch
 
         Cursor = Cursors.WaitCursor
 
-        ' Once set, SetControls hides this button. Nothing here shows it again.
-        IsPressedSaveAdj = True
-
         If Not CheckData() Then
             Cursor = Cursors.Default
             Return
@@ -202,6 +199,9 @@ Public Class FrPaynAdjBatch
             Cursor = Cursors.Default
             Return
         End If
+
+        ' Once set, SetControls hides this button. Nothing here shows it again.
+        IsPressedSaveAdj = True
 
         ' IsLoaded is cleared so the index changes below do not trigger a recalculation and
         ' control reset for each step.
@@ -379,7 +379,8 @@ Public Class FrPaynAdjBatch
         dCoPayAmo = 0
 
         If CmTransaction.Value = Main.CN_PAYMENT_1 Or _
-                CmTransaction.Value = Main.CN_COPAY_5 Then
+                CmTransaction.Value = Main.CN_COPAY_5 Or _
+                CmTransaction.Value = Main.CN_DEDUCTIBLE_PAYMENT_9 Then
 
             nIdPayer = CmCoPay.Value()
 
@@ -429,8 +430,8 @@ Public Class FrPaynAdjBatch
                 drNew("IDCLAIMS") = nIdClaim
                 drNew("IDPATIENT") = IdPatient
 
-                ' The credit id and amount are written only for a payment or copay with a credit
-                ' chosen. The same credit amount goes on every row of the batch.
+                ' The credit id and amount are written only for a payment, copay or deductible
+                ' payment with a credit chosen. The same credit amount goes on every row of the batch.
                 If bHasCoPay Then
                     drNew("IDCOPAY") = nIdPayer
                     drNew("COPAYAMO") = dCoPayAmo
