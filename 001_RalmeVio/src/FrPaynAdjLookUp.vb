@@ -42,7 +42,7 @@ Public Class FrPaynAdjLookUp
         ' Values below 1 add no clause.
         If CmInsPrimary.Value >= 1 Then PaynAdjFilter += String.Format(" AND PINS.IDINSUR = {0} ", CmInsPrimary.Value)
         If CmInsSecondary.Value >= 1 Then PaynAdjFilter += String.Format(" AND SINS.IDINSUR = {0} ", CmInsSecondary.Value)
-        If TxSSN.Value.Trim <> "" Then PaynAdjFilter += String.Format(" AND TRIM(PATIENT2.SSN) = '{0}' ", TxSSN.Value.Replace("'", "''"))
+        If TxSSN.Value.Trim <> "" Then PaynAdjFilter += String.Format(" AND TRIM(PATIENT2.SSN) = '{0}' ", TxSSN.Value.Trim.Replace("'", "''"))
 
     End Sub
     Private Sub BtOK_Click(sender As System.Object, e As System.EventArgs) Handles BtOK.Click
@@ -56,6 +56,7 @@ Public Class FrPaynAdjLookUp
         Dim f As New FrElectronicRemittance
 
         f.ShowDialog()
+        f.Dispose()
 
         ' SetFilter is skipped here, so the filter stays empty.
         Me.Close()
