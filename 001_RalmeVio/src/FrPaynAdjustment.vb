@@ -105,7 +105,7 @@ Public Class FrPaynAdjustment
 
                     ' Enter is consumed only when an item is opened; otherwise the key goes to the
                     ' base handling.
-                    If Grid1.CurrentRowIndex > 0 Then
+                    If Grid1.CurrentRowIndex >= 0 Then
                         Call OpenItem()
                         Return True
                     End If
@@ -400,9 +400,11 @@ Public Class FrPaynAdjustment
 
 
     Private Sub FormHandleDestroyed(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.HandleDestroyed
-        dvClaims.Table.Clear()
-        dvClaims.Dispose()
-        dvClaims = Nothing
+        If Not dvClaims Is Nothing Then
+            dvClaims.Table.Clear()
+            dvClaims.Dispose()
+            dvClaims = Nothing
+        End If
         Main.RF.Close(Me)
     End Sub
 
