@@ -5,6 +5,7 @@ Imports System.ComponentModel
 
 Public Class FrPrintToDo
     Private Params As RptToDoList.RptParams
+    Private FirstWeekFr As Date
 
     Public Sub New()
         ' This call is required by the Windows Form Designer.
@@ -37,6 +38,7 @@ Public Class FrPrintToDo
             DtFr = DtFr.AddDays(1)
         End While
         Params.DateFr = DtFr
+        FirstWeekFr = DtFr
         For i = 0 To 40
             CmWeek.Items.Add(DtFr.ToShortDateString)
             DtFr = DtFr.AddDays(7)
@@ -66,9 +68,9 @@ Public Class FrPrintToDo
     End Sub
 
     Private Sub BtOk_Click(sender As Object, e As EventArgs) Handles BtOk.Click
-        ' DateFr must still hold the first listed week from LoadData, as each list entry is 7 days
+        ' FirstWeekFr holds the first listed week from LoadData, as each list entry is 7 days
         ' after the last.
-        Params.DateFr = Params.DateFr.AddDays(CmWeek.SelectedIndex * 7)
+        Params.DateFr = FirstWeekFr.AddDays(CmWeek.SelectedIndex * 7)
         Params.DateTo = Params.DateFr.AddDays(6)
         Params.IsDay = RbDay.Checked
         Params.IsWeek = RbWeek.Checked
