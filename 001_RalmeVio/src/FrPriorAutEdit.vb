@@ -102,6 +102,7 @@ Public Class FrPriorAutEdit
             FillTxText(TxPatient, PatientFullName)
         Else
             nIdPat = rwPriorAut("IDPATIENT")
+            IdPatient = nIdPat
             If (nIdPat > 0) Then
                 FillTxText(TxPatient, DM.Patient.GetFullName(nIdPat))
             Else
