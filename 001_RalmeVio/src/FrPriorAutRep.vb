@@ -50,6 +50,7 @@ Public Class FrPriorAutRep
         dvPriorAut.Table.Columns.Add("_SECINSUR")
         dvPriorAut.Table.Columns.Add("_STATUS")
         UpdateFields(dvPriorAut)
+        If dvPriorAut Is Nothing Then Return False
 
         ' Sorting and filtering happen after the fill, so UpdateFields walks every table row,
         ' including the ones with IDPATIENT 0 that the view hides.
@@ -73,8 +74,11 @@ Public Class FrPriorAutRep
                 query = "SELECT Patient1.PAN , Patient1.FIRSTNAME , Patient1.LASTNAME , insurdetails.instype, insur.Code , Patient2.idphysprov, P.CODE as PCODE  FROM  Patient1 JOIN patient2 ON Patient1.id = Patient2.id left join PHYS P on P.ID = PATIENT2.IDPHYSPROV LEFT JOIN insurdetails ON patient1.id = insurdetails.idpatient  LEFT JOIN insur ON insurdetails.idinsur= insur.id WHERE patient1.id =" & IdPatient.ToString()
 
                 dv = Main.DM.GetData(query)
-                ' If a lookup fails, the rest of the rows keep their added columns unfilled.
-                If dv Is Nothing Then Exit Sub
+                ' If a lookup fails, the view is released so the caller sees the load as failed.
+                If dv Is Nothing Then
+                    dvPriorAut = Nothing
+                    Exit Sub
+                End If
 
                 Dim nrec As Integer
 
@@ -188,7 +192,7 @@ Public Class FrPriorAutRep
 
     Private Sub BtOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtOk.Click
 
-        If Main.DM.IsSomeSelected(dvPriorAut) Then
+        If dvPriorAut IsNot Nothing AndAlso Main.DM.IsSomeSelected(dvPriorAut) Then
             Dim nrec, idpat As Integer
             Dim rpt As New RptPriorAut
 
