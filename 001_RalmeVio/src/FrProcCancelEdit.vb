@@ -109,7 +109,7 @@ Public Class FrProcCancelEdit
         End Select
 
         TxSCut.Enabled = False
-        TxCode.ReadOnly = True
+        TxCode.ReadOnly = Not TxCode.Enabled
         TxName.ReadOnly = True
         ' Sales tax applies only to patient-only codes. Otherwise tax is cleared to unchecked and
         ' 0, which is what Save then stores.
