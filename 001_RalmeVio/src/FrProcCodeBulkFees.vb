@@ -257,9 +257,12 @@ Public Class FrProcCodeBulkFees
     End Sub
 
     Private Sub ApplySearchFilter()
-        ' Quotes are doubled for the RowFilter string literal, and "[" is bracketed so LIKE reads
-        ' it literally.
-        Dim searchText As String = TxSearch.Text.Trim().Replace("'", "''").Replace("[", "[[]")
+        ' Quotes are doubled for the RowFilter string literal, and "[", "]", "%" and "*" are
+        ' bracketed so LIKE reads them literally.
+        Dim searchText As String = System.Text.RegularExpressions.Regex.Replace(TxSearch.Text.Trim(), "[\[\]%*]", "[$0]").Replace("'", "''")
+
+        ' Rebinding raises SelectionChanged; the flags are kept until the selection is restored.
+        IsSyncingSelection = True
 
         If searchText = "" Then
             dvProcCode.RowFilter = ""
@@ -317,7 +320,7 @@ Public Class FrProcCodeBulkFees
     ''' </summary>
     Private Function AddBulkFeeRow(ByVal sourceRow As DataRow, ByVal sCut As String, ByVal idModif1 As Integer, ByVal idModif2 As Integer, ByVal amount As Decimal) As DataRow
         Dim newRow As DataRow = dvProcCode.Table.NewRow()
-        Dim sourceId As Integer = CInt(sourceRow("ID"))
+        Dim sourceId As Integer = CInt(sourceRow("SOURCE_ID"))
 
         newRow("ID") = NextTempBulkId
         NextTempBulkId -= 1
