@@ -78,9 +78,9 @@ Public Class FrProcCodeEdit
         If Not rwProcCode Is Nothing Then
             FillTxText(TxCode, ProcCodeString("CODE"))
             FillTxText(TxSCut, ProcCodeString("SCUT"))
-            ' This rebuilds the description from NAME and NAME2, trimming each part and joining
-            ' them with one space.
-            FillTxText(TxName, (ProcCodeString("NAME").Trim + " " + ProcCodeString("NAME2").Trim).Trim)
+            ' This rebuilds the description by joining NAME and NAME2 directly and trimming the
+            ' result.
+            FillTxText(TxName, (ProcCodeString("NAME") + ProcCodeString("NAME2")).Trim)
             FillTxText(TxType, ProcCodeString("TYPE"))
             FillTxText(TxSummary, ProcCodeString("SUMMARY"))
             LbInformal1.Visible = False
