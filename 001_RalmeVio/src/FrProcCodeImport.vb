@@ -188,10 +188,13 @@ Partial Public Class FrProcCodeImport
             mStream.Close()
             ' Reset after the loop ends, including after a cancel.
             ProgressBar1.Value = 0
-            LbStatus.Text = Index.ToString & " code(s) added successfully."
+            If Not bw.CancellationPending Then LbStatus.Text = Index.ToString & " code(s) added successfully."
         Catch ex As Exception
             Enableform()
             MsgBox(ex.Message)
+        Finally
+            If mStream IsNot Nothing Then mStream.Close()
+            Enableform()
         End Try
 
         Enableform()
