@@ -185,7 +185,7 @@ Partial Public Class FrProcCodeImportEmbedded
         ' first.
         If (FirstImportedId = 0) Then FirstImportedId = id
         ImportedCount += 1
-        ProgressBar1.Value += 1
+        Me.Invoke(New MethodInvoker(Sub() ProgressBar1.Value += 1))
         Return True
 
     End Function
@@ -235,7 +235,12 @@ Partial Public Class FrProcCodeImportEmbedded
     End Sub
 
     Private Sub bw_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bw.RunWorkerCompleted
-        MsgBox(ImportedCount.ToString & " procedure code(s) imported." & vbCr & SkippedCount.ToString & " duplicate code(s) skipped.", Main.CStl(MsgBoxStyle.Information), "Procedure Codes Import")
+        ' OK also after an error, so that FrProcCode shows the codes saved before it.
+        If (e.Error IsNot Nothing) Then
+            MsgBox("Import did not complete: " & e.Error.Message & vbCr & ImportedCount.ToString & " procedure code(s) imported." & vbCr & SkippedCount.ToString & " duplicate code(s) skipped.", Main.CStl(MsgBoxStyle.Critical), "Procedure Codes Import")
+        Else
+            MsgBox(ImportedCount.ToString & " procedure code(s) imported." & vbCr & SkippedCount.ToString & " duplicate code(s) skipped.", Main.CStl(MsgBoxStyle.Information), "Procedure Codes Import")
+        End If
         DialogResult = DialogResult.OK
         Close()
     End Sub
