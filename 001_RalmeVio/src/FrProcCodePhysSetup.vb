@@ -468,9 +468,10 @@ Public Class FrProcCodePhysSetup
                 For i = 0 To (dvData.Count - 1)
                     ' The current row is excluded, so choosing its own value again is accepted.
                     If i <> Grid1Loc.CurrentRowIndex Then
-                        ' Only _IDPHIDTYPE is compared, so an insurance and a type with the same
-                        ' id count as the same value.
-                        If CInt(dvData.Item(i).Item("_IDPHIDTYPE")) = id Then
+                        ' Both _IDPHIDTYPE and ISINSUR are compared, so an insurance and a type
+                        ' with the same id count as different values. The choice lands on the
+                        ' first item with that id (GetIndexById), so its ISINSUR is the one compared.
+                        If CInt(dvData.Item(i).Item("_IDPHIDTYPE")) = id AndAlso CInt(dvData.Item(i).Item("ISINSUR")) = CInt(Me.ItemsCol5(GetIndexById(id))) Then
                             MessageBox.Show(GetTextById(id).Trim & " type is already present.", C_MED, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                             Return C_ID_INVALID
                         End If
