@@ -29,8 +29,8 @@ Public Class FrProofOfService
     End Sub
 
     Private Function LoadData() As Boolean
-        ' The LEFT JOINs keep patients who have no insurer. When the primary detail is inactive,
-        ' the INSUR columns come back blank, but IDNO is still filled. _SELECT starts at 0 and
+        ' The LEFT JOINs keep patients who have no insurer. When there is no active primary detail,
+        ' the INSUR columns and IDNO come back blank. _SELECT starts at 0 and
         ' holds the grid check box.
         dv = Main.DM.GetData("SELECT 0 as _SELECT, P1.ID, trim(P1.FIRSTNAME) as FIRSTNAME, trim(P1.LASTNAME) AS LASTNAME," +
                              "trim(P1.PAN) AS PAN, P2.DOB, IFNULL(P.CODE,'') AS PHYSCODE, " +
@@ -41,8 +41,8 @@ Public Class FrProofOfService
                              "IFNULL(PATDEF.LOCDATE,'') as LOCDATE " +
                              "FROM PATIENT1 P1 LEFT JOIN PATIENT2 P2 ON P2.ID = P1.ID LEFT JOIN" +
                              " PHYS P ON P.ID = P2.IDPHYSPROV" +
-                             " LEFT JOIN insurdetails IDET ON IDET.IDPATIENT = P1.ID AND UPPER(TRIM(IDET.INSTYPE)) = 'PRIMARY' " +
-                             " LEFT JOIN INSUR I ON I.ID = IDET.IDINSUR  AND IDET.ISACTIVE" +
+                             " LEFT JOIN insurdetails IDET ON IDET.IDPATIENT = P1.ID AND UPPER(TRIM(IDET.INSTYPE)) = 'PRIMARY' AND IDET.ISACTIVE " +
+                             " LEFT JOIN INSUR I ON I.ID = IDET.IDINSUR" +
                              " LEFT JOIN PATDEF ON PATDEF.ID = P1.ID" +
                              " order by p1.LASTNAME,p1.FIRSTNAME,pan")
 
@@ -75,6 +75,8 @@ Public Class FrProofOfService
             Try
                 If dv(e.RowIndex)("_SELECT") Then
                     GridPatients.Rows.Item(e.RowIndex).DefaultCellStyle.BackColor = Color.LightGreen
+                Else
+                    GridPatients.Rows.Item(e.RowIndex).DefaultCellStyle.BackColor = Color.Empty
                 End If
             Catch ex As Exception
             End Try
@@ -101,6 +103,9 @@ Public Class FrProofOfService
             Exit Sub
         End If
 
+        If dv Is Nothing Then
+            Exit Sub
+        End If
         ' ToTable copies the rows in view order. _SELECT = TRUE keeps only the rows that were
         ' checked.
         Dim ar() As DataRow = dv.ToTable().Select("_SELECT = TRUE")
@@ -161,73 +166,80 @@ Public Class FrProofOfService
         pdfFile = TxDestinationPath.Text.Trim & "\POS_" & rw("PAN").ToString.Trim & "_" & Today.ToString("yyyyMMdd") + "_" + Now.ToString("HHmmss_fffffff") & ".pdf"
 
         Dim reader As Pdf.PdfReader = New Pdf.PdfReader(stream)
-        Dim stamper As Pdf.PdfStamper = New Pdf.PdfStamper(reader, New FileStream(pdfFile, FileMode.Create))
+        Dim fs As FileStream = New FileStream(pdfFile, FileMode.Create)
+        Try
+            Dim stamper As Pdf.PdfStamper = New Pdf.PdfStamper(reader, fs)
 
-        Dim field As Pdf.AcroFields = stamper.AcroFields
+            Dim field As Pdf.AcroFields = stamper.AcroFields
 
-        field.SetField("TxState", Me.TxResident.Text.Trim)
-        field.SetField("TxAddress", Me.TxMailingAddress.Text.Trim)
-        field.SetField("TxTelephone", Me.TxTel.Text.Trim)
-        field.SetField("TxFax", Me.TxFAX.Text.Trim)
+            field.SetField("TxState", Me.TxResident.Text.Trim)
+            field.SetField("TxAddress", Me.TxMailingAddress.Text.Trim)
+            field.SetField("TxTelephone", Me.TxTel.Text.Trim)
+            field.SetField("TxFax", Me.TxFAX.Text.Trim)
 
-        field.SetField("TxDate", Today.ToString("MM/dd/yyyy"))
-        field.SetField("TxPatientLastFirst", rw("LASTNAME").ToString.Trim & " " & rw("FIRSTNAME").ToString.Trim)
+            field.SetField("TxDate", Today.ToString("MM/dd/yyyy"))
+            field.SetField("TxPatientLastFirst", rw("LASTNAME").ToString.Trim & " " & rw("FIRSTNAME").ToString.Trim)
 
-        ' IFNULL turns a missing PATDEF row into '', so CDate is never called on an empty value.
-        ' The 12/30/1899 value is also printed as blank.
-        If rw("LOCDATE").ToString.Trim.Length = 0 Then
-            field.SetField("TxPatientDate", "")
-        ElseIf CDate(rw("LOCDATE")) <> #12/30/1899# Then
-            field.SetField("TxPatientDate", CDate(rw("LOCDATE")).ToString("MM/dd/yyyy"))
-        Else
-            field.SetField("TxPatientDate", "")
-        End If
+            ' IFNULL turns a missing PATDEF row into '', so CDate is never called on an empty value.
+            ' The 12/30/1899 value is also printed as blank.
+            If rw("LOCDATE").ToString.Trim.Length = 0 Then
+                field.SetField("TxPatientDate", "")
+            ElseIf CDate(rw("LOCDATE")) <> #12/30/1899# Then
+                field.SetField("TxPatientDate", CDate(rw("LOCDATE")).ToString("MM/dd/yyyy"))
+            Else
+                field.SetField("TxPatientDate", "")
+            End If
 
-        field.SetField("TxPriIDNo", rw("IDNO").ToString.Trim)
+            field.SetField("TxPriIDNo", rw("IDNO").ToString.Trim)
 
-        field.SetField("TxPriInsurName", CStr(rw("INSURNAME")).Trim)
-        field.SetField("TxInsurCity", CStr(rw("INSURCITY")).Trim)
+            field.SetField("TxPriInsurName", CStr(rw("INSURNAME")).Trim)
+            field.SetField("TxInsurCity", CStr(rw("INSURCITY")).Trim)
 
-        ' An empty value means there is no active primary insurer. CInt is only applied to a value
-        ' that is present.
-        If rw("INSURIDSTATE").ToString.Trim.Length > 0 Then
-            field.SetField("TxInsurState", Main.DM.States.GetCodeById(CInt(rw("INSURIDSTATE"))))
-        Else
-            field.SetField("TxInsurState", "")
-        End If
+            ' An empty value means there is no active primary insurer. CInt is only applied to a value
+            ' that is present.
+            If rw("INSURIDSTATE").ToString.Trim.Length > 0 Then
+                field.SetField("TxInsurState", Main.DM.States.GetCodeById(CInt(rw("INSURIDSTATE"))))
+            Else
+                field.SetField("TxInsurState", "")
+            End If
 
-        field.SetField("TxInsurZip", CStr(rw("INSURZIP")).Trim)
-        field.SetField("TxInsurFax", CStr(rw("INSURFAX")).Trim)
-        field.SetField("TxInsurAddress", CStr(rw("INSURADDRESS")).Trim)
+            field.SetField("TxInsurZip", CStr(rw("INSURZIP")).Trim)
+            field.SetField("TxInsurFax", CStr(rw("INSURFAX")).Trim)
+            field.SetField("TxInsurAddress", CStr(rw("INSURADDRESS")).Trim)
 
-        field.SetField("TxNameDeclarant", Me.TxDeclarant.Text.Trim)
+            field.SetField("TxNameDeclarant", Me.TxDeclarant.Text.Trim)
 
-        field.SetField("BPLIM", GetBoolValue(ChMail))
-        field.SetField("BPS", GetBoolValue(ChPersonalService))
-        field.SetField("BET", GetBoolValue(ChElectronicTrasmission))
+            field.SetField("BPLIM", GetBoolValue(ChMail))
+            field.SetField("BPS", GetBoolValue(ChPersonalService))
+            field.SetField("BET", GetBoolValue(ChElectronicTrasmission))
 
-        field.SetField("TxFacsimile1", GetBoolValue(ChFacsimile1, True))
-        field.SetField("TxEmail1", GetBoolValue(ChEmail1, True))
-        field.SetField("TxEmail2", GetBoolValue(ChEmail2, True))
-        field.SetField("TxFacsimile2", GetBoolValue(ChFacsimile2, True))
+            field.SetField("TxFacsimile1", GetBoolValue(ChFacsimile1, True))
+            field.SetField("TxEmail1", GetBoolValue(ChEmail1, True))
+            field.SetField("TxEmail2", GetBoolValue(ChEmail2, True))
+            field.SetField("TxFacsimile2", GetBoolValue(ChFacsimile2, True))
 
-        ' The 12/30/1899 value set in FormNew stands for "no date", so the field stays blank. Any
-        ' other value is written as month/day/year.
-        If TxRFADate.Value <> #12/30/1899# Then
-            field.SetField("RFA-Date", CStr(CDate(TxRFADate.Value.ToString("MM/dd/yyyy"))))
-        Else
-            field.SetField("RFA-Date", "")
-        End If
+            ' The 12/30/1899 value set in FormNew stands for "no date", so the field stays blank. Any
+            ' other value is written as month/day/year.
+            If TxRFADate.Value <> #12/30/1899# Then
+                field.SetField("RFA-Date", TxRFADate.Value.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture))
+            Else
+                field.SetField("RFA-Date", "")
+            End If
 
-        If TxPR2Date.Value <> #12/30/1899# Then
-            field.SetField("PR2-Date", CStr(CDate(TxPR2Date.Value.ToString("MM/dd/yyyy"))))
-        Else
-            field.SetField("PR2-Date", "")
-        End If
+            If TxPR2Date.Value <> #12/30/1899# Then
+                field.SetField("PR2-Date", TxPR2Date.Value.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture))
+            Else
+                field.SetField("PR2-Date", "")
+            End If
 
-        ' The fields stay editable in the saved PDF. Close writes and closes the output file.
-        stamper.FormFlattening = False
-        stamper.Close()
+            ' The fields stay editable in the saved PDF. Close writes and closes the output file.
+            stamper.FormFlattening = False
+            stamper.Close()
+        Finally
+            fs.Close()
+            reader.Close()
+            stream.Close()
+        End Try
 
         FillData = True
     End Function
@@ -252,7 +264,7 @@ Public Class FrProofOfService
         ' The line order must match SaveDataFile: four text lines, eight check flags, then the
         ' declarant and the folder. A flag line that CBool cannot parse throws, the empty Catch
         ' ends the loop, and all later lines keep their defaults.
-        Dim sw As StreamReader = New StreamReader(Main.ExePath & "pos.txt", System.Text.Encoding.Default)
+        Dim sw As StreamReader = New StreamReader(Main.ExePath & "pos.txt", System.Text.Encoding.UTF8)
         Dim text As String = Nothing
         Dim row As Integer = 0
 
