@@ -229,6 +229,7 @@ Public Class FrProviderEdit
       ChInactive.Name = "ChInactive"
       ChInactive.Text = "Inactive"
       ChInactive.AutoSize = True
+      ChInactive.Checked = GetProviderInactiveValue()
       ChInactive.BackColor = Drawing.Color.White
       GroupBox1.Controls.Add(ChInactive)
     ElseIf ChInactive.Parent IsNot GroupBox1 Then
@@ -1017,6 +1018,7 @@ Public Class FrProviderEdit
   End Sub
   Private Sub ChCompany_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChCompany.CheckedChanged
     SetControls()
+    TxCompany.Visible = ChCompany.Checked
   End Sub
 
   Private Sub TxZip_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxZip.Load
@@ -1044,13 +1046,14 @@ Public Class FrProviderEdit
       Dim i As Integer
       Dim n As Integer
       ' A type may appear only once in the grid. Every row except the current one is compared on
-      ' _IDPHIDTYPE. With rows typed 3 and 5, choosing 5 on the first row shows the warning and
-      ' returns C_ID_INVALID.
+      ' _IDPHIDTYPE and ISINSUR (of the first item with that id, where the choice lands), so an
+      ' insurance and a type with the same id differ. With rows typed 3 and 5, choosing 5 on the
+      ' first row shows the warning and returns C_ID_INVALID.
       If MyBase.Valid(index, id) = Main.C_ID_INVALID Then Return Main.C_ID_INVALID
       n = dvData.Count - 1
       For i = 0 To n
         If i <> Grid1Loc.CurrentRowIndex Then
-          If CInt(dvData(i)("_IDPHIDTYPE")) = id Then
+          If CInt(dvData(i)("_IDPHIDTYPE")) = id AndAlso CInt(dvData(i)("ISINSUR")) = CInt(ItemsCol5(GetIndexById(id))) Then
             MessageBox.Show(GetTextById(id).Trim & " type is already present.", Main.C_MED, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return Main.C_ID_INVALID
           End If
