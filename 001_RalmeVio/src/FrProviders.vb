@@ -171,7 +171,7 @@ Public Class FrProviders
 
 
     Private Sub BtPrint_Click(sender As Object, e As EventArgs) Handles BtPrint.Click
-        If GridProviders.GetSelectedId >= 0 Then
+        If GridProviders.GetSelectedId > 0 Then
 
             Dim id As Integer = GridProviders.GetSelectedId
             Dim SCode As String = DM.Phys.GetCodeById(id)
