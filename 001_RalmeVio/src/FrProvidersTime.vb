@@ -60,10 +60,10 @@ Public Class FrProvidersTime
             BtSetWorkDay.Enabled = False
             Grid1.Enabled = False
         End If
-        BtDayAdj.Enabled = Main.SC.GetRight("ENSETUP").CanAccess
-        BtProvAdj.Enabled = Main.SC.GetRight("ENSETUP").CanAccess
-        BtSetDayOff.Enabled = Main.SC.GetRight("ENSETUP").CanAccess
-        BtSetWorkDay.Enabled = Main.SC.GetRight("ENSETUP").CanAccess
+        BtDayAdj.Enabled = Main.SC.GetRight("ENSETUP").CanAccess AndAlso Not IsNoData
+        BtProvAdj.Enabled = Main.SC.GetRight("ENSETUP").CanAccess AndAlso Not IsNoData
+        BtSetDayOff.Enabled = Main.SC.GetRight("ENSETUP").CanAccess AndAlso Not IsNoData
+        BtSetWorkDay.Enabled = Main.SC.GetRight("ENSETUP").CanAccess AndAlso Not IsNoData
         BtProviderCopy.Enabled = Main.SC.GetRight("ENSETUP").CanAccess
         BtMonthCopy.Enabled = Main.SC.GetRight("ENSETUP").CanAccess
         BtAdd.Enabled = Main.SC.GetRight("ENSETUP").CanAccess
@@ -239,10 +239,11 @@ Public Class FrProvidersTime
             End If
         Next
         ' The end is the last day of the selected month plus 27 days, so it covers the four weeks
-        ' that follow the month. Every adjustment in the year after that end is deleted first, so
-        ' the copies written below replace what was there rather than adding to it.
+        ' that follow the month. Every adjustment from the first Monday plus 28 days to a year after
+        ' that end is deleted first, so the copies written below replace what was there rather
+        ' than adding to it.
         Dim dend As Date = Main.SH.MonthToCopyEnd.AddDays(27)
-        Main.DM.Execute("delete from SCHEDADJ WHERE IDPROV=" & IdProv.ToString & " AND DATE BETWEEN " & Main.DtoC(dend.AddDays(1)) & "AND " & Main.DtoC(dend.AddYears(1)))
+        Main.DM.Execute("delete from SCHEDADJ WHERE IDPROV=" & IdProv.ToString & " AND DATE BETWEEN " & Main.DtoC(StartMon.AddDays(28)) & "AND " & Main.DtoC(dend.AddYears(1)))
         ' The GROUP BY on columns 2 to 17 merges rows that differ only in ID, so duplicate
         ' adjustments are copied once.
         Dim dvw As DataView = Main.DM.GetData("select * from SCHEDADJ WHERE IDPROV=" & IdProv.ToString & " AND DATE BETWEEN " & Main.DtoC(StartMon) & "AND " & Main.DtoC(dend) & " group by 2,3,4,5,6,7,8,9,10,11,12,13,14,15,16,17 ")
@@ -446,8 +447,7 @@ Public Class FrProvidersTime
 
         If Dw Is Nothing Then
             Main.mse("Er246")
-        End If
-        If Dw.Count = 0 Then
+        ElseIf Dw.Count = 0 Then
             Main.Msg("There are no providers!")
         Else
             IsNoData = False
