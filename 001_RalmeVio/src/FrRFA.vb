@@ -15,7 +15,7 @@ Public Class FrRFA
         SetControls()
     End Sub
     ''' <summary>
-    ''' These are set only by BtPatients_Click and read by FillData. If no patient is picked, the
+    ''' These are set by BtPatients_Click, emptied by BtClear_Click and read by FillData. If no patient is picked, the
     ''' claim and insurer fields in the PDF stay empty.
     ''' </summary>
     Dim IdPatient As Integer = 0
@@ -56,102 +56,113 @@ Public Class FrRFA
         If dialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             FName = dialog.FileName
         Else
+            rfa.Close()
             Return False
         End If
 
         Dim pdfReader As New iTextSharp.text.pdf.PdfReader(rfa)
         ' FileMode.Create replaces any file already at the chosen path.
-        Dim pdfStamper As New iTextSharp.text.pdf.PdfStamper(pdfReader, New System.IO.FileStream(FName, System.IO.FileMode.Create))
-        Dim pdfFormFields As iTextSharp.text.pdf.AcroFields = pdfStamper.AcroFields
+        Dim fsOut As New System.IO.FileStream(FName, System.IO.FileMode.Create)
+        Try
+            Dim pdfStamper As New iTextSharp.text.pdf.PdfStamper(pdfReader, fsOut)
+            Dim pdfFormFields As iTextSharp.text.pdf.AcroFields = pdfStamper.AcroFields
 
-        ' Only the first checked box, in the order Ch1 to Ch4, is written to the PDF. Any later
-        ' checked boxes are ignored.
-        Select Case True
-            Case Ch1.Checked
-                pdfFormFields.SetField("New Request", "On")
-            Case Ch2.Checked
-                pdfFormFields.SetField("Expedited Review Check box if employee faces an imminent and serious threat to his or her health", "On")
-            Case Ch3.Checked
-                pdfFormFields.SetField("Check box if request is a written confirmation of a prior oral request", "On")
-            Case Ch4.Checked
-                pdfFormFields.SetField("Resubmission  Change in Material Facts", "On")
-        End Select
+            ' Only the first checked box, in the order Ch1 to Ch4, is written to the PDF. Any later
+            ' checked boxes are ignored.
+            Select Case True
+                Case Ch1.Checked
+                    pdfFormFields.SetField("New Request", "On")
+                Case Ch2.Checked
+                    pdfFormFields.SetField("Expedited Review Check box if employee faces an imminent and serious threat to his or her health", "On")
+                Case Ch3.Checked
+                    pdfFormFields.SetField("Check box if request is a written confirmation of a prior oral request", "On")
+                Case Ch4.Checked
+                    pdfFormFields.SetField("Resubmission  Change in Material Facts", "On")
+            End Select
 
 
-        ' The name is written as "Last, First MI". When all three boxes are empty this is just ",
-        ' ".
-        pdfFormFields.SetField("Name Last First Middle", Me.TxLastName.Text.Trim & ", " & Me.TxFirstName.Text.Trim & " " & Me.TxMI.Text.Trim)
-        ' #12/30/1899# or #1/1/1900# means no date of injury, and it is written as an empty field.
-        pdfFormFields.SetField("Date of Injury MMDDYYYY", IIf(DateToEmptyString(DateOfInjury) <> "", DateOfInjury.ToString("MM/dd/yyyy"), "").ToString)
-        pdfFormFields.SetField("Date of Birth MMDDYYYY", Me.TxDoB.Value.ToString("MM/dd/yyyy"))
-        pdfFormFields.SetField("Employer", Me.TxEmployer.Text.Trim)
-        pdfFormFields.SetField("Claim Number", ClaimNumber)
+            ' The name is written as "Last, First MI". When all three boxes are empty this is just ",
+            ' ".
+            pdfFormFields.SetField("Name Last First Middle", Me.TxLastName.Text.Trim & ", " & Me.TxFirstName.Text.Trim & " " & Me.TxMI.Text.Trim)
+            ' #12/30/1899# or #1/1/1900# means no date of injury, and it is written as an empty field.
+            pdfFormFields.SetField("Date of Injury MMDDYYYY", IIf(DateToEmptyString(DateOfInjury) <> "", DateOfInjury.ToString("MM/dd/yyyy"), "").ToString)
+            pdfFormFields.SetField("Date of Birth MMDDYYYY", IIf(DateToEmptyString(Me.TxDoB.Value) <> "", Me.TxDoB.Value.ToString("MM/dd/yyyy"), "").ToString)
+            pdfFormFields.SetField("Employer", Me.TxEmployer.Text.Trim)
+            pdfFormFields.SetField("Claim Number", ClaimNumber)
 
-        pdfFormFields.SetField("Contact Name", Main.SI.Contact.Trim)
+            pdfFormFields.SetField("Contact Name", Main.SI.Contact.Trim)
 
-        pdfFormFields.SetField("Company Name", InsurName)
-        pdfFormFields.SetField("Contact Name_2", InsurContact)
-        pdfFormFields.SetField("Address_2", InsurAddress)
-        pdfFormFields.SetField("City_2", InsurCity)
-        pdfFormFields.SetField("State_2", InsurState)
-        pdfFormFields.SetField("Zip Code_2", InsurZipCode)
-        pdfFormFields.SetField("Phone_2", InsurPhone)
-        pdfFormFields.SetField("Fax Number_2", InsurFax)
+            pdfFormFields.SetField("Company Name", InsurName)
+            pdfFormFields.SetField("Contact Name_2", InsurContact)
+            pdfFormFields.SetField("Address_2", InsurAddress)
+            pdfFormFields.SetField("City_2", InsurCity)
+            pdfFormFields.SetField("State_2", InsurState)
+            pdfFormFields.SetField("Zip Code_2", InsurZipCode)
+            pdfFormFields.SetField("Phone_2", InsurPhone)
+            pdfFormFields.SetField("Fax Number_2", InsurFax)
 
-        ' A value of 0 means no provider is selected, and then all provider fields are left blank.
-        If CmProvider.Value > 0 Then
-            Dim dr As DataRow = Main.DM.Phys.GetRowById(CmProvider.Value)
-            pdfFormFields.SetField("Name", dr("FIRSTNAME").ToString.Trim & " " & dr("LASTNAME").ToString.Trim)
-            pdfFormFields.SetField("Practice Name", dr("NAME33").ToString.Trim)
-            pdfFormFields.SetField("Address", dr("ADDRESS1").ToString.Trim)
-            pdfFormFields.SetField("City", dr("CITY").ToString.Trim)
-            pdfFormFields.SetField("State", Main.DM.States.GetCodeById(CInt(dr("IDSTATE"))))
-            pdfFormFields.SetField("Zip Code", dr("ZIP").ToString.Trim)
-            pdfFormFields.SetField("Phone", dr("PHONE").ToString.Trim)
-            pdfFormFields.SetField("Fax Number", dr("FAX").ToString.Trim)
-            ' The specialty lookup runs only for a positive specialty id.
-            If CInt(dr("IDPHYSSPEC")) > 0 Then
-                pdfFormFields.SetField("Specialty", Main.DM.GetDataRow("SELECT NAME FROM PHYSSPECIALTY WHERE ID = " & CStr(CInt(dr("IDPHYSSPEC"))))(0).ToString.Trim)
+            ' A value of 0 means no provider is selected, and then all provider fields are left blank.
+            If CmProvider.Value > 0 Then
+                Dim dr As DataRow = Main.DM.Phys.GetRowById(CmProvider.Value)
+                pdfFormFields.SetField("Name", dr("FIRSTNAME").ToString.Trim & " " & dr("LASTNAME").ToString.Trim)
+                pdfFormFields.SetField("Practice Name", dr("NAME33").ToString.Trim)
+                pdfFormFields.SetField("Address", dr("ADDRESS1").ToString.Trim)
+                pdfFormFields.SetField("City", dr("CITY").ToString.Trim)
+                pdfFormFields.SetField("State", Main.DM.States.GetCodeById(CInt(dr("IDSTATE"))))
+                pdfFormFields.SetField("Zip Code", dr("ZIP").ToString.Trim)
+                pdfFormFields.SetField("Phone", dr("PHONE").ToString.Trim)
+                pdfFormFields.SetField("Fax Number", dr("FAX").ToString.Trim)
+                ' The specialty lookup runs only for a positive specialty id.
+                If CInt(dr("IDPHYSSPEC")) > 0 Then
+                    pdfFormFields.SetField("Specialty", Main.DM.GetDataRow("SELECT NAME FROM PHYSSPECIALTY WHERE ID = " & CStr(CInt(dr("IDPHYSSPEC"))))(0).ToString.Trim)
+                End If
+                pdfFormFields.SetField("NPI Number", dr("PROVNPI").ToString.Trim)
             End If
-            pdfFormFields.SetField("NPI Number", dr("PROVNPI").ToString.Trim)
-        End If
 
-        pdfFormFields.SetField("Diagnosis RequiredRow1", GetDiagnosName(CmDiagnos1.TxCode.Text))
-        pdfFormFields.SetField("Diagnosis RequiredRow2", GetDiagnosName(CmDiagnos2.TxCode.Text))
-        pdfFormFields.SetField("Diagnosis RequiredRow3", GetDiagnosName(CmDiagnos3.TxCode.Text))
-        pdfFormFields.SetField("Diagnosis RequiredRow4", GetDiagnosName(CmDiagnos4.TxCode.Text))
-        pdfFormFields.SetField("Diagnosis RequiredRow5", GetDiagnosName(CmDiagnos5.TxCode.Text))
+            pdfFormFields.SetField("Diagnosis RequiredRow1", GetDiagnosName(CmDiagnos1.TxCode.Text))
+            pdfFormFields.SetField("Diagnosis RequiredRow2", GetDiagnosName(CmDiagnos2.TxCode.Text))
+            pdfFormFields.SetField("Diagnosis RequiredRow3", GetDiagnosName(CmDiagnos3.TxCode.Text))
+            pdfFormFields.SetField("Diagnosis RequiredRow4", GetDiagnosName(CmDiagnos4.TxCode.Text))
+            pdfFormFields.SetField("Diagnosis RequiredRow5", GetDiagnosName(CmDiagnos5.TxCode.Text))
 
-        pdfFormFields.SetField("ICDCode RequiredRow1", GetDiagnosCode(CmDiagnos1.TxCode.Text))
-        pdfFormFields.SetField("ICDCode RequiredRow2", GetDiagnosCode(CmDiagnos2.TxCode.Text))
-        pdfFormFields.SetField("ICDCode RequiredRow3", GetDiagnosCode(CmDiagnos3.TxCode.Text))
-        pdfFormFields.SetField("ICDCode RequiredRow4", GetDiagnosCode(CmDiagnos4.TxCode.Text))
-        pdfFormFields.SetField("ICDCode RequiredRow5", GetDiagnosCode(CmDiagnos5.TxCode.Text))
+            pdfFormFields.SetField("ICDCode RequiredRow1", GetDiagnosCode(CmDiagnos1.TxCode.Text))
+            pdfFormFields.SetField("ICDCode RequiredRow2", GetDiagnosCode(CmDiagnos2.TxCode.Text))
+            pdfFormFields.SetField("ICDCode RequiredRow3", GetDiagnosCode(CmDiagnos3.TxCode.Text))
+            pdfFormFields.SetField("ICDCode RequiredRow4", GetDiagnosCode(CmDiagnos4.TxCode.Text))
+            pdfFormFields.SetField("ICDCode RequiredRow5", GetDiagnosCode(CmDiagnos5.TxCode.Text))
 
-        pdfFormFields.SetField("ServiceGood Requested RequiredRow1", Me.TxService1.Text.Trim)
-        pdfFormFields.SetField("ServiceGood Requested RequiredRow2", Me.TxService2.Text.Trim)
-        pdfFormFields.SetField("ServiceGood Requested RequiredRow3", Me.TxService3.Text.Trim)
-        pdfFormFields.SetField("ServiceGood Requested RequiredRow4", Me.TxService4.Text.Trim)
-        pdfFormFields.SetField("ServiceGood Requested RequiredRow5", Me.TxService5.Text.Trim)
+            pdfFormFields.SetField("ServiceGood Requested RequiredRow1", Me.TxService1.Text.Trim)
+            pdfFormFields.SetField("ServiceGood Requested RequiredRow2", Me.TxService2.Text.Trim)
+            pdfFormFields.SetField("ServiceGood Requested RequiredRow3", Me.TxService3.Text.Trim)
+            pdfFormFields.SetField("ServiceGood Requested RequiredRow4", Me.TxService4.Text.Trim)
+            pdfFormFields.SetField("ServiceGood Requested RequiredRow5", Me.TxService5.Text.Trim)
 
-        pdfFormFields.SetField("CPTHCPCS Code If knownRow1", GetDiagnosCode(CmCPT1.TxCode.Text))
-        pdfFormFields.SetField("CPTHCPCS Code If knownRow2", GetDiagnosCode(CmCPT2.TxCode.Text))
-        pdfFormFields.SetField("CPTHCPCS Code If knownRow3", GetDiagnosCode(CmCPT3.TxCode.Text))
-        pdfFormFields.SetField("CPTHCPCS Code If knownRow4", GetDiagnosCode(CmCPT4.TxCode.Text))
-        pdfFormFields.SetField("CPTHCPCS Code If knownRow5", GetDiagnosCode(CmCPT5.TxCode.Text))
+            pdfFormFields.SetField("CPTHCPCS Code If knownRow1", GetDiagnosCode(CmCPT1.TxCode.Text))
+            pdfFormFields.SetField("CPTHCPCS Code If knownRow2", GetDiagnosCode(CmCPT2.TxCode.Text))
+            pdfFormFields.SetField("CPTHCPCS Code If knownRow3", GetDiagnosCode(CmCPT3.TxCode.Text))
+            pdfFormFields.SetField("CPTHCPCS Code If knownRow4", GetDiagnosCode(CmCPT4.TxCode.Text))
+            pdfFormFields.SetField("CPTHCPCS Code If knownRow5", GetDiagnosCode(CmCPT5.TxCode.Text))
 
-        pdfFormFields.SetField("Other Information Frequency Duration Quantity etcRow1", Me.TxOther1.Text.Trim)
-        pdfFormFields.SetField("Other Information Frequency Duration Quantity etcRow2", Me.TxOther2.Text.Trim)
-        pdfFormFields.SetField("Other Information Frequency Duration Quantity etcRow3", Me.TxOther3.Text.Trim)
-        pdfFormFields.SetField("Other Information Frequency Duration Quantity etcRow4", Me.TxOther4.Text.Trim)
-        pdfFormFields.SetField("Other Information Frequency Duration Quantity etcRow5", Me.TxOther5.Text.Trim)
+            pdfFormFields.SetField("Other Information Frequency Duration Quantity etcRow1", Me.TxOther1.Text.Trim)
+            pdfFormFields.SetField("Other Information Frequency Duration Quantity etcRow2", Me.TxOther2.Text.Trim)
+            pdfFormFields.SetField("Other Information Frequency Duration Quantity etcRow3", Me.TxOther3.Text.Trim)
+            pdfFormFields.SetField("Other Information Frequency Duration Quantity etcRow4", Me.TxOther4.Text.Trim)
+            pdfFormFields.SetField("Other Information Frequency Duration Quantity etcRow5", Me.TxOther5.Text.Trim)
 
-        pdfFormFields.SetField("Date", Today.ToString("MM/dd/yyyy"))
+            pdfFormFields.SetField("Date", Today.ToString("MM/dd/yyyy"))
 
-        ' Leaving flattening off keeps the output fields editable.
-        pdfStamper.FormFlattening = False
-        ' The output file is complete only after Close.
-        pdfStamper.Close()
+            ' Leaving flattening off keeps the output fields editable.
+            pdfStamper.FormFlattening = False
+            ' The output file is complete only after Close.
+            pdfStamper.Close()
+        Catch
+            fsOut.Close()
+            System.IO.File.Delete(FName)
+            Throw
+        Finally
+            pdfReader.Close()
+            rfa.Close()
+        End Try
 
         ' Opens the folder of the saved path.
         Process.Start("explorer.exe", IO.Path.GetDirectoryName(dialog.FileName))
@@ -245,7 +256,9 @@ Public Class FrRFA
                 Me.TxMI.Text = dr("MIDDLENAME").ToString.Trim
                 ' Only the first active row with INSTYPE 'Primary' is used. ifnull turns a null
                 ' employer into "". When no row matches, the employer, claim number and insurer
-                ' values keep whatever they held before.
+                ' values are left empty.
+                TxEmployer.Text = ""
+                ClearInsurer()
                 Dim drPriIns As DataRow = Main.DM.GetDataRow("SELECT ifnull(EMPLOYER,'') as EMPLOYER, IDNO, IDINSUR  FROM INSURDETAILS  where IDPATIENT = " & frm.IdPatient.ToString & " and trim(INSTYPE) = 'Primary'  and ISACTIVE  LIMIT 1 ")
                 If drPriIns IsNot Nothing Then
                     TxEmployer.Text = drPriIns("employer").ToString.Trim
@@ -304,7 +317,21 @@ Public Class FrRFA
         TxOther4.Text = ""
         TxOther5.Text = ""
         CmProvider.Value = 0
+        DateOfInjury = #12/30/1899#
+        ClearInsurer()
         Ch1.Focus()
+    End Sub
+
+    Private Sub ClearInsurer()
+        ClaimNumber = ""
+        InsurContact = ""
+        InsurName = ""
+        InsurAddress = ""
+        InsurZipCode = ""
+        InsurPhone = ""
+        InsurCity = ""
+        InsurState = ""
+        InsurFax = ""
     End Sub
 
     Private Sub BtListFields_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtListFields.Click
