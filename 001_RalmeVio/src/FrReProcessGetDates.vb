@@ -10,13 +10,19 @@ Public Class FrReProcessGetDates
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
+    End Sub
+
+    Private Sub Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+
+        ' The caller sets the public fields after construction, so they are copied here.
         FormNew()
+
     End Sub
 
     Private Sub FormNew()
 
-        TxDateFrom.Value = DateFrom
-        TxDateTo.Value = DateTo
+        If DateFrom <> Date.MinValue Then TxDateFrom.Value = DateFrom
+        If DateTo <> Date.MinValue Then TxDateTo.Value = DateTo
         ChSecondary.Checked = bSecondary
 
         WaitDelete()
