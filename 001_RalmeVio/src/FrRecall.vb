@@ -511,6 +511,7 @@ Public Class FrRecall
 
     LinesCount = Main.GetLinesCount(TxDearText.Text)
     Params.ParText.TextLines = ""
+    Params.ParText.TextLinesWord = ""
 
     ' Each line is wrapped twice, into TextLines and TextLinesWord, for two fonts and widths. The
     ' two results can break at different places.
