@@ -51,7 +51,7 @@ Public Class FrReferrals
             TxTo.Focus()
             Exit Sub
         End If
-        If TxTo.Value > TxFrom.Value Then swap(TxTo.Value, TxFrom.Value)
+        If TxFrom.Value > TxTo.Value Then swap(TxTo.Value, TxFrom.Value)
 
         ' The id may be C_ID_ALLPROVIDERS; the report expands that into the id of every provider.
         Params.IdProvider = CmProvider.Value
