@@ -251,6 +251,7 @@ Public Class FrReindex
         lnCurStep = 0
 
         BtOk.Enabled = True
+        BtClose.Enabled = True
 
         SetCursorDefault()
         HideStatusBar()
@@ -285,6 +286,7 @@ Public Class FrReindex
         ' Runs once, before any table is checked.
         DM.ClearNulls()
 
+        Dim llRes As Boolean = True
         Dim lnRow As Integer
         Dim lnTotalRows As Integer
 
@@ -308,11 +310,13 @@ Public Class FrReindex
             Try
                 If Not DS.CheckDataOneTable(lnRow, Me) Then
                     DS.ReindexLog("CHECKDATA-END table=" & CStr(dvTableList(lnRow).Row("TABLENAME")).Trim & " success=False")
-                    Return False
+                    llRes = False
+                    Exit For
                 End If
             Catch ex As Exception
                 DS.ReindexLog("CHECKDATA-EXCEPTION table=" & CStr(dvTableList(lnRow).Row("TABLENAME")).Trim & " exception=" & ex.ToString)
-                Return False
+                llRes = False
+                Exit For
             End Try
             DS.ReindexLog("CHECKDATA-END table=" & CStr(dvTableList(lnRow).Row("TABLENAME")).Trim & " success=True")
 
@@ -331,7 +335,12 @@ Public Class FrReindex
         SetCursorDefault()
         HideStatusBar()
 
-        Return True
+        If Not llRes Then
+            BtOk.Enabled = True
+            BtClose.Enabled = True
+        End If
+
+        Return llRes
 
     End Function
 
@@ -389,7 +398,9 @@ Public Class FrReindex
         ShowStatusBar("Please wait, update Ids...")
         ' A Nothing pcVersion is written as an empty string. The value is escaped because it is
         ' joined into the SQL text.
-        DM.Execute("update SYSINFO set DATAVER='" & MySql.Data.MySqlClient.MySqlHelper.EscapeString(If(pcVersion, "")) & "'")
+        If llRes Then
+            DM.Execute("update SYSINFO set DATAVER='" & MySql.Data.MySqlClient.MySqlHelper.EscapeString(If(pcVersion, "")) & "'")
+        End If
 
         DS.CalcLatestPKEY()
 
