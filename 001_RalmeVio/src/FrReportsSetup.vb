@@ -8,6 +8,10 @@ Public Class FrReportsSetup : Inherits bsFormRf
   ''' SysInfo. The handler then sets it back to True.
   ''' </summary>
   Private PrinterGetDef As Boolean = True
+  ''' <summary>
+  ''' True once LoadCmPaper has filled CmPaper with the printer's paper sizes.
+  ''' </summary>
+  Private PaperLoaded As Boolean = False
 
 Public Sub New()
   ' This call is required by the designer.
@@ -84,15 +88,17 @@ Private Sub SetControls()
 End Sub
 Private Sub BtClose_Click(sender As Object, e As EventArgs) Handles BtClose.Click
    Dim FileIni1 As FileIni = New FileIni
+   Dim WPage As Integer = CmPaper.SelectedIndex
+   If Not PaperLoaded Then WPage = CInt(Main.SI.DefPrinterPage)
    ' Unchecked clears DEFPRINT and PAGPRINT in the INI file and in ApplicationDm. PAGPRINT holds
    ' the paper's list index as text, not a paper size name.
    If ChDefPrinter.Checked 
      FileIni1.LoadINI(Main.IniFilePath & Main.IniFile)
      FileIni1.SetValue("DEFPRINT", Me.CmPrinter.Text)
-     FileIni1.SetValue("PAGPRINT", Me.CmPaper.SelectedIndex.ToString)
+     FileIni1.SetValue("PAGPRINT", WPage.ToString)
      FileIni1.SaveINI(Main.IniFilePath & Main.IniFile)
      ApplicationDm.setPrinterName(CmPrinter.Text)
-     ApplicationDm.setPrinterPage(CmPaper.SelectedIndex.ToString)
+     ApplicationDm.setPrinterPage(WPage.ToString)
    Else
      FileIni1.LoadINI(Main.IniFilePath & Main.IniFile)
      FileIni1.SetValue("DEFPRINT", "")
@@ -105,7 +111,7 @@ Private Sub BtClose_Click(sender As Object, e As EventArgs) Handles BtClose.Clic
    ' it to the database.
    If CmPrinter.Text.Trim.Length>0 And CmPaper.SelectedIndex>-1
      Main.SI.DefPrinterName = CmPrinter.Text
-     Main.SI.DefPrinterPage = CmPaper.SelectedIndex
+     Main.SI.DefPrinterPage = WPage
    End If
 
    Main.SI.SaveData()
@@ -193,14 +199,14 @@ Private Sub BtPrintCalPage_Click(sender As Object, e As EventArgs) Handles BtPri
          ' SaveData.
          If CmPrinter.Text.Trim.Length>0 And CmPaper.SelectedIndex>-1
           Main.SI.DefPrinterName = CmPrinter.Text
-          Main.SI.DefPrinterPage = CmPaper.SelectedIndex
+          If PaperLoaded Then Main.SI.DefPrinterPage = CmPaper.SelectedIndex
         End If
         Dim CProgF As PrintCalibrationPage = New PrintCalibrationPage(1008)
         CProgF.Print
     Case "UB04"
          If CmPrinter.Text.Trim.Length>0 And CmPaper.SelectedIndex>-1
           Main.SI.DefPrinterName = CmPrinter.Text
-          Main.SI.DefPrinterPage = CmPaper.SelectedIndex
+          If PaperLoaded Then Main.SI.DefPrinterPage = CmPaper.SelectedIndex
         End If
         Dim CProgF As PrintCalibrationPage = New PrintCalibrationPage(1024)
         CProgF.Print
@@ -271,6 +277,7 @@ Private Sub LoadCmPaperDefault()
   CmPaper.Clear() 
   CmPaper.Add(0,"Default","")
   CmPaper.SelectedIndex = 0 
+  PaperLoaded = False
 End Sub
 Private Sub LoadCmPaper()
    If  Not IsLoaded Then Exit Sub 
@@ -293,6 +300,7 @@ Private Sub LoadCmPaper()
        If CmPaper.Count> 0 Then CmPaper.SelectedIndex = 0 
      End If
    End If
+   PaperLoaded = True
    Cursor = Cursors.Default
 End Sub
 Private Sub LoadCmReport()
