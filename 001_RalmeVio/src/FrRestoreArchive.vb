@@ -41,7 +41,7 @@ Public Class FrRestoreArchive
                         " LEFT JOIN DIAGNOS D on D.ID = C.IDDIAGNOS1 " &
                         " LEFT JOIN DIAGNOS D2 on D2.ID = C.IDDIAGNOS2 " &
                         " GROUP BY   " &
-                        "   IDCLAIMS " &
+                        "   C.ID " &
                         " ORDER BY   " &
                         "   C.DOS, C.TOTALCHARG")
         GridClaims.DataSource = dv
