@@ -317,6 +317,7 @@ Partial Public Class FrRevenueCycle
         If frm.ProcessedClaimIds.Count = 0 Then
             PendingRestoreSelectedClaimId = 0
             PendingRestoreFirstDisplayedRowIndex = -1
+            frm.Dispose()
             Return
         End If
 
@@ -334,6 +335,7 @@ Partial Public Class FrRevenueCycle
                 End If
             End If
         Next
+        frm.Dispose()
 
         RefreshAfterCompletedAction()
     End Sub
