@@ -270,7 +270,16 @@ Partial Public Class FrRevenueCycle
             ' Layout stays suspended until the end of the method, so the rows are built without a
             ' relayout after each control.
             pnlTimeline.SuspendLayout()
+            Dim oldControls(pnlTimeline.Controls.Count - 1) As Control
+            pnlTimeline.Controls.CopyTo(oldControls, 0)
             pnlTimeline.Controls.Clear()
+            ' Old rows are disposed once the current event has returned, because a reload can
+            ' start from a click on one of them.
+            If pnlTimeline.IsHandleCreated Then
+                pnlTimeline.BeginInvoke(New Action(Sub() DisposeFollowUpTimelineControls(oldControls)))
+            Else
+                DisposeFollowUpTimelineControls(oldControls)
+            End If
         End If
 
         Try
@@ -333,6 +342,18 @@ Partial Public Class FrRevenueCycle
     End Sub
 
     Private Sub AddFollowUpTimelineHeader(parent As Panel)
+    End Sub
+
+    Private Sub DisposeFollowUpTimelineControls(controls As Control())
+        For Each ctl In controls
+            Dim children(ctl.Controls.Count - 1) As Control
+            ctl.Controls.CopyTo(children, 0)
+            DisposeFollowUpTimelineControls(children)
+            ' Removed controls without their own font report the shared default font.
+            Dim ctlFont = ctl.Font
+            ctl.Dispose()
+            If ctlFont IsNot Control.DefaultFont Then ctlFont.Dispose()
+        Next
     End Sub
 
     Private Sub AddFollowUpTimelineRow(parent As Panel, rowIndex As Integer, eventDate As String, eventText As String, amountText As String, Optional displayType As String = "", Optional paynAdjId As Integer = 0, Optional idClaim As Integer = 0, Optional lbHistorySummary As Label = Nothing, Optional lbTimelineInsight As Label = Nothing, Optional canEditFollowUp As Boolean = False)
