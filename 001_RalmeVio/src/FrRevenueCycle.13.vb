@@ -459,7 +459,7 @@ Partial Public Class FrRevenueCycle
 
                 ' Joins as "Last, First" and strips stray commas when a part is missing. "Doe"
                 ' with no first name gives "Doe"; both blank gives "".
-                subscriberName = (row("SUBLAST").ToString.Trim & ", " & row("SUBFIRST").ToString.Trim).Trim.Trim(","c)
+                subscriberName = (row("SUBLAST").ToString.Trim & ", " & row("SUBFIRST").ToString.Trim).Trim.Trim(","c).Trim
                 ' "Same as patient" and "Self" are used only when the field is blank and ASSAME is
                 ' set.
                 If subscriberName.Length = 0 AndAlso CBool(row("ASSAME")) Then
@@ -473,7 +473,7 @@ Partial Public Class FrRevenueCycle
                 End If
                 SetFollowUpValue(info, "RELATIONSHIP", relationship)
 
-                Dim provName As String = (row("PROVLAST").ToString.Trim & ", " & row("PROVFIRST").ToString.Trim).Trim.Trim(","c)
+                Dim provName As String = (row("PROVLAST").ToString.Trim & ", " & row("PROVFIRST").ToString.Trim).Trim.Trim(","c).Trim
                 ' Falls back to the provider code when both name parts are blank.
                 If provName.Length = 0 Then provName = row("PROVCODE").ToString.Trim
                 SetFollowUpValue(info, "PROVIDER", provName)
@@ -501,7 +501,7 @@ Partial Public Class FrRevenueCycle
     Private Function GetAvailableText(ByVal value As String) As String
         ' A value made of exactly two slashes padded with spaces, in this layout, is treated as
         ' missing along with null and blank.
-        If value Is Nothing OrElse value.Trim.Length = 0 OrElse value.Trim = "  /  /" Then
+        If value Is Nothing OrElse value.Trim.Length = 0 OrElse value.Trim = "/  /" Then
             Return "Not available"
         End If
         Return value.Trim
