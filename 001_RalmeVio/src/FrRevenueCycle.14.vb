@@ -76,7 +76,7 @@ Partial Public Class FrRevenueCycle
             lb.Font = New Font("Segoe UI", 9, FontStyle.Regular)
             dlg.Controls.Add(lb)
 
-            Dim choice As Integer = 0
+            Dim choice As Integer = -1
 
             Dim addButton As New Button
             ' The doubled ampersand shows a literal "&" instead of marking a mnemonic key.
