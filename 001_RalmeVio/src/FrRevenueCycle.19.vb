@@ -229,7 +229,7 @@ Partial Public Class FrRevenueCycle
         If IsPatientGroupRow(rowView) Then
             e.CellStyle.BackColor = Color.White
             e.CellStyle.ForeColor = Color.FromArgb(118, 132, 155)
-            e.CellStyle.Font = New Drawing.Font(Me.Font.FontFamily, 8, FontStyle.Regular)
+            e.CellStyle.Font = GetRcmGridFont(FontStyle.Regular)
             e.CellStyle.Padding = New Padding(14, 8, 14, 8)
 
             If e.ColumnIndex >= 0 Then
@@ -242,7 +242,7 @@ Partial Public Class FrRevenueCycle
                     Exit Sub
                 ElseIf propertyName = "RCMPATIENT" OrElse propertyName = "RCMBALANCE" Then
                     e.CellStyle.ForeColor = Color.FromArgb(12, 24, 38)
-                    e.CellStyle.Font = New Drawing.Font(Me.Font.FontFamily, 8, FontStyle.Bold)
+                    e.CellStyle.Font = GetRcmGridFont(FontStyle.Bold)
                 ElseIf propertyName = "RCMFOLLOWACTION" Then
                     e.CellStyle.ForeColor = Color.FromArgb(0, 112, 192)
                     e.CellStyle.BackColor = Color.White
@@ -253,14 +253,14 @@ Partial Public Class FrRevenueCycle
                 End If
             End If
         Else
-            e.CellStyle.Font = New Drawing.Font(Me.Font.FontFamily, 8, FontStyle.Regular)
+            e.CellStyle.Font = GetRcmGridFont(FontStyle.Regular)
             e.CellStyle.ForeColor = Color.FromArgb(118, 132, 155)
 
             If e.ColumnIndex >= 0 Then
                 Dim propertyName As String = GridClaims.Columns(e.ColumnIndex).DataPropertyName.Trim.ToUpper
                 If propertyName = "RCMPATIENT" OrElse propertyName = "RCMBALANCE" Then
                     e.CellStyle.ForeColor = Color.FromArgb(12, 24, 38)
-                    e.CellStyle.Font = New Drawing.Font(Me.Font.FontFamily, 8, FontStyle.Bold)
+                    e.CellStyle.Font = GetRcmGridFont(FontStyle.Bold)
                 End If
             End If
 
@@ -284,6 +284,18 @@ Partial Public Class FrRevenueCycle
             End If
         End If
     End Sub
+
+    Private _rcmGridRegularFont As Drawing.Font
+    Private _rcmGridBoldFont As Drawing.Font
+
+    Private Function GetRcmGridFont(ByVal style As FontStyle) As Drawing.Font
+        If style = FontStyle.Bold Then
+            If _rcmGridBoldFont Is Nothing Then _rcmGridBoldFont = New Drawing.Font(Me.Font.FontFamily, 8, FontStyle.Bold)
+            Return _rcmGridBoldFont
+        End If
+        If _rcmGridRegularFont Is Nothing Then _rcmGridRegularFont = New Drawing.Font(Me.Font.FontFamily, 8, FontStyle.Regular)
+        Return _rcmGridRegularFont
+    End Function
 
     Private Sub GridClaims_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) _
         Handles GridClaims.DataError
