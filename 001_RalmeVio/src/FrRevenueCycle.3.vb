@@ -131,9 +131,9 @@ Partial Public Class FrRevenueCycle
 
     Private Sub BuildRcmDetailPanel()
         PnlDetail = New Panel()
-        PnlDetail.Anchor = AnchorStyles.Top Or AnchorStyles.Left
-        ' Anchored only top-left, so this position comes from ClientSize at build time and
-        ' does not follow the right edge on resize.
+        PnlDetail.Anchor = AnchorStyles.Top Or AnchorStyles.Right
+        ' Anchored top-right, so this position comes from ClientSize at build time and then
+        ' follows the right edge on resize.
         PnlDetail.Location = New Point(ClientSize.Width - RCM_DETAIL_WIDTH - 8, RCM_CONTENT_TOP)
         PnlDetail.Size = New Size(RCM_DETAIL_WIDTH, ClientSize.Height - 226)
         PnlDetail.BackColor = Color.White
