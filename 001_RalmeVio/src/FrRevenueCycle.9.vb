@@ -116,7 +116,7 @@ Partial Public Class FrRevenueCycle
             Next
         Else
             For i As Integer = 0 To bindingView.Count - 1
-                If bindingView.Table.Columns.Contains("ID") AndAlso Not IsDBNull(bindingView(i)("ID")) Then
+                If bindingView.Table.Columns.Contains("ID") AndAlso Not IsDBNull(bindingView(i)("ID")) AndAlso Not claimIds.Contains(CInt(bindingView(i)("ID")).ToString()) Then
                     claimIds.Add(CInt(bindingView(i)("ID")).ToString())
                     If bindingView.Table.Columns.Contains("BALANCE") AndAlso Not IsDBNull(bindingView(i)("BALANCE")) Then
                         totalBalance += CDec(bindingView(i)("BALANCE"))
@@ -523,14 +523,15 @@ Partial Public Class FrRevenueCycle
         End Try
 
         If rebuildTable.Rows.Count > 0 Then
-            Dim frBill As New FrRevenueCycleBill(rebuildTable.DefaultView, ChRecordTransaction.Checked)
-            frBill.ShowDialog()
-            ' The processed count comes from the billing dialog, so Selected can exceed Processed
-            ' plus Skipped when the dialog leaves claims unprocessed.
-            ShowReadyForSecondaryBillingSummary(selectedCount, frBill.ProcessedClaimIds.Count, skipReasons)
-            If frBill.ProcessedClaimIds.Count > 0 Then
-                RefreshAfterCompletedAction()
-            End If
+            Using frBill As New FrRevenueCycleBill(rebuildTable.DefaultView, ChRecordTransaction.Checked)
+                frBill.ShowDialog()
+                ' The processed count comes from the billing dialog, so Selected can exceed
+                ' Processed plus Skipped when the dialog leaves claims unprocessed.
+                ShowReadyForSecondaryBillingSummary(selectedCount, frBill.ProcessedClaimIds.Count, skipReasons)
+                If frBill.ProcessedClaimIds.Count > 0 Then
+                    RefreshAfterCompletedAction()
+                End If
+            End Using
         Else
             ShowReadyForSecondaryBillingSummary(selectedCount, 0, skipReasons)
             ' A refresh still runs when nothing was billed but some claims were skipped.
