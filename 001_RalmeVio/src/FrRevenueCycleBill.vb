@@ -548,25 +548,33 @@ Partial Public Class FrRevenueCycleBill
                         End Try
                         ' If opening the file failed, flag stays False and no claim is marked.
                         If Not edi5010EXP Is Nothing AndAlso edi5010EXP.Opened Then
-                            If IsReprocess = True Then
-                                ' Every caller here passes True for IsReprocess, so these files
-                                ' are written as Resubmitted.
-                                flag = edi5010EB.Export(dvClaims, edi5010EXP, EB5010.TransactionType.Resubmitted, IdCH, billToType)
-                            Else
-                                flag = edi5010EB.Export(dvClaims, edi5010EXP, EB5010.TransactionType.Original, IdCH, billToType)
-                            End If
-                            edi5010EXP.Close()
+                            Try
+                                If IsReprocess = True Then
+                                    ' Every caller here passes True for IsReprocess, so these files
+                                    ' are written as Resubmitted.
+                                    flag = edi5010EB.Export(dvClaims, edi5010EXP, EB5010.TransactionType.Resubmitted, IdCH, billToType)
+                                Else
+                                    flag = edi5010EB.Export(dvClaims, edi5010EXP, EB5010.TransactionType.Original, IdCH, billToType)
+                                End If
+                            Finally
+                                edi5010EXP.Close()
+                            End Try
                         End If
                     Case billType.UB04
                         ub04EB = New UB04
                         ub04EXP = New UB04.ExportDataWriter(filename)
                         ub04EXP.ShowDebug = False
-                        If IsReprocess = True Then
-                            flag = ub04EB.Export(dvClaims, ub04EXP, UB04.TransactionType.Resubmitted, IdCH, billToType)
-                        Else
-                            flag = ub04EB.Export(dvClaims, ub04EXP, UB04.TransactionType.Original, IdCH, billToType)
+                        If ub04EXP.Opened Then
+                            Try
+                                If IsReprocess = True Then
+                                    flag = ub04EB.Export(dvClaims, ub04EXP, UB04.TransactionType.Resubmitted, IdCH, billToType)
+                                Else
+                                    flag = ub04EB.Export(dvClaims, ub04EXP, UB04.TransactionType.Original, IdCH, billToType)
+                                End If
+                            Finally
+                                ub04EXP.Close()
+                            End Try
                         End If
-                        ub04EXP.Close()
                 End Select
                 ' Claims are marked only when Export reports success.
                 If flag = True Then
