@@ -83,6 +83,7 @@ Public Class FrRptAging
         ChIsDOS.Checked = Params.IsDOS
         TxFrom.Value = Params.DOSFROM
         TxTo.Value = Params.DOSTO
+        CmProvider.Value = Params.IdProvider
 
         ' When grouping by insurance, the saved IdInsur is not loaded, and the combo keeps its
         ' reload default.
