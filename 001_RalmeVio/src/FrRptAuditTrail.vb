@@ -83,8 +83,9 @@ Public Class FrRptAuditTrail
     End Sub
 
     Private Sub BtClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtClear.Click
-        Dim Fr As New FrClearAuditTrail
-        Fr.ShowDialog()
+        Using Fr As New FrClearAuditTrail
+            Fr.ShowDialog()
+        End Using
     End Sub
 
 End Class
