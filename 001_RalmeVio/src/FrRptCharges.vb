@@ -128,13 +128,6 @@ Public Class FrRptCharges
                 RbOtherProviderReferring.Enabled = True
                 RbOtherProviderSupervising.Enabled = True
             End If
-
-            ' This runs on every SetControls call, so any chosen referring, supervising or
-            ' ordering type is dropped. The user has to pick one again before OK, or SaveData
-            ' stops with an error.
-            RbOtherProviderOrdering.Checked = False
-            RbOtherProviderReferring.Checked = False
-            RbOtherProviderSupervising.Checked = False
         Else
             RbOtherProviderOrdering.Enabled = False
             RbOtherProviderReferring.Enabled = False
@@ -184,6 +177,8 @@ Public Class FrRptCharges
             MyReport.RunReport()
             Me.Cursor = Cursors.Default
             Me.Close()
+        Else
+            Me.Cursor = Cursors.Default
         End If
     End Sub
 
@@ -259,13 +254,15 @@ Public Class FrRptCharges
     End Sub
 
     ''' <summary>
-    ''' The type buttons are not cleared here, because SetControls clears them when Other Providers
-    ''' is checked.
+    ''' The type buttons are cleared here, so a type chosen afterwards stays when SetControls runs.
     ''' </summary>
     Private Sub RbOtherProvider_click(ByVal sender As Object, ByVal e As EventArgs) Handles RbOtherProvider.Click
         If IsLoaded Then
             RbProvider.Checked = False
             RbOtherProvider.Checked = True
+            RbOtherProviderOrdering.Checked = False
+            RbOtherProviderReferring.Checked = False
+            RbOtherProviderSupervising.Checked = False
             RbPatGroup.Checked = False
             RbFacility.Checked = False
             CmProvider.Value = Main.C_ID_ALLPROVIDERS
@@ -381,7 +378,7 @@ Public Class FrRptCharges
                     End If
                 End If
                 DRV = Nothing
-                DV.Dispose()
+                If Not (DV Is Nothing) Then DV.Dispose()
                 DV = Nothing
             Else
                 Params.IsAllProviders = False
@@ -442,7 +439,7 @@ Public Class FrRptCharges
                     End If
                 End If
                 DRV = Nothing
-                DV.Dispose()
+                If Not (DV Is Nothing) Then DV.Dispose()
                 DV = Nothing
             Else
                 Params.IsAllOtherProviders = False
@@ -482,7 +479,7 @@ Public Class FrRptCharges
                     End If
                 End If
                 DRV = Nothing
-                DV.Dispose()
+                If Not (DV Is Nothing) Then DV.Dispose()
                 DV = Nothing
             Else
                 Params.IsAllPatGroups = False
@@ -519,7 +516,7 @@ Public Class FrRptCharges
                     End If
                 End If
                 DRV = Nothing
-                DV.Dispose()
+                If Not (DV Is Nothing) Then DV.Dispose()
                 DV = Nothing
             Else
                 Params.IsAllFacilities = False
