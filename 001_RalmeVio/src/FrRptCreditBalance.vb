@@ -324,10 +324,10 @@ Public Class RptCreditBlance
   End Sub
   '--------------------------------------------------------------------------
   Private Sub Print_TableDetailsOneLine(ByVal rwCopay As DataRow, ByVal Index As Integer)
-    ' CStr on a DBNull PAN or name throws InvalidCastException, so every listed copay needs a
-    ' matching PATIENT1 row.
-    Dim sPan As String = CStr(rwCopay.Item("PAN"))
-    Dim sPat As String = CStr(rwCopay.Item("LASTNAME")).Trim & ", " & CStr(rwCopay.Item("FIRSTNAME")).Trim
+    ' A DBNull PAN or name becomes an empty string, so a copay with no matching PATIENT1 row
+    ' still prints.
+    Dim sPan As String = Convert.ToString(rwCopay.Item("PAN"))
+    Dim sPat As String = Convert.ToString(rwCopay.Item("LASTNAME")).Trim & ", " & Convert.ToString(rwCopay.Item("FIRSTNAME")).Trim
     ' The short date follows the current culture.
     Dim sDate As String = CDate(rwCopay.Item("DATE")).ToShortDateString
     Dim dAmt As Double = CDbl(rwCopay.Item("AMOUNT"))
