@@ -58,6 +58,7 @@ Public Class FrRptPayments
         CmFacility.ReloadData()
 
         LoadData()
+        SetControls()
 
         Main.WaitDelete()
 
@@ -87,14 +88,17 @@ Public Class FrRptPayments
         ' Only the checked button of each group keeps its tab stop, so Tab does not land on the
         ' unchecked one.
         If RbFileDate.Checked Then
+            RbFileDate.TabStop = True
             RbDOS.TabStop = False
         End If
 
         If RbDOS.Checked Then
+            RbDOS.TabStop = True
             RbFileDate.TabStop = False
         End If
 
         If RbProvider.Checked Then
+            RbProvider.TabStop = True
             CmProvider.Enabled = True
             RbPatGroup.TabStop = False
             CmPatGroup.Enabled = False
@@ -103,6 +107,7 @@ Public Class FrRptPayments
         End If
 
         If RbPatGroup.Checked Then
+            RbPatGroup.TabStop = True
             RbProvider.TabStop = False
             CmProvider.Enabled = False
             RbFacility.TabStop = False
@@ -111,9 +116,10 @@ Public Class FrRptPayments
         End If
 
         If RbFacility.Checked Then
+            RbFacility.TabStop = True
             RbProvider.TabStop = False
             CmProvider.Enabled = False
-            CmPatGroup.TabStop = False
+            RbPatGroup.TabStop = False
             CmPatGroup.Enabled = False
             CmFacility.Enabled = True
         End If
@@ -213,6 +219,7 @@ Public Class FrRptPayments
                 RbFacility.Checked = True
                 CmProvider.Value = C_ID_ALLPROVIDERS
                 CmPatGroup.Value = C_ID_ALLPROVIDERS
+                CmFacility.Value = Params.IdFacility
         End Select
         ChIncludeYTD.Checked = Params.IsIncludeYTD
         RbFileDate.Checked = Params.IsFileDate
@@ -249,7 +256,7 @@ Public Class FrRptPayments
                 End If
 
                 drPhs = Nothing
-                findView.Dispose()
+                If Not findView Is Nothing Then findView.Dispose()
                 findView = Nothing
             Else
                 Params.IsAllProviders = False
@@ -284,7 +291,7 @@ Public Class FrRptPayments
                 End If
 
                 drPgr = Nothing
-                findView.Dispose()
+                If Not findView Is Nothing Then findView.Dispose()
                 findView = Nothing
             Else
                 Params.IsAllPatGroups = False
@@ -316,7 +323,7 @@ Public Class FrRptPayments
                 End If
 
                 drFacility = Nothing
-                findView.Dispose()
+                If Not findView Is Nothing Then findView.Dispose()
                 findView = Nothing
             Else
                 Params.IsAllFacilities = False
