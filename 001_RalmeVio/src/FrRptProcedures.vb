@@ -82,13 +82,13 @@ Public Class FrRptProcedures
     Private Function LoadData() As Boolean
         dv = Main.DM.Procs.GetProcsDataView
 
-        ' Holds each row's check state. The grid's bool column binds to it, and the OK filter
-        ' reads it.
-        dv.Table.Columns.Add("_SELECT", GetType(System.Boolean))
-
         If dv Is Nothing Then
             Return False
         Else
+            ' Holds each row's check state. The grid's bool column binds to it, and the OK filter
+            ' reads it.
+            dv.Table.Columns.Add("_SELECT", GetType(System.Boolean))
+
             For Each Row As DataRow In dv.Table.Rows
                 ' Every procedure starts unchecked.
                 Row.Item("_SELECT") = False
