@@ -87,8 +87,8 @@ Public Class FrRptSalesTax
         '===========================================================================================
         If IsLoaded Then
             ' Takes the unchecked button out of the tab order so Tab reaches only the chosen one.
-            If RbFileDate.Checked Then RbDOS.TabStop = False
-            If RbDOS.Checked Then RbFileDate.TabStop = False
+            RbDOS.TabStop = Not RbFileDate.Checked
+            RbFileDate.TabStop = Not RbDOS.Checked
         End If
     End Sub
 
@@ -117,7 +117,7 @@ Public Class FrRptSalesTax
                 Next
             End If
             drProvider = Nothing
-            dvProviders.Dispose()
+            If Not dvProviders Is Nothing Then dvProviders.Dispose()
             dvProviders = Nothing
         Else
             Params.IsAllProviders = False
