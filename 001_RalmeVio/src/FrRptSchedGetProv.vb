@@ -101,9 +101,9 @@ Public Class FrRptSchedGetProv
                         Params.IdProviders.Add(CInt(DT(i)("ID")))
                     Next
                 End If
+                DT.Dispose()
+                DT = Nothing
             End If
-            DT.Dispose()
-            DT = Nothing
 
         Else
             Params.IdProviders.Add(CmProvider.Value)
@@ -136,7 +136,7 @@ Public Class FrRptSchedGetProv
 
     Private Sub ChLandScape_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChLandScape.CheckedChanged
         ' Landscape requires consolidation, and clearing consolidation clears landscape.
-        ChConsolidate.Checked = ChLandScape.Checked
+        If ChLandScape.Checked Then ChConsolidate.Checked = True
     End Sub
 
     Private Sub ChConsolidate_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChConsolidate.CheckedChanged
