@@ -63,16 +63,20 @@ Public Class FrRptTransact
     Private Sub SetControls()
         If IsLoaded Then
             If RbDetail.Checked Then
+                RbDetail.TabStop = True
                 RbSummary.TabStop = False
             End If
             If RbSummary.Checked Then
+                RbSummary.TabStop = True
                 RbDetail.TabStop = False
             End If
 
             If RbFileDate.Checked Then
+                RbFileDate.TabStop = True
                 RbDOS.TabStop = False
             End If
             If RbDOS.Checked Then
+                RbDOS.TabStop = True
                 RbFileDate.TabStop = False
             End If
         End If
