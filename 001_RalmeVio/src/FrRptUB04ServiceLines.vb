@@ -39,7 +39,9 @@ Public Class FrRptUB04ServiceLines
                     MsgBox("Microsoft Excel is missing or not configured at windows Path properly")
                 End Try
             End If
+            .Dispose()
         End With
+        wb.Dispose()
 
     End Sub
 
