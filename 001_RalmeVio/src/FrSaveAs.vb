@@ -32,7 +32,7 @@ Public Class FrSaveAs
     Private Sub BtSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtSave.Click
         ' Comparison ignores case and outer spaces, so " bill.RTF " matches "Bill.rtf" and the
         ' dialog stays open.
-        If TxFileName.Text.Trim.ToUpper = FileName.Trim.ToUpper Then
+        If TxFileName.Text.Trim.ToUpper = If(FileName, "").Trim.ToUpper Then
             TxFileName.Focus()
             Exit Sub
         End If
