@@ -152,6 +152,33 @@ Partial Public Class FrSchProviderEdit
         ' fields back onto the new slot; any field not copied back takes the slot's value.
         Dim lsCell As SchProvDay.Cell = Cell
 
+        If SI.IsWarnProvSched Then
+            If TxPAN.ID <> 0 Then
+                ' A user who declines the provider-of-record warning gets the patient lookup
+                ' cleared, and nothing is saved.
+                If DM.GetDataFieldInt("SELECT IDPHYSPROV FROM PATIENT2 WHERE ID = " & IdPatient) <> Cell.IdProv Then
+                    If MsgBox("This Patient does not have this provider as their provider of record. Are you sure you want to proceed?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
+                        TxPAN.FullName = ""
+                        TxPAN.ID = 0
+                        TxPatPhone.Text = ""
+                        TxPatWorkPhone.Text = ""
+                        TxPAN.Focus()
+                        Exit Sub
+                    End If
+                End If
+            End If
+        End If
+
+        If RbNewPatient.Checked Then
+            If TxFirstName.Text.Trim.Length = 0 And TxLastName.Text.Trim.Length = 0 Then
+                TxLastName.Focus()
+                Exit Sub
+            End If
+        ElseIf TxPAN._ID < 1 OrElse TxPAN.ID = 0 Then
+            TxPAN.Focus()
+            Exit Sub
+        End If
+
         Cell = SchProvDay(CmTimeFr.SelectedIndex)
         ' The end time comes from the end slot's TimeBlockTo. This relies on CmTimeTo's index
         ' never being below CmTimeFr's, which CmTimeFr_SelectedIndexChanged keeps true.
@@ -176,23 +203,6 @@ Partial Public Class FrSchProviderEdit
         Cell.MeetingLink = lsCell.MeetingLink
 
         LsSchedIdColor = Cell.IdColor
-
-        If SI.IsWarnProvSched Then
-            If TxPAN.ID <> 0 Then
-                ' A user who declines the provider-of-record warning gets the patient lookup
-                ' cleared, and nothing is saved.
-                If DM.GetDataFieldInt("SELECT IDPHYSPROV FROM PATIENT2 WHERE ID = " & IdPatient) <> Cell.IdProv Then
-                    If MsgBox("This Patient does not have this provider as their provider of record. Are you sure you want to proceed?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
-                        TxPAN.FullName = ""
-                        TxPAN.ID = 0
-                        TxPatPhone.Text = ""
-                        TxPatWorkPhone.Text = ""
-                        TxPAN.Focus()
-                        Exit Sub
-                    End If
-                End If
-            End If
-        End If
 
         If RbNewPatient.Checked Then
             Cell.IdPatient = 0
@@ -297,7 +307,7 @@ Partial Public Class FrSchProviderEdit
         End If
         If MsgBox("Delete Patient " & sPatient & " ?", CStl(292), "Delete Schedule") = C_MB_YES Then
             SH.DeleteProvTimeCell(Cell)
-            SaveAuditTrailData(Mode + 1)
+            SaveAuditTrailData(C_DELETE)
             RF.RefreshData(RF.C_Schedules, -1)
             Close()
         End If
@@ -459,8 +469,8 @@ Partial Public Class FrSchProviderEdit
         WaitShow()
         Dim frClaimUB04 As New FrClaimUB04Edit(0, IdPatient, True)
         RF.RunModal(frClaimUB04)
-        ' Visited is always cleared after a UB-04 claim, whatever the claim form did.
-        ChVisited.Checked = False
+        ' Visited is always set after a UB-04 claim, whatever the claim form did.
+        ChVisited.Checked = True
         frClaimUB04 = Nothing
         WaitDelete()
         StartDeferredPatientFinancialSummary()
@@ -532,10 +542,11 @@ Partial Public Class FrSchProviderEdit
         ' The transactions are read from the source claim before the dialog. Each is saved with ID
         ' 0, the new claim id, and the visit date as its service range.
         Dim vwTrans As DataView = DM.GetData("select * from TRANSACT where IDCLAIMS=" & vbClaimId.ToString)
-        drvClaim("HOSPFROM") = CDate(drvClaim("HOSPFROM"))
-        drvClaim("HOSPTO") = CDate(drvClaim("HOSPTO"))
+        If Not IsDBNull(drvClaim("HOSPFROM")) Then drvClaim("HOSPFROM") = CDate(drvClaim("HOSPFROM"))
+        If Not IsDBNull(drvClaim("HOSPTO")) Then drvClaim("HOSPTO") = CDate(drvClaim("HOSPTO"))
         drvClaim("FILEDATE") = Today
 
+        WaitDelete()
         Dim frProc As New FrSchRepProcedure(vbClaimId)
         If frProc.ShowDialog() = DialogResult.OK Then
             WaitShow()
@@ -613,9 +624,9 @@ Partial Public Class FrSchProviderEdit
         WaitShow()
         Dim rptSuperBill As FrSuperBill
         If RbNewPatient.Checked Then
-            ' A new patient has no record yet, so the typed names and work phone are passed in
+            ' A new patient has no record yet, so the typed names and phone are passed in
             ' directly.
-            rptSuperBill = New FrSuperBill(IdPatient, TxLastName.Text.Trim, TxFirstName.Text.Trim, TxPatWorkPhone.Text.Trim, True)
+            rptSuperBill = New FrSuperBill(IdPatient, TxLastName.Text.Trim, TxFirstName.Text.Trim, TxNewPatPhone.Text.Trim, True)
         Else
             rptSuperBill = New FrSuperBill(IdPatient, True)
         End If
@@ -655,14 +666,14 @@ Partial Public Class FrSchProviderEdit
         IdPatient = TxPAN._ID
         Dim patientRow As DataRow = DM.Patient.GetRowById1(IdPatient)
         Dim patientRow2 As DataRow = DM.Patient.GetRowById2(IdPatient)
-        TxPatPhone.Value = CStr(patientRow2("HOMEPHONE"))
-        TxPatWorkPhone.Value = CStr(patientRow2("WORKPHONE"))
-        TxPatCoPay.Text = CStr(patientRow("_COPAYPRI"))
+        TxPatPhone.Value = If(IsDBNull(patientRow2("HOMEPHONE")), "", CStr(patientRow2("HOMEPHONE")))
+        TxPatWorkPhone.Value = If(IsDBNull(patientRow2("WORKPHONE")), "", CStr(patientRow2("WORKPHONE")))
+        TxPatCoPay.Text = If(IsDBNull(patientRow("_COPAYPRI")), "", CStr(patientRow("_COPAYPRI")))
         ' Here the balance loads at once rather than deferred. For example, 1234.5 shows as "$
         ' 1,234.50".
         TxBalance.Text = "$ " & DM.GetPatientPortionByPatient(IdPatient).ToString("###,##0.00")
         TxDeductible.Text = DM.GetDeductibleString(IdPatient)
-        TxDOB.Value = CDate(patientRow2("DOB"))
+        TxDOB.Value = If(IsDBNull(patientRow2("DOB")), #12/30/1899#, CDate(patientRow2("DOB")))
 
         SetControls()
         BtSave.Focus()
