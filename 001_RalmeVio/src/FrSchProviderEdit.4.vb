@@ -179,7 +179,7 @@ Partial Public Class FrSchProviderEdit
                 If drPAT Is Nothing Then
                     TxPatCoPay.Text = ""
                 Else
-                    TxPatCoPay.Text = drPAT.Item("_COPAYPRI")
+                    TxPatCoPay.Text = If(IsDBNull(drPAT.Item("_COPAYPRI")), "", drPAT.Item("_COPAYPRI"))
                 End If
 
                 If drAIL Is Nothing Then
@@ -191,11 +191,11 @@ Partial Public Class FrSchProviderEdit
                     ' the same value to hide the DOB, so both places must change together.
                     TxDOB.Value = #12/30/1899#
                 Else
-                    TxPatPhone.Value = drAIL.Item("HOMEPHONE")
-                    TxPatWorkPhone.Value = drAIL.Item("WORKPHONE")
+                    TxPatPhone.Value = If(IsDBNull(drAIL.Item("HOMEPHONE")), "", drAIL.Item("HOMEPHONE"))
+                    TxPatWorkPhone.Value = If(IsDBNull(drAIL.Item("WORKPHONE")), "", drAIL.Item("WORKPHONE"))
                     ' Defer financial summary - calendar load doesn't need it
                     DeferPatientFinancialSummary()
-                    TxDOB.Value = drAIL.Item("DOB")
+                    TxDOB.Value = If(IsDBNull(drAIL.Item("DOB")), #12/30/1899#, drAIL.Item("DOB"))
                 End If
 
                 ' Clears the new-patient phone so a value from another mode cannot carry over.
@@ -716,7 +716,7 @@ Partial Public Class FrSchProviderEdit
             lcString = "Add"
         ElseIf FMode = C_EDIT Then
             lcString = "Edit"
-        ElseIf FMode = C_DELETE + 1 Then
+        ElseIf FMode = C_DELETE Then
             lcString = "Delete"
         End If
 
