@@ -145,9 +145,8 @@ Public Class FrSchRecurrence
         End If
 
         If ChEndAfter.Checked = True Then
-            ' Choosing End after restores the stored Occur. End by blanks the count, and No end
+            ' ChEndAfter_Click restores the stored Occur. End by blanks the count, and No end
             ' keeps whatever ChNoEnd_Click wrote.
-            TxOccurances.Text = arRec.ItemLast.Occur.ToString
             TxOccurances.Enabled = True
             CmRangeTo.Enabled = False
         End If
@@ -217,13 +216,20 @@ Public Class FrSchRecurrence
             End If
         End If
 
+        Dim nRecur As Integer
+        If Not Integer.TryParse(TxRecur.Text.Trim, nRecur) Then
+            MsgBox("Check recurrence!", MsgBoxStyle.Exclamation, Main.C_MED)
+            TxRecur.Focus()
+            Exit Sub
+        End If
+
         Main.WaitShow()
 
         arRec.ItemLast.IsDaily = ChDaily.Checked
         arRec.ItemLast.IsWeekly = ChWeekly.Checked
         arRec.ItemLast.IsMonthly = ChMonthly.Checked
         arRec.ItemLast.IsYearly = ChYearly.Checked
-        arRec.ItemLast.Recur = Integer.Parse(TxRecur.Text.Trim)
+        arRec.ItemLast.Recur = nRecur
         ' Daily stores all seven days whatever the day boxes show.
         If ChDaily.Checked = True Then
             arRec.ItemLast.IsSun = True
@@ -387,6 +393,7 @@ Public Class FrSchRecurrence
             ChNoEnd.Checked = False
             ChEndAfter.Checked = True
             ChEndBy.Checked = False
+            TxOccurances.Text = arRec.ItemLast.Occur.ToString
             SetControls()
         End If
 
