@@ -199,7 +199,7 @@ Public Class FrSchedules
         Else
             BtAllSuperBill.Enabled = False
         End If
-        BtAllSuperBill.Enabled = LC_SuperBill      'superbill gated by feature flag
+        BtAllSuperBill.Enabled = BtAllSuperBill.Enabled AndAlso LC_SuperBill      'superbill gated by feature flag
         ApplyScheduleShellStyles()
     End Sub
     Private Sub BtLeft_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -1020,7 +1020,7 @@ Public Class FrSchedules
             Cursor = Cursors.WaitCursor
             BtDay.Checked = False : BtProviders.Checked = False
             If SchedulesView = SchTypes.Day Then
-                nProvIndex = TbProv.GridSelectedColumn
+                nProvIndex = TbProv.SelectedIndex
             End If
             ' In Providers view the selected column is a provider index. Week view gives each
             ' provider its own tab, so that index becomes the tab index.
@@ -1082,7 +1082,7 @@ Public Class FrSchedules
                 If nSelTab <= TbProv.TabPages.Count - 1 Then
                     TbProv.SelectedIndex = nSelTab
                 End If
-                If nGridTop <= DirectCast(TbProv.TabPages(TbProv.SelectedIndex), SchTabPage).Grid1.GridCol.Count Then
+                If nGridTop < DirectCast(TbProv.TabPages(TbProv.SelectedIndex), SchTabPage).Grid1.GridCol.Count Then
                     TbProv.GridSelectedIndex = nGridTop
                 End If
                 ' The top row comes back only if a full page of rows still fits below it. Example:
