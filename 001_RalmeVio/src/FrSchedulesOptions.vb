@@ -921,46 +921,46 @@ Partial Public Class FrSchedulesOptions
         Main.SH.Color1.Color = BtColor1.Color
         Main.SH.Color1.ColorName = BtColor1.Color.Name
         ' The brush is rebuilt so it always matches the color just assigned.
-        Main.SH.Color1.Brush = New Drawing.SolidBrush(Main.SH.Color1.Color)
+        Main.SH.Color1.Brush = GetColorBrush(Main.SH.Color1.Brush, Main.SH.Color1.Color)
         Main.SH.Color2.Color = BtColor2.Color
         Main.SH.Color2.ColorName = BtColor2.Color.Name
-        Main.SH.Color2.Brush = New Drawing.SolidBrush(Main.SH.Color2.Color)
+        Main.SH.Color2.Brush = GetColorBrush(Main.SH.Color2.Brush, Main.SH.Color2.Color)
         Main.SH.Color3.Color = BtColor3.Color
         Main.SH.Color3.ColorName = BtColor3.Color.Name
-        Main.SH.Color3.Brush = New Drawing.SolidBrush(Main.SH.Color3.Color)
+        Main.SH.Color3.Brush = GetColorBrush(Main.SH.Color3.Brush, Main.SH.Color3.Color)
         Main.SH.Color4.Color = BtColor4.Color
         Main.SH.Color4.ColorName = BtColor4.Color.Name
-        Main.SH.Color4.Brush = New Drawing.SolidBrush(Main.SH.Color4.Color)
+        Main.SH.Color4.Brush = GetColorBrush(Main.SH.Color4.Brush, Main.SH.Color4.Color)
         Main.SH.Color5.Color = BtColor5.Color
         Main.SH.Color5.ColorName = BtColor5.Color.Name
-        Main.SH.Color5.Brush = New Drawing.SolidBrush(Main.SH.Color5.Color)
+        Main.SH.Color5.Brush = GetColorBrush(Main.SH.Color5.Brush, Main.SH.Color5.Color)
         Main.SH.Color6.Color = BtColor6.Color
         Main.SH.Color6.ColorName = BtColor6.Color.Name
-        Main.SH.Color6.Brush = New Drawing.SolidBrush(Main.SH.Color6.Color)
+        Main.SH.Color6.Brush = GetColorBrush(Main.SH.Color6.Brush, Main.SH.Color6.Color)
         Main.SH.Color7.Color = BtColor7.Color
         Main.SH.Color7.ColorName = BtColor7.Color.Name
-        Main.SH.Color7.Brush = New Drawing.SolidBrush(Main.SH.Color7.Color)
+        Main.SH.Color7.Brush = GetColorBrush(Main.SH.Color7.Brush, Main.SH.Color7.Color)
         Main.SH.Color8.Color = BtColor8.Color
         Main.SH.Color8.ColorName = BtColor8.Color.Name
-        Main.SH.Color8.Brush = New Drawing.SolidBrush(Main.SH.Color8.Color)
+        Main.SH.Color8.Brush = GetColorBrush(Main.SH.Color8.Brush, Main.SH.Color8.Color)
         Main.SH.Color9.Color = BtColor9.Color
         Main.SH.Color9.ColorName = BtColor9.Color.Name
-        Main.SH.Color9.Brush = New Drawing.SolidBrush(Main.SH.Color9.Color)
+        Main.SH.Color9.Brush = GetColorBrush(Main.SH.Color9.Brush, Main.SH.Color9.Color)
         Main.SH.Color10.Color = BtColor10.Color
         Main.SH.Color10.ColorName = BtColor10.Color.Name
-        Main.SH.Color10.Brush = New Drawing.SolidBrush(Main.SH.Color10.Color)
+        Main.SH.Color10.Brush = GetColorBrush(Main.SH.Color10.Brush, Main.SH.Color10.Color)
         Main.SH.Color11.Color = BtColor11.Color
         Main.SH.Color11.ColorName = BtColor11.Color.Name
-        Main.SH.Color11.Brush = New Drawing.SolidBrush(Main.SH.Color11.Color)
+        Main.SH.Color11.Brush = GetColorBrush(Main.SH.Color11.Brush, Main.SH.Color11.Color)
         Main.SH.Color12.Color = BtColor12.Color
         Main.SH.Color12.ColorName = BtColor12.Color.Name
-        Main.SH.Color12.Brush = New Drawing.SolidBrush(Main.SH.Color12.Color)
+        Main.SH.Color12.Brush = GetColorBrush(Main.SH.Color12.Brush, Main.SH.Color12.Color)
         Main.SH.Color13.Color = BtColor13.Color
         Main.SH.Color13.ColorName = BtColor13.Color.Name
-        Main.SH.Color13.Brush = New Drawing.SolidBrush(Main.SH.Color13.Color)
+        Main.SH.Color13.Brush = GetColorBrush(Main.SH.Color13.Brush, Main.SH.Color13.Color)
         Main.SH.Color14.Color = BtColor14.Color
         Main.SH.Color14.ColorName = BtColor14.Color.Name
-        Main.SH.Color14.Brush = New Drawing.SolidBrush(Main.SH.Color14.Color)
+        Main.SH.Color14.Brush = GetColorBrush(Main.SH.Color14.Brush, Main.SH.Color14.Color)
 
         ' Main.cs_ColorLabel and Main.CS_COLORLABEL are the same member, since Visual Basic names
         ' ignore case.
@@ -1037,6 +1037,21 @@ Partial Public Class FrSchedulesOptions
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' Keeps the current brush when it already has the color; otherwise releases it and makes a
+    ''' new one.
+    ''' </summary>
+    Private Function GetColorBrush(ByVal oldBrush As Drawing.Brush, ByVal newColor As Drawing.Color) As Drawing.SolidBrush
+        Dim objSolid As Drawing.SolidBrush = TryCast(oldBrush, Drawing.SolidBrush)
+        If objSolid IsNot Nothing AndAlso objSolid.Color = newColor Then
+            Return objSolid
+        End If
+        If oldBrush IsNot Nothing Then
+            oldBrush.Dispose()
+        End If
+        Return New Drawing.SolidBrush(newColor)
+    End Function
 
     ''' <summary>
     ''' Runs on every open. The table is created only if missing; IF NOT EXISTS repeats that guard
