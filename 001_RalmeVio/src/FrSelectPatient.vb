@@ -148,10 +148,9 @@ Public Class FrSelectPatient
   End Sub
 
   Private Sub Grid1_DoubleClick(sender As Object, e As EventArgs) Handles Grid1.DoubleClick
-    ' The result is ignored here. When claim buttons are shown, a double-click only records the
-    ' patient, and a claim button must close the dialog.
-    DoSelectPatient()
-    If Not _ShowClaimButtons Then
+    ' The dialog closes only when a patient is selected. When claim buttons are shown, a
+    ' double-click only records the patient, and a claim button must close the dialog.
+    If DoSelectPatient() AndAlso Not _ShowClaimButtons Then
       _SelectedClaimType = Main.SelectedClaimType.CANCEL
       _IsWorkersComp = False
       DialogResult = DialogResult.OK
@@ -188,10 +187,10 @@ Public Class FrSelectPatient
 
   Private Sub Grid_KeyUp(sender As Object, e As KeyEventArgs) Handles Grid1.KeyUp
     If e.KeyCode = Keys.Enter Then
-      DoSelectPatient()
+      Dim selected As Boolean = DoSelectPatient()
       If _ShowClaimButtons Then
         e.SuppressKeyPress = True
-      Else
+      ElseIf selected Then
         _SelectedClaimType = Main.SelectedClaimType.CANCEL
         _IsWorkersComp = False
         DialogResult = DialogResult.OK
