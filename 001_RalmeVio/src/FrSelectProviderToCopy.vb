@@ -28,21 +28,21 @@ Public Class FrSelectProviderToCopy
 
     Private Sub BtOK_Click(sender As Object, e As EventArgs) Handles BtOK.Click
         ' A Value below 1 means no provider was chosen. Each failed check shows a message and then
-        ' sets Cancel, which closes the modal dialog.
+        ' sets None, which keeps the modal dialog open.
         If CmFromProvider.Value < 1 Then
             MessageBox.Show("Please select provider to copy from.", Main.C_MED, MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+            Me.DialogResult = Windows.Forms.DialogResult.None
             Return
         End If
         If CmToProvider.Value < 1 Then
             MessageBox.Show("Please select provider to copy into.", Main.C_MED, MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+            Me.DialogResult = Windows.Forms.DialogResult.None
             Return
         End If
         ' Copying a provider into itself is rejected.
         If CmToProvider.Value = CmFromProvider.Value Then
             MessageBox.Show("Please select another provider to copy into.", Main.C_MED, MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+            Me.DialogResult = Windows.Forms.DialogResult.None
             Return
         End If
 
