@@ -331,9 +331,10 @@ Public Class FrSelectTemplate
 
         Dim bIsFound As Boolean = False
         ' A template name that is not found is reported once, and no row is preselected.
-        Dim sFileName As String = Note.FileName.Trim().ToUpper()
+        Dim sFileName As String = ""
+        If Note IsNot Nothing Then sFileName = Note.FileName.Trim().ToUpper()
 
-        If Note.FileName.Trim() <> "" Then
+        If sFileName <> "" Then
             For nInd = 0 To Grid1.RowCount - 1 Step 1
                 If sFileName = CType(Grid1.Rows(nInd).DataBoundItem, arFiles.drFile).Name.Trim().ToUpper() Then
                     Grid1.SelectRow(nInd)
