@@ -76,6 +76,8 @@ Public Class FrGetNewFileName
             End If
             DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
+        Else
+            Me.Cursor = Cursors.Default
         End If
     End Sub
     Private Sub BtCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtCancel.Click
