@@ -247,6 +247,7 @@ Public Class FrSuperBill : Inherits bsFormRf
         Dim rpt As RptSuperBill
         Cursor = Cursors.WaitCursor
         If Not SaveData() Then
+            Cursor = Cursors.Default
             Return
         End If
         ' The report runs with the same Params that SaveData has just stored.
@@ -602,7 +603,8 @@ Public Class FrSuperBill : Inherits bsFormRf
         ' below unchecks RbGroups again.
         RbGroups.Checked = Params.IsGroups
         If Params.IsLastVisit Then
-            RbLastVisit.Checked = True
+            RbLastVisit.Checked = Not Params.IsNewPatient
+            RbICD10.Checked = Params.IsNewPatient
         ElseIf Params.IsSelected Then
             RbICD10.Checked = True
         ElseIf Params.IsGroups Then
@@ -792,8 +794,7 @@ Public Class FrSuperBill : Inherits bsFormRf
             Params.IsSelected = True
         End If
 
-        ' Last Visit mode clears the new-patient flag before the patient list is built, so the
-        ' patient branch below is decided by IsOnePatientOnly.
+        ' Last Visit mode clears the new-patient flag before the patient list is built.
         If Me.RbLastVisit.Checked Then
             Params.IsNewPatient = False
         End If
@@ -810,7 +811,7 @@ Public Class FrSuperBill : Inherits bsFormRf
 
         ' The patient list is rebuilt on every OK.
         Params.Patients = New arPatients()
-        If Params.IsNewPatient Then
+        If ChIsNewPatient.Checked Then
             Params.IsOnePatientOnly = True
             Params.IsNewPatient = True
             Params.Patients.AddPatient(Me.IdPatient)
@@ -821,7 +822,7 @@ Public Class FrSuperBill : Inherits bsFormRf
             Params.Patients.ItemLast.FullName = Me.PatLastName.Trim + ", " + Me.PatFirstName.Trim
             Params.Patients.ItemLast.HomePhone = Me.PatPhone
 
-        ElseIf Params.IsOnePatientOnly Then
+        ElseIf Me.IsModeOnePatientOnly Then
             ' IsAllSuperBill and PatIdList are set only by the ArrayList constructor.
             If Me.IsAllSuperBill Then
                 Dim i As Integer
@@ -833,9 +834,6 @@ Public Class FrSuperBill : Inherits bsFormRf
             End If
         End If
 
-        ' The patient list above was built from the earlier value of Params.IsNewPatient, which
-        ' was loaded or forced by the constructor mode. Only from here on does the checkbox state
-        ' take over.
         Params.IsNewPatient = ChIsNewPatient.Checked
         If Params.IsNewPatient Then
             ' If is New Patients only OK, OnePatientOnly must be True.
