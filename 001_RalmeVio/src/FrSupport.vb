@@ -17,7 +17,7 @@ Public Class FrSupport
             Main.WaitShow()
             Main.DM.CloseConnection()
             ' Text starting with SELECT is fetched and shown. Anything else is executed.
-            If TxSQL.Text.ToUpper.StartsWith("SELECT") Then
+            If TxSQL.Text.Trim.ToUpper.StartsWith("SELECT") Then
                 Main.ms(Main.DM.GetData(TxSQL.Text))
             Else
                 Main.DM.Execute(TxSQL.Text.Trim)
