@@ -495,6 +495,7 @@ Public Class FrTodoEdit
         SetSmallCalendarText()
     End Sub 'BtNextDay_Click
     Private Sub SmallCalendar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles oSmallCalendar.Click
+        oCalendar.SetDate(CalDate)
         CalendarExpanded = True
         SetControls()
         RePos()
@@ -526,15 +527,10 @@ Public Class FrTodoEdit
     End Sub 'oCalendar_KeyPress
 
     Private Sub oCalendar_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles oCalendar.MouseUp
-        Dim p As New Point()
-
-        p = PointToClient(MousePosition)
-        Dim mx As Integer = p.X
-        Dim my As Integer = p.Y
-
-        ' These coordinates are in the form's client area, not the calendar's. Only a mouse-up
-        ' inside this rectangle commits the selection and collapses the calendar.
-        If (my > 56) And (my < 148) And (mx > 10) And (mx < 186) Then
+        ' Only a mouse-up on a day of the calendar commits the selection and collapses the
+        ' calendar.
+        Dim hit As MonthCalendar.HitArea = oCalendar.HitTest(e.Location).HitArea
+        If hit = MonthCalendar.HitArea.Date OrElse hit = MonthCalendar.HitArea.PrevMonthDate OrElse hit = MonthCalendar.HitArea.NextMonthDate Then
             CalendarExpanded = False
             CalDate = oCalendar.SelectionStart
             SetControls()
@@ -551,6 +547,7 @@ Public Class FrTodoEdit
         Else
             TxDateDone.Value = #12/30/1899#
         End If
+        SetControls()
     End Sub
 
     Private Sub ChDaily_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChDaily.Click
@@ -645,7 +642,7 @@ Public Class FrTodoEdit
     End Sub
 
     Private Sub LbName_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LbName.DoubleClick
-        Dim ofr As FrPatientEdit = New FrPatientEdit(C_EDIT, rwTodoList.IdPatient)
+        Dim ofr As FrPatientEdit = New FrPatientEdit(C_EDIT, IdPatient)
         RF.RunModal(ofr)
     End Sub
 
@@ -889,11 +886,10 @@ Public Class FrTodoEdit
                 ChEndAfterD.Checked = False
             End If
 
-            ' While End after is ticked, the count is refilled from rwTodoList.Occur on every
-            ' call; an unticked box is reset to "1". SaveData parses whichever box matches the
-            ' pattern, so each box must hold digits.
+            ' While End after is ticked, the count keeps what the box holds; an unticked box is
+            ' reset to "1". SaveData parses whichever box matches the pattern, so each box must
+            ' hold digits.
             If ChEndAfterM.Checked Then
-                TxOccurancesM.Text = rwTodoList.Occur.ToString
                 TxOccurancesM.Enabled = True
                 TxOccurances = TxOccurancesM.Text
             Else
@@ -902,7 +898,6 @@ Public Class FrTodoEdit
             End If
 
             If ChEndAfterD.Checked Then
-                TxOccurancesD.Text = rwTodoList.Occur.ToString
                 TxOccurancesD.Enabled = True
                 TxOccurances = TxOccurancesD.Text
             Else
@@ -911,7 +906,6 @@ Public Class FrTodoEdit
             End If
 
             If ChEndAfterW.Checked Then
-                TxOccurancesW.Text = rwTodoList.Occur.ToString
                 TxOccurancesW.Enabled = True
                 TxOccurances = TxOccurancesW.Text
             Else
@@ -1022,6 +1016,7 @@ Public Class FrTodoEdit
         TxPAN.ID = rwTodoList.IdPatient
         ChHighPriority.Checked = rwTodoList.TaskHigh
         CalDate = rwTodoList.TaskDate
+        SetSmallCalendarText()
         ' The limit of 240 matches TxTask.MaxLength.
         FillTxText(TxTask, rwTodoList.TaskText, 240)
 
@@ -1062,7 +1057,7 @@ Public Class FrTodoEdit
             TxOccurancesM.Text = TxOccurances
         End If
 
-        CmMonth.ValueMember = rwTodoList.Monthly.ToString()
+        If rwTodoList.Monthly >= 1 AndAlso rwTodoList.Monthly <= 31 Then CmMonth.SelectedIndex = rwTodoList.Monthly - 1
 
         ChDone.Checked = rwTodoList.TaskDone
         TxDateDone.Value = rwTodoList.TaskDateDone
@@ -1181,7 +1176,7 @@ Public Class FrTodoEdit
         rwTodoList.IsWeekly = ChWeekly.Checked
         rwTodoList.IsMonthly = ChMonthly.Checked
         ' Recur is read from its box for every pattern, not just weekly.
-        rwTodoList.Recur = CInt(TxRecur.Text.Trim)
+        rwTodoList.Recur = GetIntegerFromString(TxRecur.Text.Trim)
         rwTodoList.Time = CmTime.Text
         rwTodoList.IsRecPattern = ChRecurPattern.Checked
 
