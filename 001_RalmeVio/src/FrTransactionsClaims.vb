@@ -140,8 +140,8 @@ Partial Public Class FrTransactionsClaims
                 If TypeOf rwClaims("_RENDPROV") Is DBNull Then rwClaims("_RENDPROV") = ""
                 If TypeOf rwClaims("_STATUS") Is DBNull Then rwClaims("_STATUS") = ""
 
-                If TypeOf rwClaims("SERVFROM") Is DBNull Then rwClaims("SERVFROM") = ""
-                If TypeOf rwClaims("SERVFROM2") Is DBNull Then rwClaims("SERVFROM2") = ""
+                If TypeOf rwClaims("SERVFROM") Is DBNull Then rwClaims("SERVFROM") = New Date(1899, 12, 30)
+                If TypeOf rwClaims("SERVFROM2") Is DBNull Then rwClaims("SERVFROM2") = New Date(1899, 12, 30)
 
             Next
             rwClaims = Nothing
