@@ -75,6 +75,9 @@ Public Class FrTypes
                 BtAdd.Enabled = True
                 BtDelete.Enabled = True
             Case "SERVTP"
+                BtEdit.Enabled = False
+                BtAdd.Enabled = False
+                BtDelete.Enabled = False
             Case "STATES"
                 BtEdit.Enabled = True
                 BtAdd.Enabled = True
