@@ -184,11 +184,12 @@ Public Class FrTypesEdit : Inherits bsFormRf
           TxName.Focus()
           Exit Sub
         End If
-        Dim rwInsIdTPS As DataRow = DM.InsIdTPS.GetNewRow()
+        Dim rwInsIdTPS As DataRow = DM.InsIdTPS.GetRowById(IdCurRow)
+        If rwInsIdTPS Is Nothing Then rwInsIdTPS = DM.InsIdTPS.GetNewRow()
         ' This list stores trimmed text; the other lists store the text as typed.
         rwInsIdTPS("CODE") = TxCode.Text.Trim
         rwInsIdTPS("NAME") = TxName.Text.Trim
-        DM.InsIdTPS.SaveRow(rwInsIdTPS)
+        DM.InsIdTPS.SaveRowById(rwInsIdTPS, IdCurRow)
         RF.RefreshData(RF.C_InsIdTypes)
       Case "PAYTYPE"
         If TxName.Text.Trim = "" Then
