@@ -111,7 +111,7 @@ Public Class FrUBCodeEdit
         ' Runs only for new codes. Code and S-cut are trimmed and joined, then compared without
         ' regard to case against the same join of each stored row, e.g. "abc" + "1" checks against
         ' "ABC1".
-        If FormMode = C_NEW AndAlso DM.GetDataCount("SELECT COUNT(ID) FROM UBCODES WHERE UPPER(CONCAT(TRIM(CODE),TRIM(SCUT))) = '" & (TxCode.Text.Trim.ToUpper & TxScut.Text.Trim).Replace("\", "\\").Replace("'", "''") & "'") > 0 Then
+        If FormMode = C_NEW AndAlso DM.GetDataCount("SELECT COUNT(ID) FROM UBCODES WHERE UPPER(CONCAT(TRIM(CODE),TRIM(SCUT))) = '" & (TxCode.Text.Trim.ToUpper & TxScut.Text.Trim.ToUpper).Replace("\", "\\").Replace("'", "''") & "'") > 0 Then
             TxCode.Focus()
             MsgBox("Code : " & TxCode.Text.Trim & " is already in use, please enter unique code.")
             Return False
