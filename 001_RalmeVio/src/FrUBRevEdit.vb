@@ -6,7 +6,6 @@ Public Class FrUBRevEdit
     Public Sub New()
         MyBase.New()
         InitializeComponent()
-        FormNew()
     End Sub
     ''' <summary>
     ''' The Id of the record passed in sets the mode: 0 opens the form to add a code, any other
