@@ -97,6 +97,7 @@ Public Class FrUsers
         ' rebinding.
         nIndex = Grid1.GetCurrentRowIndex()
         dvUsers = DM.Users.GetDataView()
+        dvUsers.Sort = "[LOGINID]"
         Grid1.DataSource = dvUsers
         Grid1.SelectGridRow(nIndex)
     End Sub
