@@ -42,7 +42,7 @@ Public Class FrWaitLoading
 
     Public Sub SetSize(ByVal nWidth As Integer, ByVal nHeight As Integer)
         Me.Width = nWidth
-        Me.Height = GetScrWidth(nHeight)
+        Me.Height = nHeight
         Me.MinimumSize = New Size(0, 0)
         Me.MaximumSize = New Size(9999, 9999)
     End Sub
