@@ -1318,13 +1318,12 @@ Public Class GetDataCMS1500
 
                 ' When the insurer prints anesthesia and the procedure is anesthesia, the count is
                 ' the claim's TOTMINUTES. Otherwise an anesthesia procedure adds MININUNITS to the
-                ' line units: 3 units plus 2 gives 5. The SafeInt read rounds half to even, so 2.5
-                ' becomes 2.
+                ' line units: 3 units plus 2 gives 5.
                 If anesthesia Then
                     If rwServ.IsAnesthesia Then
                         rwServ.nDaysOrMinutes = SafeDec(rwFrom("TOTMINUTES"))
                     Else
-                        rwServ.nDaysOrMinutes = SafeInt(rwService("UNITSDAYS"))
+                        rwServ.nDaysOrMinutes = SafeDec(rwService("UNITSDAYS"))
                     End If
                 Else
                     If rwServ.IsAnesthesia Then
@@ -1602,7 +1601,7 @@ Public Class GetDataCMS1500
         ' IDINSUR, then for one whose IDTYPE equals the billed insurer's PB33. It applies only
         ' when the row points to an existing PHYSADDRESS.
         Dim drOverridePhysAddress As DataRow
-        drOverridePhysAddress = DM.GetDataRow(String.Format("SELECT * from PHYSIDS WHERE IdPhys = {0} and IdInsur = {1} ", rwFrom("IDRENDPROV"), rwFrom("IDINSUR")))
+        drOverridePhysAddress = DM.GetDataRow(String.Format("SELECT * from PHYSIDS WHERE IdPhys = {0} and IdInsur = {1} ", rwFrom("IDRENDPROV"), SafeInt(rwFrom("IDINSUR"))))
         If drOverridePhysAddress Is Nothing AndAlso Not oInsPrim Is Nothing Then
             drOverridePhysAddress = DM.GetDataRow(String.Format("SELECT * FROM PHYSIDS WHERE IdPhys = {0} and (IDTYPE = {1} ) ", rwFrom("IDRENDPROV"), oInsPrim("PB33")))
         End If
