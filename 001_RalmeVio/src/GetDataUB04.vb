@@ -619,7 +619,7 @@ Public Class GetDataUB04
 
                 ' The operating provider's codes use the same primary insurer. An absent operating
                 ' provider gets empty codes rather than a lookup.
-                If Not TypeOf rw1("OpProvID") Is DBNull Then
+                If CType(rw1("OpProvID"), Integer) > 0 Then
                     rep.OpProvNPICode = rep.InsurNPICode
                     rep.OpProvInsurCode24J = Main.DM.GetPhysInsIdCode(CType(rw1("OpProvID"), Integer), CType(rw1("PIIDINSUR"), Integer), bsDbfDatasetPhys.IDType.ID24JElectronic)
                     rep.OpProvInsurCode33 = Main.DM.GetPhysInsIdCode(CType(rw1("OpProvID"), Integer), CType(rw1("PIIDINSUR"), Integer), bsDbfDatasetPhys.IDType.ID33)
@@ -948,8 +948,8 @@ Public Class GetDataUB04
                     rep.TerPatientGroupNo = GetSafeString(rw1("TIGROUPNO")).Trim.ToUpper
                 ElseIf MyParent.IsBillTertiary Then
                     rep.PriPatientGroupNo = GetSafeString(rw1("TIGROUPNO")).Trim.ToUpper
-                    rep.SecPatientGroupNo = GetSafeString(rw1("PIGROUPNO")).Trim.ToUpper
-                    rep.TerPatientGroupNo = GetSafeString(rw1("TIGROUPNO")).Trim.ToUpper
+                    rep.SecPatientGroupNo = GetSafeString(rw1("SIGROUPNO")).Trim.ToUpper
+                    rep.TerPatientGroupNo = GetSafeString(rw1("PIGROUPNO")).Trim.ToUpper
                 Else
                     rep.PriPatientGroupNo = GetSafeString(rw1("PIGROUPNO")).Trim.ToUpper
                     rep.SecPatientGroupNo = GetSafeString(rw1("SIGROUPNO")).Trim.ToUpper
