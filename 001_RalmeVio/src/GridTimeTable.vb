@@ -108,6 +108,7 @@ Public Class GridTimeTable
 
         ' The previous top row is kept unless the selection is negative.
         If GridSelectedIndex < 0 Then GridTopIndex = 0
+        If GridTopIndex >= arData.Count Then GridTopIndex = Math.Max(0, arData.Count - GridRowsCount)
         VScrBarValue = GridTopIndex
 
         ' A Value outside Minimum to Maximum would throw an ArgumentOutOfRangeException.
@@ -337,7 +338,7 @@ Public Class GridTimeTable
         sY = Int((oPoint.Y - HeaderHeight - 3) / DataRowHeight)
         ' sY is the visible row; GridTopIndex is added to get the data index. A click above the
         ' data rows gives a negative sY and is ignored.
-        If sY > -1 And sY < arData.Count Then
+        If sY > -1 And sY + GridTopIndex < arData.Count Then
             If sX < 0 Then
                 GridSelectedIndex = sY + GridTopIndex
                 Me.Invalidate()
@@ -414,18 +415,21 @@ Public Class GridTimeTable
                     CurCol = 0
                     MyParent.MoveDataDayPrev()
                 End If
+                ScrollH.Value = CurCol + 1
             Case Keys.Right
                 CurCol += 1
                 If CurCol > DataCols - 1 Then
                     CurCol = DataCols - 1
                     MyParent.MoveDataDayNext()
                 End If
+                ScrollH.Value = CurCol + 1
             Case Keys.Tab
                 CurCol += 1
                 If CurCol > DataCols - 1 Then
                     CurCol = DataCols - 1
                     MyParent.MoveDataDayNext()
                 End If
+                ScrollH.Value = CurCol + 1
             Case Keys.Up
                 If GridSelectedIndex > 0 Then
                     GridSelectedIndex -= 1
