@@ -47,42 +47,33 @@ Module GuideEngine
     End Sub
 
     Public Sub ResetGuideForUser(userId As Integer)
-        If Not EnsureGuideTableExists() Then Return
+        If Not EnsureGuideTableExists() Then Throw New InvalidOperationException("Guide state table is not available.")
 
-        Try
-            Using cmd As New MySqlCommand("DELETE FROM USER_GUIDE_STATE WHERE USERID = @USERID", DM.GetConnection)
-                cmd.Parameters.Add("@USERID", MySqlDbType.Int32).Value = userId
-                cmd.ExecuteNonQuery()
-            End Using
-        Catch
-        End Try
+        Using cmd As New MySqlCommand("DELETE FROM USER_GUIDE_STATE WHERE USERID = @USERID", DM.GetConnection)
+            cmd.Parameters.Add("@USERID", MySqlDbType.Int32).Value = userId
+            cmd.ExecuteNonQuery()
+        End Using
     End Sub
 
     Public Sub ResetGuideForScreen(userId As Integer, screenName As String)
-        If Not EnsureGuideTableExists() Then Return
+        If Not EnsureGuideTableExists() Then Throw New InvalidOperationException("Guide state table is not available.")
 
-        Try
-            Using cmd As New MySqlCommand("DELETE FROM USER_GUIDE_STATE WHERE USERID = @USERID AND SCREEN_NAME = @SCREEN_NAME", DM.GetConnection)
-                cmd.Parameters.Add("@USERID", MySqlDbType.Int32).Value = userId
-                cmd.Parameters.Add("@SCREEN_NAME", MySqlDbType.VarChar).Value = screenName
-                cmd.ExecuteNonQuery()
-            End Using
-        Catch
-        End Try
+        Using cmd As New MySqlCommand("DELETE FROM USER_GUIDE_STATE WHERE USERID = @USERID AND SCREEN_NAME = @SCREEN_NAME", DM.GetConnection)
+            cmd.Parameters.Add("@USERID", MySqlDbType.Int32).Value = userId
+            cmd.Parameters.Add("@SCREEN_NAME", MySqlDbType.VarChar).Value = screenName
+            cmd.ExecuteNonQuery()
+        End Using
     End Sub
 
     ''' <summary>
     ''' Deletes rows for every user, not only the current one.
     ''' </summary>
     Public Sub ResetAllGuides()
-        If Not EnsureGuideTableExists() Then Return
+        If Not EnsureGuideTableExists() Then Throw New InvalidOperationException("Guide state table is not available.")
 
-        Try
-            Using cmd As New MySqlCommand("DELETE FROM USER_GUIDE_STATE", DM.GetConnection)
-                cmd.ExecuteNonQuery()
-            End Using
-        Catch
-        End Try
+        Using cmd As New MySqlCommand("DELETE FROM USER_GUIDE_STATE", DM.GetConnection)
+            cmd.ExecuteNonQuery()
+        End Using
     End Sub
 
     ''' <summary>
