@@ -268,11 +268,22 @@ Public Class Icons : Implements IDisposable
     ''' constructor throw before any handle is created.
     ''' </summary>
     Public Function GetIcon(ByVal oImage As Image) As Icon
-        Dim bmp = New Bitmap(oImage)
-        ' Icon.FromHandle does not take ownership of the handle made by GetHicon, so disposing
-        ' the returned Icon does not release that handle.
-        Return Icon.FromHandle(bmp.GetHicon())
+        Using bmp = New Bitmap(oImage)
+            ' Icon.FromHandle does not take ownership of the handle made by GetHicon, so the
+            ' returned Icon is a clone that owns its own handle, and the GetHicon handle is
+            ' destroyed here (Mono has no user32 to destroy it with).
+            Dim hIcon As IntPtr = bmp.GetHicon()
+            Try
+                Using tmp = Icon.FromHandle(hIcon)
+                    Return DirectCast(tmp.Clone(), Icon)
+                End Using
+            Finally
+                If Type.GetType("Mono.Runtime") Is Nothing Then DestroyIcon(hIcon)
+            End Try
+        End Using
     End Function
+
+    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
 
     ''' <summary>
     ''' Cleanup belongs in the Overridable Dispose(Boolean) overload. It is called with True
