@@ -223,10 +223,10 @@ Partial Module Main
 
         ' Log check box in the form checkBox1. Next time we will see the error's list
         If ShowFormErrorMessages Then
-            Dim FrShowError As New FrShowError(lcString, "", lcTitle, ShowCheckBox)
             ' While IsShutDownAfterReindex is set no modal dialog appears; the message reaches
             ' only the list above, if ShowCheckBox allowed it.
             If Not IsShutDownAfterReindex Then
+                Dim FrShowError As New FrShowError(lcString, "", lcTitle, ShowCheckBox)
                 FrShowError.ShowDialog()
                 FrShowError.Dispose()
                 ' After the dialog closes, the form that is active gets a wait cursor and is
@@ -859,8 +859,9 @@ Partial Module Main
     Friend Function ReadRMFile(ByVal sFileFullName As String) As String
         ReadRMFile = ""
         Try
-            Dim objReader As New System.IO.StreamReader(RM.GetFileAsStream(sFileFullName))
-            ReadRMFile = objReader.ReadToEnd()
+            Using objReader As New System.IO.StreamReader(RM.GetFileAsStream(sFileFullName))
+                ReadRMFile = objReader.ReadToEnd()
+            End Using
         Catch ex As Exception
             ms("Error read from file:" & sFileFullName & ex.ToString)
         End Try
