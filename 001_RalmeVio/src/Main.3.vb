@@ -199,19 +199,19 @@ Partial Module Main
         If Str.Length = 0 Then Return 0
         For I As Integer = 0 To Str.Length - 1
             If IsCalcChr13 Then
-                If System.Char.ConvertToUtf32(Str, I) = 13 Then
+                If AscW(Str.Chars(I)) = 13 Then
                     cntLns += 1
                 End If
             Else
-                If System.Char.ConvertToUtf32(Str, I) = 10 Then
+                If AscW(Str.Chars(I)) = 10 Then
                     cntLns += 1
                 End If
             End If
         Next
         If IsCalcChr13 Then
-            If System.Char.ConvertToUtf32(Str, Str.Length - 1) <> 13 Then cntLns += 1
+            If AscW(Str.Chars(Str.Length - 1)) <> 13 Then cntLns += 1
         Else
-            If System.Char.ConvertToUtf32(Str, Str.Length - 1) <> 10 Then cntLns += 1
+            If AscW(Str.Chars(Str.Length - 1)) <> 10 Then cntLns += 1
         End If
         Return cntLns
     End Function
@@ -241,13 +241,13 @@ Partial Module Main
         For I = 0 To Str1.Length - 1
             nEnd = I
             If IsCalcChr13 Then
-                If System.Char.ConvertToUtf32(Str1, I) = 13 Then
+                If AscW(Str1.Chars(I)) = 13 Then
                     If nLine = CntLn Then Exit For
                     CntLn += 1
                     nBegin = I + 1
                 End If
             Else
-                If System.Char.ConvertToUtf32(Str1, I) = 10 Then
+                If AscW(Str1.Chars(I)) = 10 Then
                     If nLine = CntLn Then Exit For
                     CntLn += 1
                     nBegin = I + 1
@@ -269,7 +269,7 @@ Partial Module Main
             sRet = sRet & CStr(arr(I))
             sRet = sRet & ", "
         Next
-        sRet = sRet.Trim.Substring(0, sRet.Length - 1)
+        If sRet.Length > 1 Then sRet = sRet.Substring(0, sRet.Length - 2).Trim
         Return sRet
     End Function
 
@@ -281,7 +281,7 @@ Partial Module Main
         Next
         ' The comma index is taken on the untrimmed text. Trim only removes the final space, so
         ' the index still points at the last comma: "a, b, " gives "a, b".
-        sRet = sRet.Trim.Substring(0, sRet.LastIndexOf(CChar(",")))
+        If sRet.Length > 0 Then sRet = sRet.Trim.Substring(0, sRet.LastIndexOf(CChar(",")))
         Return sRet
     End Function
 
@@ -695,7 +695,7 @@ Partial Module Main
         If cString.Trim.Length = 0 Then
             Return arr
         End If
-        Dim s As String = cString
+        Dim s As String = cString.Trim
         Dim I As Integer = 0
         Do While s.Length > 0
             I = s.IndexOf(" ")
@@ -757,7 +757,7 @@ RepeatRemove13:
         End If
         Dim I As Integer
         For I = Str1.Length - 1 To 0 Step -1
-            Select Case System.Char.ConvertToUtf32(Str1, I)
+            Select Case AscW(Str1.Chars(I))
                 ' Only CR, LF and space are stripped from the end, and a tab stops the trim. Text
                 ' made only of those characters gives "".
                 Case 10, 13, 32
