@@ -188,7 +188,7 @@ Partial Module Main
 
     '//////////////////////////////////////////////////////////////////////////////////////////////////////
     ' swap any variables... It assumes that the types of variable1 and variables2 are the same
-    Friend Sub swap(ByVal Date1 As Date, ByVal Date2 As Date)
+    Friend Sub swap(ByRef Date1 As Date, ByRef Date2 As Date)
         Dim dTemp As Date = Date1
         Date1 = Date2
         Date2 = dTemp
