@@ -252,7 +252,7 @@ Partial Module Main
     End Function
 
     ''' <summary>
-    ''' For example, "123456789" gives "123-45-6789". Text shorter than four characters is returned
+    ''' For example, "123456789" gives "123-45-6789". Text shorter than five characters is returned
     ''' as it is.
     ''' </summary>
     Friend Function FieldSSNToString(ByVal sSSN As Object) As String
@@ -262,7 +262,7 @@ Partial Module Main
             Dim S As String = sSSN.ToString.Trim
             If S.Length = 0 Then
                 Return ""
-            ElseIf S.Length < 4 Then
+            ElseIf S.Length < 5 Then
                 Return S
             Else
                 Return (Left(S, 3) + "-" + S.Substring(3, 2) + "-" + S.Substring(5, S.Length - 5))
@@ -287,7 +287,7 @@ Partial Module Main
     Friend Function GetStack(ByVal nDepth As Integer) As String
         ' Frame 0 is this method, so the loop starts at the caller. Frames are separated by
         ' carriage returns.
-        Dim st As New StackTrace(0)
+        Dim st As New StackTrace(0, True)
         GetStack = "Stack:"
         For i As Integer = 1 To nDepth
             GetStack += Chr(13) & st.GetFrame(i).GetFileName & " " & st.GetFrame(i).GetMethod.Name & " " & st.GetFrame(i).GetFileLineNumber.ToString
