@@ -251,7 +251,7 @@ Partial Module Main
         SuperBill
         TelephoneList
         Transactions = 1024
-        UB04 = 1024
+        UB04
         UsersList
         ReferringPhysician
         Providers
@@ -466,7 +466,7 @@ Partial Module Main
         PD.CountyCode = "USA"
 
         PD.MaritalStatus = [oR]("MARITALNAME").ToString.Trim
-        If ([oR]("WORKPHONE").ToString.Trim.Length > 14) Then
+        If ([oR]("WORKPHONE").ToString.Trim.Length >= 14) Then
             ' Only the first 14 characters are kept before punctuation is stripped. That is the
             ' length of a formatted number, so "(555) 123-4567" becomes "5551234567".
             PD.PhoneBusiness = [oR]("WORKPHONE").ToString.Trim.Substring(0, 14).Replace("(", "").Replace(")", "").Replace("-", "").Replace(" ", "")
@@ -609,7 +609,7 @@ Partial Module Main
                 ID.CompanyAddress.Zip = o.Item(i)("ZIP").ToString.Trim
 
                 ID.CompanyAddress.ZipExt = o.Item(i)("ZIPEXT").ToString.Trim
-                ID.CompanyAddress.Country = ID.CompanyAddress.Zip
+                ID.CompanyAddress.Country = "USA"
 
                 ID.CompanyAddress.City = o.Item(i)("PRICITY").ToString.Trim
 
@@ -637,7 +637,7 @@ Partial Module Main
                     ID.InsuredAddress.State = o.Item(i)("s2code").ToString.Trim
                     ID.InsuredAddress.Street = o.Item(i)("PADDRESS").ToString.Trim
                     ID.InsuredAddress.City = o.Item(i)("PRICITY").ToString.Trim
-                    ID.InsuredAddress.Zip = o.Item(i)("S2CODE").ToString.Trim
+                    ID.InsuredAddress.Zip = o.Item(i)("PZIPCODE").ToString.Trim
                     ID.InsuredAddress.Country = "USA"
                     ID.InsuredAddress.PostalCode = o.Item(i)("PZIPCODE").ToString.Trim
 
@@ -700,7 +700,7 @@ Partial Module Main
 
     Friend Function UpdatePaynAdjAfterInsuranceChanged(idClaim As Integer) As Boolean
         Dim oTable As DataView = DM.GetData("SELECT ID,pnbtype2, idinsurdet from paynadj where idclaims = " & idClaim.ToString)
-        If oTable Is Nothing Then Return True
+        If oTable Is Nothing Then Return False
         For i As Integer = 0 To oTable.Count - 1
             ' Each row is re-pointed at the claim's insurance detail for its own payer code in
             ' PNBTYPE2. GetInsurDetId reads the claim's current insurance columns, so the claim
@@ -708,6 +708,7 @@ Partial Module Main
             ' sets the row's idinsurdet to 0.
             DM.Execute("update paynadj set idinsurdet = " & GetInsurDetId(CInt(oTable(i)("PNBTYPE2")), idClaim) & " WHERE ID = " & oTable(i)("ID").ToString)
         Next
+        Return True
     End Function
 
 #End Region
@@ -847,8 +848,9 @@ Partial Module Main
         IdPat = DM.Patient.GetIdByPAN(_pan)
         ' An unknown PAN does nothing and shows no message.
         If IdPat > 0 Then
-            Dim FSlicePF As New FrSlycePayForm(IdPat, _pan)
-            FSlicePF.ShowDialog()
+            Using FSlicePF As New FrSlycePayForm(IdPat, _pan)
+                FSlicePF.ShowDialog()
+            End Using
         End If
 
     End Sub
