@@ -451,6 +451,7 @@ Partial Module Main
 
       Conn.Close()
     Catch ex As Exception
+      Conn.Dispose()
       Conn = Nothing
       MessageBox.Show("MySQL Error: " & vbCrLf & ex.Message, C_MED, MessageBoxButtons.OK, MessageBoxIcon.Warning)
       Return False
@@ -527,16 +528,19 @@ Partial Module Main
     End Try
 
     Dim sSQL As String = ""
-    If allow Then
-      sSQL = String.Format("GRANT ALL PRIVILEGES ON *.* to '{0}'@'%' identified by '{1}'",
-             MySqlHelper.EscapeString(If(DbUserId, "")), MySqlHelper.EscapeString(If(DbPassWord, "")))
-      Dim cmd As New MySqlCommand(sSQL, oConn)
-      cmd.ExecuteNonQuery()
+    Try
+      If allow Then
+        sSQL = String.Format("GRANT ALL PRIVILEGES ON *.* to '{0}'@'%' identified by '{1}'",
+               MySqlHelper.EscapeString(If(DbUserId, "")), MySqlHelper.EscapeString(If(DbPassWord, "")))
+        Dim cmd As New MySqlCommand(sSQL, oConn)
+        cmd.ExecuteNonQuery()
 
-    End If
-    oConn.Close()
-    oConn.Dispose()
-    oConn = Nothing
+      End If
+    Finally
+      oConn.Close()
+      oConn.Dispose()
+      oConn = Nothing
+    End Try
 
   End Sub
 
