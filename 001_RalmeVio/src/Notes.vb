@@ -86,13 +86,14 @@ Public Class Notes
             sCommand = "delete from NOTES where ID=" + Note.Id.ToString
             DM.Execute(sCommand)
         End If
+        Return True
     End Function '---------------------------------------------------------------------------------------
 
     Public Function SaveRow(Note As arNotes.drNote) As Boolean
 
         If Note.Id = 0 Then
-            ' A new note takes its ID from PK.GetNewId before the insert. The ID stays on Note
-            ' even if the insert fails, so a later SaveRow runs the update instead.
+            ' A new note takes its ID from PK.GetNewId before the insert. The ID is set back to 0
+            ' if the insert fails, so a later SaveRow runs the insert again.
             Note.Id = PK.GetNewId()
             Dim sCommandInsert As String = "insert into NOTES (ID,IDPATIENT,IDCLAIM,DOS,CODE,NOTE,FILEFNAME) values (@ID,@IDPATIENT,@IDCLAIM,@DOS,@CODE,@NOTE,@FILEFNAME)"
             Dim CommandInsert As New MySql.Data.MySqlClient.MySqlCommand(sCommandInsert, DM.GetConnection)
@@ -107,6 +108,7 @@ Public Class Notes
                 CommandInsert.ExecuteNonQuery()
             Catch ex As Exception
                 MsgBox(CS_SAVINGERROR + vbCr + ex.ToString + vbCr + "Command: " + sCommandInsert)
+                Note.Id = 0
                 Return False
             End Try
             CommandInsert.Dispose()
