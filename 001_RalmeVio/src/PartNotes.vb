@@ -22,7 +22,7 @@ Public Class PartNotes
     Sub New(ByVal IdPatient As Integer)
         rw1 = DM.Patient.GetRowById1(IdPatient)
         rw2 = DM.Patient.GetRowById2(IdPatient)
-        rwReferring = DM.Phys.GetRowById(rw2("IDPHYSREF"))
+        If rw2 IsNot Nothing Then rwReferring = DM.Phys.GetRowById(rw2("IDPHYSREF"))
     End Sub
 
     Public Function Save() As Boolean
@@ -32,7 +32,7 @@ Public Class PartNotes
 
         If IsFileExist(SI.PartFile) Then DeleteFile(SI.PartFile)
 
-        Dim sw As StreamWriter
+        Dim sw As StreamWriter = Nothing
         Try
             sw = New StreamWriter(SI.PartFile)
             ' Line order is the file layout: 11 patient fields, then 12 physician fields.
@@ -85,7 +85,9 @@ Public Class PartNotes
 
             sw.Close()
         Catch ex As Exception
+            If sw IsNot Nothing Then sw.Close()
             sw = Nothing
+            If IsFileExist(SI.PartFile) Then DeleteFile(SI.PartFile)
             ' Shows the full exception text and returns False.
             MsgBox("Cannot save file: " & SI.PartFile & vbCr & ex.ToString, MsgBoxStyle.Critical, C_MED)
             Return False
