@@ -84,6 +84,10 @@ Public Class PrimaryKeys
                     Continue For
                 End If
             Catch ex As Exception
+                If MyReader IsNot Nothing Then
+                    MyReader.Close()
+                    MyReader = Nothing
+                End If
                 Continue For
             End Try
 
