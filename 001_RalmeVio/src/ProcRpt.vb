@@ -92,6 +92,7 @@ Public Class FrRptProcedureCharges
 
             RpParams.sIdsProcCode = DataView2String(dv, "ID")
         End If
+        dv.RowFilter = ""
         RpParams.IsAllProcs = Me.ChAllProcCodes.Checked
 
 
