@@ -17,7 +17,7 @@ Public Class RandLib
         nRndLen = GetRndInteger(1, lMaxLen)
         nSpacesPast = lMaxLen - nRndLen
         sRndName = GetRndString(nRndLen)
-        For j As Integer = 0 To nSpacesPast
+        For j As Integer = 0 To nSpacesPast - 1
             sRndName &= " "
         Next
         GetRndName = sRndName
@@ -29,7 +29,7 @@ Public Class RandLib
         nRndLen = GetRndInteger(1, lMaxLen)
         nSpacesPast = lMaxLen - nRndLen
         sRndName = GetRndABCString(nRndLen)
-        For j As Integer = 0 To nSpacesPast
+        For j As Integer = 0 To nSpacesPast - 1
             sRndName &= " "
         Next
         GetRndABCName = sRndName
@@ -39,7 +39,7 @@ Public Class RandLib
         Dim i As Integer
         Dim sRndStr As String
         sRndStr = ""
-        For i = 0 To nLen
+        For i = 0 To nLen - 1
             sRndStr &= GetRndABCChar()
         Next
         GetRndABCString = sRndStr
@@ -49,7 +49,7 @@ Public Class RandLib
         Dim i As Integer
         Dim sRndStr As String
         sRndStr = ""
-        For i = 0 To nLen
+        For i = 0 To nLen - 1
             sRndStr &= GetRndChar()
         Next
         GetRndString = sRndStr
@@ -78,11 +78,11 @@ Public Class RandLib
     End Function
 
     Public Function GetRndABCChar() As String
-        Return Chr(GetRndInteger(65, 90))
+        Return Chr(GetRndInteger(65, 91))
     End Function
 
     Private Function GetRndNumericChar() As String
-        Return Chr(GetRndInteger(48, 57))
+        Return Chr(GetRndInteger(48, 58))
     End Function
 
 End Class
