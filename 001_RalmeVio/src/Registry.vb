@@ -28,6 +28,7 @@ Public Class Registry
         oRegKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sKey)
         If oRegKey IsNot Nothing Then
             ret = CStr(oRegKey.GetValue(sNameValue))
+            oRegKey.Close()
         Else
             If IsShowMsg Then ms("Cannot find key: " & sKey, "Read Registry Info")
         End If
@@ -42,6 +43,7 @@ Public Class Registry
         oRegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(sKey)
         If oRegKey IsNot Nothing Then
             ret = CStr(oRegKey.GetValue(sNameValue))
+            oRegKey.Close()
         Else
             If IsShowMsg Then ms("Cannot find HKLM key: " & sKey, "Read Registry Info")
         End If
@@ -72,6 +74,8 @@ Public Class Registry
             End If
         Catch ex As Exception
             Return False
+        Finally
+            If oRegKey IsNot Nothing Then oRegKey.Close()
         End Try
         Return True
     End Function
@@ -93,6 +97,7 @@ Public Class Registry
         Else
             ret = CStr(oRegKey.GetValue(ValueRegOrg))
         End If
+        If oRegKey IsNot Nothing Then oRegKey.Close()
         Return ret
     End Function
 
@@ -109,6 +114,7 @@ Public Class Registry
         Else
             ret = CStr(oRegKey.GetValue(ValueRegOwner))
         End If
+        If oRegKey IsNot Nothing Then oRegKey.Close()
         Return ret
     End Function
 
