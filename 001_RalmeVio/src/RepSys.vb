@@ -521,7 +521,7 @@ Public Class RepSys
 
         Dim loFont As Font
 
-        ' This accepts codes 1 to 8 and "D". Any other code reports Er438 and returns Font1.
+        ' This accepts codes 1 to 9 and "D". Any other code reports Er438 and returns Font1.
         Select Case cFontType
             Case "1"
                 loFont = Font1
@@ -539,6 +539,8 @@ Public Class RepSys
                 loFont = Font7
             Case "8"
                 loFont = Font8
+            Case "9"
+                loFont = Font9
             Case "D"
                 loFont = FontDev
             Case Else
@@ -904,6 +906,7 @@ Public Class RepSys
         loStringFormat.SetTabStops(0.0F, at)
 
         loGraphics.DrawString(cText, loFont, loFillBrush, loRect, loStringFormat)
+        loStringFormat.Dispose()
 
         loFillBrush = Nothing
 
