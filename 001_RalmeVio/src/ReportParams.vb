@@ -50,6 +50,7 @@ Public Class ReportParams
             Try
                 Dim Str As String = Drv("PAR1")
                 Dim Id As Integer = Drv("IDPARTEXT1")
+                Prm.IdProvider = Id
                 Prm.IsGroupByInsurance = GetBool(0, Str, 0)
                 Prm.IsDOS = GetBool(0, Str, 1)
                 ' The DOS dates are read back only when the stored flag is set, even though Save
@@ -95,7 +96,7 @@ Public Class ReportParams
                 ' An unparsable year falls back to 2008 and an unparsable month to 1.
                 Prm.Year = GetInt(2008, Str, 0, 10)
                 Prm.Month = GetInt(1, Str, 10, 10)
-                Prm.IdProvider = Drv("PAR2")
+                Prm.IdProvider = Id
             Catch
             End Try
             Drv = Nothing
