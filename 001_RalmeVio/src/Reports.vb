@@ -30,18 +30,21 @@ Public Class Reports
                         Params.aPatientIDs = frPatients.aPatientIDs
                         bContinue = True
                     End If
+                    frPatients.Dispose()
                 Else
                     Dim frInsurances As New FrLabels4Insurance
                     If frInsurances.ShowDialog = DialogResult.OK Then
                         Params.aInsuranceData = frInsurances.aInsuranceData
                         bContinue = True
                     End If
+                    frInsurances.Dispose()
                 End If
                 If bContinue Then
                     Dim LabelsData As New RptLabelsData
                     If LabelsData.LoadData(Params) Then
                         Dim Labels As New RalmeVio.RptLabels(LabelsData, Params)
                         Labels.Show()
+                        RunReport = True
                     End If
                 End If
             End If
