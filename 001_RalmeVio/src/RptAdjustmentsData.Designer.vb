@@ -124,15 +124,14 @@ Public Class RptAdjustmentsData
     End Function
 
     Private Function CalcTotals(ByRef dvTotals As DataView) As Totals
-        Dim id As Integer = -1
+        Dim seenClaims As New System.Collections.Generic.HashSet(Of Integer)
         Dim res As New Totals With {
             .nAmount = 0,
             .nCharge = 0
         }
         For Each rw As DataRow In dvTotals.Table.Rows
             res.nAmount += CType(rw.Item("AMOUNT"), Decimal)
-            If id <> CType(rw.Item("IDCLAIMS"), Integer) Then
-                id = CType(rw.Item("IDCLAIMS"), Integer)
+            If seenClaims.Add(CType(rw.Item("IDCLAIMS"), Integer)) Then
                 res.nCharge += CType(rw.Item("TOTALCHARG"), Decimal)
             End If
         Next
