@@ -16,7 +16,7 @@ Public Class RptAgingInsurData
     ' range is not applied here, so with IsDOS an insurer can end up with an empty Patients list.
     Dim RowsIn As DataView = Main.DM.GetData("select I.id, I.code, I.name, I.Phone FROM Insur I join (select Ins.Id FROM Claims C JOIN INSURDETAILS INSDET ON C.IdInsurDet = INSDET.Id JOIN Insur Ins ON Ins.Id = INSDET.IdInsur JOIN PATIENT2 P ON P.ID= INSDET.IDpatient WHERE C.Balance <> 0 AND P.IDPHYSPROV= " & IdProvider.ToString() & " GROUP BY Ins.Id)  innerQ where(I.id = innerQ.Id) " & IIf(IdInsur = 0,
                                                                                           "",
-                                                                                          " AND I.ID = " & IdInsur) & "ORDER by Code ")
+                                                                                          " AND I.ID = " & IdInsur) & " ORDER by Code ")
     For Each drIn As DataRowView In RowsIn
       Dim IdIn As Integer = drIn("id")
       Dim Code As String = CStr(drIn("code")).Trim
