@@ -1152,6 +1152,7 @@ Imports System.ComponentModel
       ' Procedures Detail
       Dim f As New Font("COURIER NEW", 10, FontStyle.Regular)
       Dim arStr As ArrayList = GetArrayStringForPrint(rw("PROCS"), f, 300) 'Return array of strings that fit the column
+      f.Dispose()
       Dim nLnHeight2 As Integer = 0
 
       ' An empty procedure list still gets a one-line box, so it takes the same room and page test
