@@ -867,7 +867,7 @@ Public Class RptChargesData
 				rowData("TOTALUNITS") = 0
 				rowData("COST") = 0
 
-				Dim dvDiagnosProcCodeData As DataView = Main.DM.GetData("select IDPROCCODE,IDDIAGNOS,IDDIAGNOS2,IDDIAGNOS3,IDDIAGNOS4,PROCCODE.CODE,IDSERVPL,PROCCODE.ISCANCELVS, TRANSACT.IDMODIF1, TRANSACT.IDMODIF2, TRANSACT.IDMODIF3, TRANSACT.IDMODIF4, ( TRANSACT.UNITSCHARG) AS AMOUNT " & " from TRANSACT,PROCCODE where TRANSACT.IDCLAIMS=" & ClaimId.ToString & " and PROCCODE.ID=TRANSACT.IDPROCCODE" & CStr(IIf(oParams.IsFileDate, "", " AND TRANSACT.SERVFROM between " & Main.DtoC(oParams.ReportFrom) & " and " & Main.DtoC(oParams.ReportTo))))
+				Dim dvDiagnosProcCodeData As DataView = Main.DM.GetData("select IDPROCCODE,IDDIAGNOS,IDDIAGNOS2,IDDIAGNOS3,IDDIAGNOS4,PROCCODE.CODE,IDSERVPL,PROCCODE.ISCANCELVS, TRANSACT.IDMODIF1, TRANSACT.IDMODIF2, TRANSACT.IDMODIF3, TRANSACT.IDMODIF4, ( TRANSACT.UNITSCHARG) AS AMOUNT, ifnull(UBCODES.CODE,'') AS HPPSCODE, ifnull(UBREVS.CODE,'') AS REVCODE " & " from TRANSACT join PROCCODE on PROCCODE.ID=TRANSACT.IDPROCCODE LEFT JOIN UBCODES ON UBCODES.ID = TRANSACT.IDUBCODE LEFT JOIN UBREVS ON UBREVS.ID = TRANSACT.IDUBREV where TRANSACT.IDCLAIMS=" & ClaimId.ToString & CStr(IIf(oParams.IsFileDate, "", " AND TRANSACT.SERVFROM between " & Main.DtoC(oParams.ReportFrom) & " and " & Main.DtoC(oParams.ReportTo))))
 				rowData("DIAGS") = ""
 				rowData("PROCS") = ""
 
@@ -1131,7 +1131,7 @@ Public Class RptChargesData
 					rowData("TOTALUNITS") = CDec(rowData("TOTALUNITS")) + Main.DM.Modifier.GetUnitAdjById(CInt(rowProcData("IDMODIF2")))
 					rowData("TOTALUNITS") = CDec(rowData("TOTALUNITS")) + Main.DM.Modifier.GetUnitAdjById(CInt(rowProcData("IDMODIF3")))
 					rowData("TOTALUNITS") = CDec(rowData("TOTALUNITS")) + Main.DM.Modifier.GetUnitAdjById(CInt(rowProcData("IDMODIF4")))
-					rowData("TOTALUNITS") = CDec(rowData("TOTALUNITS")) + CDec(rowProcData("PROCUNITS"))
+					rowData("TOTALUNITS") = CDec(rowData("TOTALUNITS")) + CDec(rowProcData("UNITSDAYS"))
 
 					Dim ProcCodeId As Integer = CInt(rowProcData("IDPROCCODE"))
 					If ProcCodeId >= Main.C_ID_FIRST Then
@@ -1280,6 +1280,7 @@ Public Class RptChargesData
 		rowTotals("ID") = 1
 
 		Facility.Fin.TotalCharge = totals.Charged
+		Facility.Fin.TotalActualCost = totals.ActualCost
 		Facility.Fin.TimeUnits = totals.TimeUnits
 		Facility.Fin.ModUnits = totals.ModUnits
 		Facility.Fin.TotalUnits = totals.TotalUnits
