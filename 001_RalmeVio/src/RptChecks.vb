@@ -123,6 +123,7 @@ Public Class RptChecks : Implements IDisposable
     Private Sub Print_Init()
         ' A new RepSys is created on each run, so pages from an earlier run are not kept.
         RepSys = New RepSys("Checks")
+        CurPage = 0
     End Sub
     '
     'create report
