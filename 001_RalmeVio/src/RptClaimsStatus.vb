@@ -554,7 +554,7 @@ Public Class RptClaimsStatus
             CurPage += 1
             RepSys.AddPage()
             Print_PageHeader(CurPage)
-            Print_TableHeader()
+            Print_TableProvHeader()
         End If
         Dim DY As Integer = 20
 
@@ -589,7 +589,7 @@ Public Class RptClaimsStatus
             CurPage += 1
             RepSys.AddPage()
             Print_PageHeader(CurPage)
-            Print_TableHeader()
+            Print_TableProvHeader()
         End If
         Dim DY As Integer = 20
 
@@ -624,7 +624,7 @@ Public Class RptClaimsStatus
             CurPage += 1
             RepSys.AddPage()
             Print_PageHeader(CurPage)
-            Print_TableHeader()
+            Print_TableProvHeader()
         End If
         Dim DY As Integer = 20
 
@@ -782,7 +782,7 @@ Public Class RptClaimsStatus
             CurPage += 1
             RepSys.AddPage()
             Print_PageHeader(CurPage)
-            Print_TableHeader()
+            Print_TableProvHeader()
         End If
         Dim DY As Integer = 20
 
@@ -816,7 +816,7 @@ Public Class RptClaimsStatus
             CurPage += 1
             RepSys.AddPage()
             Print_PageHeader(CurPage)
-            Print_TableHeader()
+            Print_TableProvHeader()
         End If
         Dim DY As Integer = 20
 
@@ -849,7 +849,7 @@ Public Class RptClaimsStatus
             CurPage += 1
             RepSys.AddPage()
             Print_PageHeader(CurPage)
-            Print_TableHeader()
+            Print_TableProvHeader()
         End If
         Dim DY As Integer = 20
 
@@ -939,7 +939,10 @@ Public Class RptClaimsStatus
         Print_Init()
 
         Dim oReport As New RptClaimsStatusData(Params)
-        If Not oReport.LoadData() Then Return False
+        If Not oReport.LoadData() Then
+            WaitDelete()
+            Return False
+        End If
 
         If Params.ReportSelectBy = Reports.ReportSelectBy.Providers Then
             If Params.IsAllProviders Then
