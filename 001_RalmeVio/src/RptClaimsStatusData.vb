@@ -238,7 +238,7 @@ Public Class RptClaimsStatusData
                 End Select
             Next
             ' The loop keeps the earliest SERVFROM and overwrites the DOS read from the claim. A
-            ' claim with no TRANSACT rows ends with DOS 12/31/9999.
+            ' claim with no TRANSACT rows keeps the claim's DOS.
             Dim lastUnitsDate As Date = #12/31/9999#
             Dim dvT As DataView = DM.GetData("select IDCLAIMS,UNITSDAYS,SERVFROM from TRANSACT where IDCLAIMS=" + id.ToString)
             ' Walking backwards changes nothing here, since the loop only sums and takes a
@@ -250,7 +250,7 @@ Public Class RptClaimsStatusData
                     lastUnitsDate = CType(drt.Item("SERVFROM"), Date)
                 End If
             Next
-            Provider.Claims.ItemLast.DOS = lastUnitsDate
+            If dvT.Table.Rows.Count > 0 Then Provider.Claims.ItemLast.DOS = lastUnitsDate
             ' isPrevPayer starts True and turns False at the first payment, billed or
             ' deductible-payment row whose PNBTYPE2 is not patient. If no such row exists the
             ' claim is shown as "Patient"; otherwise the insurer comes from the last such row's
@@ -448,7 +448,7 @@ Public Class RptClaimsStatusData
                     lastUnitsDate = CType(drt.Item("SERVFROM"), Date)
                 End If
             Next
-            PatGroup.Claims.ItemLast.DOS = lastUnitsDate
+            If dvT.Table.Rows.Count > 0 Then PatGroup.Claims.ItemLast.DOS = lastUnitsDate
             If isPrevPayer Then
                 PatGroup.Claims.ItemLast.Insurance = "Patient"
                 PatGroup.Claims.ItemLast.InsuranceId = "Patient"
@@ -523,7 +523,7 @@ Public Class RptClaimsStatusData
 
         '----------------------------------------COPAY-----------------------------------------------------------
         If Not Params.IsOpenClaimsOnly Then
-            Dim dvP As DataView = DM.GetData("select COPAY.IDPATIENT, COPAY.DATE, COPAY.AMOUNT, COPAY.BALANCE, COPAY.AMOUNT- COPAY.BALANCE as PAID from COPAY, CLAIMS where COPAY.DATE between " + DtoC(Params.ReportFrom) + " and " + DtoC(Params.ReportTo) + " and COPAY.BALANCE<>0 and CLAIMS.IDFACILITY=" + FacilityId.ToString + " and COPAY.IDPATIENT=CLAIMS.IDPATIENT order by COPAY.IDPATIENT ")
+            Dim dvP As DataView = DM.GetData("select COPAY.IDPATIENT, COPAY.DATE, COPAY.AMOUNT, COPAY.BALANCE, COPAY.AMOUNT- COPAY.BALANCE as PAID from COPAY where COPAY.DATE between " + DtoC(Params.ReportFrom) + " and " + DtoC(Params.ReportTo) + " and COPAY.BALANCE<>0 and COPAY.IDPATIENT in (select CLAIMS.IDPATIENT from CLAIMS where CLAIMS.IDFACILITY=" + FacilityId.ToString + ") order by COPAY.IDPATIENT ")
             For j = 0 To dvP.Table.Rows.Count - 1
                 drv = dvP.Item(j)
                 idpat = CType(drv("IDPATIENT"), Integer)
@@ -638,7 +638,7 @@ Public Class RptClaimsStatusData
                     lastUnitsDate = CType(drt.Item("SERVFROM"), Date)
                 End If
             Next
-            Facility.Claims.ItemLast.DOS = lastUnitsDate
+            If dvT.Table.Rows.Count > 0 Then Facility.Claims.ItemLast.DOS = lastUnitsDate
             If isPrevPayer Then
                 Facility.Claims.ItemLast.Insurance = "Patient"
                 Facility.Claims.ItemLast.InsuranceId = "Patient"
