@@ -195,6 +195,12 @@ Public Class RptCreditView : Implements IDisposable
         ' Refunds follow all claim payments for the same COPAY row. They are marked "-Refund-" in
         ' the date-of-service column.
         For i = 0 To dvRefund.Count - 1
+            If (CurY > 950) Then
+                CurPage += 1
+                RepSys.AddPage()
+                Print_PageHeader(CurPage)
+            End If
+
             RepSys.AddText(50, 700, CurY, Main.GetDateAsString224(CDate(dvRefund(i)("DATEREFUND"))), "L", "5")
             RepSys.AddText(130, 700, CurY, "-Refund-", "L", "5")
             RepSys.AddText(50, 334, CurY, CDec(dvRefund(i)("REFUND")).ToString, "R", "5")
