@@ -72,9 +72,9 @@ Public Class RptEPayments : Implements IDisposable
         For nSv As Integer = 0 To eClaim.SVC.Count - 1
             Dim sRea As String
             Dim sLine As String
-            ' The page break is tested once per service. Adjustment rows, wrapped reason rows and
-            ' the totals block are added without a check.
-            CheckNewPage(True, eClaim)
+            ' The page break is tested before each service after the first. Adjustment rows,
+            ' wrapped reason rows and the totals rows are checked as they are added.
+            If nSv <> 0 Then CheckNewPage(True, eClaim)
             If nSv <> 0 Then
                 CurY = CurY + wDet
                 ' Later services frame only the service columns, so the PAN, patient and date
@@ -97,7 +97,7 @@ Public Class RptEPayments : Implements IDisposable
             For y As Integer = 0 To eClaim.SVC(nSv).AdjLine.Count - 1
                 ' Each adjustment after the first moves down one row. Its amount prints on the
                 ' first row of its reason.
-                If y <> 0 Then CurY = CurY + wDet
+                If y <> 0 Then NextAdjRow(eClaim, curLine)
                 RepSys.AddText(Dnx9, Lnx10 - 2, CurY + 1, eClaim.SVC(nSv).AdjLine(y).AMT.ToString("#0.00"), "R", "5")
                 sLine = Params.GetReasonByCode(eClaim.SVC(nSv).AdjLine(y).Reason)
                 ' Reason text wraps at 35 characters, one 20-unit row per chunk. An 80-character
@@ -106,7 +106,7 @@ Public Class RptEPayments : Implements IDisposable
                     sRea = sLine.Substring(0, 35)
                     sLine = sLine.Substring(35)
                     RepSys.AddText(DnX8, LnX9, CurY + 1, sRea, "L", "5")
-                    CurY = CurY + wDet
+                    NextAdjRow(eClaim, curLine)
                 End While
                 RepSys.AddText(DnX8, LnX9, CurY + 1, sLine, "L", "5")
                 ' This frame is redrawn for every adjustment from curLine down, so the last one
@@ -116,6 +116,7 @@ Public Class RptEPayments : Implements IDisposable
             Next
         Next
         ' Totals come from the claim's own TotChrg and AmtPaid, not from summing the service rows.
+        CheckNewPage(False, eClaim)
         CurY = CurY + wDet
         RepSys.AddText(DnX4, LnX5 - 5, CurY, "Totals", "R", "4")
         RepSys.AddRectangle(LnX5, Lnx10, CurY, CurY + wDet, "1")
@@ -124,10 +125,12 @@ Public Class RptEPayments : Implements IDisposable
         RepSys.AddLineVer(LnX8, CurY, CurY + wDet, "1")
         RepSys.AddText(DnX5, LnX6 - 2, CurY + 1, eClaim.TotChrg.ToString("#0.00"), "R", "5")
         RepSys.AddText(DnX7, LnX8 - 2, CurY + 1, eClaim.AmtPaid.ToString("#0.00"), "R", "5")
+        CheckNewPage(False, eClaim)
         CurY = CurY + wDet
         RepSys.AddText(DnX4, LnX7 - 5, CurY, "Claim Status", "R", "4")
         RepSys.AddRectangle(LnX7, Lnx10, CurY, CurY + wDet, "1")
         RepSys.AddText(DnX7, Lnx10, CurY + 1, eClaim.ClaimStatus, "C", "5")
+        CheckNewPage(False, eClaim)
         CurY = CurY + wDet
         RepSys.AddText(DnX4, LnX7 - 5, CurY, "Claim Forward", "R", "4")
         RepSys.AddRectangle(LnX7, Lnx10, CurY, CurY + wDet, "1")
@@ -157,6 +160,15 @@ Public Class RptEPayments : Implements IDisposable
                 CurY = CurY - 20
             End If
         End If
+    End Sub
+    Private Sub NextAdjRow(ByVal eClaim As epClaim.drClaim, ByRef curLine As Integer)
+        If CurY > 900 Then
+            RepSys.AddRectangle(LnX8, Lnx10, curLine, CurY + 20, "1")
+            RepSys.AddLineVer(LnX9, curLine, CurY + 20, "1")
+            CheckNewPage(True, eClaim)
+            curLine = CurY + 20
+        End If
+        CurY = CurY + 20
     End Sub
     Private Function CreateReportImage() As Boolean
         Dim eClaim As New epClaim
