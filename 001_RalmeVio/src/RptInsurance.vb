@@ -233,7 +233,7 @@ Public Class RptInsurance
             " and CLAIMS.IDRENDPROV =" & IdProvider.ToString & _
             " and month(CLAIMS.DOS)=" & rwMonth.Month.ToString & _
             " and year(CLAIMS.DOS)=" & rwMonth.Year.ToString & _
-            " GROUP BY CLAIMS.IDPATIENT) C on PAYNADJ.IDCLAIMS=C.ID")
+            " ) C on PAYNADJ.IDCLAIMS=C.ID")
         For Each oRow As DataRow In dv.Table.Rows
             ' Paid sums payment, reassign and deductible payment. Adjusted sums only adjustments.
             ' The other listed types are ignored. Any unknown type calls mse with "Er735" and is
@@ -270,8 +270,7 @@ Public Class RptInsurance
             " WHERE (PINS.IDINSUR=" & IdInsur.ToString & " or SINS.IDINSUR=" & IdInsur.ToString & " or TINS.IDINSUR=" & IdInsur.ToString & " or IINS.IDINSUR=" & IdInsur.ToString & ")" & _
             " and CLAIMS.IDRENDPROV =" & IdProvider.ToString & _
             " and month(CLAIMS.DOS)=" & rwMonth.Month.ToString & _
-            " and year(CLAIMS.DOS)=" & rwMonth.Year.ToString & _
-            " GROUP BY CLAIMS.IDPATIENT")
+            " and year(CLAIMS.DOS)=" & rwMonth.Year.ToString)
         OneMonthLine.Claims = nCount
         rwMonth.TotalClaims += nCount
     End Sub
