@@ -177,6 +177,7 @@ Public Class RptInsured
 		DnX6 = LnX6 + 5
 		DnX7 = LnX7 + 5
 		DnX8 = LnX8 + 5
+		DnX9 = LnX9 + 5
 
 		Print_Init()
 
