@@ -168,10 +168,10 @@ Public Class RptLabelsData
                 newRow("ZIPCODE") = row("ZIPCODE")
             End If
 
-            If TypeOf row("STATE") Is DBNull Then
+            If CBool(row("IsGrn")) And PrintGrn Then
+                If TypeOf row("GrSTATE") Is DBNull Then newRow("STATE") = "" Else newRow("STATE") = row("GrSTATE")
+            ElseIf TypeOf row("STATE") Is DBNull Then
                 newRow("STATE") = ""
-            ElseIf CBool(row("IsGrn")) And PrintGrn Then
-                newRow("STATE") = row("GrSTATE")
             Else
                 newRow("STATE") = row("STATE")
             End If
