@@ -55,12 +55,14 @@ Public Class RptPatDetail
         ' The form receives the same ArrayList instance and adds the chosen patient IDs to it. No
         ' copy comes back.
         Fr.IdPatients = IdPatients
-        Fr.ShowDialog()
+        Dim Result As DialogResult = Fr.ShowDialog()
+        Fr.Dispose()
         ' Only OK continues the report. Any other close ends RunReport with no pages and no
         ' preview.
-        If Fr.DialogResult = DialogResult.OK Then
+        If Result = DialogResult.OK Then
             Return True
         Else
+            WaitDelete()
             Return False
         End If
     End Function
@@ -220,7 +222,9 @@ Public Class RptPatDetail
         '***************************** Provider *************************************
         CurY += 20
         RepSys.AddText(LEFT1, 500, CurY, "Provider", "L", "4")
-        RepSys.AddText(LEFT2, 500, CurY, rwProvider("LastName").ToString.Trim & ", " & rwProvider("FirstName").ToString.Trim, "L", "5")
+        If Not rwProvider Is Nothing Then
+            RepSys.AddText(LEFT2, 500, CurY, rwProvider("LastName").ToString.Trim & ", " & rwProvider("FirstName").ToString.Trim, "L", "5")
+        End If
 
         '***************************** Referring *************************************
         CurY += 20
