@@ -115,7 +115,7 @@ Public Class RptPatNotes
   Private Sub Print_Template(ByVal IndexNote As Integer)
     Dim index As Integer
     Dim Str1 As String
-    For index = 0 To Main.GetLinesCount(Params.Notes(IndexNote).TextLines)
+    For index = 0 To Main.GetLinesCount(Params.Notes(IndexNote).TextLines) - 1
       Str1 = Main.GetLine(Params.Notes(IndexNote).TextLines, index)
       Print_LongLine(Str1, IndexNote)
     Next
