@@ -57,7 +57,7 @@ Partial Public Class RptPatientStatement
     Private Sub RptPatientStatement_NeedDataSource(sender As Object, e As EventArgs) Handles Me.NeedDataSource
         DataSource = oParams.dvData
         TxReturnTo.Value = SI.STMRETADDR.Trim
-        DocumentName = "MELVENIA_STATEMENTS_" & Date.Today.ToString("yyyy_MM_dd_hh_mm_ss")
+        DocumentName = "MELVENIA_STATEMENTS_" & Date.Now.ToString("yyyy_MM_dd_hh_mm_ss")
     End Sub
     Private Sub Print_StatementFooter(IdPatient As Integer, sClaims As String)
         Dim BlnBlank As Boolean = True
