@@ -92,6 +92,7 @@ Public Class RptPatientsPerPatGroup
 
         ' The loader has already shown its message, so RunReport skips the preview.
         If (Not Params.Data.LoadDataPatients(Params)) Then
+            WaitDelete()
             Return (False)
         End If
 
@@ -216,9 +217,9 @@ Public Class RptPatientsPerPatGroup
         Call Me.RepSys.AddLine(LnX8, LnX8, CurY, CurY + nHigh, "1")
 
         ' CStr and CDate throw on DBNull, so these columns must hold values.
-        Call Me.RepSys.AddText(DnX1, 500, CurY + 1, CStr(rw("PAN")), "L", "5")
-        Call Me.RepSys.AddText(DnX2, 500, CurY + 1, CStr(rw("LastName")), "L", "5")
-        Call Me.RepSys.AddText(DnX3, 500, CurY + 1, CStr(rw("FirstName")), "L", "5")
+        Call Me.RepSys.AddText(DnX1, LnX2 - 5, CurY + 1, CStr(rw("PAN")), "L", "5")
+        Call Me.RepSys.AddText(DnX2, LnX3 - 5, CurY + 1, CStr(rw("LastName")), "L", "5")
+        Call Me.RepSys.AddText(DnX3, LnX4 - 5, CurY + 1, CStr(rw("FirstName")), "L", "5")
         Call Me.RepSys.AddText(DnX4, LnX5 - 5, CurY + 1, CStr(rw("MiddleName")), "L", "5")
         Call Me.RepSys.AddText(DnX5, LnX8, CurY + 1, CDate(rw("DOB")).ToString("MM/dd/yyyy"), "L", "5")
 
