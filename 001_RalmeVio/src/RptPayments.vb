@@ -128,7 +128,7 @@ Public Class RptPayments
         '''''''''''''''''''''''''''''''''''''''''
         CurPage += 1
         RepSys.AddPage()
-        Print_PageHeader(CurPage, CStr(Params.Data.Tables("CAPTION").Rows(0)("SUBTITLE1")), CS_ALLPROVIDERS)
+        Print_PageHeader(CurPage, GetSummarySubtitle(), CS_ALLPROVIDERS)
         Print_TableHeader()
 
         ' After the page header (110) and table header (30), the summary box starts at 150 and
@@ -180,7 +180,7 @@ Public Class RptPayments
             RepSys.AddText(485, 565, CurY + 42, GetMoneyString(Params.Providers.SumFin.CreditAppliedCoPay), "R", "5")
             ' Sum of the two credit-applied totals, e.g. 80.00 + 20.00 = 100.00.
             RepSys.AddText(485, 565, CurY + 122, GetMoneyString(Params.Providers.SumFin.CreditAppliedPayments + Params.Providers.SumFin.CreditAppliedCoPay), "R", "4")
-            RepSys.AddText(485, 565, CurY + 142, GetMoneyString(Params.Providers.SumFin.CreditAppliedPayments + Params.Providers.SumFin.CreditAppliedCoPay), "R", "4")
+            RepSys.AddText(485, 565, CurY + 142, GetMoneyString(Params.Providers.SumFinYTD.CreditAppliedPayments + Params.Providers.SumFinYTD.CreditAppliedCoPay), "R", "4")
 
             RepSys.AddRectangle(570, 740, CurY, CurY + 120, "1")
             RepSys.AddLineHor(570, 740, CurY + 20, "1")
@@ -304,7 +304,7 @@ Public Class RptPayments
         '''''''''''''''''''''''''''''''''''''''''
         CurPage += 1
         RepSys.AddPage()
-        Print_PageHeader(CurPage, CStr(Params.Data.Tables("CAPTION").Rows(0)("SUBTITLE1")), CS_ALLPATGROUPS)
+        Print_PageHeader(CurPage, GetSummarySubtitle(), CS_ALLPATGROUPS)
         Print_TableHeader()
 
         CurY += 10
@@ -352,7 +352,7 @@ Public Class RptPayments
             RepSys.AddText(485, 565, CurY + 22, GetMoneyString(Params.PatGroups.SumFin.CreditAppliedPayments), "R", "5")
             RepSys.AddText(485, 565, CurY + 42, GetMoneyString(Params.PatGroups.SumFin.CreditAppliedCoPay), "R", "5")
             RepSys.AddText(485, 565, CurY + 122, GetMoneyString(Params.PatGroups.SumFin.CreditAppliedPayments + Params.PatGroups.SumFin.CreditAppliedCoPay), "R", "4")
-            RepSys.AddText(485, 565, CurY + 142, GetMoneyString(Params.PatGroups.SumFin.CreditAppliedPayments + Params.PatGroups.SumFin.CreditAppliedCoPay), "R", "4")
+            RepSys.AddText(485, 565, CurY + 142, GetMoneyString(Params.PatGroups.SumFinYTD.CreditAppliedPayments + Params.PatGroups.SumFinYTD.CreditAppliedCoPay), "R", "4")
 
             RepSys.AddRectangle(570, 740, CurY, CurY + 120, "1")
             RepSys.AddLineHor(570, 740, CurY + 20, "1")
@@ -473,7 +473,7 @@ Public Class RptPayments
         '''''''''''''''''''''''''''''''''''''''''
         CurPage += 1
         RepSys.AddPage()
-        Print_PageHeader(CurPage, CStr(Params.Data.Tables("CAPTION").Rows(0)("SUBTITLE1")), CS_ALLFACILITIES)
+        Print_PageHeader(CurPage, GetSummarySubtitle(), CS_ALLFACILITIES)
         Print_TableHeader()
 
         CurY += 10
@@ -521,7 +521,7 @@ Public Class RptPayments
             RepSys.AddText(485, 565, CurY + 22, GetMoneyString(Params.Facilities.SumFin.CreditAppliedPayments), "R", "5")
             RepSys.AddText(485, 565, CurY + 42, GetMoneyString(Params.Facilities.SumFin.CreditAppliedCoPay), "R", "5")
             RepSys.AddText(485, 565, CurY + 122, GetMoneyString(Params.Facilities.SumFin.CreditAppliedPayments + Params.Facilities.SumFin.CreditAppliedCoPay), "R", "4")
-            RepSys.AddText(485, 565, CurY + 142, GetMoneyString(Params.Facilities.SumFin.CreditAppliedPayments + Params.Facilities.SumFin.CreditAppliedCoPay), "R", "4")
+            RepSys.AddText(485, 565, CurY + 142, GetMoneyString(Params.Facilities.SumFinYTD.CreditAppliedPayments + Params.Facilities.SumFinYTD.CreditAppliedCoPay), "R", "4")
 
             RepSys.AddRectangle(570, 740, CurY, CurY + 120, "1")
             RepSys.AddLineHor(570, 740, CurY + 20, "1")
@@ -633,6 +633,11 @@ Public Class RptPayments
         CurY += 130
     End Sub
     '--------------------------------------------
+    Private Function GetSummarySubtitle() As String
+        If Params.Data Is Nothing Then Return String.Empty
+        Return CStr(Params.Data.Tables("CAPTION").Rows(0)("SUBTITLE1"))
+    End Function
+    '--------------------------------------------
     Private Sub Print_Init()
         ' CurPage restarts at 0 so page numbers count from 1 for this run. CurY is set by the
         ' first page header.
@@ -710,8 +715,8 @@ Public Class RptPayments
             RepSys.AddText(485, 565, CurY + 42, GetMoneyString(CDec(rw("PAIDCREDITCOPAY"))), "R", "5")
             ' Total of the two credit-applied values, e.g. 120.00 + 30.00 = 150.00.
             RepSys.AddText(485, 565, CurY + 122, GetMoneyString(CDec(rw("PAIDCREDIT")) + CDec(rw("PAIDCREDITCOPAY"))), "R", "4")
-            ' The YTD line takes PAIDCREDIT from the year-to-date row only.
-            RepSys.AddText(485, 565, CurY + 142, GetMoneyString(CDec(rw2("PAIDCREDIT"))), "R", "4")
+            ' The YTD line adds PAIDCREDIT and PAIDCREDITCOPAY from the year-to-date row.
+            RepSys.AddText(485, 565, CurY + 142, GetMoneyString(CDec(rw2("PAIDCREDIT")) + CDec(rw2("PAIDCREDITCOPAY"))), "R", "4")
 
             RepSys.AddRectangle(570, 740, CurY, CurY + 120, "1")
             RepSys.AddLineHor(570, 740, CurY + 20, "1")
@@ -993,8 +998,8 @@ Public Class RptPayments
                         ' argument that matches ReportSelectBy, so the other two may stay Nothing.
                         Print_OneProvider(Params.Providers(k), Nothing, Nothing)
                     Next
-                    ' This must come after at least one Print_OneProvider call, because the
-                    ' summary header reads SUBTITLE1 from the Params.Data that call left behind.
+                    ' The summary header reads SUBTITLE1 from the Params.Data the last
+                    ' Print_OneProvider call left behind, and has none when the list is empty.
                     Print_AllProvidersSum()
                 Else
                     ' When one item is chosen, only ItemLast is printed and no summary page
