@@ -1318,7 +1318,7 @@ Public Class RptPaymentsData
 
             Facility.Fin.Paid = PaidAmount
             Facility.Fin.PaidCredit = PaidAmountCreditApplied
-            Facility.Fin.CreditReceived = Credit
+            Facility.Fin.CreditReceived = CreditRecvd
             Facility.Fin.PaidCreditCopay = CoPayRefund
             Facility.Fin.PaidDeductible = tot.PaidDeductible
             Facility.Fin.Adjustment = tot.Adjusted
@@ -1345,7 +1345,7 @@ Public Class RptPaymentsData
                 dr("GRANDTOTAL") = totYTD.GrandTotal
                 Facility.FinYTD.Paid = totYTD.Paid
                 Facility.FinYTD.PaidCredit = totYTD.PaidCoPay
-                Facility.FinYTD.CreditReceived = totYTD.PaidCredit
+                Facility.FinYTD.CreditReceived = totYTD.CreditReceived
                 Facility.FinYTD.PaidCreditCopay = totYTD.PaidCreditCopay
                 Facility.FinYTD.PaidDeductible = totYTD.PaidDeductible
                 Facility.FinYTD.Adjustment = totYTD.Adjusted
