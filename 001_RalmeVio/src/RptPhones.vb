@@ -39,6 +39,7 @@ Public Class RptPhones
         Else
             GetPatients = False
         End If
+        FrPat.Dispose()
     End Function ' GetPatients
 #End Region
 
