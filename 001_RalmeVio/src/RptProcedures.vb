@@ -336,9 +336,9 @@ Public Class RptProcedures
 		End Select
 	End Sub
 	Private Sub CheckProc(rw As rwProcData, PnbType As Integer, IdTr As Integer, SumDet As Decimal, nIdInsur1 As Integer, index As Integer)
-		' A payment counts only toward the row whose insurer equals the patient's primary insurer,
-		' and only when its sum is nonzero.
-		If IdTr <= 0 Or SumDet = 0 Or Not nIdInsur1 = rw.IdInsurance Then Return
+		' A payment counts only toward the row whose insurer equals the patient's primary insurer
+		' (with none, the row its own line opened), and only when its sum is nonzero.
+		If IdTr <= 0 Or SumDet = 0 Or Not nIdInsur1 = rw.IdInsurance Or (nIdInsur1 = 0 And Not rw.IdTran = IdTr) Then Return
 		Dim dr As DataRow = DM.Transact.GetRowById2(IdTr)
 		Dim nProcId As Integer
 		If Not dr Is Nothing Then
