@@ -112,7 +112,11 @@ Public Class RptRecall
 
     RepSys.AddText(60, 200, 75, Main.PrintDate(), "L", "3")
     RepSys.AddText(200, 700, 30, "Recall", "C", "1")
-    RepSys.AddText(200, 700, 55, "Last Visit Before: " & Main.GetDateShortest34(Params.FromYear, Params.FromMonth), "C", "2")
+    If Params.IsLastVisit Then
+      RepSys.AddText(200, 700, 55, "Last Visit Before: " & Main.GetDateShortest34(Params.FromYear, Params.FromMonth), "C", "2")
+    Else
+      RepSys.AddText(200, 700, 55, "Recall From: " & Main.GetDateAsString224(Params.RecallFrom) & " To: " & Main.GetDateAsString224(Params.RecallTo), "C", "2")
+    End If
     RepSys.AddText(200, 700, 75, "Patients Telephone List", "C", "2")
 
     ' set the current print point
@@ -261,6 +265,8 @@ Public Class RptRecall
         Try
           ImLogo = New Bitmap(Params.Logo)
           Params.ImLogo = ImLogo
+          ' The open preview draws the logo, so it is released when the preview closes.
+          AddHandler RepSys.PreviewClosed, AddressOf ImLogo.Dispose
         Catch
           MsgBox("Invalid Logo file. An unintelligible format ignored.", vbInformation, C_ZENTEVEL)
           Params.ImLogo = Nothing
