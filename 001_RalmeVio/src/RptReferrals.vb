@@ -70,7 +70,7 @@ Public Class RptReferrals : Implements IDisposable
                     Params.IdProviders.Add(CType(oRow.Item("ID"), Integer))
                 Next
             End If
-            oTable.Dispose()
+            If Not oTable Is Nothing Then oTable.Dispose()
             oTable = Nothing
         Else
             Params.IdProviders.Add(Params.IdProvider)
