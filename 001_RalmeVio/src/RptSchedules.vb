@@ -287,9 +287,9 @@ Public Class RptSchedules : Implements IDisposable
                 Dim Providers As SchProvDay
                 IdProvider = IdProvidersList.Item(i)
                 Providers = SH.GetSchProvDay(IdProvider, Params.ReportFrom, -1)
-                ' Only the first provider draws row frames and times; the rest add text into their
-                ' columns.
-                If i = 0 Then
+                ' Only the first provider on each page draws row frames and times; the rest add
+                ' text into their columns.
+                If i Mod 4 = 0 Then
                     Is1stColPrinted = False
                 Else
                     Is1stColPrinted = True
@@ -330,7 +330,7 @@ Public Class RptSchedules : Implements IDisposable
             For i = 0 To IdProvidersList.Count - 1
                 Index = i
                 IdProvider = IdProvidersList.Item(i)
-                If i = 0 Then
+                If i Mod 8 = 0 Then
                     Is1stColPrinted = False
                 Else
                     Is1stColPrinted = True
@@ -351,8 +351,8 @@ Public Class RptSchedules : Implements IDisposable
         ColLength = 610 / Frac
 
         LnX3 = LnX2 + CInt(ColLength)
-        LnX4 = LnX3 + CInt(ColLength)
-        LnX5 = LnX4 + CInt(ColLength)
+        LnX4 = Min(LnX3 + CInt(ColLength), 800)
+        LnX5 = Min(LnX4 + CInt(ColLength), 800)
         LnX6 = 800
         DnX1 = LnX1 + 5
         DnX2 = LnX2 + 5
@@ -645,6 +645,8 @@ Public Class RptSchedules : Implements IDisposable
                         LastPat1 = Cell.PatLastName.Trim & ", " & Cell.PatFirstName.Trim
                         RepSys.AddText(DnX2, LnX3, CurY + 1, Cell.PatLastName.Trim & ", " & Cell.PatFirstName.Trim, "L", "5")
                     End If
+                Else
+                    LastPat1 = "?"
                 End If
             End If
             ' Tuesday
@@ -659,6 +661,8 @@ Public Class RptSchedules : Implements IDisposable
                         LastPat2 = Cell.PatLastName.Trim & ", " & Cell.PatFirstName.Trim
                         RepSys.AddText(DnX3, LnX4, CurY + 1, Cell.PatLastName.Trim & ", " & Cell.PatFirstName.Trim, "L", "5")
                     End If
+                Else
+                    LastPat2 = "?"
                 End If
             End If
             ' Wednesday
@@ -673,6 +677,8 @@ Public Class RptSchedules : Implements IDisposable
                         LastPat3 = Cell.PatLastName.Trim & ", " & Cell.PatFirstName.Trim
                         RepSys.AddText(DnX4, LnX5, CurY + 1, Cell.PatLastName.Trim & ", " & Cell.PatFirstName.Trim, "L", "5")
                     End If
+                Else
+                    LastPat3 = "?"
                 End If
             End If
             ' Thursday
@@ -687,6 +693,8 @@ Public Class RptSchedules : Implements IDisposable
                         LastPat4 = Cell.PatLastName.Trim & ", " & Cell.PatFirstName.Trim
                         RepSys.AddText(DnX5, LnX6, CurY + 1, Cell.PatLastName.Trim & ", " & Cell.PatFirstName.Trim, "L", "5")
                     End If
+                Else
+                    LastPat4 = "?"
                 End If
             End If
             ' Friday
@@ -701,6 +709,8 @@ Public Class RptSchedules : Implements IDisposable
                         LastPat5 = Cell.PatLastName.Trim & ", " & Cell.PatFirstName.Trim
                         RepSys.AddText(DnX6, LnX7, CurY + 1, Cell.PatLastName.Trim & ", " & Cell.PatFirstName.Trim, "L", "5")
                     End If
+                Else
+                    LastPat5 = "?"
                 End If
             End If
             ' Saturday
@@ -715,6 +725,8 @@ Public Class RptSchedules : Implements IDisposable
                         LastPat6 = Cell.PatLastName.Trim & ", " & Cell.PatFirstName.Trim
                         RepSys.AddText(DnX7, LnX8, CurY + 1, Cell.PatLastName.Trim & ", " & Cell.PatFirstName.Trim, "L", "5")
                     End If
+                Else
+                    LastPat6 = "?"
                 End If
             End If
             ' Sunday
@@ -729,6 +741,8 @@ Public Class RptSchedules : Implements IDisposable
                         LastPat7 = Cell.PatLastName.Trim & ", " & Cell.PatFirstName.Trim
                         RepSys.AddText(DnX8, LnX9, CurY + 1, Cell.PatLastName.Trim & ", " & Cell.PatFirstName.Trim, "L", "5")
                     End If
+                Else
+                    LastPat7 = "?"
                 End If
             End If
             ' next day offset indexes
@@ -796,7 +810,7 @@ Public Class RptSchedules : Implements IDisposable
             End If
         Next
         ' add rows
-        Do While nStartTime < nEndTime
+        Do While nStartTime <= nEndTime
             arrTime.Add(nStartTime)
             nStartTime = nStartTime + nDuration
         Loop
