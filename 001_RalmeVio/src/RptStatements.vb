@@ -63,7 +63,7 @@ Public Class RptStatements
     ''' </summary>
     Public Sub New(IdClaim As Integer, IsRecTransaction As Boolean, IsIntRate As Boolean, IsFilingFees As Boolean)
         Dim dv = Main.DM.GetRepStatmentDataByIdClaim(IdClaim)
-        If (dv IsNot Nothing) And (dv.Count > 0) Then
+        If (dv IsNot Nothing) AndAlso (dv.Count > 0) Then
             Params = New RptParams()
             Params.dvData = dv
             Params.IsFilingFees = IsFilingFees
@@ -73,6 +73,7 @@ Public Class RptStatements
     End Sub
 
     Public Function RunReport() As Boolean
+        If Params Is Nothing Then Return False
         If GetData() = False Then Return False
         If CreateReportImage() = False Then Return False
         If ShowReport() = False Then Return False
