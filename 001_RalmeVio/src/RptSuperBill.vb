@@ -95,8 +95,7 @@ Public Class RptSuperBill
                                                         " where IDCLAIMS=" & nLastClaim.ToString & " order by proccode.code")
 
                 ' For each patient with a claim, the codes from the latest claim replace the
-                ' selection held in Params. The checks below only create empty lists when none
-                ' exist yet, so a patient with no claim gets whatever lists Params already holds.
+                ' selection held in Params. A patient with no claim gets empty lists.
                 Params.SelectedDiagCodes = New arDiagCodes
                 If dViewTrans.Count > 0 Then
                     For i = 0 To dViewTrans.Count - 1
@@ -115,6 +114,9 @@ Public Class RptSuperBill
                         Params.SelectedProcCodes.CheckAddProc(dViewTrans.Item(i)("IDPROCCODE"))
                     Next
                 End If
+            Else
+                Params.SelectedDiagCodes = New arDiagCodes
+                Params.SelectedProcCodes = New arProcs
             End If
 
             If Params.SelectedDiagCodes Is Nothing Then Params.SelectedDiagCodes = New arDiagCodes
@@ -459,6 +461,7 @@ Public Class RptSuperBill
         Dim dView As DataView
         Dim drv As DataRowView
         Dim i As Integer
+        Dim IsHeadingPrinted As Boolean = CurY <= 950
 
         ' The heading row is printed here only while CurY is at most 950. The page breaks below
         ' print their own heading row.
@@ -477,7 +480,7 @@ Public Class RptSuperBill
         If Params.IsPrintLastVisit Or Params.IsLastVisit Then
             dView = DM.GetData("select * from CLAIMS" & _
                                " where IDPATIENT=" & Pat.Id.ToString & " order by DOS")
-            If CurY > 1000 Then
+            If CurY > 1000 Or Not IsHeadingPrinted Then
                 Print_OnePatient(Pat)
                 RepSys.AddText(50, 700, CurY, "Date of Service", "L", "2")
                 RepSys.AddText(175, 700, CurY, "Units", "L", "2")
