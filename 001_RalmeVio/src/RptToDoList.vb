@@ -19,6 +19,7 @@ Public Class RptToDoList
     Private DnX5 As Integer
     Private DnX6 As Integer
     Private DnX7 As Integer
+    Private IsDayLayout As Boolean
 
     Public Sub New(oParams As RptParams)
         Params = oParams
@@ -42,6 +43,7 @@ Public Class RptToDoList
     Private Function CreateReportImageDay() As Boolean
         ' Day layout edges: 50, 280, 520, 570, 620, 700 and 800. The text for each column starts 5
         ' units inside its left edge.
+        IsDayLayout = True
         LnX1 = 50
         LnX2 = LnX1 + 230
         LnX3 = LnX2 + 240
@@ -136,6 +138,7 @@ Public Class RptToDoList
 
     Private Function CreateReportImageWeek() As Boolean
         ' Range layout edges: 50, 120, 630, 680, 730 and 800. LnX6 and LnX7 both sit at 800.
+        IsDayLayout = False
         LnX1 = 50
         LnX2 = LnX1 + 70
         LnX3 = LnX2 + 510
@@ -169,6 +172,7 @@ Public Class RptToDoList
 
     Private Sub Print_Init()
         RepSys = New RepSys("To Do List")
+        CurPage = 0
         RepSys.SetBrush("1", New SolidBrush(Color.FromArgb(235, 235, 235)))
     End Sub
 
@@ -177,7 +181,7 @@ Public Class RptToDoList
         RepSys.AddText(650, 790, 30, "Page: " & nPage.ToString, "R", "2")
         RepSys.AddText(60, 200, 75, PrintDate(), "L", "3")
         RepSys.AddText(200, 700, 30, "Tasks List", "C", "1")
-        If Params.IsDay Then
+        If IsDayLayout Then
             RepSys.AddText(200, 700, 55, GetDateAsString224(Params.ReportFrom), "C", "2")
         Else
             RepSys.AddText(200, 700, 55, GetDateAsString224(Params.ReportFrom) & " - " & GetDateAsString224(Params.ReportTo), "C", "2")
@@ -244,7 +248,7 @@ Public Class RptToDoList
         RepSys.AddText(DnX2, DnX2 + 50, CurY, IIf(CBool(rwTodo("HIGH")), "High", "Low").ToString, "L", "5")
         RepSys.AddText(DnX3 - 2, DnX3 + 60, CurY, IIf(CBool(rwTodo("DONE")), "Done", "Not Done").ToString, "L", "5")
         ' DATEDONE is read only when DONE is set.
-        RepSys.AddText(DnX4, DnX4 + 80, CurY, IIf(CBool(rwTodo("DONE")), GetDateAsString224(CDate(rwTodo("DATEDONE"))), "").ToString, "L", "5")
+        RepSys.AddText(DnX4, DnX4 + 80, CurY, If(CBool(rwTodo("DONE")), GetDateAsString224(CDate(rwTodo("DATEDONE"))), "").ToString, "L", "5")
         While Text.IndexOf(vbNewLine, m) <> -1
             CurY += Line
             ' The continuation line has no bottom border yet, so passing True makes a page break
@@ -294,7 +298,7 @@ Public Class RptToDoList
         RepSys.AddText(DnX1, DnX1 + 70, CurY, GetDateAsString224(CDate(rwTodo("DATE"))).ToString, "L", "5")
         RepSys.AddText(DnX3, DnX3 + 50, CurY, IIf(CBool(rwTodo("HIGH")), "High", "Low").ToString, "L", "5")
         RepSys.AddText(DnX4 - 2, DnX4 + 60, CurY, IIf(CBool(rwTodo("DONE")), "Done", "Not Done").ToString, "L", "5")
-        RepSys.AddText(DnX5, DnX5 + 80, CurY, IIf(CBool(rwTodo("DONE")), GetDateAsString224(CDate(rwTodo("DATEDONE"))), "").ToString, "L", "5")
+        RepSys.AddText(DnX5, DnX5 + 80, CurY, If(CBool(rwTodo("DONE")), GetDateAsString224(CDate(rwTodo("DATEDONE"))), "").ToString, "L", "5")
         While Text.IndexOf(vbNewLine, m) <> -1
             CurY += Line
             CheckNewPage(True)
@@ -327,8 +331,8 @@ Public Class RptToDoList
             CurPage += 1
             RepSys.AddPage()
             Print_PageHeader(CurPage)
-            If Params.IsDay Then
-                ' The same IsDay flag that chose the layout picks which header is repeated on each
+            If IsDayLayout Then
+                ' The layout flag set by the current builder picks which header is repeated on each
                 ' new page.
                 Print_TableHeaderDay()
             Else
