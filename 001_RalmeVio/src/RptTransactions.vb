@@ -187,6 +187,7 @@ Partial Public Class RptTransactions : Inherits Telerik.Reporting.Report
         dv.Sort = "[IDCLAIMS]"
 
         Dim TotalCharg As Decimal = 0
+        Dim lastBilledClaim As Integer? = Nothing
         For i As Integer = 0 To dv.Count - 1 Step 1
             ' TOTALCHARG repeats on each row of a claim. Only the first billed row of each claim
             ' is added. For example, a claim with two billed rows and a total charge of 200 adds
@@ -195,8 +196,10 @@ Partial Public Class RptTransactions : Inherits Telerik.Reporting.Report
                 ' The first row has no previous row to compare against.
                 If i = 0 Then
                     TotalCharg = CDec(dv(i)("TOTALCHARG"))
-                ElseIf CInt(dv(i)("IDCLAIMS")) <> CInt(dv(i - 1)("IDCLAIMS")) Then
+                    lastBilledClaim = CInt(dv(i)("IDCLAIMS"))
+                ElseIf Not lastBilledClaim.HasValue OrElse CInt(dv(i)("IDCLAIMS")) <> lastBilledClaim.Value Then
                     TotalCharg = TotalCharg + CDec(dv(i)("TOTALCHARG"))
+                    lastBilledClaim = CInt(dv(i)("IDCLAIMS"))
                 End If
             End If
         Next
