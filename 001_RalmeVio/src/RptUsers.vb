@@ -57,6 +57,7 @@ Public Class RptUsers : Implements IDisposable
 
 
     Print_Init()
+    CurPage = 0
     ' CurPage starts at 0, so the first page is numbered 1.
     CurPage += 1
     RepSys.AddPage()
