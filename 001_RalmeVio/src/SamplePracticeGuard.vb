@@ -108,6 +108,7 @@ Module SamplePracticeGuard
                 identity.LoadError = "Could not verify DATABASEIDENTITY table."
                 CurrentIdentity = identity
                 If IsReservedSampleSchemaName(Main.DbName) OrElse CachedWasSample Then
+                    identity.DatabaseType = DatabaseTypeSample
                     CachedSuspicious = True
                 End If
                 LogDiagnostic(identity.LoadError)
