@@ -51,13 +51,19 @@ Friend NotInheritable Class SaveLengthTrace
     End Sub
 
     Friend Shared Sub LogRowField(ByVal stage As String, ByVal tableName As String, ByVal row As DataRow, ByVal fieldName As String)
+        If Not Enabled Then
+            Return
+        End If
+
         ' A missing row, table or column is logged as <missing> instead of throwing.
         If row Is Nothing OrElse row.Table Is Nothing OrElse Not row.Table.Columns.Contains(fieldName) Then
             Write(stage & " | " & tableName & "." & fieldName & "=<missing>")
             Return
         End If
 
-        Write(stage & " | " & tableName & "." & fieldName & "=" & FormatValue(row(fieldName)))
+        ' A deleted row has only its original values left to read.
+        Dim version As DataRowVersion = If(row.RowState = DataRowState.Deleted, DataRowVersion.Original, DataRowVersion.Default)
+        Write(stage & " | " & tableName & "." & fieldName & "=" & FormatValue(row(fieldName, version)))
     End Sub
 
     Friend Shared Sub LogRowState(ByVal stage As String, ByVal tableName As String, ByVal row As DataRow)
