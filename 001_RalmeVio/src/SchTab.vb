@@ -52,19 +52,19 @@ Public Class SchTab
             Select Case SchedulesView
 
                 Case SchTypes.Day
-                    ' "/" divides as floating point, and assigning to Integer rounds to the
-                    ' nearest whole row (halves to even) rather than truncating. Example: (400 -
-                    ' 42 - 20) / 16 = 21.125 gives 21 rows, so the height is 21 * 16 + 20 = 356.
-                    lnVisibleGridRows = (Me.Height - itemGetHeight - currenttab.Grid1.GetColumnHeaderHeight()) / currenttab.Grid1.GridRowHeight
+                    ' "/" divides as floating point, and Math.Floor keeps only whole rows, so a
+                    ' partial row is dropped. Example: (400 - 42 - 20) / 16 = 21.125 gives 21 rows,
+                    ' so the height is 21 * 16 + 20 = 356.
+                    lnVisibleGridRows = CInt(Math.Floor((Me.Height - itemGetHeight - currenttab.Grid1.GetColumnHeaderHeight()) / currenttab.Grid1.GridRowHeight))
                     GridHeight = lnVisibleGridRows * currenttab.Grid1.GridRowHeight + currenttab.Grid1.GetColumnHeaderHeight()
 
                 Case SchTypes.Providers
-                    lnVisibleGridRows = (Me.Height - itemGetHeight - currenttab.Grid1.GetColumnHeaderHeight()) / currenttab.Grid1.GridRowHeight
+                    lnVisibleGridRows = CInt(Math.Floor((Me.Height - itemGetHeight - currenttab.Grid1.GetColumnHeaderHeight()) / currenttab.Grid1.GridRowHeight))
                     GridHeight = lnVisibleGridRows * currenttab.Grid1.GridRowHeight + currenttab.Grid1.GetColumnHeaderHeight()
 
                 Case SchTypes.Week
 
-                    lnVisibleGridRows = (Me.Height - itemGetHeight - currenttab.Grid1.GetColumnHeaderHeight()) / currenttab.Grid1.GridRowHeight
+                    lnVisibleGridRows = CInt(Math.Floor((Me.Height - itemGetHeight - currenttab.Grid1.GetColumnHeaderHeight()) / currenttab.Grid1.GridRowHeight))
                     GridHeight = lnVisibleGridRows * currenttab.Grid1.GridRowHeight + currenttab.Grid1.GetColumnHeaderHeight()
 
                 ' For an unknown view, the rows and height keep the previous tab's values, or 0 on
@@ -90,9 +90,9 @@ Public Class SchTab
         ' SelectedIndex is -1 when no tab is selected.
         If Me.SelectedIndex > -1 Then
             Dim VisibleRows As Integer = CType(Me.TabPages(Me.SelectedIndex), SchTabPage).Grid1.DataRowsMaxCount
-            ' The selection carries over between tabs. If it is past the new grid's row count, it
+            ' The selection carries over between tabs. If it is at or past the new grid's row count, it
             ' moves to the last row.
-            If Me.GridSelectedIndex > VisibleRows Then
+            If Me.GridSelectedIndex >= VisibleRows Then
                 Me.GridSelectedIndex = VisibleRows - 1
                 If Me.GridSelectedIndex > CType(Me.TabPages(Me.SelectedIndex), SchTabPage).Grid1.GridHeightRows Then
                     ' Scrolls so the selected row sits one page down. Example: selection 29 with
