@@ -1136,7 +1136,7 @@ Public Class Schedules
                                 rwCell.PatFirstName = "???" : rwCell.PatLastName = "???"
                             Else
                                 rwCell.PatFirstName = CStr(rwPatient("FIRSTNAME")).Trim : rwCell.PatLastName = CStr(rwPatient("LASTNAME")).Trim
-                                If CInt(rwPatient2("IDPATGROUP")) > 0 Then rwCell.PatientGroup = DM.PatGroup.GetNameById(rwPatient2("IDPATGROUP"))
+                                If rwPatient2 IsNot Nothing AndAlso CInt(rwPatient2("IDPATGROUP")) > 0 Then rwCell.PatientGroup = DM.PatGroup.GetNameById(rwPatient2("IDPATGROUP"))
                             End If
 
                             If rwPatient2 Is Nothing Then
