@@ -13,7 +13,7 @@ Friend Class Statements
 #End Region
 
     ''' <summary>
-    ''' Returns False only when the list is cancelled. Retry switches between open and closed claims
+    ''' Returns False when the list is cancelled or the claims can't be loaded. Retry switches between open and closed claims
     ''' and reloads; Ignore reloads the same list; any other result leaves the loop and prints the
     ''' checked rows.
     ''' </summary>
@@ -37,6 +37,10 @@ Friend Class Statements
             Main.WaitShow()
 
             ldvClaims = GetPatient4Statements(Statements.StatementDataType.FirstList, llIsShowClaimsClosed)
+            If ldvClaims Is Nothing Then
+                Main.WaitDelete()
+                Return False
+            End If
 
             lobjBrowse = New bsDataGrid.bsBrowseInfo()
             lobjBrowse.AddBoolColumn("_SELECT", "", 20)
