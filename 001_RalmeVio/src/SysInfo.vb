@@ -120,7 +120,7 @@ Public Class SysInfo
 		Main.DM.Execute("UPDATE SYSINFO SET EHRWEBSITE = '" & EHRWebSite.Trim.Replace("'", "''") & "'")
 		Main.DM.Execute("UPDATE SYSINFO SET ISWARNPROVSCHED = " & bts(IsWarnProvSched))
 		Main.DM.Execute("UPDATE SYSINFO SET ISAUTOCOPAY = " & bts(IsAutoCopay))
-		Main.DM.Execute("UPDATE SYSINFO SET NONPAYMENTALERTDAYS = " & Main.SI.NonPaymentPatientAlertDays)
+		Main.DM.Execute("UPDATE SYSINFO SET NONPAYMENTALERTDAYS = " & NonPaymentPatientAlertDays)
 		Main.DM.Execute("UPDATE SYSINFO SET ISFILEDATEINBOX33 = " & bts(IsFileDateInBox33))
 		Main.DM.Execute(String.Format("UPDATE SYSINFO SET EMAIL = '{0}', FAX = '{1}'", Replace(Email, "'", "''"), Replace(Fax, "'", "''")))
 		' HL7, archive and credential settings are not written here; saveHL7Data, SaveArchivesData
