@@ -254,6 +254,7 @@
     End Sub
 
     Private Sub SmallCalendar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles oSmallCalendar.Click
+        oCalendar.SetDate(MyParent.TodoDate)
         CalendarExpanded = True
         SetControls()
         RePos()
@@ -269,6 +270,7 @@
                 RePos()
                 SetSmallCalendarText()
                 SetWindowText()
+                LoadData()
             Case ChrW(27)
                 e.Handled = True
                 CalendarExpanded = False
@@ -427,7 +429,7 @@
 #Region "Timers"
 
     Public Sub TimerHighStart()
-        TimerHigh.Enabled = False
+        TimerHigh.Enabled = True
         SetWindowText()
         Icon = IC.GetIcon(IC.TdList2)
     End Sub
