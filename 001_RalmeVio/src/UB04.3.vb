@@ -80,6 +80,7 @@ Partial Public Class UB04
                 EW.Write("Y")
             End If
 
+            Dim bNoRelatedCause As Boolean = False
             Select Case nConditionReleated
                 Case DM.Clacon.oAutoAccident.ID
                     EW.Write("*AA")
@@ -93,12 +94,17 @@ Partial Public Class UB04
                     EW.Write("*OA")
                 Case DM.Clacon.oEmployment.ID
                     EW.Write("*EM")
+                Case Else
+                    bNoRelatedCause = True
             End Select
 
-            ' The ten separators are counted from the last element written. The delay code's
-            ' position therefore depends on whether a related-cause code was written before it.
+            ' The ten separators are counted from the last element written. When no related-cause
+            ' code was written, one more separator keeps the delay code in element 20.
             Select Case nDelayCode
                 Case 11
+                    If bNoRelatedCause = True Then
+                        EW.Write("*")
+                    End If
                     EW.Write("**********11")
             End Select
 
