@@ -59,7 +59,7 @@ Public Class FrPriorAut
         BtDelete.Enabled = SC.GetRight("ENSETUP").CanAccess
     End Sub
 
-    Private Sub Grid1DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Grid1DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Grid1.DoubleClick
         If Grid1.IsSomeSelected Then
             Cursor = Cursors.WaitCursor
             EditItem()
