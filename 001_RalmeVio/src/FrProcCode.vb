@@ -147,6 +147,7 @@ Public Class FrProcCode
                     IdCur = RowT("ID")
                     ReLoadData()
                 End If
+                TestForm.Dispose()
             End If
         End If
 
@@ -278,6 +279,7 @@ Public Class FrProcCode
             IsDataChanged = IsDataChanged OrElse FrPCImport.ImportedCount > 0
             ReLoadData()
         End If
+        FrPCImport.Dispose()
 
     End Sub
 
