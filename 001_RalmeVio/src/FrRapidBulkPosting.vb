@@ -620,6 +620,7 @@ Public Class FrRapidBulkPosting
             ' Not rebound here, so the grid keeps the previous view until a new one is attached
             ' below.
             ResetStagingTable(False)
+            Dim loadTable = table
 
             Dim idPayer = DirectCast(cmbPayer.SelectedItem, LookupItem).Id
             Dim workflowWhere = BuildWorkflowWhere(idPayer)
@@ -672,6 +673,9 @@ Public Class FrRapidBulkPosting
                     If i > 0 AndAlso i Mod 100 = 0 Then
                         lblLoadedCount.Text = "Loading " & i.ToString(CultureInfo.InvariantCulture) & " of " & dv.Count.ToString(CultureInfo.InvariantCulture) & "..."
                         Application.DoEvents()
+                        ' A reload started while messages were pumped has already built and bound
+                        ' its own table, so this load stops here.
+                        If table IsNot loadTable Then Return
                     End If
 
                     ' One extra patient-portion query runs per claim. Its result overrides the SQL
@@ -688,7 +692,7 @@ Public Class FrRapidBulkPosting
                     End If
                 Next
             Finally
-                table.EndLoadData()
+                loadTable.EndLoadData()
             End Try
 
             view = New DataView(table)
@@ -1808,6 +1812,10 @@ Public Class FrRapidBulkPosting
         End If
 
         If Not ConfirmPostPayments(summary) Then Return
+        If GetSelectedPostableRows().Exists(Function(r) SafeDec(r(COL_ADJUSTMENT)) > 0D) AndAlso GetContractualWriteOffPayTypeId() <= 0 Then
+            MessageBox.Show("Contractual Write Off adjustment type is required before posting adjustments.", "Rapid Bulk Posting", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return
+        End If
 
         Dim postedClaims As New Dictionary(Of Integer, Boolean)()
         Try
@@ -1906,8 +1914,8 @@ Public Class FrRapidBulkPosting
             Dim adjustment = SafeDec(row(COL_ADJUSTMENT))
 
             If payment > 0D Then SavePaynAdj(row, Main.CN_PAYMENT_1, payment, False, Nothing)
-            ' If no write-off type exists and the user declines to create one, this save throws
-            ' and stops the whole run. This row's payment above is already saved by then.
+            ' PostAll confirms the write-off type exists before any row is saved, so this save
+            ' finds it in place.
             If adjustment > 0D Then SavePaynAdj(row, Main.CN_ADJUSTMENTS_3, adjustment, False, Nothing)
 
             If payment > 0D OrElse patientResp > 0D OrElse adjustment > 0D Then
