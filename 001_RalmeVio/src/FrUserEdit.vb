@@ -187,7 +187,7 @@ Public Class FrUserEdit
         SuspendLayout()
         ClientSize = New Size(506, 735)
         BackColor = Color.FromArgb(244, 247, 251)
-        Text = "Edit User Info and Rights"
+        If Mode <> C_NEW Then Text = "Edit User Info and Rights"
 
         BuildUserIdentityStrip()
 
@@ -421,6 +421,12 @@ Public Class FrUserEdit
         End If
     End Sub
 
+    Private Sub ChEnSecurity_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChEnSecurity.CheckedChanged
+        If Not LbSecurityBadge Is Nothing Then
+            LbSecurityBadge.Visible = ChEnSecurity.Checked
+        End If
+    End Sub
+
     Private Sub ChClaimEdit_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChClaimEdit.CheckedChanged
         SetControls()
     End Sub
@@ -624,18 +630,15 @@ Public Class FrUserEdit
         Dim UserId As String
         Dim sMessage As String
 
-        If Mode = C_NEW Then
+        View = DM.Users.GetDataView
 
-            View = DM.Users.GetDataView
-
-            For nI As Integer = 0 To View.Count - 1
-                If View.Item(nI).Item("LOGINID").ToString.Trim.ToUpper = TxLoginId.Text.Trim.ToUpper Then
-                    MsgBox("User ID " & Trim(TxLoginId.Text) & "  already exist, please enter another", CStl(MsgBoxStyle.Exclamation), "Save New User")
-                    TxLoginId.Focus()
-                    Return False
-                End If
-            Next
-        End If
+        For nI As Integer = 0 To View.Count - 1
+            If Not View.Item(nI).Item("ID").Equals(rwUser("ID")) AndAlso View.Item(nI).Item("LOGINID").ToString.Trim.ToUpper = TxLoginId.Text.Trim.ToUpper Then
+                MsgBox("User ID " & Trim(TxLoginId.Text) & "  already exist, please enter another", CStl(MsgBoxStyle.Exclamation), "Save New User")
+                TxLoginId.Focus()
+                Return False
+            End If
+        Next
 
         UserId = ""
 
