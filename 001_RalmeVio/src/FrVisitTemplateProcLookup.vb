@@ -208,9 +208,9 @@ Friend Class FrVisitTemplateProcLookup
                     ' Min keeps the move on the last row. With 10 rows and row 9 current, the
                     ' current row stays at 9.
                     Dim Nxt As Integer = System.Math.Min(GridCodes.CurrentRow.Index + 1, GridCodes.Rows.Count - 1)
-                    GridCodes.CurrentCell = GridCodes.Rows(Nxt).Cells(0)
+                    GridCodes.CurrentCell = GridCodes.Rows(Nxt).Cells("CODE")
                 Else
-                    GridCodes.CurrentCell = GridCodes.Rows(0).Cells(0)
+                    GridCodes.CurrentCell = GridCodes.Rows(0).Cells("CODE")
                 End If
             End If
             ' Marking the key handled stops the Down key from also moving the caret in the search
