@@ -548,15 +548,27 @@ Public Class ClaimTests : Implements IDisposable
         Dim idInsur As Integer
         Dim idDet = SeedPrimaryInsurance(idClaim, idPatient, idInsur)
         App.ClearAnswers()
-        App.OnForm(Function(d)
-                       If d.Text <> "Post Payments?" Then Return False
-                       d.Controls.OfType(Of Button)().First(Function(b) b.Text = "Post Payments").PerformClick()
-                       Return True
-                   End Function)
+        Dim confirm = Sub() App.OnForm(Function(d)
+                                           If d.Text <> "Post Payments?" Then Return False
+                                           d.Controls.OfType(Of Button)().First(Function(b) b.Text = "Post Payments").PerformClick()
+                                           Return True
+                                       End Function)
         Dim f = OpenBulkPosting(idInsur)
         Try
             Dim row = EnterBulkPayment(f, idClaim, "120")
             Assert.Equal(80D, CDec(row.Cells("ADJUSTMENT").Value))
+            ' With no write-off type on file and its creation declined, nothing of the run is saved.
+            App.Scalar("UPDATE PAYTYPE SET NAME='Write Off Renamed' WHERE NAME='Contractual Write Off'")
+            Try
+                confirm()
+                Field(Of Button)(f, "btPostAll").PerformClick()
+                Application.DoEvents()
+            Finally
+                App.Scalar("UPDATE PAYTYPE SET NAME='Contractual Write Off' WHERE NAME='Write Off Renamed'")
+            End Try
+            Assert.Contains(App.Messages, Function(m) m.Contains("required before posting adjustments"))
+            Assert.Equal(0L, CLng(App.Scalar("select count(*) from PAYNADJ where IDCLAIMS=" & idClaim)))
+            confirm()
             Field(Of Button)(f, "btPostAll").PerformClick()
             Application.DoEvents()
         Finally
