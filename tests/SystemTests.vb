@@ -191,8 +191,24 @@ Public Class SystemTests
                        Return True
                    End Function)
         fr.BtAdd.PerformClick()
+        ' Edit refuses another user's login ID as Add does; the user keeps its own.
+        App.OnForm(Function(f)
+                       Dim ed = TryCast(f, FrUserEdit)
+                       If ed Is Nothing Then Return False
+                       ed.TxLoginId.Text = "demo"
+                       f.BeginInvoke(New Action(AddressOf ed.BtSave.PerformClick))
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrUserEdit OrElse Not App.Messages.Any(Function(m) m.Contains("already exist")) Then Return False
+                       f.Close()
+                       Return True
+                   End Function)
+        SetupTests.SelectRow(fr.Grid1, CInt(App.Scalar("SELECT MAX(ID) FROM USERS")))
+        fr.BtEdit.PerformClick()
         fr.Close()
         Try
+            Assert.Contains(App.Messages, Function(m) m.Contains("already exist"))
             Assert.True(RalmeVio.Main.SC.Login("S13CLERK", "PW13"))
             Using mn As New Menu(App.OpenMain(), New MenuStrip, False)
                 Dim names = MenuNames(mn.MnMain.Items).ToList()
