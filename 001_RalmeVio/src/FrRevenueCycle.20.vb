@@ -282,6 +282,7 @@ Partial Public Class FrRevenueCycle : Inherits bsFormRf
             End If
             RefreshAfterCompletedAction()
         End If
+        Fr.Dispose()
 
     End Sub
 
