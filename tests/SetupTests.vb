@@ -97,6 +97,15 @@ Public Class SetupTests
         Dim code = NewCode("D")
         Dim id = AddProvider(code)
         Assert.Equal("Doc" & code, CStr(App.Scalar("SELECT TRIM(LASTNAME) FROM PHYS WHERE ID=" & id)))
+        ' An inactive provider, edited and saved unchanged, stays inactive.
+        App.Scalar("UPDATE PHYS SET INACTIVE=1 WHERE ID=" & id)
+        App.ClickMenu(Menu.Mn_Providers)
+        Dim list = App.OpenForm(Of FrProviders)()
+        SelectRow(list.GridProviders, id)
+        OnDialog(Of FrProviderEdit)(Sub(ed) Return)
+        list.BtEdit.PerformClick()
+        list.Close()
+        Assert.Equal(1, CInt(App.Scalar("SELECT INACTIVE FROM PHYS WHERE ID=" & id)))
         Assert.Empty(App.Messages)
     End Sub
 
