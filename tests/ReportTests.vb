@@ -64,6 +64,24 @@ Public Class ReportTests
         Return True
     End Function
 
+    <Fact>
+    Public Sub ReportsSetupKeepsThePaperChosenBeforeWhenClosedWithoutOpeningItsList()
+        Prepare()
+        Dim letter = RalmeVio.Main.SI.DefPrinterPage
+        App.ClickMenu(Menu.Mn_RepSetup)
+        Dim setup = App.OpenForm(Of FrReportsSetup)()
+        setup.CmPaper.DroppedDown = True : setup.CmPaper.DroppedDown = False
+        setup.CmPaper.SelectRow("A4")
+        Dim a4 = setup.CmPaper.SelectedIndex
+        setup.BtClose.PerformClick()
+        App.ClickMenu(Menu.Mn_RepSetup)
+        App.OpenForm(Of FrReportsSetup)().BtClose.PerformClick()
+        Dim kept = CInt(App.Scalar("SELECT DEFPRNPAGE FROM SYSINFO"))
+        Prepare()
+        Assert.NotEqual(letter, a4)
+        Assert.Equal(a4, kept)
+    End Sub
+
     ''' <summary>The lines the open report viewer (FrReportsViewer) shows once refreshed; the viewer is closed.</summary>
     Private Shared Function ViewerLines() As String()
         Dim viewer = App.OpenForm(Of FrReportsViewer)()
@@ -706,6 +724,11 @@ Public Class ReportTests
     Public Sub ProofOfServiceFillsThePdfFormOfEachChosenPatient()
         Prepare()
         Dim idPat = AddPatient("Rptproof", "Pat", #3/3/1973#)
+        ' A replaced primary insurance stays on file, inactive, beside the active one.
+        Dim idIns = NewId()
+        Insert("INSUR", "ID", idIns, "CODE", "P" & idIns, "NAME", "Posinsur")
+        Insert("INSURDETAILS", "ID", idIns, "IDPATIENT", idPat, "IDINSUR", idIns, "INSTYPE", "Primary", "ISACTIVE", 0, "IDNO", "OLD" & idIns)
+        Insert("INSURDETAILS", "ID", idIns + 1, "IDPATIENT", idPat, "IDINSUR", idIns, "INSTYPE", "Primary", "ISACTIVE", 1, "IDNO", "NEW" & idIns)
         Dim folder = Path.Combine(Path.GetTempPath(), "s12pos" & idPat)
         Directory.CreateDirectory(folder)
         App.ClickMenu(Menu.Mn_PrOfSer)
@@ -717,6 +740,7 @@ Public Class ReportTests
         Dim pdf = Directory.GetFiles(folder, "POS_*.pdf").Single()
         Dim fields = New iTextSharp.text.pdf.PdfReader(pdf).AcroFields
         Assert.Equal("Rptproof Pat", fields.GetField("TxPatientLastFirst"))
+        Assert.Equal("NEW" & idIns, fields.GetField("TxPriIDNo"))
         Directory.Delete(folder, True)
     End Sub
 
