@@ -66,6 +66,7 @@ Public Class ReportFormsTests
         Assert.Equal("1234567893", fields.GetField("NPI Number"))
         Assert.Equal("Physical therapy", fields.GetField("ServiceGood Requested RequiredRow1"))
         Assert.Equal(Today.ToString("MM/dd/yyyy"), fields.GetField("Date"))
+        Assert.Equal("", fields.GetField("Date of Birth MMDDYYYY"))
     End Sub
     <Fact>
     Public Sub Ub04ReportWritesTheClaimLinesWithTheirPaymentsToAnXlsx()
