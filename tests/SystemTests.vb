@@ -407,6 +407,11 @@ Public Class SystemTests
         Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM CLAIMS WHERE ID=990101")))
         Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM TRANSACT WHERE IDCLAIMS=990101")))
         Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM PAYNADJ WHERE ID=990105")))
+        ' Archived claims without service lines are listed one by one.
+        App.Scalar("INSERT INTO CLAIMS_ARCHIVE (ID,IDPATIENT,BALANCE,TOTALCHARG,DOS,ISUB04) VALUES (990102,0,0,20,'2001-02-04',0),(990103,0,0,30,'2001-02-05',0)")
+        Using ra As New FrRestoreArchive
+            Assert.Equal(2, ra.dv.Table.Select("ID IN (990102,990103)").Length)
+        End Using
     End Sub
 
     <Fact>
