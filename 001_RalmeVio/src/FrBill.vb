@@ -2407,36 +2407,45 @@ Public Class FrBill
                                 Main.WaitShow()
                                 ' Reprocess sends the resubmitted transaction type, while Bill and
                                 ' Closed send the original type.
-                                If RbReporcess.Checked Then
-                                    IsClaimsExported = EBClaimsNS.Export(dv, CateClaimsNS, EB_Clearinghouse2.TransactionType.Resubmitted, CmMedicare.Value, nBillTo)
-                                Else
-                                    IsClaimsExported = EBClaimsNS.Export(dv, CateClaimsNS, EB_Clearinghouse2.TransactionType.Original, CmMedicare.Value, nBillTo)
-                                End If
-                                CateClaimsNS.Close()
+                                Try
+                                    If RbReporcess.Checked Then
+                                        IsClaimsExported = EBClaimsNS.Export(dv, CateClaimsNS, EB_Clearinghouse2.TransactionType.Resubmitted, CmMedicare.Value, nBillTo)
+                                    Else
+                                        IsClaimsExported = EBClaimsNS.Export(dv, CateClaimsNS, EB_Clearinghouse2.TransactionType.Original, CmMedicare.Value, nBillTo)
+                                    End If
+                                Finally
+                                    CateClaimsNS.Close()
+                                End Try
                         End Select
 
                         Select Case True
                             Case CateClaims5010 Is Nothing, Not CateClaims5010.Opened
                             Case True
                                 Main.WaitShow()
-                                If RbReporcess.Checked Then
-                                    IsClaimsExported = EBClaims5010.Export(dv, CateClaims5010, EB5010.TransactionType.Resubmitted, CmMedicare.Value, nBillTo)
-                                Else
-                                    IsClaimsExported = EBClaims5010.Export(dv, CateClaims5010, EB5010.TransactionType.Original, CmMedicare.Value, nBillTo)
-                                End If
-                                CateClaims5010.Close()
+                                Try
+                                    If RbReporcess.Checked Then
+                                        IsClaimsExported = EBClaims5010.Export(dv, CateClaims5010, EB5010.TransactionType.Resubmitted, CmMedicare.Value, nBillTo)
+                                    Else
+                                        IsClaimsExported = EBClaims5010.Export(dv, CateClaims5010, EB5010.TransactionType.Original, CmMedicare.Value, nBillTo)
+                                    End If
+                                Finally
+                                    CateClaims5010.Close()
+                                End Try
                         End Select
 
                         Select Case True
                             Case CateClaims Is Nothing, Not CateClaims.Opened
                             Case True
                                 Main.WaitShow()
-                                If RbReporcess.Checked Then
-                                    IsClaimsExported = EBClaims.Export(dv, CateClaims, EB_Clearinghouse.TransactionType.Resubmitted, CmMedicare.Value, nBillTo)
-                                Else
-                                    IsClaimsExported = EBClaims.Export(dv, CateClaims, EB_Clearinghouse.TransactionType.Original, CmMedicare.Value, nBillTo)
-                                End If
-                                CateClaims.Close()
+                                Try
+                                    If RbReporcess.Checked Then
+                                        IsClaimsExported = EBClaims.Export(dv, CateClaims, EB_Clearinghouse.TransactionType.Resubmitted, CmMedicare.Value, nBillTo)
+                                    Else
+                                        IsClaimsExported = EBClaims.Export(dv, CateClaims, EB_Clearinghouse.TransactionType.Original, CmMedicare.Value, nBillTo)
+                                    End If
+                                Finally
+                                    CateClaims.Close()
+                                End Try
                         End Select
 
                     Case "UB-04"
@@ -2449,12 +2458,17 @@ Public Class FrBill
                                 UB04claimsEB = New UB04
                                 UB04Claims = New UB04.ExportDataWriter(sFileFullName)
                                 UB04Claims.ShowDebug = ChDebug.Checked
-                                If RbReporcess.Checked Then
-                                    IsClaimsExported = UB04claimsEB.Export(dv, UB04Claims, UB04.TransactionType.Resubmitted, CmMedicare.Value, nBillTo)
-                                Else
-                                    IsClaimsExported = UB04claimsEB.Export(dv, UB04Claims, UB04.TransactionType.Original, CmMedicare.Value, nBillTo)
+                                If UB04Claims.Opened Then
+                                    Try
+                                        If RbReporcess.Checked Then
+                                            IsClaimsExported = UB04claimsEB.Export(dv, UB04Claims, UB04.TransactionType.Resubmitted, CmMedicare.Value, nBillTo)
+                                        Else
+                                            IsClaimsExported = UB04claimsEB.Export(dv, UB04Claims, UB04.TransactionType.Original, CmMedicare.Value, nBillTo)
+                                        End If
+                                    Finally
+                                        UB04Claims.Close()
+                                    End Try
                                 End If
-                                UB04Claims.Close()
                                 Main.WaitDelete()
 
                         End Select
