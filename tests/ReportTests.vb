@@ -355,6 +355,15 @@ Public Class ReportTests
         Dim text = PrintPreview()
         HasLine(text, "08/08/31", "Rptcharges, Amy", "08/08/31")
         HasLine(text, "C" & ids(1), "175.00")
+        ' All other providers of the Referring type: the type stays chosen when the DOS button is clicked after it.
+        Dim idRef = NewId()
+        Insert("PHYS", "ID", idRef, "CODE", "F" & idRef, "LASTNAME", "Ref" & ids(1), "FIRSTNAME", "Bo", "PROVIDER", 0)
+        App.Scalar("UPDATE CLAIMS SET IDREFPROV = " & idRef & " WHERE ID = " & ids(1))
+        App.ClickMenu(Menu.Mn_RptCharges)
+        setup = App.OpenForm(Of FrRptCharges)()
+        setup.RbOtherProvider.PerformClick() : setup.RbOtherProviderReferring.PerformClick() : setup.RbDOS.PerformClick()
+        setup.BtOK.PerformClick()
+        HasLine(PrintPreview(), "08/08/31", "Rptcharges, Amy", "08/08/31")
     End Sub
 
     <Fact>
