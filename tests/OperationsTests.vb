@@ -123,13 +123,34 @@ Public Class OperationsTests
         Try
             ' The patient's group row opens on a double-click; the claim's row opens the Follow-Up Call Helper.
             DoubleClickRow(fr, Function(r) r("RCMPATIENT").ToString.Contains("Pat" & tag))
+            Dim button = Function(f As Form, text As String) AllControls(f).OfType(Of Button)().First(Function(b) b.Text = text)
+            Dim closeHelper = Sub(f As Form) f.BeginInvoke(New Action(AddressOf button(f, "Close").PerformClick))
             App.OnForm(Function(f)
                            If f.Text <> "Follow-Up Call Helper" Then Return False
                            Dim all = AllControls(f).ToList()
-                           all.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDownList).SelectedIndex = 1
+                           Dim result = all.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDownList)
+                           result.SelectedIndex = 1
                            all.OfType(Of CheckBox)().First(Function(c) c.Text = "Follow up again on").Checked = True
-                           all.OfType(Of Button)().First(Function(b) b.Text = "Log Follow-Up").PerformClick()
-                           all.OfType(Of Button)().First(Function(b) b.Text = "Close").PerformClick()
+                           button(f, "Log Follow-Up").PerformClick()
+                           ' A result chosen but not logged: Close asks whether to add it.
+                           result.SelectedIndex = 2
+                           closeHelper(f)
+                           Return True
+                       End Function)
+            ' The question closed from its title bar cancels the close; Close Without Adding then closes without adding it.
+            App.OnForm(Function(f)
+                           If f.Text <> "Follow-Up" Then Return False
+                           f.Close()
+                           Return True
+                       End Function)
+            App.OnForm(Function(f)
+                           If f.Text <> "Follow-Up Call Helper" OrElse Application.OpenForms.Cast(Of Form)().Any(Function(o) o.Text = "Follow-Up") Then Return False
+                           closeHelper(f)
+                           Return True
+                       End Function)
+            App.OnForm(Function(f)
+                           If f.Text <> "Follow-Up" Then Return False
+                           button(f, "Close Without Adding").PerformClick()
                            Return True
                        End Function)
             DoubleClickRow(fr, Function(r) Not IsDBNull(r("ID")) AndAlso CInt(r("ID")) = claim)
