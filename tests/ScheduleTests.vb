@@ -81,6 +81,8 @@ Public Class ScheduleTests
             ed = EditRow(fr, 3)
             AnsweringYes(Sub() ed.BtDelete.PerformClick())
             Assert.Null(rowOf("ID"))
+            ' The audit trail names the action.
+            Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM AUDITTRAIL WHERE MODULE = 'Schedules' AND ACTION = 'Delete' AND IDPATIENT = " & pat)))
         Finally
             App.OpenForm(Of FrSchProviderEdit)()?.Close()
             fr.Close()
