@@ -36,6 +36,7 @@ Public Class ScheduleTests
         Dim tag = "S" & Guid.NewGuid().ToString("N").Substring(0, 4).ToUpper()
         Dim prov = RalmeVio.Main.PK.GetNewId()
         App.Scalar("INSERT INTO PHYS (ID, CODE, LASTNAME, FIRSTNAME, MIDDLENAME, TITLE, PROVIDER) VALUES (" & prov & ", '" & tag & "', 'Doc" & tag & "', 'A', '', '', 1)")
+        App.Scalar("INSERT INTO PHYS (ID, CODE, LASTNAME, FIRSTNAME, MIDDLENAME, TITLE, PROVIDER) VALUES (" & RalmeVio.Main.PK.GetNewId() & ", 'A" & tag & "', 'Doc" & tag & "', 'Z', '', '', 1)")
         Dim pat = RalmeVio.Main.PK.GetNewId()
         App.Scalar("INSERT INTO PATIENT1 (ID, PAN, LASTNAME, FIRSTNAME, MIDDLENAME, _COPAYPRI) VALUES (" & pat & ", '" & tag & "', 'Pat" & tag & "', 'B', '', '')")
         App.Scalar("INSERT INTO PATIENT2 (ID, IDPHYSPROV, IDPATGROUP, HOMEPHONE, CONPHONE, WORKPHONE, DOB, ISRETIRE) VALUES (" & pat & ", " & prov & ", 0, '', '', '', '1970-01-01', 0)")
@@ -83,6 +84,9 @@ Public Class ScheduleTests
             Assert.Null(rowOf("ID"))
             ' The audit trail names the action.
             Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM AUDITTRAIL WHERE MODULE = 'Schedules' AND ACTION = 'Delete' AND IDPATIENT = " & pat)))
+            ' Week view opens on the provider that Day view showed (another comes first by code).
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(fr.BtWeek, {EventArgs.Empty})
+            Assert.Equal(prov, CInt(fr.TbProv.SelectedTab.Tag))
         Finally
             App.OpenForm(Of FrSchProviderEdit)()?.Close()
             fr.Close()
