@@ -318,6 +318,41 @@ Public Class ReportTests
         HasLine(text, "Payments", "40.00", "Cash", "40.00")
         HasLine(text, "Adjustments", "10.00")
         HasLine(text, "Grand Total", "40.00")
+        ' By one facility: the dialog opens again on that facility, though another was picked in a cancelled one.
+        Dim idFac = NewId(), idOther = idFac + 1
+        Insert("FACILITY", "ID", idFac, "CODE", "F" & idFac, "FACILITY", "Clinic " & idFac)
+        Insert("FACILITY", "ID", idOther, "CODE", "F" & idOther, "FACILITY", "Clinic " & idOther)
+        App.Scalar("UPDATE CLAIMS SET IDFACILITY = " & idFac & " WHERE ID = " & ids(1))
+        Dim shown = 0
+        App.OnForm(Function(f)
+                       Dim setup = TryCast(f, FrRptPayments)
+                       If setup Is Nothing Then Return False
+                       setup.RbProvider.Checked = False : setup.RbPatGroup.Checked = False : setup.RbFacility.Checked = True
+                       setup.CmFacility.Value = idFac
+                       setup.BtOK.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_RptPayments)
+        App.OpenForm(Of FrPreviewRepSys)()?.Close()
+        App.OnForm(Function(f)
+                       Dim setup = TryCast(f, FrRptPayments)
+                       If setup Is Nothing Then Return False
+                       setup.CmFacility.Value = idOther
+                       setup.BtCancel.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_RptPayments)
+        App.OnForm(Function(f)
+                       Dim setup = TryCast(f, FrRptPayments)
+                       If setup Is Nothing Then Return False
+                       shown = setup.CmFacility.Value
+                       setup.BtCancel.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_RptPayments)
+        ' The user's last facility goes, as other reports start on it.
+        App.Scalar("DELETE FROM USERDATA WHERE TYPE = " & CInt(UserData.TYPE.LASTSELECTED_FACILITY))
+        Assert.Equal(idFac, shown)
     End Sub
 
     <Fact>
