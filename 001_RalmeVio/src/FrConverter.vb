@@ -204,9 +204,11 @@ Public Class FrConverter
     ''' </summary>
     Private Sub SetControls()
         If RbXML.Checked Then
+            RbXML.TabStop = True
             RbCSV.TabStop = False
         End If
         If RbCSV.Checked Then
+            RbCSV.TabStop = True
             RbXML.TabStop = False
         End If
 
