@@ -67,7 +67,7 @@ Partial Class FrUbCodesQualEdit
         'BtSave
         '
         Me.BtSave.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
-        Me.BtSave.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.BtSave.DialogResult = System.Windows.Forms.DialogResult.None
         Me.BtSave.Hint = ""
         Me.BtSave.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.BtSave.Location = New System.Drawing.Point(215, 117)
