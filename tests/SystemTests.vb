@@ -123,6 +123,41 @@ Public Class SystemTests
     End Sub
 
     <Fact>
+    Public Sub OtherTypesEditsAnInsuranceIdTypeInPlace()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.Scalar("DELETE FROM INSIDTPS WHERE CODE='ZQ'")
+        App.ClickMenu(Menu.Mn_Setup_Others)
+        Dim fr = App.OpenForm(Of FrTypes)()
+        Try
+            Dim i = 0
+            While fr.CmType.TextId <> "INSIDTPS"
+                fr.CmType.SelectedIndex = i : i += 1
+            End While
+            For Each name In {"Zq old", "Zq new"}
+                App.OnForm(Function(f)
+                               Dim ed = TryCast(f, FrTypesEdit)
+                               If ed Is Nothing Then Return False
+                               ed.TxCode.Text = "ZQ" : ed.TxName.Text = name
+                               f.BeginInvoke(New Action(AddressOf ed.BtSave.PerformClick))
+                               Return True
+                           End Function)
+                If name = "Zq old" Then
+                    fr.BtAdd.PerformClick()
+                Else
+                    fr.GridData.CurrentCell = fr.GridData.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value).Trim() = "ZQ").Cells(1)
+                    fr.BtEdit.PerformClick()
+                End If
+            Next
+        Finally
+            fr.Close()
+        End Try
+
+        Assert.Equal("Zq new", CStr(App.Scalar("SELECT GROUP_CONCAT(TRIM(NAME)) FROM INSIDTPS WHERE CODE='ZQ'")))
+        App.Scalar("DELETE FROM INSIDTPS WHERE CODE='ZQ'")
+    End Sub
+
+    <Fact>
     Public Sub ActivationRefusesALicenceCode()
         App.OpenMain()
         App.ClearAnswers()
