@@ -587,6 +587,10 @@ Public Class ClaimTests : Implements IDisposable
     Public Sub TransactionsListThePatientsClaimsAndOpenItsPayments()
         Dim idPatient As Integer
         Dim idClaim = SeedClaim(idPatient)
+        ' A claim with no service lines yet (its dates come back null).
+        Dim idEmpty = RalmeVio.Main.PK.GetNewId()
+        App.Scalar("insert into CLAIMS (ID, IDPATIENT, TOTALCHARG, BALANCE, FILEDATE, STATSHOW) values (" & idEmpty & ", " & idPatient & ", 0, 0, curdate(), 1)")
+        FillNulls("CLAIMS")
         App.ClearAnswers()
         App.ClickMenu(Menu.Mn_Transactions)
         Dim f = App.OpenForm(Of FrTransactionsSelPat)()
@@ -595,7 +599,7 @@ Public Class ClaimTests : Implements IDisposable
             f.Grid1.CurrentRowIndex = Ids(f.Grid1).IndexOf(idPatient)
             f.BtClaims.PerformClick()
             claims = App.OpenForm(Of FrTransactionsClaims)()
-            Assert.Equal({idClaim}, Ids(claims.Grid1))
+            Assert.Equal({idClaim, idEmpty}, Ids(claims.Grid1))
             claims.BtOpen.PerformClick()
             pay = App.OpenForm(Of FrPatPaynAdj)()
             Assert.Equal(idClaim, CInt(CType(pay.Grid1.DataSource, DataView)(0)("IDCLAIMS")))
