@@ -268,17 +268,29 @@ Public Class GuideScreenChrome
     ''' Install runs again.
     ''' </summary>
     Private Sub ResetCurrentUser_Click(sender As Object, e As EventArgs)
-        GuideEngine.ResetGuideForUser(UserId)
-        MsgBox("Guide state reset for current user.", vbInformation, Main.C_ZENTEVEL)
+        Try
+            GuideEngine.ResetGuideForUser(UserId)
+            MsgBox("Guide state reset for current user.", vbInformation, Main.C_ZENTEVEL)
+        Catch ex As Exception
+            MsgBox(ex.Message, vbExclamation, Main.C_ZENTEVEL)
+        End Try
     End Sub
 
     Private Sub ResetCurrentScreen_Click(sender As Object, e As EventArgs)
-        GuideEngine.ResetGuideForScreen(UserId, Content.ScreenName)
-        MsgBox("Guide state reset for this screen.", vbInformation, Main.C_ZENTEVEL)
+        Try
+            GuideEngine.ResetGuideForScreen(UserId, Content.ScreenName)
+            MsgBox("Guide state reset for this screen.", vbInformation, Main.C_ZENTEVEL)
+        Catch ex As Exception
+            MsgBox(ex.Message, vbExclamation, Main.C_ZENTEVEL)
+        End Try
     End Sub
 
     Private Sub ResetAllGuides_Click(sender As Object, e As EventArgs)
-        GuideEngine.ResetAllGuides()
-        MsgBox("All guide state reset.", vbInformation, Main.C_ZENTEVEL)
+        Try
+            GuideEngine.ResetAllGuides()
+            MsgBox("All guide state reset.", vbInformation, Main.C_ZENTEVEL)
+        Catch ex As Exception
+            MsgBox(ex.Message, vbExclamation, Main.C_ZENTEVEL)
+        End Try
     End Sub
 End Class
