@@ -415,6 +415,17 @@ Public Class ReportTests
         Dim text = PrintPreview()
         HasLine(text, "Rptadjust, Amy", "150.00", "20.00")
         HasLine(text, "Amount:", "20.00")
+        ' A second claim's adjustment sorts between two of the first claim's: each charge counts once.
+        Dim idClaim2 = NewId()
+        Insert("CLAIMS", "ID", idClaim2, "IDPATIENT", ids(2), "IDRENDPROV", ids(0), "DOS", #9/9/2031#, "FILEDATE", #9/9/2031#, "TOTALCHARG", 70D, "BALANCE", 70D, "IDINSURPRI", idIns, "IDINSURDET", idIns)
+        Insert("PAYNADJ", "ID", idClaim2, "IDCLAIMS", idClaim2, "IDPATIENT", ids(2), "PNBDATE", #9/11/2031#, "PNBTYPE", 3, "PNBTYPE2", 1, "AMOUNT", 5D)
+        Insert("PAYNADJ", "ID", NewId(), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #9/12/2031#, "PNBTYPE", 3, "PNBTYPE2", 1, "AMOUNT", 5D)
+        App.ClickMenu(Menu.Mn_RptAdjust)
+        setup = App.OpenForm(Of FrRptAdjustments)()
+        setup.CmProvider.Value = ids(0) : setup.CmInsurance.Value = idIns
+        setup.TxFrom.Value = #9/1/2031# : setup.TxTo.Value = #9/30/2031#
+        setup.BtOK.PerformClick()
+        HasLine(PrintPreview(), "Charge:", "220.00")
     End Sub
 
     ''' <summary>An insurer (its id also names the patient's policy) made the claim's primary; returns its id.</summary>
@@ -617,6 +628,13 @@ Public Class ReportTests
         setup.TxFrom.Value = #6/1/2032# : setup.TxTo.Value = #6/30/2032#
         setup.BtOk.PerformClick()
         HasLine(PrintPreview("Refrptreferral"), "Refrptreferral")
+        ' Dates entered the wrong way round are swapped.
+        App.ClickMenu(Menu.Mn_RptReferrals)
+        setup = App.OpenForm(Of FrReferrals)()
+        setup.CmProvider.Value = ids(0)
+        setup.TxFrom.Value = #6/30/2032# : setup.TxTo.Value = #6/1/2032#
+        setup.BtOk.PerformClick()
+        HasLine(PrintPreview("Refrptreferral"), "Refrptreferral")
     End Sub
 
     <Fact>
@@ -661,7 +679,7 @@ Public Class ReportTests
         Prepare()
         Dim ids = AddClaim("Rptphones", #9/9/2032#, 100D, 100D)
         Dim idPat = ids(2)
-        App.Scalar("UPDATE PATIENT2 SET HOMEPHONE = '5556667777' WHERE ID = " & idPat)
+        App.Scalar("UPDATE PATIENT2 SET HOMEPHONE = '5556667777', SSN = '6789' WHERE ID = " & idPat)
         ' One handler per picker: a handler that took a dialog is dropped.
         For i = 1 To 2
             App.OnForm(Function(f)
@@ -678,6 +696,7 @@ Public Class ReportTests
         Dim text = PrintPreview("Rptphones")
         Assert.Contains(#1/5/1970#.ToShortDateString(), text)
         HasLine(text, "Provider", "DocRptphones, Al")
+        HasLine(text, "SSN", "6789")
     End Sub
 
     <Fact>
