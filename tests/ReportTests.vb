@@ -749,6 +749,7 @@ Public Class ReportTests
         For Each r As DataRowView In dv
             r("_SELECT") = CInt(r("IDPATIENT")) = ids(2)
         Next
+        setup.TxDearText.Text = "Please call us " & Char.ConvertFromUtf32(&H1F600)
         setup.BtOk.PerformClick()
         setup.Close()
         HasLine(PrintPreview("Rptrecall"), "Rptrecall")
