@@ -61,9 +61,9 @@ Public Class FrProcCancelEdit
             FillTxText(TxCode, rwProcCode("CODE"))
             FillTxText(TxSCut, rwProcCode("SCUT"))
 
-            ' NAME and NAME2 are joined with a space here, so a description split on save comes
-            ' back as one text.
-            FillTxText(TxName, CStr(rwProcCode("NAME")).Trim + " " + CStr(rwProcCode("NAME2")).Trim)
+            ' NAME and NAME2 are joined directly, so a description split on save comes back as
+            ' one text.
+            FillTxText(TxName, (CStr(rwProcCode("NAME")) + CStr(rwProcCode("NAME2"))).Trim)
             FillTxText(TxType, rwProcCode("TYPE"))
             LbInformal1.Visible = False
             LbInformal2.Visible = False
