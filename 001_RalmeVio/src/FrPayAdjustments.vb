@@ -843,7 +843,7 @@ Public Class FrPayAdjustments
         ' "000-00-0000" and would never be empty.
         If TxSSN.Value.Trim <> "" Then
 
-            PaynAdjFilter += String.Format(" AND TRIM(PATIENT2.SSN) = '{0}' ", TxSSN.Value.Replace("\", "\\").Replace("'", "''"))
+            PaynAdjFilter += String.Format(" AND TRIM(PATIENT2.SSN) = '{0}' ", TxSSN.Value.Trim.Replace("\", "\\").Replace("'", "''"))
 
         End If
 
