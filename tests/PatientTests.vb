@@ -62,8 +62,13 @@ Public Class PatientTests
             Application.DoEvents()
             Dim row = Enumerable.Range(0, list.Grid1.RowCount).First(Function(r) CInt(list.Grid1(r, 0)) = id)
             list.Grid1.CurrentRowIndex = row
+            ' Two paid claims without service lines are two rows of the closed claims.
+            OperationsTests.AddRow("CLAIMS", "IDPATIENT, DOS, BALANCE, TOTALCHARG", id & ", CURDATE(), 0, 50")
+            OperationsTests.AddRow("CLAIMS", "IDPATIENT, DOS, BALANCE, TOTALCHARG", id & ", CURDATE(), 0, 60")
             list.BtEdit.PerformClick()
             ed = App.OpenForm(Of FrPatientEdit)()
+            Assert.Equal(2, ed.GridClosedClaims.RowCount)
+            App.Scalar("DELETE FROM CLAIMS WHERE IDPATIENT=" & id)
             ed.TxFirstName.Text = "Renamed"
             Save(ed)
             Application.DoEvents()
