@@ -248,6 +248,16 @@ Public Class SetupTests
             list.BtAdd.PerformClick()
             Assert.Equal(80D, CDec(App.Scalar("SELECT DOLLARS FROM PROCCODE WHERE TRIM(CODE)='" & code & "' AND TRIM(NAME)='Visit " & code & "'")))
             Assert.Empty(App.Messages)
+            ' A description over 250 characters, stored cut inside a word, opens whole again.
+            Dim id = CInt(App.Scalar("SELECT ID FROM PROCCODE WHERE TRIM(CODE)='" & code & "'"))
+            Dim longName = String.Concat(Enumerable.Repeat("Office visit ", 22)).Trim
+            Dim shown = ""
+            list.Grid1.CurrentRowIndex = Enumerable.Range(0, list.Grid1.RowCount).First(Function(r) CInt(list.Grid1(r, 0)) = id)
+            OnDialog(Of FrProcCodeEdit)(Sub(ed) ed.TxName.Text = longName)
+            list.BtEdit.PerformClick()
+            OnDialog(Of FrProcCodeEdit)(Sub(ed) shown = ed.TxName.Text, "Cancel")
+            list.BtEdit.PerformClick()
+            Assert.Equal(longName, shown)
         Finally
             list.Close()
         End Try
