@@ -258,6 +258,24 @@ Public Class SetupTests
             OnDialog(Of FrProcCodeEdit)(Sub(ed) shown = ed.TxName.Text, "Cancel")
             list.BtEdit.PerformClick()
             Assert.Equal(longName, shown)
+            ' Bulk fees: an S-Cut applied to a variation just made from the code makes one more, and both are saved.
+            App.OnForm(Function(f)
+                           Dim bf = TryCast(f, FrProcCodeBulkFees)
+                           If bf Is Nothing Then Return False
+                           Dim grid = DirectCast(bf.Controls.Find("GridFees", True)(0), DataGridView)
+                           bf.Controls.Find("TxSearch", True)(0).Text = code
+                           For Each pair In {({"", "A1"}), ({"A1", "B1"})}
+                               grid.ClearSelection()
+                               grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(CType(r.DataBoundItem, DataRowView)("SCUT")).Trim = pair(0)).Selected = True
+                               bf.Controls.Find("TxApplySCut", True)(0).Text = pair(1) : bf.Controls.Find("TxApplyAmount", True)(0).Text = "10"
+                               ClickButton(bf, "Apply")
+                           Next
+                           ' Saved once this handler is done, so that the timer answers the save's message.
+                           bf.BeginInvoke(Sub() ClickButton(bf, "Save Changes"))
+                           Return True
+                       End Function)
+            list.BtBulkFees.PerformClick()
+            Assert.Equal(3L, CLng(App.Scalar("SELECT COUNT(*) FROM PROCCODE WHERE TRIM(CODE)='" & code & "'")))
         Finally
             list.Close()
         End Try
