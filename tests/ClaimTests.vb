@@ -431,6 +431,30 @@ Public Class ClaimTests : Implements IDisposable
     End Sub
 
     <Fact>
+    Public Sub BatchDeductiblePaymentFromTheCreditLowersTheCredit()
+        Dim idPatient As Integer
+        SeedClaim(idPatient)
+        Dim idCredit = RalmeVio.Main.PK.GetNewId()
+        App.Scalar("insert into COPAY (ID, IDPATIENT, AMOUNT, BALANCE, DATE) values (" & idCredit & ", " & idPatient & ", 40, 40, curdate())")
+        FillNulls("COPAY")
+        seeded.Add("COPAY where ID=" & idCredit)
+        App.ClearAnswers()
+        Dim f As New FrPaynAdjBatch(idPatient)
+        f.Show()
+        Application.DoEvents()
+        Try
+            f.CmTransaction.Value = RalmeVio.Main.CN_DEDUCTIBLE_PAYMENT_9
+            f.CmPayer.Value = RalmeVio.Main.CN_PATIENT_3
+            f.CmCoPay.Value = idCredit
+            f.BtSave.PerformClick()
+        Finally
+            f.Dispose()
+        End Try
+        Assert.Equal(idCredit, CInt(App.Scalar("select IDCOPAY from PAYNADJ where IDPATIENT=" & idPatient)))
+        Assert.Equal(0D, CDec(App.Scalar("select BALANCE from COPAY where ID=" & idCredit)))
+    End Sub
+
+    <Fact>
     Public Sub InsurancePaymentMarksTheClaimPrimaryPaidAndOnlyAFullSettlementMarksItPaid()
         Dim idPatient, idInsur As Integer
         Dim idClaim = SeedClaim(idPatient)
