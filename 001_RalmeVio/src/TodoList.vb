@@ -77,6 +77,8 @@ Public Class TodoList
       End If
     Else
       FrTodoList.Visible = True
+      ' Hide stopped the high-priority alert; it starts again while a high task remains.
+      CheckHighTasks()
     End If
     US.LsTodoListShow = True
   End Sub
