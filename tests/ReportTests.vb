@@ -211,15 +211,17 @@ Public Class ReportTests
         Dim idPat = AddPatient("Rpttransact", "Tom", #1/5/1970#)
         Dim idClaim = NewId()
         Dim day = #5/5/2031#
-        App.Scalar("DELETE FROM PAYNADJ WHERE PNBDATE = '2031-05-05'")
+        App.Scalar("DELETE FROM PAYNADJ WHERE PNBDATE IN ('2031-05-05', '2031-05-06')")
         Insert("CLAIMS", "ID", idClaim, "IDPATIENT", idPat, "DOS", day, "FILEDATE", day, "TOTALCHARG", 150D, "BALANCE", 100D)
         Insert("PAYNADJ", "ID", idClaim, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", day, "PNBTYPE", 1, "IDPMTYPE", 1, "AMOUNT", 40D)
         Insert("PAYNADJ", "ID", idClaim + 1, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", day, "PNBTYPE", 3, "AMOUNT", 10D)
+        ' The claim's billed row comes after its payment: its charge still counts once.
+        Insert("PAYNADJ", "ID", idClaim + 2, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", day.AddDays(1), "PNBTYPE", 2, "AMOUNT", 150D)
         App.ClickMenu(Menu.Mn_RptTransact)
         Dim setup = App.OpenForm(Of FrRptTransact)()
         setup.RbFileDate.PerformClick()
         setup.CmProvider.Value = RalmeVio.Main.C_ID_ALLPROVIDERS
-        setup.TxFrom.Value = day : setup.TxTo.Value = day
+        setup.TxFrom.Value = day : setup.TxTo.Value = day.AddDays(1)
         setup.BtOK.PerformClick()
         setup.Close()
         Dim lines = ViewerLines()
@@ -227,6 +229,7 @@ Public Class ReportTests
         Assert.Contains(lines, Function(l) l.Contains("Adjustment") AndAlso l.Contains("10.00"))
         Assert.Contains(lines, Function(l) l.Contains("Rpttransact"))
         Assert.Contains(lines, Function(l) l.Contains("Adjustments :") AndAlso l.Contains("10.00"))
+        Assert.Contains(lines, Function(l) l.Contains("Total Charges :") AndAlso l.Contains("150.00"))
     End Sub
 
     <Fact>
