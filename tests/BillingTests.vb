@@ -174,6 +174,36 @@ Public Class BillingTests
     End Sub
 
     <Fact>
+    Public Sub ElectronicUB04BillingPutsTheDelayCodeInClm20WithoutARelatedCause()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idMed = AddClearinghouse("EU" & tag, "")
+        Dim idClaim = AddClaim(idMed, tag & "U", "99213", 90D)
+        ' A Medicaid UB-04 claim more than 90 days old, with no related cause.
+        App.Scalar("UPDATE CLAIMS SET ISUB04=1, DOS='2026-01-05' WHERE ID=" & idClaim)
+        App.Scalar("UPDATE TRANSACT SET ISUB04=1, IDUBREV=" & AddRow("UBREVS", "CODE", "0450", "NAME", "Emergency") & " WHERE IDCLAIMS=" & idClaim)
+        App.Scalar("UPDATE INSUR SET PB33=" & RalmeVio.Main.DM.InsTypePB33.IdMedicaid & " WHERE ID=(SELECT IDINSUR FROM CLAIMS WHERE ID=" & idClaim & ")")
+        Dim fr As New FrBill(FrBill.BillTypeEnum.ELECTRONIC)
+        fr.Show()
+        fr.CmType.SelectedItem = "UB-04"
+        fr.CmMedicare.Value = idMed
+        fr.CmProvider.SelectedIndex = 0
+        fr.BtSearch.PerformClick()
+        Dim dv = CType(fr.GridClaims.DataSource, DataView)
+        Assert.Equal(1, dv.Count)
+        dv(0).Row("_SELECT") = True
+        Dim file837 = Path.GetTempFileName()
+        Dim writer As New UB04.ExportDataWriter(file837)
+        Assert.True(New UB04().Export(dv, writer, UB04.TransactionType.Original, idMed, FrBill.BillTo.PRIMARY))
+        writer.Close()
+        fr.Close()
+        Dim segs = File.ReadAllText(file837).Replace(vbCr, "").Replace(vbLf, "").Split("~"c).Select(Function(x) x.Trim()).ToList()
+        Dim clm = segs.Single(Function(x) x.StartsWith("CLM*")).Split("*"c)
+        Assert.Equal("11", clm(20))
+    End Sub
+
+    <Fact>
     Public Sub ElectronicRemittancePostsThe835PaymentToTheClaim()
         App.OpenMain()
         App.ClearAnswers()
