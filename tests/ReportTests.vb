@@ -727,6 +727,16 @@ Public Class ReportTests
         setup.CmProvider.Value = ids(0)
         setup.BtOk.PerformClick()
         Assert.Contains("Rptsched", PrintPreview("Rptsched"))
+        ' Consolidated, the day's last slot prints too.
+        Dim slots = RalmeVio.Main.SH.GetSchProvDay(ids(0), day, -1)
+        Dim lastFr = slots.Item(slots.Count - 1).TimeFr
+        Insert("SCHEDPAT", "ID", ids(1) + 2, "IDPROV", ids(0), "DATE", day, "IDPAT", AddPatient("Rptschedlast", "Ann", #1/5/1970#), "LASTNAME", "Rptschedlast", "FIRSTNAME", "Ann", "SCHEDFR", lastFr, "SCHEDTO", lastFr + slots.Item(0).Duration)
+        App.ClickMenu(Menu.Mn_RptSchedGetProv)
+        setup = App.OpenForm(Of FrRptSchedGetProv)()
+        setup.RbDay.Checked = True : setup.TxDate.Value = day : setup.ChConsolidate.Checked = True
+        setup.CmProvider.Value = ids(0)
+        setup.BtOk.PerformClick()
+        Assert.Contains("Rptschedlast", PrintPreview("Rptsched"))
         ' Hours/patients: the week that holds the appointment.
         App.ClickMenu(Menu.Mn_RptSchedGetProv2)
         Dim hours = App.OpenForm(Of FrRptSchedGetProv2)()
