@@ -12,12 +12,19 @@ Public Class ReportFormsTests
         App.Scalar("DELETE FROM PHYS WHERE ID = 990301")
         ReportTests.Insert("PHYS", "ID", 990301, "CODE", "RSB1", "LASTNAME", "Docsuper", "FIRSTNAME", "Al", "PROVIDER", 1)
         App.Scalar("UPDATE PATIENT2 SET IDPHYSPROV = 990301 WHERE ID = " & idPat)
+        ' A patient printed before, whose last visit's diagnosis the claimless patient must not get.
+        Dim idPrev = ReportTests.AddPatient("Rptsuperbila", "Sam", #1/5/1970#)
+        App.Scalar("UPDATE PATIENT2 SET IDPHYSPROV = 990301 WHERE ID = " & idPrev)
+        App.Scalar("DELETE FROM DIAGNOS WHERE ID = 990301") : App.Scalar("DELETE FROM CLAIMS WHERE ID = 990304") : App.Scalar("DELETE FROM TRANSACT WHERE ID = 990304")
+        ReportTests.Insert("DIAGNOS", "ID", 990301, "CODE", "Z99.SB", "NAME", "Sbdiag")
+        ReportTests.Insert("CLAIMS", "ID", 990304, "IDPATIENT", idPrev, "IDRENDPROV", 990301, "DOS", #6/6/2032#, "FILEDATE", #6/6/2032#)
+        ReportTests.Insert("TRANSACT", "ID", 990304, "IDCLAIMS", 990304, "IDDIAGNOS", 990301)
         App.OnForm(Function(f)
                        Dim pick = TryCast(f, FrRptSuperBillSelectPat)
                        If pick Is Nothing Then Return False
                        Dim dv = DirectCast(GetType(FrRptSuperBillSelectPat).GetField("dvPat", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(pick), DataView)
                        For Each r As DataRowView In dv
-                           r("_SELECT") = CInt(r("ID")) = idPat
+                           r("_SELECT") = CInt(r("ID")) = idPat OrElse CInt(r("ID")) = idPrev
                        Next
                        pick.BtOk.PerformClick()
                        Return True
@@ -31,6 +38,8 @@ Public Class ReportFormsTests
         Assert.Contains("Super Bill", text)
         Assert.Contains("Sue", text)
         Assert.Contains("Docsuper", text)
+        Assert.Contains("Z99.SB", text)
+        Assert.DoesNotContain("Z99.SB", text.Split(ChrW(12)).Single(Function(page) page.Contains("Sue")))
     End Sub
     ''' <summary>Mono's file dialog (a form of its own): types this file name and clicks its Save/Open button.</summary>
     Private Shared Function AcceptFileDialog(ByVal f As Form, ByVal fileName As String) As Boolean
