@@ -65,7 +65,7 @@ Public Class arFacilities : Inherits CollectionBase
             SumFin.ModUnits += Item(X).Fin.ModUnits
             SumFin.TotalUnits += Item(X).Fin.TotalUnits
             SumFin.Units += Item(X).Fin.Units
-            SumFin.TotalActualCost += Item(X).Fin.Charge
+            SumFin.TotalActualCost += Item(X).Fin.TotalActualCost
             SumFin.PaidPMCash += Item(X).Fin.PaidPMCash
             SumFin.PaidPMCheck += Item(X).Fin.PaidPMCheck
             SumFin.PaidPMCreditCard += Item(X).Fin.PaidPMCreditCard
