@@ -71,6 +71,8 @@ Public Class arFacilities : Inherits CollectionBase
             SumFin.PaidPMCreditCard += Item(X).Fin.PaidPMCreditCard
             SumFin.PaidPMEFT += Item(X).Fin.PaidPMEFT
             SumFin.SalesTax += Item(X).Fin.SalesTax
+            SumFin.CreditAppliedPayments += Item(X).Fin.CreditAppliedPayments
+            SumFin.CreditAppliedCoPay += Item(X).Fin.CreditAppliedCoPay
         Next
 
         SumFinYTD.ClearValues()
@@ -96,6 +98,8 @@ Public Class arFacilities : Inherits CollectionBase
             SumFinYTD.PaidPMCreditCard += Item(X).FinYTD.PaidPMCreditCard
             SumFinYTD.PaidPMEFT += Item(X).FinYTD.PaidPMEFT
             SumFinYTD.SalesTax += Item(X).FinYTD.SalesTax
+            SumFinYTD.CreditAppliedPayments += Item(X).FinYTD.CreditAppliedPayments
+            SumFinYTD.CreditAppliedCoPay += Item(X).FinYTD.CreditAppliedCoPay
         Next
     End Sub
 
