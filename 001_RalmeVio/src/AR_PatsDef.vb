@@ -361,6 +361,8 @@ Public Class arPatGroups
       SumFin.PaidPMCreditCard += Me.Item(i).Fin.PaidPMCreditCard
       SumFin.PaidPMEFT += Me.Item(i).Fin.PaidPMEFT
       SumFin.SalesTax += Me.Item(i).Fin.SalesTax
+      SumFin.CreditAppliedPayments += Me.Item(i).Fin.CreditAppliedPayments
+      SumFin.CreditAppliedCoPay += Me.Item(i).Fin.CreditAppliedCoPay
     Next
     SumFinYTD.ClearValues()
     For i As Integer = 0 To Me.Count - 1
@@ -384,6 +386,8 @@ Public Class arPatGroups
       SumFinYTD.PaidPMCreditCard += Me.Item(i).FinYTD.PaidPMCreditCard
       SumFinYTD.PaidPMEFT += Me.Item(i).FinYTD.PaidPMEFT
       SumFinYTD.SalesTax += Me.Item(i).FinYTD.SalesTax
+      SumFinYTD.CreditAppliedPayments += Me.Item(i).FinYTD.CreditAppliedPayments
+      SumFinYTD.CreditAppliedCoPay += Me.Item(i).FinYTD.CreditAppliedCoPay
     Next
   End Sub
 
