@@ -355,9 +355,9 @@ Imports System.ComponentModel
     ' Print Header
     CurPage += 1
     Me.RepSys.AddPage()
-    ' The subtitle comes from the CAPTION table of the last group loaded in the loop, so this page
-    ' relies on Params.Data still holding that result.
-    Print_PageHeader(CurPage, Params.Data.Tables("CAPTION").Rows(0)("SUBTITLE1"), CS_ALLPROVIDERS)
+    ' The subtitle comes from the CAPTION table of the last group loaded in the loop; an empty list
+    ' leaves none.
+    Print_PageHeader(CurPage, GetSummarySubtitle(), CS_ALLPROVIDERS)
     Print_TableHeader()
     CurY += 10
 
@@ -471,7 +471,7 @@ Imports System.ComponentModel
     ' Print Header
     CurPage += 1
     Me.RepSys.AddPage()
-    Print_PageHeader(CurPage, Params.Data.Tables("CAPTION").Rows(0)("SUBTITLE1"), CS_ALLPROVIDERS)
+    Print_PageHeader(CurPage, GetSummarySubtitle(), CS_ALLPROVIDERS)
     Print_TableHeader()
     CurY += 10
 
@@ -577,7 +577,7 @@ Imports System.ComponentModel
     ' Print Header
     CurPage += 1
     Me.RepSys.AddPage()
-    Print_PageHeader(CurPage, Params.Data.Tables("CAPTION").Rows(0)("SUBTITLE1"), CS_ALLPATGROUPS)
+    Print_PageHeader(CurPage, GetSummarySubtitle(), CS_ALLPATGROUPS)
     Print_TableHeader()
     CurY += 10
 
@@ -683,7 +683,7 @@ Imports System.ComponentModel
     ' Print Header
     CurPage += 1
     Me.RepSys.AddPage()
-    Print_PageHeader(CurPage, Params.Data.Tables("CAPTION").Rows(0)("SUBTITLE1"), CS_ALLFACILITIES)
+    Print_PageHeader(CurPage, GetSummarySubtitle(), CS_ALLFACILITIES)
     Print_TableHeader()
     CurY += 10
 
@@ -803,6 +803,11 @@ Imports System.ComponentModel
   End Sub
 
 #Region " Basic "
+
+  Private Function GetSummarySubtitle() As String
+    If Params.Data Is Nothing Then Return String.Empty
+    Return Params.Data.Tables("CAPTION").Rows(0)("SUBTITLE1")
+  End Function
 
   Private Sub Print_Init()
 
