@@ -297,7 +297,8 @@ Public Class ReportTests
         setup.BtOK.PerformClick()
         Dim text = PrintPreview()
         Assert.Contains("DocRptstatus", text)
-        HasLine(text, "Rptstatus, Amy", "150.00", "40.00", "110.00")
+        ' A claim without service lines shows its own date of service.
+        HasLine(text, "06/06/31", "Rptstatus, Amy", "150.00", "40.00", "110.00")
     End Sub
 
     <Fact>
