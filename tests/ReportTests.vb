@@ -403,6 +403,18 @@ Public Class ReportTests
         setup.RbOtherProvider.PerformClick() : setup.RbOtherProviderReferring.PerformClick() : setup.RbDOS.PerformClick()
         setup.BtOK.PerformClick()
         HasLine(PrintPreview(), "08/08/31", "Rptcharges, Amy", "08/08/31")
+        ' By patient groups, a UB-04 claim lists its revenue and HCPCS codes in place of the procedures.
+        Dim idGroup = NewId()
+        Insert("PATGROUP", "ID", idGroup, "CODE", "G" & idGroup, "NAME", "Rpt group " & idGroup)
+        App.Scalar("UPDATE PATIENT2 SET IDPATGROUP = " & idGroup & " WHERE ID = " & ids(2))
+        App.Scalar("UPDATE CLAIMS SET ISUB04 = 1 WHERE ID = " & ids(1))
+        App.ClickMenu(Menu.Mn_RptCharges)
+        setup = App.OpenForm(Of FrRptCharges)()
+        setup.RbPatGroup.PerformClick() : setup.RbDOS.PerformClick()
+        setup.CmPatGroup.Value = RalmeVio.Main.C_ID_ALLPROVIDERS
+        setup.TxFrom.Value = #8/1/2031# : setup.TxTo.Value = #8/31/2031#
+        setup.BtOK.PerformClick()
+        HasLine(PrintPreview(), "( n/a, n/a )")
     End Sub
 
     <Fact>
