@@ -696,12 +696,14 @@ Public Class ReportTests
         Dim ids = AddClaim("Rptphones", #9/9/2032#, 100D, 100D)
         Dim idPat = ids(2)
         App.Scalar("UPDATE PATIENT2 SET HOMEPHONE = '5556667777', SSN = '6789' WHERE ID = " & idPat)
+        ' A patient with no provider of their own is printed too.
+        Dim idNoProvider = AddPatient("Rptnoprovider", "Bo", #2/2/1980#)
         ' One handler per picker: a handler that took a dialog is dropped.
         For i = 1 To 2
             App.OnForm(Function(f)
                            Dim phones = TryCast(f, FrRptPhonesSelectPat), detail = TryCast(f, FrRptPatDetailSelectPat)
                            If phones Is Nothing AndAlso detail Is Nothing Then Return False
-                           SelectRows(f, If(phones IsNot Nothing, "dvPat", "dvPatient"), idPat)
+                           SelectRows(f, If(phones IsNot Nothing, "dvPat", "dvPatient"), idPat, idNoProvider)
                            f.BeginInvoke(New Action(AddressOf If(phones IsNot Nothing, phones.BtOk, detail.BtOk).PerformClick))
                            Return True
                        End Function)
@@ -713,6 +715,7 @@ Public Class ReportTests
         Assert.Contains(#1/5/1970#.ToShortDateString(), text)
         HasLine(text, "Provider", "DocRptphones, Al")
         HasLine(text, "SSN", "6789")
+        Assert.Contains("Rptnoprovider", text)
     End Sub
 
     <Fact>
