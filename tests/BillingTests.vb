@@ -682,6 +682,29 @@ Public Class BillingTests
         Assert.Contains("Ins " & code, texts)
         Assert.True(rep.IsPrinted)
         Assert.Contains("12 Label Road", pdf)
+
+        ' Guarantor labels of a patient whose guarantor has no state print the guarantor's address.
+        Dim idPat = ReportTests.AddPatient("Lbl" & code, "Pat", #3/3/1970#)
+        App.Scalar("UPDATE PATIENT2 SET IDSTATE = 625, ISGRN = 1, GRLASTNAME = 'Grn" & code & "', GRFIRSTNAM = 'Gus', GRADDRESS1 = '34 Guarantor Way', GRCITY = 'Shelby' WHERE ID = " & idPat)
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrRptLabels Then Return False
+                       CType(f, FrRptLabels).RbPatients.Checked = True : CType(f, FrRptLabels).ChPrintGrn.Checked = True
+                       Return Click(CType(f, FrRptLabels).BtOK)
+                   End Function)
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrLabels4Patient Then Return False
+                       Dim dv = CType(GetType(FrLabels4Patient).GetField("dvData", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), DataView)
+                       For Each r As DataRow In dv.Table.Rows
+                           r("_SELECT") = idPat.Equals(r("ID"))
+                       Next
+                       Return Click(CType(f, FrLabels4Patient).BtPrint)
+                   End Function)
+        App.ClickMenu(Menu.Mn_Labels)
+        preview = App.OpenForm(Of FrPreviewRepSys)()
+        Assert.NotNull(preview)
+        texts = PageTexts(preview)
+        preview.Close()
+        Assert.Contains("34 Guarantor Way", texts)
     End Sub
 
     ''' <summary>The CMS-1500 preview (FrRpt1500), when it shows, is printed and closed by its buttons.</summary>
