@@ -431,6 +431,30 @@ Public Class ClaimTests : Implements IDisposable
     End Sub
 
     <Fact>
+    Public Sub BatchDeductiblePaymentFromTheCreditLowersTheCredit()
+        Dim idPatient As Integer
+        SeedClaim(idPatient)
+        Dim idCredit = RalmeVio.Main.PK.GetNewId()
+        App.Scalar("insert into COPAY (ID, IDPATIENT, AMOUNT, BALANCE, DATE) values (" & idCredit & ", " & idPatient & ", 40, 40, curdate())")
+        FillNulls("COPAY")
+        seeded.Add("COPAY where ID=" & idCredit)
+        App.ClearAnswers()
+        Dim f As New FrPaynAdjBatch(idPatient)
+        f.Show()
+        Application.DoEvents()
+        Try
+            f.CmTransaction.Value = RalmeVio.Main.CN_DEDUCTIBLE_PAYMENT_9
+            f.CmPayer.Value = RalmeVio.Main.CN_PATIENT_3
+            f.CmCoPay.Value = idCredit
+            f.BtSave.PerformClick()
+        Finally
+            f.Dispose()
+        End Try
+        Assert.Equal(idCredit, CInt(App.Scalar("select IDCOPAY from PAYNADJ where IDPATIENT=" & idPatient)))
+        Assert.Equal(0D, CDec(App.Scalar("select BALANCE from COPAY where ID=" & idCredit)))
+    End Sub
+
+    <Fact>
     Public Sub InsurancePaymentMarksTheClaimPrimaryPaidAndOnlyAFullSettlementMarksItPaid()
         Dim idPatient, idInsur As Integer
         Dim idClaim = SeedClaim(idPatient)
@@ -548,15 +572,27 @@ Public Class ClaimTests : Implements IDisposable
         Dim idInsur As Integer
         Dim idDet = SeedPrimaryInsurance(idClaim, idPatient, idInsur)
         App.ClearAnswers()
-        App.OnForm(Function(d)
-                       If d.Text <> "Post Payments?" Then Return False
-                       d.Controls.OfType(Of Button)().First(Function(b) b.Text = "Post Payments").PerformClick()
-                       Return True
-                   End Function)
+        Dim confirm = Sub() App.OnForm(Function(d)
+                                           If d.Text <> "Post Payments?" Then Return False
+                                           d.Controls.OfType(Of Button)().First(Function(b) b.Text = "Post Payments").PerformClick()
+                                           Return True
+                                       End Function)
         Dim f = OpenBulkPosting(idInsur)
         Try
             Dim row = EnterBulkPayment(f, idClaim, "120")
             Assert.Equal(80D, CDec(row.Cells("ADJUSTMENT").Value))
+            ' With no write-off type on file and its creation declined, nothing of the run is saved.
+            App.Scalar("UPDATE PAYTYPE SET NAME='Write Off Renamed' WHERE NAME='Contractual Write Off'")
+            Try
+                confirm()
+                Field(Of Button)(f, "btPostAll").PerformClick()
+                Application.DoEvents()
+            Finally
+                App.Scalar("UPDATE PAYTYPE SET NAME='Contractual Write Off' WHERE NAME='Write Off Renamed'")
+            End Try
+            Assert.Contains(App.Messages, Function(m) m.Contains("required before posting adjustments"))
+            Assert.Equal(0L, CLng(App.Scalar("select count(*) from PAYNADJ where IDCLAIMS=" & idClaim)))
+            confirm()
             Field(Of Button)(f, "btPostAll").PerformClick()
             Application.DoEvents()
         Finally
@@ -575,6 +611,10 @@ Public Class ClaimTests : Implements IDisposable
     Public Sub TransactionsListThePatientsClaimsAndOpenItsPayments()
         Dim idPatient As Integer
         Dim idClaim = SeedClaim(idPatient)
+        ' A claim with no service lines yet (its dates come back null).
+        Dim idEmpty = RalmeVio.Main.PK.GetNewId()
+        App.Scalar("insert into CLAIMS (ID, IDPATIENT, TOTALCHARG, BALANCE, FILEDATE, STATSHOW) values (" & idEmpty & ", " & idPatient & ", 0, 0, curdate(), 1)")
+        FillNulls("CLAIMS")
         App.ClearAnswers()
         App.ClickMenu(Menu.Mn_Transactions)
         Dim f = App.OpenForm(Of FrTransactionsSelPat)()
@@ -583,7 +623,7 @@ Public Class ClaimTests : Implements IDisposable
             f.Grid1.CurrentRowIndex = Ids(f.Grid1).IndexOf(idPatient)
             f.BtClaims.PerformClick()
             claims = App.OpenForm(Of FrTransactionsClaims)()
-            Assert.Equal({idClaim}, Ids(claims.Grid1))
+            Assert.Equal({idClaim, idEmpty}, Ids(claims.Grid1))
             claims.BtOpen.PerformClick()
             pay = App.OpenForm(Of FrPatPaynAdj)()
             Assert.Equal(idClaim, CInt(CType(pay.Grid1.DataSource, DataView)(0)("IDCLAIMS")))

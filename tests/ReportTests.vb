@@ -64,6 +64,24 @@ Public Class ReportTests
         Return True
     End Function
 
+    <Fact>
+    Public Sub ReportsSetupKeepsThePaperChosenBeforeWhenClosedWithoutOpeningItsList()
+        Prepare()
+        Dim letter = RalmeVio.Main.SI.DefPrinterPage
+        App.ClickMenu(Menu.Mn_RepSetup)
+        Dim setup = App.OpenForm(Of FrReportsSetup)()
+        setup.CmPaper.DroppedDown = True : setup.CmPaper.DroppedDown = False
+        setup.CmPaper.SelectRow("A4")
+        Dim a4 = setup.CmPaper.SelectedIndex
+        setup.BtClose.PerformClick()
+        App.ClickMenu(Menu.Mn_RepSetup)
+        App.OpenForm(Of FrReportsSetup)().BtClose.PerformClick()
+        Dim kept = CInt(App.Scalar("SELECT DEFPRNPAGE FROM SYSINFO"))
+        Prepare()
+        Assert.NotEqual(letter, a4)
+        Assert.Equal(a4, kept)
+    End Sub
+
     ''' <summary>The lines the open report viewer (FrReportsViewer) shows once refreshed; the viewer is closed.</summary>
     Private Shared Function ViewerLines() As String()
         Dim viewer = App.OpenForm(Of FrReportsViewer)()
@@ -193,15 +211,17 @@ Public Class ReportTests
         Dim idPat = AddPatient("Rpttransact", "Tom", #1/5/1970#)
         Dim idClaim = NewId()
         Dim day = #5/5/2031#
-        App.Scalar("DELETE FROM PAYNADJ WHERE PNBDATE = '2031-05-05'")
+        App.Scalar("DELETE FROM PAYNADJ WHERE PNBDATE IN ('2031-05-05', '2031-05-06')")
         Insert("CLAIMS", "ID", idClaim, "IDPATIENT", idPat, "DOS", day, "FILEDATE", day, "TOTALCHARG", 150D, "BALANCE", 100D)
         Insert("PAYNADJ", "ID", idClaim, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", day, "PNBTYPE", 1, "IDPMTYPE", 1, "AMOUNT", 40D)
         Insert("PAYNADJ", "ID", idClaim + 1, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", day, "PNBTYPE", 3, "AMOUNT", 10D)
+        ' The claim's billed row comes after its payment: its charge still counts once.
+        Insert("PAYNADJ", "ID", idClaim + 2, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", day.AddDays(1), "PNBTYPE", 2, "AMOUNT", 150D)
         App.ClickMenu(Menu.Mn_RptTransact)
         Dim setup = App.OpenForm(Of FrRptTransact)()
         setup.RbFileDate.PerformClick()
         setup.CmProvider.Value = RalmeVio.Main.C_ID_ALLPROVIDERS
-        setup.TxFrom.Value = day : setup.TxTo.Value = day
+        setup.TxFrom.Value = day : setup.TxTo.Value = day.AddDays(1)
         setup.BtOK.PerformClick()
         setup.Close()
         Dim lines = ViewerLines()
@@ -209,6 +229,7 @@ Public Class ReportTests
         Assert.Contains(lines, Function(l) l.Contains("Adjustment") AndAlso l.Contains("10.00"))
         Assert.Contains(lines, Function(l) l.Contains("Rpttransact"))
         Assert.Contains(lines, Function(l) l.Contains("Adjustments :") AndAlso l.Contains("10.00"))
+        Assert.Contains(lines, Function(l) l.Contains("Total Charges :") AndAlso l.Contains("150.00"))
     End Sub
 
     <Fact>
@@ -276,7 +297,8 @@ Public Class ReportTests
         setup.BtOK.PerformClick()
         Dim text = PrintPreview()
         Assert.Contains("DocRptstatus", text)
-        HasLine(text, "Rptstatus, Amy", "150.00", "40.00", "110.00")
+        ' A claim without service lines shows its own date of service.
+        HasLine(text, "06/06/31", "Rptstatus, Amy", "150.00", "40.00", "110.00")
     End Sub
 
     <Fact>
@@ -300,6 +322,41 @@ Public Class ReportTests
         HasLine(text, "Payments", "40.00", "Cash", "40.00")
         HasLine(text, "Adjustments", "10.00")
         HasLine(text, "Grand Total", "40.00")
+        ' By one facility: the dialog opens again on that facility, though another was picked in a cancelled one.
+        Dim idFac = NewId(), idOther = idFac + 1
+        Insert("FACILITY", "ID", idFac, "CODE", "F" & idFac, "FACILITY", "Clinic " & idFac)
+        Insert("FACILITY", "ID", idOther, "CODE", "F" & idOther, "FACILITY", "Clinic " & idOther)
+        App.Scalar("UPDATE CLAIMS SET IDFACILITY = " & idFac & " WHERE ID = " & ids(1))
+        Dim shown = 0
+        App.OnForm(Function(f)
+                       Dim setup = TryCast(f, FrRptPayments)
+                       If setup Is Nothing Then Return False
+                       setup.RbProvider.Checked = False : setup.RbPatGroup.Checked = False : setup.RbFacility.Checked = True
+                       setup.CmFacility.Value = idFac
+                       setup.BtOK.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_RptPayments)
+        App.OpenForm(Of FrPreviewRepSys)()?.Close()
+        App.OnForm(Function(f)
+                       Dim setup = TryCast(f, FrRptPayments)
+                       If setup Is Nothing Then Return False
+                       setup.CmFacility.Value = idOther
+                       setup.BtCancel.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_RptPayments)
+        App.OnForm(Function(f)
+                       Dim setup = TryCast(f, FrRptPayments)
+                       If setup Is Nothing Then Return False
+                       shown = setup.CmFacility.Value
+                       setup.BtCancel.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_RptPayments)
+        ' The user's last facility goes, as other reports start on it.
+        App.Scalar("DELETE FROM USERDATA WHERE TYPE = " & CInt(UserData.TYPE.LASTSELECTED_FACILITY))
+        Assert.Equal(idFac, shown)
     End Sub
 
     <Fact>
@@ -337,6 +394,27 @@ Public Class ReportTests
         Dim text = PrintPreview()
         HasLine(text, "08/08/31", "Rptcharges, Amy", "08/08/31")
         HasLine(text, "C" & ids(1), "175.00")
+        ' All other providers of the Referring type: the type stays chosen when the DOS button is clicked after it.
+        Dim idRef = NewId()
+        Insert("PHYS", "ID", idRef, "CODE", "F" & idRef, "LASTNAME", "Ref" & ids(1), "FIRSTNAME", "Bo", "PROVIDER", 0)
+        App.Scalar("UPDATE CLAIMS SET IDREFPROV = " & idRef & " WHERE ID = " & ids(1))
+        App.ClickMenu(Menu.Mn_RptCharges)
+        setup = App.OpenForm(Of FrRptCharges)()
+        setup.RbOtherProvider.PerformClick() : setup.RbOtherProviderReferring.PerformClick() : setup.RbDOS.PerformClick()
+        setup.BtOK.PerformClick()
+        HasLine(PrintPreview(), "08/08/31", "Rptcharges, Amy", "08/08/31")
+        ' By patient groups, a UB-04 claim lists its revenue and HCPCS codes in place of the procedures.
+        Dim idGroup = NewId()
+        Insert("PATGROUP", "ID", idGroup, "CODE", "G" & idGroup, "NAME", "Rpt group " & idGroup)
+        App.Scalar("UPDATE PATIENT2 SET IDPATGROUP = " & idGroup & " WHERE ID = " & ids(2))
+        App.Scalar("UPDATE CLAIMS SET ISUB04 = 1 WHERE ID = " & ids(1))
+        App.ClickMenu(Menu.Mn_RptCharges)
+        setup = App.OpenForm(Of FrRptCharges)()
+        setup.RbPatGroup.PerformClick() : setup.RbDOS.PerformClick()
+        setup.CmPatGroup.Value = RalmeVio.Main.C_ID_ALLPROVIDERS
+        setup.TxFrom.Value = #8/1/2031# : setup.TxTo.Value = #8/31/2031#
+        setup.BtOK.PerformClick()
+        HasLine(PrintPreview(), "( n/a, n/a )")
     End Sub
 
     <Fact>
@@ -353,6 +431,17 @@ Public Class ReportTests
         Dim text = PrintPreview()
         HasLine(text, "Rptadjust, Amy", "150.00", "20.00")
         HasLine(text, "Amount:", "20.00")
+        ' A second claim's adjustment sorts between two of the first claim's: each charge counts once.
+        Dim idClaim2 = NewId()
+        Insert("CLAIMS", "ID", idClaim2, "IDPATIENT", ids(2), "IDRENDPROV", ids(0), "DOS", #9/9/2031#, "FILEDATE", #9/9/2031#, "TOTALCHARG", 70D, "BALANCE", 70D, "IDINSURPRI", idIns, "IDINSURDET", idIns)
+        Insert("PAYNADJ", "ID", idClaim2, "IDCLAIMS", idClaim2, "IDPATIENT", ids(2), "PNBDATE", #9/11/2031#, "PNBTYPE", 3, "PNBTYPE2", 1, "AMOUNT", 5D)
+        Insert("PAYNADJ", "ID", NewId(), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #9/12/2031#, "PNBTYPE", 3, "PNBTYPE2", 1, "AMOUNT", 5D)
+        App.ClickMenu(Menu.Mn_RptAdjust)
+        setup = App.OpenForm(Of FrRptAdjustments)()
+        setup.CmProvider.Value = ids(0) : setup.CmInsurance.Value = idIns
+        setup.TxFrom.Value = #9/1/2031# : setup.TxTo.Value = #9/30/2031#
+        setup.BtOK.PerformClick()
+        HasLine(PrintPreview(), "Charge:", "220.00")
     End Sub
 
     ''' <summary>An insurer (its id also names the patient's policy) made the claim's primary; returns its id.</summary>
@@ -555,6 +644,13 @@ Public Class ReportTests
         setup.TxFrom.Value = #6/1/2032# : setup.TxTo.Value = #6/30/2032#
         setup.BtOk.PerformClick()
         HasLine(PrintPreview("Refrptreferral"), "Refrptreferral")
+        ' Dates entered the wrong way round are swapped.
+        App.ClickMenu(Menu.Mn_RptReferrals)
+        setup = App.OpenForm(Of FrReferrals)()
+        setup.CmProvider.Value = ids(0)
+        setup.TxFrom.Value = #6/30/2032# : setup.TxTo.Value = #6/1/2032#
+        setup.BtOk.PerformClick()
+        HasLine(PrintPreview("Refrptreferral"), "Refrptreferral")
     End Sub
 
     <Fact>
@@ -599,13 +695,15 @@ Public Class ReportTests
         Prepare()
         Dim ids = AddClaim("Rptphones", #9/9/2032#, 100D, 100D)
         Dim idPat = ids(2)
-        App.Scalar("UPDATE PATIENT2 SET HOMEPHONE = '5556667777' WHERE ID = " & idPat)
+        App.Scalar("UPDATE PATIENT2 SET HOMEPHONE = '5556667777', SSN = '6789' WHERE ID = " & idPat)
+        ' A patient with no provider of their own is printed too.
+        Dim idNoProvider = AddPatient("Rptnoprovider", "Bo", #2/2/1980#)
         ' One handler per picker: a handler that took a dialog is dropped.
         For i = 1 To 2
             App.OnForm(Function(f)
                            Dim phones = TryCast(f, FrRptPhonesSelectPat), detail = TryCast(f, FrRptPatDetailSelectPat)
                            If phones Is Nothing AndAlso detail Is Nothing Then Return False
-                           SelectRows(f, If(phones IsNot Nothing, "dvPat", "dvPatient"), idPat)
+                           SelectRows(f, If(phones IsNot Nothing, "dvPat", "dvPatient"), idPat, idNoProvider)
                            f.BeginInvoke(New Action(AddressOf If(phones IsNot Nothing, phones.BtOk, detail.BtOk).PerformClick))
                            Return True
                        End Function)
@@ -616,6 +714,8 @@ Public Class ReportTests
         Dim text = PrintPreview("Rptphones")
         Assert.Contains(#1/5/1970#.ToShortDateString(), text)
         HasLine(text, "Provider", "DocRptphones, Al")
+        HasLine(text, "SSN", "6789")
+        Assert.Contains("Rptnoprovider", text)
     End Sub
 
     <Fact>
@@ -643,6 +743,16 @@ Public Class ReportTests
         setup.CmProvider.Value = ids(0)
         setup.BtOk.PerformClick()
         Assert.Contains("Rptsched", PrintPreview("Rptsched"))
+        ' Consolidated, the day's last slot prints too.
+        Dim slots = RalmeVio.Main.SH.GetSchProvDay(ids(0), day, -1)
+        Dim lastFr = slots.Item(slots.Count - 1).TimeFr
+        Insert("SCHEDPAT", "ID", ids(1) + 2, "IDPROV", ids(0), "DATE", day, "IDPAT", AddPatient("Rptschedlast", "Ann", #1/5/1970#), "LASTNAME", "Rptschedlast", "FIRSTNAME", "Ann", "SCHEDFR", lastFr, "SCHEDTO", lastFr + slots.Item(0).Duration)
+        App.ClickMenu(Menu.Mn_RptSchedGetProv)
+        setup = App.OpenForm(Of FrRptSchedGetProv)()
+        setup.RbDay.Checked = True : setup.TxDate.Value = day : setup.ChConsolidate.Checked = True
+        setup.CmProvider.Value = ids(0)
+        setup.BtOk.PerformClick()
+        Assert.Contains("Rptschedlast", PrintPreview("Rptsched"))
         ' Hours/patients: the week that holds the appointment.
         App.ClickMenu(Menu.Mn_RptSchedGetProv2)
         Dim hours = App.OpenForm(Of FrRptSchedGetProv2)()
@@ -668,6 +778,7 @@ Public Class ReportTests
         For Each r As DataRowView In dv
             r("_SELECT") = CInt(r("IDPATIENT")) = ids(2)
         Next
+        setup.TxDearText.Text = "Please call us " & Char.ConvertFromUtf32(&H1F600)
         setup.BtOk.PerformClick()
         setup.Close()
         HasLine(PrintPreview("Rptrecall"), "Rptrecall")
@@ -706,6 +817,11 @@ Public Class ReportTests
     Public Sub ProofOfServiceFillsThePdfFormOfEachChosenPatient()
         Prepare()
         Dim idPat = AddPatient("Rptproof", "Pat", #3/3/1973#)
+        ' A replaced primary insurance stays on file, inactive, beside the active one.
+        Dim idIns = NewId()
+        Insert("INSUR", "ID", idIns, "CODE", "P" & idIns, "NAME", "Posinsur")
+        Insert("INSURDETAILS", "ID", idIns, "IDPATIENT", idPat, "IDINSUR", idIns, "INSTYPE", "Primary", "ISACTIVE", 0, "IDNO", "OLD" & idIns)
+        Insert("INSURDETAILS", "ID", idIns + 1, "IDPATIENT", idPat, "IDINSUR", idIns, "INSTYPE", "Primary", "ISACTIVE", 1, "IDNO", "NEW" & idIns)
         Dim folder = Path.Combine(Path.GetTempPath(), "s12pos" & idPat)
         Directory.CreateDirectory(folder)
         App.ClickMenu(Menu.Mn_PrOfSer)
@@ -717,6 +833,7 @@ Public Class ReportTests
         Dim pdf = Directory.GetFiles(folder, "POS_*.pdf").Single()
         Dim fields = New iTextSharp.text.pdf.PdfReader(pdf).AcroFields
         Assert.Equal("Rptproof Pat", fields.GetField("TxPatientLastFirst"))
+        Assert.Equal("NEW" & idIns, fields.GetField("TxPriIDNo"))
         Directory.Delete(folder, True)
     End Sub
 

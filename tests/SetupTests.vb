@@ -97,6 +97,15 @@ Public Class SetupTests
         Dim code = NewCode("D")
         Dim id = AddProvider(code)
         Assert.Equal("Doc" & code, CStr(App.Scalar("SELECT TRIM(LASTNAME) FROM PHYS WHERE ID=" & id)))
+        ' An inactive provider, edited and saved unchanged, stays inactive.
+        App.Scalar("UPDATE PHYS SET INACTIVE=1 WHERE ID=" & id)
+        App.ClickMenu(Menu.Mn_Providers)
+        Dim list = App.OpenForm(Of FrProviders)()
+        SelectRow(list.GridProviders, id)
+        OnDialog(Of FrProviderEdit)(Sub(ed) Return)
+        list.BtEdit.PerformClick()
+        list.Close()
+        Assert.Equal(1, CInt(App.Scalar("SELECT INACTIVE FROM PHYS WHERE ID=" & id)))
         Assert.Empty(App.Messages)
     End Sub
 
@@ -239,6 +248,34 @@ Public Class SetupTests
             list.BtAdd.PerformClick()
             Assert.Equal(80D, CDec(App.Scalar("SELECT DOLLARS FROM PROCCODE WHERE TRIM(CODE)='" & code & "' AND TRIM(NAME)='Visit " & code & "'")))
             Assert.Empty(App.Messages)
+            ' A description over 250 characters, stored cut inside a word, opens whole again.
+            Dim id = CInt(App.Scalar("SELECT ID FROM PROCCODE WHERE TRIM(CODE)='" & code & "'"))
+            Dim longName = String.Concat(Enumerable.Repeat("Office visit ", 22)).Trim
+            Dim shown = ""
+            list.Grid1.CurrentRowIndex = Enumerable.Range(0, list.Grid1.RowCount).First(Function(r) CInt(list.Grid1(r, 0)) = id)
+            OnDialog(Of FrProcCodeEdit)(Sub(ed) ed.TxName.Text = longName)
+            list.BtEdit.PerformClick()
+            OnDialog(Of FrProcCodeEdit)(Sub(ed) shown = ed.TxName.Text, "Cancel")
+            list.BtEdit.PerformClick()
+            Assert.Equal(longName, shown)
+            ' Bulk fees: an S-Cut applied to a variation just made from the code makes one more, and both are saved.
+            App.OnForm(Function(f)
+                           Dim bf = TryCast(f, FrProcCodeBulkFees)
+                           If bf Is Nothing Then Return False
+                           Dim grid = DirectCast(bf.Controls.Find("GridFees", True)(0), DataGridView)
+                           bf.Controls.Find("TxSearch", True)(0).Text = code
+                           For Each pair In {({"", "A1"}), ({"A1", "B1"})}
+                               grid.ClearSelection()
+                               grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(CType(r.DataBoundItem, DataRowView)("SCUT")).Trim = pair(0)).Selected = True
+                               bf.Controls.Find("TxApplySCut", True)(0).Text = pair(1) : bf.Controls.Find("TxApplyAmount", True)(0).Text = "10"
+                               ClickButton(bf, "Apply")
+                           Next
+                           ' Saved once this handler is done, so that the timer answers the save's message.
+                           bf.BeginInvoke(Sub() ClickButton(bf, "Save Changes"))
+                           Return True
+                       End Function)
+            list.BtBulkFees.PerformClick()
+            Assert.Equal(3L, CLng(App.Scalar("SELECT COUNT(*) FROM PROCCODE WHERE TRIM(CODE)='" & code & "'")))
         Finally
             list.Close()
         End Try

@@ -123,6 +123,41 @@ Public Class SystemTests
     End Sub
 
     <Fact>
+    Public Sub OtherTypesEditsAnInsuranceIdTypeInPlace()
+        App.OpenMain()
+        App.ClearAnswers()
+        App.Scalar("DELETE FROM INSIDTPS WHERE CODE='ZQ'")
+        App.ClickMenu(Menu.Mn_Setup_Others)
+        Dim fr = App.OpenForm(Of FrTypes)()
+        Try
+            Dim i = 0
+            While fr.CmType.TextId <> "INSIDTPS"
+                fr.CmType.SelectedIndex = i : i += 1
+            End While
+            For Each name In {"Zq old", "Zq new"}
+                App.OnForm(Function(f)
+                               Dim ed = TryCast(f, FrTypesEdit)
+                               If ed Is Nothing Then Return False
+                               ed.TxCode.Text = "ZQ" : ed.TxName.Text = name
+                               f.BeginInvoke(New Action(AddressOf ed.BtSave.PerformClick))
+                               Return True
+                           End Function)
+                If name = "Zq old" Then
+                    fr.BtAdd.PerformClick()
+                Else
+                    fr.GridData.CurrentCell = fr.GridData.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value).Trim() = "ZQ").Cells(1)
+                    fr.BtEdit.PerformClick()
+                End If
+            Next
+        Finally
+            fr.Close()
+        End Try
+
+        Assert.Equal("Zq new", CStr(App.Scalar("SELECT GROUP_CONCAT(TRIM(NAME)) FROM INSIDTPS WHERE CODE='ZQ'")))
+        App.Scalar("DELETE FROM INSIDTPS WHERE CODE='ZQ'")
+    End Sub
+
+    <Fact>
     Public Sub ActivationRefusesALicenceCode()
         App.OpenMain()
         App.ClearAnswers()
@@ -191,8 +226,24 @@ Public Class SystemTests
                        Return True
                    End Function)
         fr.BtAdd.PerformClick()
+        ' Edit refuses another user's login ID as Add does; the user keeps its own.
+        App.OnForm(Function(f)
+                       Dim ed = TryCast(f, FrUserEdit)
+                       If ed Is Nothing Then Return False
+                       ed.TxLoginId.Text = "demo"
+                       f.BeginInvoke(New Action(AddressOf ed.BtSave.PerformClick))
+                       Return True
+                   End Function)
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrUserEdit OrElse Not App.Messages.Any(Function(m) m.Contains("already exist")) Then Return False
+                       f.Close()
+                       Return True
+                   End Function)
+        SetupTests.SelectRow(fr.Grid1, CInt(App.Scalar("SELECT MAX(ID) FROM USERS")))
+        fr.BtEdit.PerformClick()
         fr.Close()
         Try
+            Assert.Contains(App.Messages, Function(m) m.Contains("already exist"))
             Assert.True(RalmeVio.Main.SC.Login("S13CLERK", "PW13"))
             Using mn As New Menu(App.OpenMain(), New MenuStrip, False)
                 Dim names = MenuNames(mn.MnMain.Items).ToList()
@@ -391,6 +442,11 @@ Public Class SystemTests
         Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM CLAIMS WHERE ID=990101")))
         Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM TRANSACT WHERE IDCLAIMS=990101")))
         Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM PAYNADJ WHERE ID=990105")))
+        ' Archived claims without service lines are listed one by one.
+        App.Scalar("INSERT INTO CLAIMS_ARCHIVE (ID,IDPATIENT,BALANCE,TOTALCHARG,DOS,ISUB04) VALUES (990102,0,0,20,'2001-02-04',0),(990103,0,0,30,'2001-02-05',0)")
+        Using ra As New FrRestoreArchive
+            Assert.Equal(2, ra.dv.Table.Select("ID IN (990102,990103)").Length)
+        End Using
     End Sub
 
     <Fact>

@@ -494,9 +494,11 @@ Public Class FrPayAdjustments
 
         If HasSelectedResult() Then
 
-            Dim fr As New FrElectronicRemittance()
+            Using fr As New FrElectronicRemittance()
 
-            fr.ShowDialog()
+                fr.ShowDialog()
+
+            End Using
 
         End If
 
@@ -841,7 +843,7 @@ Public Class FrPayAdjustments
         ' "000-00-0000" and would never be empty.
         If TxSSN.Value.Trim <> "" Then
 
-            PaynAdjFilter += String.Format(" AND TRIM(PATIENT2.SSN) = '{0}' ", TxSSN.Value.Replace("\", "\\").Replace("'", "''"))
+            PaynAdjFilter += String.Format(" AND TRIM(PATIENT2.SSN) = '{0}' ", TxSSN.Value.Trim.Replace("\", "\\").Replace("'", "''"))
 
         End If
 

@@ -61,9 +61,9 @@ Public Class FrProcCancelEdit
             FillTxText(TxCode, rwProcCode("CODE"))
             FillTxText(TxSCut, rwProcCode("SCUT"))
 
-            ' NAME and NAME2 are joined with a space here, so a description split on save comes
-            ' back as one text.
-            FillTxText(TxName, CStr(rwProcCode("NAME")).Trim + " " + CStr(rwProcCode("NAME2")).Trim)
+            ' NAME and NAME2 are joined directly, so a description split on save comes back as
+            ' one text.
+            FillTxText(TxName, (CStr(rwProcCode("NAME")) + CStr(rwProcCode("NAME2"))).Trim)
             FillTxText(TxType, rwProcCode("TYPE"))
             LbInformal1.Visible = False
             LbInformal2.Visible = False
@@ -109,7 +109,7 @@ Public Class FrProcCancelEdit
         End Select
 
         TxSCut.Enabled = False
-        TxCode.ReadOnly = True
+        TxCode.ReadOnly = Not TxCode.Enabled
         TxName.ReadOnly = True
         ' Sales tax applies only to patient-only codes. Otherwise tax is cleared to unchecked and
         ' 0, which is what Save then stores.
