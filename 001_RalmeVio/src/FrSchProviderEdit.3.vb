@@ -169,6 +169,8 @@ Partial Public Class FrSchProviderEdit
             End If
         End If
 
+        ' A new patient needs at least a first or a last name, and an existing patient a lookup id
+        ' of 1 or more. Otherwise focus moves to the field and the form stays open.
         If RbNewPatient.Checked Then
             If TxFirstName.Text.Trim.Length = 0 And TxLastName.Text.Trim.Length = 0 Then
                 TxLastName.Focus()
@@ -210,25 +212,10 @@ Partial Public Class FrSchProviderEdit
             Cell.PatFirstName = TxFirstName.Text.Trim
             Cell.PatLastName = TxLastName.Text.Trim
             Cell.PatPhone = TxNewPatPhone.Value
-            ' A new patient needs at least a first or a last name. With both empty, focus moves to
-            ' the last name and the form stays open.
-            If Cell.PatFirstName.Length = 0 And Cell.PatLastName.Length = 0 Then
-                TxLastName.Focus()
-                Exit Sub
-            End If
         Else
-            ' An existing patient needs a lookup id of 1 or more. The name and phone are then
-            ' cleared from the cell because the patient record supplies them.
-            If TxPAN._ID < 1 Then
-                TxPAN.Focus()
-                Exit Sub
-            Else
-                Cell.IdPatient = TxPAN.ID
-                If Cell.IdPatient = 0 Then
-                    TxPAN.Focus()
-                    Exit Sub
-                End If
-            End If
+            ' An existing patient's name and phone are cleared from the cell because the patient
+            ' record supplies them.
+            Cell.IdPatient = TxPAN.ID
             Cell.IsNewPatient = False
             Cell.PatFirstName = ""
             Cell.PatLastName = ""
