@@ -428,7 +428,7 @@ Imports System.ComponentModel
 
             CurPage += 1
             Me.RepSys.AddPage()
-            Print_PageHeader(CurPage, Params.Data.Tables("CAPTION").Rows(0)("SUBTITLE1"), CS_ALLPROVIDERS)
+            Print_PageHeader(CurPage, GetSummarySubtitle(), CS_ALLPROVIDERS)
             Print_TableHeader()
 
           End If
@@ -534,7 +534,7 @@ Imports System.ComponentModel
 
             CurPage += 1
             Me.RepSys.AddPage()
-            Print_PageHeader(CurPage, Params.Data.Tables("CAPTION").Rows(0)("SUBTITLE1"), CS_ALLPROVIDERS)
+            Print_PageHeader(CurPage, GetSummarySubtitle(), CS_ALLPROVIDERS)
             Print_TableHeader()
 
           End If
@@ -640,7 +640,7 @@ Imports System.ComponentModel
 
             CurPage += 1
             Me.RepSys.AddPage()
-            Print_PageHeader(CurPage, Params.Data.Tables("CAPTION").Rows(0)("SUBTITLE1"), CS_ALLPATGROUPS)
+            Print_PageHeader(CurPage, GetSummarySubtitle(), CS_ALLPATGROUPS)
             Print_TableHeader()
 
           End If
@@ -746,7 +746,7 @@ Imports System.ComponentModel
 
             CurPage += 1
             Me.RepSys.AddPage()
-            Print_PageHeader(CurPage, Params.Data.Tables("CAPTION").Rows(0)("SUBTITLE1"), CS_ALLFACILITIES)
+            Print_PageHeader(CurPage, GetSummarySubtitle(), CS_ALLFACILITIES)
             Print_TableHeader()
 
           End If
