@@ -6,7 +6,7 @@ Imports System.Xml.Serialization
 Namespace UB_Data
     <XmlRootAttribute("DOCUMENT123",
                  [Namespace]:="https://www.billing.example/", _
-                 IsNullable:=True, DataType:="string")> _
+                 IsNullable:=True)> _
     Public Class UBclaimsDocument
 
         ''' <summary>
