@@ -155,17 +155,17 @@ Public Class UcICD10Block
 
         cb.Location = New Point(nX2, nY2)
 
-        Panel1.Controls.Add(cb)
+        Panel2.Controls.Add(cb)
 
         Dim lb As New Label
 
         lb.AutoSize = False
         lb.AutoEllipsis = True
         lb.Text = "Some Text"
-        lb.Location = New Point(cb.Width, nY2)
+        lb.Location = New Point(cb.Width + nX2, nY2)
         lb.TextAlign = ContentAlignment.MiddleLeft
 
-        Panel1.Controls.Add(lb)
+        Panel2.Controls.Add(lb)
 
         nY2 += cb.Height + 2
 
