@@ -318,6 +318,7 @@ Public Class WordManager
             Exit Sub
         End If
         If Me.LoadTemplate(FilePath) = False Then
+            Me.DisposeWordObject()
             Exit Sub
         End If
         oWord.ActiveDocument.PrintOut()
@@ -329,14 +330,17 @@ Public Class WordManager
         If Me.CreateWordObject() = False Then
             Exit Sub
         End If
-        If Me.LoadTemplate(FilePath) = False Then
-            Exit Sub
-        End If
-        ' This changes Word's active printer before printing the requested number of copies.
-        oWord.ActivePrinter = PrinterName
-        oWord.ActiveDocument.PrintOut(Copies:=Copies)
-        Me.CloseTemplate()
-        Me.DisposeWordObject()
+        Try
+            If Me.LoadTemplate(FilePath) = False Then
+                Exit Sub
+            End If
+            ' This changes Word's active printer before printing the requested number of copies.
+            oWord.ActivePrinter = PrinterName
+            oWord.ActiveDocument.PrintOut(Copies:=Copies)
+        Finally
+            Me.CloseTemplate()
+            Me.DisposeWordObject()
+        End Try
     End Sub
 
     '*************************
@@ -1273,8 +1277,8 @@ Public Class WordManager
             If Main.IsFileExist(Params.Logo.Trim()) Then
                 oWord.ActiveDocument.InlineShapes.AddPicture(Filename:=Params.Logo)
                 If oWord.ActiveDocument.InlineShapes.Count > 0 Then
-                    oWord.ActiveDocument.InlineShapes(0).Select()
-                    oWord.ActiveDocument.InlineShapes(0).ConvertToShape()
+                    oWord.ActiveDocument.InlineShapes(1).Select()
+                    oWord.ActiveDocument.InlineShapes(1).ConvertToShape()
                     ' This puts the logo's right edge at 550 points. For example, a logo 120
                     ' points wide gets Left 430.
                     oWord.Selection.ShapeRange.Left = 550 - oWord.Selection.ShapeRange.Width
