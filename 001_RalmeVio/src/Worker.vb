@@ -28,6 +28,9 @@ Public MustInherit Class Worker
 
     Private Sub OnDoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles worker.DoWork
         Work()
+        If worker.CancellationPending Then
+            e.Cancel = True
+        End If
     End Sub
 
     Protected MustOverride Sub Work()
