@@ -9,6 +9,7 @@ Imports System.Windows.Forms
 Public Module WorkflowTipHelper
     Private _popup As ToolTip = Nothing
     Private _lastShownIcon As Control = Nothing
+    Private _lastShownAt As DateTime = DateTime.MinValue
 
     Public Function AddTipIcon(ByVal parent As Control,
                                ByVal name As String,
@@ -61,7 +62,7 @@ Public Module WorkflowTipHelper
         Dim luminance As Double = (0.299 * parentBack.R + 0.587 * parentBack.G + 0.114 * parentBack.B) / 255
         Dim fillColor As Color = If(luminance < 0.5, Color.FromArgb(215, 238, 255), Color.FromArgb(232, 247, 237))
         Dim borderColor As Color = If(luminance < 0.5, Color.FromArgb(185, 220, 248), Color.FromArgb(90, 160, 110))
-        Dim textColor As Color = If(luminance < 0.5, Color.White, Color.FromArgb(45, 120, 70))
+        Dim textColor As Color = If(luminance < 0.5, parentBack, Color.FromArgb(45, 120, 70))
 
         ' One pixel less keeps the circle inside the control, so a 20x20 icon draws at 19.
         Dim size As Integer = System.Math.Min(icon.Width, icon.Height) - 1
@@ -74,12 +75,13 @@ Public Module WorkflowTipHelper
             g.DrawEllipse(pen, 0.5F, 0.5F, size - 1.0F, size - 1.0F)
         End Using
 
-        Dim sf As New StringFormat() With {
+        Using sf As New StringFormat() With {
             .Alignment = StringAlignment.Center,
             .LineAlignment = StringAlignment.Center
         }
         Using brush As New SolidBrush(textColor)
             g.DrawString("?", icon.Font, brush, New RectangleF(0, 0, icon.Width, icon.Height), sf)
+        End Using
         End Using
     End Sub
 
@@ -101,13 +103,14 @@ Public Module WorkflowTipHelper
 
         ' A second click on the same icon hides its tip. Clicking another icon moves the tip
         ' there.
-        If _lastShownIcon Is icon Then
+        If _lastShownIcon Is icon AndAlso (DateTime.UtcNow - _lastShownAt).TotalMilliseconds < 8000 Then
             _popup.Hide(icon)
             _lastShownIcon = Nothing
             Return
         End If
 
         _lastShownIcon = icon
+        _lastShownAt = DateTime.UtcNow
         ' The tip shows 4 pixels to the right of the icon for 8 seconds.
         _popup.Show(tipText, icon, New Point(icon.Width + 4, 0), 8000)
     End Sub
