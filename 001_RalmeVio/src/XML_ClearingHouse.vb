@@ -175,7 +175,7 @@ Public Class XML_ClearingHouse
                         CLAIM.PATIENTADDR1 = drPATACCOUNT("GRADDRESS1").ToString.Trim
                         CLAIM.PATIENTADDR2 = drPATACCOUNT("GRADDRESS2").ToString.Trim
                         CLAIM.PATIENTCITY = CStr(drPATACCOUNT("GRCITY")).Trim
-                        CLAIM.PATIENTSTATE = DM.States.GetNameById(drPATACCOUNT("GRIDSTATE")).Trim
+                        CLAIM.PATIENTSTATE = DM.States.GetCodeById(drPATACCOUNT("GRIDSTATE")).Trim
                         CLAIM.PATIENTZIP = GetZipText(drPATACCOUNT, "GRZIPCODE", "GRZIPEXT")
                         CLAIM.PATIENTDOB = GetDate(drPATACCOUNT("DOB"))
                         CLAIM.PATIENTSEX = drPATACCOUNT("SEX").ToString.Trim
@@ -392,7 +392,7 @@ Public Class XML_ClearingHouse
                         If drINSSEC("ASSIGNMENT").ToString.Trim.Length > 0 Then
                             Insur.BENEFITSASSIGNMENTIND = yesnotype.Y
                         Else
-                            Insur.BENEFITSASSIGNMENTIND = yesnotype.Y
+                            Insur.BENEFITSASSIGNMENTIND = yesnotype.N
                         End If
 
 
@@ -565,9 +565,9 @@ Public Class XML_ClearingHouse
                     InitObj(OccurSpans)
                     Dim CodeSeq2 As String = ""
                     OccurSpans.OCCURRENCECODESPAN1 = GetUBValueCode(drOCCUR("IDOCRSPAN1"), CodeSeq2)
-                    OccurSpans.OCCURRENCECODESPAN2 = GetUBValueCode(drOCCUR("IDOCRSPAN1"), CodeSeq2)
-                    OccurSpans.OCCURRENCECODESPAN3 = GetUBValueCode(drOCCUR("IDOCRSPAN1"), CodeSeq2)
-                    OccurSpans.OCCURRENCECODESPAN4 = GetUBValueCode(drOCCUR("IDOCRSPAN1"), CodeSeq2)
+                    OccurSpans.OCCURRENCECODESPAN2 = GetUBValueCode(drOCCUR("IDOCRSPAN2"), CodeSeq2)
+                    OccurSpans.OCCURRENCECODESPAN3 = GetUBValueCode(drOCCUR("IDOCRSPAN3"), CodeSeq2)
+                    OccurSpans.OCCURRENCECODESPAN4 = GetUBValueCode(drOCCUR("IDOCRSPAN4"), CodeSeq2)
 
                     OccurSpans.OCCURRENCECODESPANFROM1 = GetDate(drOCCUR("OCRSPANDT1"))
                     OccurSpans.OCCURRENCECODESPANFROM2 = GetDate(drOCCUR("OCRSPANDT2"))
@@ -933,7 +933,7 @@ Public Class XML_ClearingHouse
             Case DM.InsTypePB33.IdMedicaid
                 clmfilecode = "MC"
             Case DM.InsTypePB33.IdWorkersComp
-                clmfilecode = "TV"
+                clmfilecode = "WC"
             Case DM.InsTypePB33.IdBCBSFEP_OF
                 clmfilecode = "TV"
             Case Else
