@@ -65,6 +65,7 @@ Public Class ZENTEVELConvert
         If DM.Execute("update PAN_KEY set P_KEY=" & PanNew.ToString) = False Then
             Return False
         End If
+        Return True
     End Function
     ''' <summary>
     ''' Digits are kept after removing dashes, spaces and parentheses. Any other character, such as
