@@ -76,6 +76,7 @@ Partial Public Class ZENTEVELExtAPI
                 Else
                     frReindex = New FrReindex()
                     frReindex.ShowDialog()
+                    frReindex.Dispose()
                 End If
                 ' After reindexing, either flag means the main form is closed and the call returns
                 ' at once.
@@ -379,7 +380,7 @@ Partial Public Class ZENTEVELExtAPI
         Dim tFiles As System.CodeDom.Compiler.TempFileCollection
         tFiles = New System.CodeDom.Compiler.TempFileCollection
         ' The trailing backslash lets file names be appended directly.
-        TempPath = tFiles.BasePath.Trim() & "\"
+        TempPath = System.IO.Path.GetDirectoryName(tFiles.BasePath.Trim()) & "\"
 
         IsDev = False
         IsEssj = False
