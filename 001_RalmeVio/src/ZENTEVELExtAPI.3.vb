@@ -93,8 +93,10 @@ Partial Public Class ZENTEVELExtAPI
             DV.Dispose()
             DV = Nothing
 
-            DV2.Table.Clear()
-            DV2.Dispose()
+            If DV2 IsNot Nothing Then
+                DV2.Table.Clear()
+                DV2.Dispose()
+            End If
             DV2 = Nothing
 
             Return oPatient
@@ -242,6 +244,15 @@ Partial Public Class ZENTEVELExtAPI
         Return vResult
     End Function
 
+    ''' <summary>
+    ''' Removes the insurance rows saved for a patient whose add fails part way.
+    ''' </summary>
+    Private Sub _DeleteInsurDetails(ByVal nIdPatient As Integer)
+        Dim cmd As New MySql.Data.MySqlClient.MySqlCommand("Delete from INSURDETAILS Where IDPATIENT = @IDPATIENT", Main.DM.GetConnection())
+        cmd.Parameters.AddWithValue("@IDPATIENT", nIdPatient)
+        cmd.ExecuteNonQuery()
+    End Sub
+
     Private Function _AddPatient(ByVal oPatient As ExtAPI.blPatients.drPatient) As Boolean
 
         Dim DV As DataView
@@ -261,6 +272,10 @@ Partial Public Class ZENTEVELExtAPI
             SetError(E_DATAEXISTALREADY, oPatient.LastName.Trim + " " + oPatient.FirstName.Trim + ", " + oPatient.PAN.Trim)
             Return False
         Else
+            If DV Is Nothing Then
+                SetError(7)
+                Return False
+            End If
             DV.Table.Clear()
             DV.Dispose()
             DV = Nothing
@@ -364,11 +379,12 @@ Partial Public Class ZENTEVELExtAPI
                     'check if insurance code exists. if it does, then assign it
                     pinsur.Id = GetInsuranceId(pinsur.Code.Trim().ToUpper())
                     ' Stops at the first unknown insurer. Insurance rows already saved for earlier
-                    ' entries in this loop are not removed by the deletes below.
+                    ' entries in this loop are removed by the deletes below.
                     If pinsur.Id <= 0 Then
                         'error should have been set by above function. if not, then set it here
                         SetError(E_DATANOTFOUND, " Insurance does not exist")
                         'delete patient record
+                        _DeleteInsurDetails(oPatient.Id)
                         Main.DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
                         Main.DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
                         Return False
@@ -413,6 +429,7 @@ Partial Public Class ZENTEVELExtAPI
                                 'error
                                 SetError(E_DATANOTFOUND, " Relationship Name of Guarantor in the Insurance is not valid")
                                 'delete patient record
+                                _DeleteInsurDetails(oPatient.Id)
                                 Main.DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
                                 Main.DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
                                 Return False
@@ -428,9 +445,9 @@ Partial Public Class ZENTEVELExtAPI
                                 'store zip code
                                 insDetail("ZIPCODE") = pinsur.GrZipCode.Trim()
                                 insDetail("ZIPEXT") = pinsur.GrZipCodeExt.Trim()
-                                pinsur.GrCity = If(DVZip(0)("CITY") Is Nothing, "", CType(DVZip(0)("CITY"), String).Trim())
+                                pinsur.GrCity = If(IsDBNull(DVZip(0)("CITY")), "", CType(DVZip(0)("CITY"), String).Trim())
                                 insDetail("CITY") = pinsur.GrCity.Trim()
-                                pinsur.GrStateCode = If(DVZip(0)("STATE") Is Nothing, "", CType(DVZip(0)("STATE"), String).Trim())
+                                pinsur.GrStateCode = If(IsDBNull(DVZip(0)("STATE")), "", CType(DVZip(0)("STATE"), String).Trim())
                                 ' A state taken from the zip table is stored as GetIdByCode
                                 ' returns it, with no zero check like the one in the manual
                                 ' branch.
@@ -443,6 +460,7 @@ Partial Public Class ZENTEVELExtAPI
                                 'error
                                 SetError(E_DATANOTFOUND, " Zip Code for Guarantor in the Insurance is not valid")
                                 'delete patient record
+                                _DeleteInsurDetails(oPatient.Id)
                                 Main.DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
                                 Main.DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
                                 Return False
@@ -460,6 +478,7 @@ Partial Public Class ZENTEVELExtAPI
                                     'guarr state error
                                     SetError(E_DATANOTFOUND, " State Code for Guarantor in the Insurance is not valid")
                                     'delete patient record
+                                    _DeleteInsurDetails(oPatient.Id)
                                     Main.DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
                                     Main.DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
                                     Return False
@@ -475,6 +494,7 @@ Partial Public Class ZENTEVELExtAPI
                         'error
                         SetError(5, " Adding Insurance to patient has failed")
                         'delete patient record
+                        _DeleteInsurDetails(oPatient.Id)
                         Main.DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
                         Main.DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
                         Return False
@@ -505,6 +525,10 @@ Partial Public Class ZENTEVELExtAPI
             SetError(E_DATAEXISTALREADY, oInsurance.Name.Trim + ", " + oInsurance.Code.Trim)
             Return False
         Else
+            If DV Is Nothing Then
+                SetError(7)
+                Return False
+            End If
             DV.Table.Clear()
             DV.Dispose()
             DV = Nothing
@@ -566,6 +590,10 @@ Partial Public Class ZENTEVELExtAPI
             SetError(E_DATAEXISTALREADY, oProcCode.Name.Trim + ", " + oProcCode.Code.Trim)
             Return False
         Else
+            If DV Is Nothing Then
+                SetError(7)
+                Return False
+            End If
             DV.Table.Clear()
             DV.Dispose()
             DV = Nothing
@@ -607,6 +635,10 @@ Partial Public Class ZENTEVELExtAPI
             SetError(E_DATAEXISTALREADY, oRev.Name.Trim + ", " + oRev.Code.Trim)
             Return False
         Else
+            If DV Is Nothing Then
+                SetError(7)
+                Return False
+            End If
             DV.Table.Clear()
             DV.Dispose()
             DV = Nothing
@@ -648,6 +680,10 @@ Partial Public Class ZENTEVELExtAPI
             SetError(E_DATAEXISTALREADY, oHPPS.Code.Trim)
             Return False
         Else
+            If DV Is Nothing Then
+                SetError(7)
+                Return False
+            End If
             DV.Table.Clear()
             DV.Dispose()
             DV = Nothing
