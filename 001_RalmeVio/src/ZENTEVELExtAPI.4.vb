@@ -30,8 +30,10 @@ Partial Public Class ZENTEVELExtAPI
                 nIdPatientExisted = dvID.Item(0).Item("ID")
                 fPatientExists = True
             End If
-            dvID.Table.Clear()
-            dvID.Dispose()
+            If dvID IsNot Nothing Then
+                dvID.Table.Clear()
+                dvID.Dispose()
+            End If
             dvID = Nothing
         End If
 
@@ -214,11 +216,11 @@ Partial Public Class ZENTEVELExtAPI
                             If (dv IsNot Nothing) AndAlso dv.Count > 0 Then
                                 drPatIns.Item("ZIPCODE") = pInsInOtherFormat.GrZipCode.Trim
                                 drPatIns.Item("ZIPEXT") = pInsInOtherFormat.GrZipCodeExt.Trim
-                                pInsInOtherFormat.GrCity = If(dv(0)("CITY") IsNot Nothing, CStr(dv(0)("CITY")).Trim(), "")
+                                pInsInOtherFormat.GrCity = If(dv(0)("CITY") IsNot Nothing AndAlso Not IsDBNull(dv(0)("CITY")), CStr(dv(0)("CITY")).Trim(), "")
                                 drPatIns.Item("CITY") = pInsInOtherFormat.GrCity.Trim()
                                 ' A zipcodes row with an empty STATE stores IDSTATE 0 instead of
                                 ' failing.
-                                pInsInOtherFormat.GrStateCode = If(dv(0)("STATE") IsNot Nothing, CStr(dv(0)("STATE")).Trim(), "")
+                                pInsInOtherFormat.GrStateCode = If(dv(0)("STATE") IsNot Nothing AndAlso Not IsDBNull(dv(0)("STATE")), CStr(dv(0)("STATE")).Trim(), "")
                                 If (Not pInsInOtherFormat.GrStateCode.Equals("")) Then
                                     drPatIns.Item("IDSTATE") = DM.States.GetIdByCode(pInsInOtherFormat.GrStateCode.Trim())
                                 Else
@@ -228,6 +230,7 @@ Partial Public Class ZENTEVELExtAPI
                                 SetError(E_DATANOTFOUND, " Zip Code for Guarantor in the Insurance is not valid")
                                 DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
                                 DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
+                                Return False
                             End If
                         Else
                             ' Take Zipcode as it is. Take City as it is.
@@ -242,6 +245,7 @@ Partial Public Class ZENTEVELExtAPI
                                     SetError(E_DATANOTFOUND, "State Code for Guarantor in the Insurance is not valid")
                                     DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
                                     DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
+                                    Return False
                                 End If
                             End If
                         End If
@@ -432,6 +436,7 @@ Partial Public Class ZENTEVELExtAPI
                             End If
                         Else
                             SetError(E_DATANOTFOUND, " Zip Code for Guarantor in the Insurance is not valid")
+                            Return False
                         End If
                     Else
                         ' Take Zipcode as it is. Take City as it is.
@@ -442,6 +447,7 @@ Partial Public Class ZENTEVELExtAPI
                             drPatIns.Item("IDSTATE") = DM.States.GetIdByCode(insurInOtherFormat.GrStateCode.Trim())
                             If (CInt(drPatIns.Item("IDSTATE")) = 0) Then
                                 SetError(E_DATANOTFOUND, "State Code for Guarantor in the Insurance is not valid")
+                                Return False
                             End If
                         End If
                     End If
@@ -467,7 +473,7 @@ Partial Public Class ZENTEVELExtAPI
     ''' </summary>
     Private Function _UpdateInsurance(ByVal oInsurance As ExtAPI.blInsurances.drInsurance) As Boolean
         Dim dvID As DataView
-        dvID = DM.GetData("select ID from INSUR where upper(trim(CODE))='" & Replace(Replace(oInsurance.Code, "\", "\\"), "'", "''") & "'")
+        dvID = DM.GetData("select ID from INSUR where upper(trim(CODE))='" & Replace(Replace(oInsurance.Code.Trim.ToUpper, "\", "\\"), "'", "''") & "'")
         If Not dvID Is Nothing Then
             If dvID.Count > 0 Then
                 oInsurance.Id = dvID.Item(0).Item("ID")
@@ -519,7 +525,7 @@ Partial Public Class ZENTEVELExtAPI
     ''' </summary>
     Private Function _UpdateProcedureCode(ByVal oProcCode As ExtAPI.blProcedureCodes.drProcedureCode) As Boolean
         Dim dvID As DataView
-        dvID = DM.GetData("select ID from PROCCODE where upper(trim(CODE))='" & Replace(Replace(oProcCode.Code, "\", "\\"), "'", "''") & "'")
+        dvID = DM.GetData("select ID from PROCCODE where upper(trim(CODE))='" & Replace(Replace(oProcCode.Code.Trim.ToUpper, "\", "\\"), "'", "''") & "'")
         If Not dvID Is Nothing Then
             If dvID.Count > 0 Then
                 oProcCode.Id = dvID.Item(0).Item("ID")
@@ -561,7 +567,7 @@ Partial Public Class ZENTEVELExtAPI
     ''' </summary>
     Private Function _UpdateRevenueCode(ByVal oRevenue As ExtAPI.blRevenues.drRevenue) As Boolean
         Dim dvID As DataView
-        dvID = DM.GetData("select ID from ubrevs where upper(trim(CODE))='" & Replace(Replace(oRevenue.Code, "\", "\\"), "'", "''") & "'")
+        dvID = DM.GetData("select ID from ubrevs where upper(trim(CODE))='" & Replace(Replace(oRevenue.Code.Trim.ToUpper, "\", "\\"), "'", "''") & "'")
         If Not dvID Is Nothing Then
             If dvID.Count > 0 Then
                 oRevenue.Id = dvID.Item(0).Item("ID")
@@ -640,6 +646,10 @@ Partial Public Class ZENTEVELExtAPI
 
 
         drProvider.Item("ID") = DM.Phys.SaveRowById(drProvider, oProvider.Id)
+        If CInt(drProvider.Item("ID")) < 1 Then
+            SetError(5)
+            Return False
+        End If
 
         Return True
 
