@@ -7,7 +7,7 @@ Partial Public Class ZENTEVELExtAPI
 #Region "Private Declarations"
 
     Private Function _UpdateHPPSCode(oHPPS As ExtAPI.blHPPS.drHPPS) As Boolean
-        Dim dv As DataView = Main.DM.GetData("select ID from UBCODES where upper(trim(CODE))='" & MySqlHelper.EscapeString(If(oHPPS.Code, "")) & "'")
+        Dim dv As DataView = Main.DM.GetData("select ID from UBCODES where upper(trim(CODE))='" & MySqlHelper.EscapeString(If(oHPPS.Code, "").Trim.ToUpper) & "'")
         ' A failed lookup and a missing code both report error 4 on CODE.
         If dv Is Nothing Then
             SetError(4, "CODE")
@@ -201,6 +201,8 @@ Partial Public Class ZENTEVELExtAPI
             dr("AMOUNT") = oCredit.Amount
             dr("CHECKNO") = oCredit.CheckNo
 
+        Else
+            Return False
         End If
 
         ' Save the new amount before recomputing the balance, because UpdateCoPayBalance works
