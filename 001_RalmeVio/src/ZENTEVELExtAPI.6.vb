@@ -459,10 +459,10 @@ Partial Public Class ZENTEVELExtAPI
         ' The returned id becomes the foreign key of every row written below.
         oClaim.Id = Main.DM.Claims.SaveRowById(dr, 0)
 
-        Call Main.UpdatePaynAdjAfterInsuranceChanged(oClaim.Id)
-
         ' A save that yields no positive id fails with error 5 before any line row is written.
         If oClaim.Id < 1 Then SetError(5) : Return False
+
+        Call Main.UpdatePaynAdjAfterInsuranceChanged(oClaim.Id)
 
         ' Needs the saved claim id, so it can only run after the insert.
         Call Main.GenerateClaimId(oClaim.Id)
