@@ -57,7 +57,10 @@ Partial Public Class ZENTEVELExtAPI
             SetError(5)
             Return False
         End If
-        DM.Facility.SaveRowById(o, oFacility.Id)
+        If DM.Facility.SaveRowById(o, oFacility.Id) < 1 Then
+            SetError(5)
+            Return False
+        End If
         Return True
     End Function
 
@@ -113,9 +116,11 @@ Partial Public Class ZENTEVELExtAPI
             SetError(E_DATAEXISTALREADY, oProvider.Code.Trim)
             Return False
         End If
-        o.Table.Clear()
-        o.Dispose()
-        o = Nothing
+        If o IsNot Nothing Then
+            o.Table.Clear()
+            o.Dispose()
+            o = Nothing
+        End If
 
 
         Dim obj As DataRow = DM.Phys.GetRowAddById(0)
