@@ -275,7 +275,7 @@ Partial Public Class ZENTEVELExtAPI
         dv = Main.DM.GetData("select * from STATES where trim(upper(code)) = '" & sState.Replace("\", "\\").Replace("'", "''") & "'")
 
         For i = 0 To dv.Count - 1
-            If CStr(dv(i)("CODE")) = sState Then
+            If CStr(dv(i)("CODE")).Trim.ToUpper = sState Then
                 ID = dv(i)("ID")
                 dv.Table.Clear()
                 dv.Dispose()
