@@ -328,7 +328,7 @@ Partial Public Class ZENTEVELExtAPI
         End If
 
         Dim dr As DataRow
-        dr = DM.GetDataRow("select * from FACILITY WHERE UPPER(TRIM(CODE)) = '" & Replace(Replace(FacilityCode, "\", "\\"), "'", "''") & "'")
+        dr = DM.GetDataRow("select * from FACILITY WHERE UPPER(TRIM(CODE)) = '" & Replace(Replace(UCase(Trim(FacilityCode)), "\", "\\"), "'", "''") & "'")
 
         If dr Is Nothing Then   ' facility not found
             SetError(E_DATANOTFOUND, " Code: " & FacilityCode & " does not exist.")
@@ -473,10 +473,12 @@ Partial Public Class ZENTEVELExtAPI
         Catch ex As Exception
             SetError(E_INVALIDCOMMAND, sSQLCommand)
             ResultTable = New DataTable("NODATA")
+            Return ResultTable
         End Try
 
         If ResultTable Is Nothing Then
-            ResultTable = New DataTable("NODATA")
+            SetError(E_INVALIDCOMMAND, sSQLCommand)
+            Return New DataTable("NODATA")
         End If
 
         ClearErrors()
