@@ -665,6 +665,8 @@ Public Class drFin
         FloatingCredit = 0D
         CanceledCodes = 0
         PatientCredit = 0D
+        CreditAppliedPayments = 0D
+        CreditAppliedCoPay = 0D
     End Sub
 
     ''' <summary>
