@@ -151,6 +151,7 @@ Public Class arRecurrences
       ' A date qualifies only if the provider's day is a work day and its weekday is ticked in r.
       ProvDay = SH.GetSchProvDay(IdProvider, DateFr, -1)
       CurInterval = GetWeekNumber(DateFr)
+      nextDay = DateFr.AddDays(1)
       If r.IsNoEnd Then
         If ProvDay.IsWorkDay Then
           bFound = IsWorkDay(r, DateFr)
