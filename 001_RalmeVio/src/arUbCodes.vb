@@ -136,6 +136,7 @@ Public Class arUbCodes
             End If
         End Sub
         Public Sub CancelEdit() Implements System.ComponentModel.IEditableObject.CancelEdit
+            If Not IsEditing Then Return
             _Id = Old_Id
             _Code = Old_Code
             _SCut = Old_SCut
