@@ -299,6 +299,8 @@ Public Class blClaims
         Private Old_RefId As String = ""
         Private Old_Miles As Double = 0
         Private Old_FileDate As Date = Today
+        Private Old_TotalCharge As Decimal = 0
+        Private Old_Status As String = ""
         Private Old_PickUpAddress As String
         Private Old_DropOffAddress As String
 
@@ -310,11 +312,50 @@ Public Class blClaims
             If Not IsEditing Then
                 IsEditing = True
                 Old_Id = _Id
+                Old_PAN = _PAN
+                Old_FacilityCode = _FacilityCode
+                Old_RenderingCode = _RenderingCode
+                Old_InsurCode = _InsurCode
+                Old_Diagnosis1 = _Diagnosis1
+                Old_Diagnosis2 = _Diagnosis2
+                Old_Diagnosis3 = _Diagnosis3
+                Old_Diagnosis4 = _Diagnosis4
+                Old_Diagnosis5 = _Diagnosis5
+                Old_Diagnosis6 = _Diagnosis6
+                Old_CoPay = _CoPay
+                Old_Transactions = _Transactions
+                Old_RefId = _RefId
+                Old_Miles = _Miles
+                Old_FileDate = _FileDate
+                Old_TotalCharge = _TotalCharge
+                Old_Status = _Status
+                Old_PickUpAddress = _PickUpAddress
+                Old_DropOffAddress = _DropOffAddress
             End If
         End Sub
 
         Sub CancelEdit() Implements IEditableObject.CancelEdit
+            If Not IsEditing Then Return
             _Id = Old_Id
+            _PAN = Old_PAN
+            _FacilityCode = Old_FacilityCode
+            _RenderingCode = Old_RenderingCode
+            _InsurCode = Old_InsurCode
+            _Diagnosis1 = Old_Diagnosis1
+            _Diagnosis2 = Old_Diagnosis2
+            _Diagnosis3 = Old_Diagnosis3
+            _Diagnosis4 = Old_Diagnosis4
+            _Diagnosis5 = Old_Diagnosis5
+            _Diagnosis6 = Old_Diagnosis6
+            _CoPay = Old_CoPay
+            _Transactions = Old_Transactions
+            _RefId = Old_RefId
+            _Miles = Old_Miles
+            _FileDate = Old_FileDate
+            _TotalCharge = Old_TotalCharge
+            _Status = Old_Status
+            _PickUpAddress = Old_PickUpAddress
+            _DropOffAddress = Old_DropOffAddress
             IsEditing = False
         End Sub
 
