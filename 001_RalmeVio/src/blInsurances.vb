@@ -316,12 +316,14 @@ Public Class blInsurances
     Public Function RemoveById(ByVal nId As Integer) As Boolean
         ' Runs backwards so each RemoveAt leaves the lower, unvisited indexes in place. All
         ' rows sharing the id are removed, each with its own ItemDeleted event.
+        Dim bRemoved As Boolean = False
         For idx As Integer = Me.Count - 1 To 0 Step -1
             Dim item As drInsurance = Me(idx)
             If (item.Id = nId) Then
                 Me.RemoveAt(idx)
+                bRemoved = True
             End If
         Next
-        Return True
+        Return bRemoved
     End Function
 End Class
