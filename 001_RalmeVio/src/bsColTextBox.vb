@@ -36,7 +36,7 @@ Inherits DataGridTextBoxColumn
             ' Keeping a copy lets Visible = True restore the title after hiding has blanked the
             ' base header.
             _HeaderText = value
-            MyBase.HeaderText = value
+            MyBase.HeaderText = If(_Visible, value, "")
         End Set
     End Property
 
