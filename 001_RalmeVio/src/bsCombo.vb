@@ -57,7 +57,7 @@ Public MustInherit Class bsCombo
         End Get
         Set(value As Boolean)
             If value Then
-                If Not _IsMandatory Then
+                If Not _IsMandatory And Not _IsGreenEmptyAlways Then
                     BackColorNoMandatory = BackColor
                 End If
 
@@ -454,11 +454,11 @@ Public MustInherit Class bsCombo
             If Not Main.DM Is Nothing Then
                 Dim dv As DataView = LoadData()
                 ' Read before LoadItems, which clears Items and the current selection.
-                Dim val = Me.SelectedValue
+                Dim val As Integer = Value
                 LoadItems(dv)
 
                 If Not Main.DM Is Nothing Then
-                    Me.SelectedValue = val
+                    Value = val
                 Else
                     Value = Main.C_ID_EMPTY
                 End If
@@ -682,7 +682,7 @@ Public MustInherit Class bsCombo
         ElseIf Not EnIncSeek Then
             OnValueChanged()
         Else
-            If e.KeyChar.ToString() < " " And 0 Then
+            If e.KeyChar.ToString() < " " Then
                 Text = _TextOld
                 _Value = _ValueOld
                 SelectedIndex = _SelectedIndexOld
@@ -699,7 +699,7 @@ Public MustInherit Class bsCombo
             Else
                 ' The search code keeps at most MaxLength characters. When full, the newest key
                 ' replaces the last one: with MaxLength 3, "ABC" plus D gives "ABD".
-                If nKeys = MaxLength Then
+                If MaxLength > 0 AndAlso nKeys = MaxLength Then
                     IncSeekCode = IncSeekCode.Substring(0, MaxLength - 1)
                 End If
 
