@@ -183,7 +183,7 @@ Public MustInherit Class bsCombo4Col : Inherits ComboBox
 
     Public Function GetIdInsurDetailsByIndex(nId As Integer) As Integer
         Dim nIdInsurDetails As Integer = 0
-        If nId <> 0 AndAlso Not (nId = -1 Or nId = 0) AndAlso nId > 0 Then
+        If nId >= 0 Then
             nIdInsurDetails = ComboRows.Item(nId).IdInsurDetails
         End If
         Return nIdInsurDetails
@@ -220,6 +220,7 @@ Public MustInherit Class bsCombo4Col : Inherits ComboBox
 
         ' When empty values are allowed, a blank row with C_ID_EMPTY is added ahead of the data
         ' rows and its position is kept. Otherwise the position stays C_ID_INVALID.
+        ComboRows.Clear()
         ItemEmptyIndex = C_ID_INVALID
         If AllowEmptyValue = True Then
             ComboRows.AddRow(C_ID_EMPTY, Space(MaxLength), "", "", "", 0)
