@@ -402,7 +402,7 @@ Imports System.Drawing
         Else
             ' The seek code never grows past MaxLength: once full, the last character is replaced.
             ' With MaxLength 3, "ABC" followed by "D" becomes "ABD".
-            If nLen = MaxLength Then
+            If MaxLength > 0 AndAlso nLen = MaxLength Then
                 IncSeekCode = IncSeekCode.Substring(0, MaxLength - 1)
             End If
             IncSeekCode = Trim(IncSeekCode & CType(e.KeyChar, String).ToUpper)
@@ -432,8 +432,10 @@ Imports System.Drawing
                     If IncSeekCode = cPart Then
                         nId = Me.Valid(i, Me.ComboRows(i).Id)
                         If Not nId = C_ID_INVALID Then
+                            Dim nPrevValue As Integer = __nOldValue
                             Me.Text = GetTextById(nId)
                             Me.Value = nId
+                            If Me.DropDownStyle <> ComboBoxStyle.DropDownList Then __nOldValue = nPrevValue
                             Me.OnValueChanged()
                             e.Handled = True
                             Exit Sub
