@@ -29,11 +29,10 @@ Public Class bsDbfDatasetPatient
             Return True
         End If
 
-        ' Only the first cached row found with this ID, scanning backward, is removed.
+        ' Every cached row found with this ID, scanning backward, is removed.
         For i As Integer = Dataset1.Tables(0).Rows.Count - 1 To 0 Step -1
             If CInt(Dataset1.Tables(0).Rows(i)("ID")) = CurId Then
                 Dataset1.Tables(0).Rows.RemoveAt(i)
-                Exit For
             End If
         Next
 
@@ -280,16 +279,20 @@ Public Class bsDbfDatasetPatient
         Else
             v = DM.GetData("select * from FEE where IDPROVIDER=" & IdPhysProv.ToString)
             If v Is Nothing Then Exit Function
+            Dim rDefault As DataRow = Nothing
             For i = 0 To v.Table.Rows.Count - 1
                 r = v.Table.Rows(i)
                 If CInt(r("IDINSUR")) = IdInsur Then
                     ff = True
                     Exit For
-                ElseIf ff = False AndAlso CInt(r("IDINSUR")) = C_ID_DEFAULT Then
-                    ff = True
-                    Exit For
+                ElseIf rDefault Is Nothing AndAlso CInt(r("IDINSUR")) = C_ID_DEFAULT Then
+                    rDefault = r
                 End If
             Next
+            If Not ff AndAlso Not rDefault Is Nothing Then
+                r = rDefault
+                ff = True
+            End If
             If ff Then
                 Dim rwInsur As DataRow = DM.Insur.GetRowById2(IdInsur)
                 If Not rwInsur Is Nothing Then
