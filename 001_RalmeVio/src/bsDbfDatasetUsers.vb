@@ -137,20 +137,32 @@ Public Class bsDbfDatasetUsers
         GetDataView = MyBase.GetDataView(True)
         _AddFields(GetDataView)
 
+        Dim savedFirst As String = Main.CurrentUserFirstName
+        Dim savedLast As String = Main.CurrentUserLastName
+        Dim savedMiddle As String = Main.CurrentUserMiddleName
         Dim i As Integer
         For i = 0 To GetDataView.Table.Rows.Count - 1
             DecodeUserInfoField(GetDataView.Table.Rows(i))
         Next
+        Main.CurrentUserFirstName = savedFirst
+        Main.CurrentUserLastName = savedLast
+        Main.CurrentUserMiddleName = savedMiddle
     End Function
 
     Public Function GetOldDataView() As DataView
         GetOldDataView = MyBase.GetDataView(True)
         _AddFields(GetOldDataView)
 
+        Dim savedFirst As String = Main.CurrentUserFirstName
+        Dim savedLast As String = Main.CurrentUserLastName
+        Dim savedMiddle As String = Main.CurrentUserMiddleName
         Dim i As Integer
         For i = 0 To GetOldDataView.Table.Rows.Count - 1
             DecodeUserOldInfoField(GetOldDataView.Table.Rows(i))
         Next
+        Main.CurrentUserFirstName = savedFirst
+        Main.CurrentUserLastName = savedLast
+        Main.CurrentUserMiddleName = savedMiddle
     End Function
 
     Private Sub DecodeUserOldInfoField(ByRef row As DataRow) 'bring in row for only 1 user (.ID is the only user id)
