@@ -59,6 +59,7 @@ Public Class bsFonts
         FnArial8Bold = GetNewFont("Arial", 8, FontStyle.Bold)
         FnArial825 = GetNewFont("Arial", 8.25, FontStyle.Regular)
         FnArial10 = GetNewFont("Arial", 10, FontStyle.Regular)
+        FnArial10Bold = GetNewFont("Arial", 10, FontStyle.Bold)
         FnArial16Bold = GetNewFont("Arial", 16, FontStyle.Bold)
         FnArial14Bold = GetNewFont("Arial", 14, FontStyle.Bold)
         FnArial14 = GetNewFont("Arial", 14, FontStyle.Regular)
