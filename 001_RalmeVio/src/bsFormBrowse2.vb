@@ -74,16 +74,16 @@ Partial Public Class bsFormBrowse2
         BtClose.Left = ClientSize.Width - BtClose.Width - 5
         BtClose.Top = TopBt
         BxGrid.Left = 5
-        BxGrid.Top = 5
+        BxGrid.Top = 5 + nReservedSpaceOnTop
         BxGrid.Width = ClientSize.Width - 10
-        ' nReservedSpaceOnTop is taken off the box height only; 268 - 25 - 11 - 0 = 232.
+        ' nReservedSpaceOnTop moves the box top down and is taken off its height; 268 - 25 - 11 - 0 = 232.
         BxGrid.Height = ClientSize.Height - BtClose.Height - 11 - nReservedSpaceOnTop
 
         ' Grid1 is placed inside BxGrid, so these values are relative to the box.
         Grid1.Left = 10
         Grid1.Top = 10
-        Grid1.Width = BxGrid.Width - 10
-        Grid1.Height = BxGrid.Height - 10
+        Grid1.Width = BxGrid.Width - 20
+        Grid1.Height = BxGrid.Height - 20
         ' Columns are only resized after a derived form has filled the grid.
         If IsGridFilled Then Grid1.ResizeColumns()
         ResumeLayout(False)
