@@ -100,12 +100,12 @@ Public Class bsFormBrowse3
         BxGrid.Left = 5
         BxGrid.Top = 5
         BxGrid.Width = ClientSize.Width - 10
-        BxGrid.Height = ClientSize.Height - 11
+        BxGrid.Height = y - 10
 
         Grid1.Left = 10
-        Grid1.Top = 10
-        Grid1.Width = BxGrid.Width - 10
-        Grid1.Height = BxGrid.Height - 10
+        Grid1.Top = GridTop
+        Grid1.Width = BxGrid.Width - 20
+        Grid1.Height = BxGrid.Height - GridTop - 10
         If IsGridFilled Then
             Grid1.ResizeColumns()
         End If
