@@ -59,6 +59,7 @@ Public Class bsFormEdit
                 e.Cancel = True
             End If
         End If
+        MyBase.OnClosing(e)
     End Sub
 
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
