@@ -71,6 +71,7 @@ Partial Public Class bsFormOkCancel
                 e.Cancel = True
             End If
         End If
+        MyBase.OnClosing(e)
     End Sub
 
 End Class
