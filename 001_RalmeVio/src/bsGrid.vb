@@ -292,7 +292,7 @@ Public Class bsGrid
 
         For i = 0 To Rows.Count - 1
 
-            Dim strCell As String = CStr(Rows(i).Cells(iCol).Value).ToUpper.Trim
+            Dim strCell As String = Convert.ToString(Rows(i).Cells(iCol).Value).ToUpper.Trim
 
             If strCell.StartsWith(sText) Then
                 iFound = i
