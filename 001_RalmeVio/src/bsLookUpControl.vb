@@ -161,7 +161,7 @@ Partial Public MustInherit Class bsLookUpControl
 	Public Function getRowIndexByValue(ByVal value As Integer) As Integer
 		If IsInitialized Then
 			Dim index As Integer = -1
-			For i As Integer = 0 To data.Table.Rows.Count - 1
+			For i As Integer = 0 To data.Count - 1
 				If CInt(data(i).Row(colValueIndex)) = value Then
 					index = i
 					Exit For
@@ -243,7 +243,7 @@ Partial Public MustInherit Class bsLookUpControl
 		' Проверка txtext на реальность ввода 
 		' Вызов лукапа, если данная строка никаких известных значений в базе не имеет
 
-		If TxText.Text.Trim <> _text Then
+		If TxText.Text.Trim <> Trim(_text) Then
 			' Если текст не пустой, то проверяем его на предмет наличия в справочнике
 			If TxText.Text.Trim = "" Then
 				ChangeValue2(-1, True)
