@@ -70,6 +70,7 @@ Namespace bsMask
                 Me.Value = Me.Value
                 Me.RaiseEvent_ValueChanged()
             End Try
+            RaiseEvent_Validating(e)
         End Sub
 
     End Class

@@ -302,6 +302,13 @@ Public Class bsMaskedTextBox : Inherits System.Windows.Forms.TextBox
         End If
     End Sub
 
+    ''' <summary>
+    ''' Raises Validating without the mask's value update, for boxes that keep their own value.
+    ''' </summary>
+    Protected Sub RaiseEvent_Validating(ByVal e As System.ComponentModel.CancelEventArgs)
+        MyBase.OnValidating(e)
+    End Sub
+
 	Private Sub bsMaskedTextBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
 		If IsUseAreaCode And Not Me.ReadOnly Then
 			Dim str As String = Me.Value.Trim
