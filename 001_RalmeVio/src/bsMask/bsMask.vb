@@ -90,7 +90,7 @@ Namespace bsMask
                                         Dim pos As Integer = findDelimiterOffset(text.SelectionStart, 1, key.KeyChar)
                                         ' -1 means there is no matching delimiter after the caret.
                                         ' The key is swallowed anyway.
-                                        If pos > 0 Then
+                                        If pos >= 0 Then
                                             If ClearTextOnEnterDelimiter Then text.Text = Me.ClearText(text.Text, text.SelectionStart, pos - text.SelectionStart, True)
                                             text.SelectionStart = pos + 1
                                         End If
