@@ -286,6 +286,7 @@ Public Class bsMaskedTextBox : Inherits System.Windows.Forms.TextBox
 
         End If
 
+        MyBase.OnValidating(e)
     End Sub
 
     ''' <summary>
