@@ -80,7 +80,7 @@ Inherits bsDataGrid
                 nGroupId = Me(Me.CurrentRowIndex, nGroupColIndex)
                 nNuevaControl = -1
                 For indice = CurrentRowIndex - 1 To 0 Step -1
-                    If nGroupId <> Me(indice, 3) Then
+                    If nGroupId <> Me(indice, nGroupColIndex) Then
                         nNuevaControl = indice
                         Exit For
                     End If
@@ -92,7 +92,7 @@ Inherits bsDataGrid
                 ' NextRow moves to the first row of the next group. When the current group is the
                 ' last one, nothing happens.
                 For indice = CurrentRowIndex + 1 To RowCount - 1
-                    If nGroupId <> Me(indice, 3) Then
+                    If nGroupId <> Me(indice, nGroupColIndex) Then
                         nNuevaControl = indice
                         Exit For
                     End If
@@ -288,9 +288,13 @@ Inherits bsDataGrid
             Dim bIsLastRow As Boolean = DataGridTableStyle.DataGrid(rowNum, nLastRowCol)
             ' Ponemos el fondo de color de fondo en función de si está o no seleccionada
             If Not bIsFirstRow And DataGridTableStyle.DataGrid.IsSelected(rowNum) Then
-                g.FillRectangle(New SolidBrush(DataGridTableStyle.BackColor), bounds)
+                Using oBackBrush As New SolidBrush(DataGridTableStyle.BackColor)
+                    g.FillRectangle(oBackBrush, bounds)
+                End Using
             ElseIf DataGridTableStyle.DataGrid.CurrentRowIndex = rowNum Then
-                g.FillRectangle(New SolidBrush(DataGridTableStyle.SelectionBackColor), bounds)
+                Using oSelBrush As New SolidBrush(DataGridTableStyle.SelectionBackColor)
+                    g.FillRectangle(oSelBrush, bounds)
+                End Using
             Else
                 g.FillRectangle(backBrush, bounds)
             End If
@@ -331,18 +335,20 @@ Inherits bsDataGrid
             ' En modo multilinea el foreground es gris salvo en la primera fila del grupo
             If bIsFirstRow Then
                 If DataGridTableStyle.DataGrid.CurrentRowIndex = rowNum Then
-                    g.DrawString(cValue, _
-                                 DataGridTableStyle.DataGrid.Font, _
-                                 New SolidBrush(DataGridTableStyle.SelectionForeColor), _
-                                 nPrintX, _
-                                 nPrintY)
+                    Using oSelForeBrush As New SolidBrush(DataGridTableStyle.SelectionForeColor)
+                        g.DrawString(cValue, _
+                                     DataGridTableStyle.DataGrid.Font, _
+                                     oSelForeBrush, _
+                                     nPrintX, _
+                                     nPrintY)
+                    End Using
                 Else
                     g.DrawString(cValue, DataGridTableStyle.DataGrid.Font, foreBrush, nPrintX, nPrintY)
                 End If
             ElseIf DataGridTableStyle.DataGrid.IsSelected(rowNum) Then
                 g.DrawString(cValue, _
                              DataGridTableStyle.DataGrid.Font, _
-                             New SolidBrush(Color.Gray), _
+                             Brushes.Gray, _
                              nPrintX, _
                              nPrintY)
                 ' The frame is two pixels wide on each side. Only the outermost visible columns
@@ -363,7 +369,7 @@ Inherits bsDataGrid
             Else
                 g.DrawString(cValue, _
                              DataGridTableStyle.DataGrid.Font, _
-                             New SolidBrush(Color.Gray), _
+                             Brushes.Gray, _
                              nPrintX, _
                              nPrintY)
             End If
@@ -432,9 +438,13 @@ Inherits bsDataGrid
             Dim nBOX_W As Integer = 12
             ' Ponemos el fondo de color de fondo en función de si está o no seleccionada
             If Not bIsFirstRow And DataGridTableStyle.DataGrid.IsSelected(rowNum) Then
-                g.FillRectangle(New SolidBrush(DataGridTableStyle.BackColor), bounds)
+                Using oBackBrush As New SolidBrush(DataGridTableStyle.BackColor)
+                    g.FillRectangle(oBackBrush, bounds)
+                End Using
             ElseIf DataGridTableStyle.DataGrid.CurrentRowIndex = rowNum Then
-                g.FillRectangle(New SolidBrush(DataGridTableStyle.SelectionBackColor), bounds)
+                Using oSelBrush As New SolidBrush(DataGridTableStyle.SelectionBackColor)
+                    g.FillRectangle(oSelBrush, bounds)
+                End Using
             Else
                 g.FillRectangle(backBrush, bounds)
             End If
@@ -458,7 +468,7 @@ Inherits bsDataGrid
             Dim nPrintX As Integer
             Dim nPrintY As Integer
             ' Centramos el check en X
-            nPrintX = Int((bounds.Width - nBOX_W) / 2)
+            nPrintX = bounds.X + Int((bounds.Width - nBOX_W) / 2)
             nPrintY = bounds.Y + 1
             ' The 13 by 13 pixel box is drawn only in a group's first row. The other rows of the
             ' group show only the frame.
