@@ -20,8 +20,8 @@ Public Class bsReadOnlyColumn
         If SelectedRow > -1 And _
             SelectedRow < source.List.Count + 1 AndAlso SelectedRow <> rowNum Then
             DataGridTableStyle.DataGrid.UnSelect(SelectedRow)
-            SelectedRow = rowNum
-            DataGridTableStyle.DataGrid.Select(SelectedRow)
         End If
+        SelectedRow = rowNum
+        DataGridTableStyle.DataGrid.Select(SelectedRow)
     End Sub
 End Class
