@@ -27,10 +27,12 @@ Public Class bsRichTextBox
         ' source is dropped. The key is then still handled by the base class below.
         If (keyData And (Keys.V Or Keys.Control)) = (Keys.V Or Keys.Control) Or (keyData And (Keys.Insert Or Keys.Shift)) = (Keys.Insert Or Keys.Shift) Then
 
-            Dim ClipText As String
-            ClipText = Clipboard.GetText()
-            Clipboard.Clear()
-            Clipboard.SetText(ClipText)
+            If Clipboard.ContainsText() Then
+                Dim ClipText As String
+                ClipText = Clipboard.GetText()
+                Clipboard.Clear()
+                Clipboard.SetText(ClipText)
+            End If
         End If
 
         ' Alt+S, Alt+C and Alt+D return False, so the key is left to the form's own processing.
@@ -43,7 +45,7 @@ Public Class bsRichTextBox
         ElseIf (keyData And (Keys.D Or Keys.Alt)) = (Keys.D Or Keys.Alt) Then
             ReturnValue = False
 
-        ElseIf (keyData And (Keys.A Or Keys.Alt)) = (Keys.A Or Keys.Alt) Then
+        ElseIf (keyData And Keys.KeyCode) = Keys.A AndAlso (keyData And Keys.Alt) = Keys.Alt Then
             ' StartPosition is where the shortcut text begins. Text typed from here shows in dark
             ' orange until the shortcut ends.
             IsBeginShortcut = True
@@ -55,13 +57,14 @@ Public Class bsRichTextBox
 
         ElseIf (keyData And Keys.Alt) = (Keys.Alt) Then
             ReturnValue = False
-        ElseIf (keyData And Keys.Enter) = (Keys.Enter) AndAlso IsBeginShortcut = True Then
+        ElseIf (keyData And Keys.KeyCode) = (Keys.Enter) AndAlso IsBeginShortcut = True Then
             Dim Text As String
+            Dim TypedLength As Integer = Me.SelectionStart - StartPosition
             Text = Main.DM.AutoCompletes.GetAutoCompleteText(Shortcut)
             If Text.Trim() <> "" Then
                 ' Example: shortcut "AB" typed at position 10 removes 2 characters at 10, inserts
                 ' the text there and puts the caret at 10 plus its length.
-                Me.Text = Me.Text.Remove(StartPosition, Shortcut.Length)
+                Me.Text = Me.Text.Remove(StartPosition, TypedLength)
                 Me.Text = Me.Text.Insert(StartPosition, Text)
                 IsBeginShortcut = False
                 Me.SelectionStart = StartPosition + Text.Length
@@ -92,9 +95,10 @@ Public Class bsRichTextBox
     ''' Inserts the chosen entry at the caret and cancels any pending shortcut.
     ''' </summary>
     Public Sub InsertAutoComplete(ByVal AutoCompl As arAutoCompletes.drAutoComplete)
-        Me.Text = Me.Text.Insert(Me.SelectionStart, AutoCompl.Text)
+        Dim InsertPosition As Integer = Me.SelectionStart
+        Me.Text = Me.Text.Insert(InsertPosition, AutoCompl.Text)
         IsBeginShortcut = False
-        Me.SelectionStart = Me.SelectionStart + AutoCompl.Text.Length
+        Me.SelectionStart = InsertPosition + AutoCompl.Text.Length
     End Sub
 
 End Class
