@@ -15,7 +15,7 @@ Public Class bsTabControl
 
 #Region " Draw handler "
     ''' <summary>
-    ''' Runs once per tab. Brushes are made and disposed in each call, and the transform is reset so
+    ''' Runs once per tab. Brushes and the string format are made and disposed in each call, and the transform is reset so
     ''' the next tab starts unrotated.
     ''' </summary>
     Private Sub TabControl_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles Me.DrawItem
@@ -90,6 +90,7 @@ Public Class bsTabControl
 
         tBackBrush.Dispose()
         tBorderBrush.Dispose()
+        sFormat.Dispose()
 
     End Sub
 #End Region
