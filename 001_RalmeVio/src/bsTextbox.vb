@@ -37,7 +37,7 @@ Public Class bsTextbox
             Return _IsMandatory
         End Get
         Set(ByVal value As Boolean)
-            If value AndAlso Not _IsMandatory Then
+            If value AndAlso Not _IsMandatory AndAlso Not _IsGreenEmptyAlways Then
                 ' Saved before the first switch-on, while BackColor still holds the normal colour;
                 ' until either flag is turned on, this field keeps its default Color value.
                 BackColorNoMandatory = Me.BackColor ' Ako mandatori nije bio, a sad hoce da bude, onda da posacuvam zbog IsMandatory
