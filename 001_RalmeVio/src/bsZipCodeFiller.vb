@@ -33,12 +33,15 @@ Public Class bsZipCodeFiller
                 ElseIf TypeOf l Is Decimal Then
                     num = CType(l, Decimal)
                 Else
+                    dr.Close()
                     Return False
                 End If
                 If num > 0 Then
+                    dr.Close()
                     Return False
                 End If
             Else
+                dr.Close()
                 Return False
             End If
             dr.Close()
