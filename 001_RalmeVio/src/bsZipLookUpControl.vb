@@ -262,12 +262,12 @@ Public MustInherit Class bsZipLookUpControl
     End Function
 
     Public Function getRowIndexByValue(ByVal value As Integer) As Integer
-        ' Returns -1 until a subclass sets IsInitialized. The first column is compared and the
+        ' Returns -1 until a subclass sets IsInitialized. The value column is compared and the
         ' first match wins.
         If IsInitialized Then
             Dim val As Integer = -1
             For i As Integer = 0 To data.Table.Rows.Count - 1
-                Dim rVal As Integer = CType(data(i).Row(0), Integer)
+                Dim rVal As Integer = CType(data(i).Row(colValueIndex), Integer)
                 If rVal = value Then
                     val = i
                     Exit For
