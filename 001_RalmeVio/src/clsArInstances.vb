@@ -201,6 +201,7 @@ Public Class arInsIdTypes
             _Id = Old_Id
             _Code = Old_Code
             _Name = Old_Name
+            IsEditing = False
         End Sub
 
         Public Sub EndEdit() Implements IEditableObject.EndEdit
@@ -606,6 +607,7 @@ Public Class arInsurs
             _Paid_90_XX = Old_Paid_90_XX
             _BillType = Old_BillType
             _Phone = Old_Phone
+            IsEditing = False
         End Sub
 
         Public Sub EndEdit() Implements IEditableObject.EndEdit
@@ -1044,6 +1046,7 @@ Public Class arNotes
             _PatFullName = Old_PatFullName
             _IsNew = Old_IsNew
             _TextLines = Old_TextLines
+            IsEditing = False
         End Sub
 
         Public Sub EndEdit() Implements IEditableObject.EndEdit
