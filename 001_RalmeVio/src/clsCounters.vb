@@ -60,6 +60,7 @@ Public Class UBCodes
             Result.IdModifier2 = CInt(dr.Item("IDMODIFIER2"))
             Result.IdModifier3 = CInt(dr.Item("IDMODIFIER3"))
             Result.IdUBRev = CInt(dr.Item("IDUBREV"))
+            Result.Description = CType(dr.Item("NAME"), String)
         End If
         Return Result
     End Function
@@ -68,6 +69,7 @@ Public Class UBCodes
         If UbCode.Id <> 0 Then
             Dim E = "delete from UBCODES where ID=" & UbCode.Id.ToString
             Main.DM.Execute(E)
+            Return True
         End If
     End Function
     ''' <summary>
@@ -186,7 +188,7 @@ Public Class UBRevs
     Public Function DeleteRow(ByVal UbRev As arUbRevs.drUBRev) As Boolean
         ' Id 0 is an unsaved entry with no row to delete.
         If UbRev.Id <> 0 Then
-            Dim E = "delete from UBRevs where ID=" & UbRev.Id.ToString
+            Dim E = "delete from UBREVS where ID=" & UbRev.Id.ToString
             Main.DM.Execute(E)
         End If
     End Function
