@@ -630,6 +630,12 @@ Public Class spCmbMedicare
     ReloadData()
   End Sub
 
+  Private Sub spCmbMedicare_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+    If Not DM Is Nothing Then
+      RemoveHandler DM.Medicare.DataChanged, AddressOf Me.MedicareChanged
+    End If
+  End Sub
+
 End Class
 
 ''' <summary>
@@ -837,6 +843,12 @@ Public Class spCmbModifier
     Call ReloadData()
   End Sub
 
+  Private Sub spCmbModifier_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+    If Not DM Is Nothing Then
+      RemoveHandler DM.Modifier.DataChanged, AddressOf Me.ModifierChanged
+    End If
+  End Sub
+
   ''' <summary>
   ''' Returns the new modifier ID, or -1 when the dialog is not confirmed.
   ''' </summary>
@@ -845,7 +857,7 @@ Public Class spCmbModifier
     Dim nID As Integer
     If frEdit.ShowDialog = DialogResult.OK Then
       nID = frEdit.GetModifierID
-      If TypeOf Parent Is FrInsurEdit Then
+      If TypeOf Parent Is FrInsuranceOptions Then
         CType(Parent, FrInsuranceOptions).RefreshDataModifier()
       ElseIf TypeOf Parent.Parent Is FrInsuranceOptions Then
         ' When the combo sits inside an options form or a service line, that host refreshes its
@@ -862,6 +874,7 @@ Public Class spCmbModifier
       nID = -1
     End If
 
+    frEdit.Dispose()
     frEdit = Nothing
 
     Return nID
