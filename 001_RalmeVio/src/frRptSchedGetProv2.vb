@@ -60,7 +60,7 @@ Public Class FrRptSchedGetProv2
                 Next
             End If
             DRV = Nothing
-            DV.Dispose()
+            If Not (DV Is Nothing) Then DV.Dispose()
             DV = Nothing
         Else
             Params.IsAllProviders = False
@@ -206,7 +206,7 @@ Public Class RptSchedulesPat
             Call Print_OneProvider(nIdProv)
             ' Checked after each row is printed. Rows are 40 high and start at 150 on each page,
             ' so a page holds 19 rows and a row may reach down to 930.
-            If CurY > 890 Then
+            If CurY > 890 AndAlso I < Params.IdProviders.Count - 1 Then
                 CurPage = CurPage + 1
                 RepSys.AddPage()
                 Call Print_PageHeader(CurPage)
