@@ -803,14 +803,14 @@ Public Class RptMonthlySum
   ' ==============================================================================
   Private Sub PrintGraphs(Provider As arProviders.drProvider, Group As arPatGroups.drPatGroup)
 
-    ' The charges graph always starts at y 500. Being 400 high with 40 spacing, it leaves CurY at
-    ' 940.
-    CurY = 500
+    ' The charges graph starts at y 500, or below the table if that ends lower. Being 400 high with
+    ' 40 spacing, it leaves CurY at 940 or more.
+    CurY = Math.Max(CurY, 500)
 
     PrintGraphs_ChargesPayments(Provider, Group)
 
     If Params.Visits Or Params.NewPatients Then
-      ' After the charges graph CurY is 940, so whenever visits or new patients are wanted, their
+      ' After the charges graph CurY is at least 940, so whenever visits or new patients are wanted, their
       ' graphs start on a fresh page.
       If CurY > 650 Then
         CurPage += 1
