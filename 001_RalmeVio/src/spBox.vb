@@ -15,6 +15,7 @@ Public Class spBox : Inherits UserControl
   Protected Overrides Overloads Sub Dispose(ByVal disposing As Boolean)
     RemoveHandler Paint, AddressOf OnPaint
     RemoveHandler Resize, AddressOf OnResize
+    MyBase.Dispose(disposing)
   End Sub
   Private Sub OnPaint(ByVal sender As Object, ByVal e As PaintEventArgs)
     _Draw(e.Graphics)
@@ -61,7 +62,6 @@ Public Class spBox : Inherits UserControl
       e.DrawLine(PN.PnControlLightLight, Me.Width - 1, 0, Me.Width - 1, Me.Height - 1)
 
     End If
-    e.Dispose()
     e = Nothing
   End Sub
 End Class
@@ -80,6 +80,7 @@ Public Class spCalBorder : Inherits UserControl
   Protected Overrides Overloads Sub Dispose(ByVal disposing As Boolean)
     RemoveHandler Paint, AddressOf OnPaint
     RemoveHandler Resize, AddressOf OnResize
+    MyBase.Dispose(disposing)
   End Sub
   Private Sub OnPaint(ByVal sender As Object, ByVal e As PaintEventArgs)
     _Draw(e.Graphics)
@@ -114,7 +115,6 @@ Public Class spCalBorder : Inherits UserControl
       e.DrawLine(PN.PnBlue, Me.Width - 1, 0, Me.Width - 1, Me.Height - 1)
 
     End If
-    e.Dispose()
     e = Nothing
   End Sub
 End Class
