@@ -36,7 +36,8 @@ Public Class spCmbAutoCodes
             Else
                 Return DM.GetData("SELECT ID, NAME FROM VISITTEMPLATE WHERE ISACTIVE = 1 ORDER BY NAME")
             End If
-        Catch
+        Catch ex As Exception
+            Main.tr("spCmbAutoCodes.LoadData: " & ex.Message)
             Return Nothing
         End Try
     End Function
