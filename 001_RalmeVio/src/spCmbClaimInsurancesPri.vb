@@ -20,7 +20,6 @@ Public Class spCmbClaimInsurancesPri
     Protected Overrides Function LoadData() As DataView
         Dim Dv As DataView
 
-        IsEditMode = True
         If IsEditMode Then
             ' Lists every Primary policy of the patient, inactive ones included, with active rows
             ' first.
