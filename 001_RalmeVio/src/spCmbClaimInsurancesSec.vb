@@ -20,7 +20,6 @@ Public Class spCmbClaimInsurancesSec
     Protected Overrides Function LoadData() As DataView
         Dim Dv As DataView
 
-        IsEditMode = True
         If IsEditMode Then
             ' Lists every Secondary policy of the patient, inactive ones included, with active
             ' rows first.
