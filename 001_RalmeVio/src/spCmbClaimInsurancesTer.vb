@@ -20,7 +20,6 @@ Public Class spCmbClaimInsurancesTer
     Protected Overrides Function LoadData() As DataView
         Dim Dv As DataView
 
-        IsEditMode = True
         If IsEditMode Then
             ' Lists every Tertiary policy of the patient, inactive ones included, with active rows
             ' first.
