@@ -66,6 +66,11 @@ Public Class spCmbDiagGroup
         ReloadData()
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso Main.DM IsNot Nothing Then RemoveHandler Main.DM.DiagGroup.DataChanged, AddressOf DiagGroupChanged
+        MyBase.Dispose(disposing)
+    End Sub
+
     ''' <summary>
     ''' Returns the new group id after OK and -1 on cancel. The list is reloaded only on OK.
     ''' </summary>
