@@ -83,7 +83,7 @@ Public Class spCmbFacility
     End Function
 
 
-    Private Sub spCmbFacility_HandleDestroyed(sender As Object, e As EventArgs) Handles Me.HandleDestroyed
-
+    Private Sub spCmbFacility_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        If Main.DM IsNot Nothing Then RemoveHandler Main.DM.Facility.DataChanged, AddressOf FacilityChanged
     End Sub
 End Class
