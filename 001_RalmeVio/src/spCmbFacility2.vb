@@ -65,4 +65,9 @@ Public Class spCmbFacility2
         ReloadData()
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso Main.DM IsNot Nothing Then RemoveHandler Main.DM.Facility.DataChanged, AddressOf FacilityChanged
+        MyBase.Dispose(disposing)
+    End Sub
+
 End Class
