@@ -40,7 +40,7 @@ Public Class spCmbPayTypes
 		For I = 0 To oArSt.Count - 1
 			oDR = oDT.NewRow()
 			oDR("ID") = oArSt.Item(I).Id
-			oDR("ORDER") = I.ToString("05")
+			oDR("ORDER") = I.ToString("D5")
 			oDR("NAME") = oArSt.Item(I).Name
 			oDT.Rows.Add(oDR)
 		Next
