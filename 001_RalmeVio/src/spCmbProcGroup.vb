@@ -72,6 +72,13 @@ Public Class spCmbProcGroup
         ReloadData()
     End Sub
 
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        If disposing AndAlso Not Main.DM Is Nothing Then
+            RemoveHandler Main.DM.ProcGroup.DataChanged, AddressOf ProcGroupChanged
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
     ''' <summary>
     ''' Returns the new group ID on OK, reloading first so the row is present. Returns -1 on cancel.
     ''' The form is disposed on both paths.
