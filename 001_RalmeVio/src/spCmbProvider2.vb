@@ -57,11 +57,14 @@ Public Class spCmbProvider2
         ' listed even if it is inactive.
         Dim inactiveFilter As String = " AND (IFNULL(PHYS.INACTIVE,0) = 0 OR PHYS.ID = " + IncludeInactiveProviderId.ToString() + ") "
         LoadData = Main.DM.GetData("select ID,CODE,CONCAT(trim(LASTNAME),', ',trim(FIRSTNAME)) as FULLNAME,PROVIDER from PHYS where PROVIDER and ID" + Main.SC.GetUserFilterIn() + inactiveFilter + " order by CODE")
-        ' IsOneProvider is only ever set True here. A later load with several rows leaves it True
-        ' and leaves IdOneProvider unchanged.
+        ' IsOneProvider and IdOneProvider are set on every load. Any row count other than one
+        ' clears them.
         If Not LoadData Is Nothing AndAlso LoadData.Count = 1 Then
             IsOneProvider = True
             IdOneProvider = CInt(LoadData.Item(0)("ID"))
+        Else
+            IsOneProvider = False
+            IdOneProvider = 0
         End If
     End Function
 
