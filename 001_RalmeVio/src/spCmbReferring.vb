@@ -50,6 +50,13 @@ Public Class spCmbReferring
         ReloadData()
     End Sub
 
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        If disposing AndAlso Not Main.DM Is Nothing Then
+            RemoveHandler Main.DM.Phys.DataChanged, AddressOf PhysChanged
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
     ''' <summary>
     ''' Returns the new physician ID on OK, reloading first so the row is present. Returns -1 on
     ''' cancel. The form is disposed on both paths.
