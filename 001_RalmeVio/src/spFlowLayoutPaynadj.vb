@@ -44,7 +44,7 @@ Public Class spFlowLayoutPaynadj
     Public Function LoadData() As Boolean
         Me.Controls.Clear()
         Call Load()
-        If Me.dvTransDet Is Nothing Or Me.dvTransDet.Count = 0 Then Return False
+        If Me.dvTransDet Is Nothing OrElse Me.dvTransDet.Count = 0 Then Return False
         ' Must be built before the loop, since GetLineBalance reads it for every row.
         Me.ClaimBalance = New ClaimBalance(Me.IdClaim, True)
         For Each drv As DataRowView In dvTransDet
