@@ -103,8 +103,8 @@ Public Class spGridClaims
                    ByVal cellIsVisible As Boolean)
 
                         ' MyBase.Edit is not called, so no text box editor opens on the cell.
-                        If SelectedRow > -1 And SelectedRow < (source.List.Count + 1) AndAlso SelectedRow <> rowNum Then
-                                DataGridTableStyle.DataGrid.UnSelect(SelectedRow)
+                        If SelectedRow <> rowNum Then
+                                If SelectedRow > -1 And SelectedRow < (source.List.Count + 1) Then DataGridTableStyle.DataGrid.UnSelect(SelectedRow)
                                 SelectedRow = rowNum
                                 DataGridTableStyle.DataGrid.Select(SelectedRow)
                         End If
@@ -591,7 +591,7 @@ Public Class spGridClaims
                         For coli = 0 To dv.Count - 1
                                 ' Case-insensitive prefix match in view order, so the first match
                                 ' in the sorted order is returned.
-                                If CStr(dv.Item(coli).Row.Item(sortedColumn)).ToUpper.StartsWith(text.ToUpper) Then
+                                If Convert.ToString(dv.Item(coli).Row.Item(sortedColumn)).ToUpper.StartsWith(text.ToUpper) Then
                                         idx = coli
                                         Exit For
                                 End If
