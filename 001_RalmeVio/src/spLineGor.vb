@@ -20,6 +20,7 @@ Public Class spLineGor
   Protected Overrides Sub Dispose(ByVal disposing As Boolean)
     RemoveHandler Paint, AddressOf OnPaint
     RemoveHandler Resize, AddressOf OnResize
+    MyBase.Dispose(disposing)
   End Sub
 
   Private Sub OnPaint(ByVal sender As Object, ByVal e As PaintEventArgs)
@@ -44,7 +45,6 @@ Public Class spLineGor
     Else
       e.DrawLine(PN.PnControlDark, 0, 0, Width - 1, 0)
     End If
-    e.Dispose()
     e = Nothing
   End Sub
 
