@@ -19,6 +19,7 @@ Public Class spLineVert
   Protected Overrides Sub Dispose(ByVal disposing As Boolean)
     RemoveHandler Paint, AddressOf OnPaint
     RemoveHandler Resize, AddressOf OnResize
+    MyBase.Dispose(disposing)
   End Sub
 
   Private Sub OnPaint(ByVal sender As Object, ByVal e As PaintEventArgs)
@@ -44,7 +45,6 @@ Public Class spLineVert
     Else
       e.DrawLine(PN.PnControlDark, 0, 0, 0, Height - 1)
     End If
-    e.Dispose()
     e = Nothing
   End Sub
 
