@@ -228,17 +228,30 @@ Imports System.ComponentModel
 
   Private Sub ReLoadPatients()
     If IsDesign Or DM Is Nothing Then Return
+    Dim sWhere As String = CStr(IIf(IsIncludeRetire, "", " WHERE patient2.ISRETIRE = FALSE "))
+    If IsInsurFilter Then
+      sWhere &= CStr(IIf(sWhere = "", " WHERE ", " AND ")) & "PI.ID = @IDINSUR "
+    End If
     ' The inner join keeps only patients whose provider passes SC.GetUserFilterIn. The left joins
     ' keep patients with no active primary insurance and show them as 'Patient Pay'.
-    dvPatient1 = DM.GetData("SELECT PATIENT1.*, ifnull(PI.CODE,'Patient Pay') AS _INSURANCE, " &
+    Dim sSQL As String = "SELECT PATIENT1.*, ifnull(PI.CODE,'Patient Pay') AS _INSURANCE, " &
                             "P.CODE AS PCODE, " &
           "PATIENT2.DOB AS DOB, patient2.ISRETIRE FROM PATIENT1 " &
           "inner join PATIENT2 on patient2.id = patient1.id and PATIENT2.IDPHYSPROV" & SC.GetUserFilterIn() & " " &
           "LEFT JOIN PHYS P ON P.ID = PATIENT2.IDPHYSPROV" &
           " LEFT JOIN INSURDETAILS PINS ON PATIENT1.ID = PINS.IDPATIENT AND " &
           "PINS.INSTYPE = 'Primary' AND PINS.ISACTIVE " &
-          "LEFT JOIN INSUR PI ON PINS.IDINSUR = PI.ID " & CStr(IIf(IsIncludeRetire, "", " WHERE patient2.ISRETIRE = FALSE ")) &
-          " ORDER BY LASTNAME, FIRSTNAME, MIDDLENAME, DOB ")
+          "LEFT JOIN INSUR PI ON PINS.IDINSUR = PI.ID " & sWhere &
+          " ORDER BY LASTNAME, FIRSTNAME, MIDDLENAME, DOB "
+    If IsInsurFilter Then
+      Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(sSQL, DM.GetConnection())
+      cmd.Parameters.AddWithValue("@IDINSUR", IdInsurFilter)
+      Dim dt As New DataTable
+      Call New MySql.Data.MySqlClient.MySqlDataAdapter(cmd).Fill(dt)
+      dvPatient1 = New DataView(dt)
+    Else
+      dvPatient1 = DM.GetData(sSQL)
+    End If
 
     If dvPatient1 IsNot Nothing Then
       BrowseInfo = New bsDataGrid.bsBrowseInfo
