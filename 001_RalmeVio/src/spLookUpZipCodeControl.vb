@@ -32,9 +32,9 @@ Public Class spLookUpZipCodeControl
       Return _IsGreenEmptyAlways
     End Get
     Set(ByVal value As Boolean)
-      ' Here the control's own BackColor is saved, not TxText.BackColor.
+      ' Here the text box's own BackColor is saved, as in IsMandatory.
       If value = True AndAlso _IsMandatory = False And _IsGreenEmptyAlways = False Then
-        BackColorNoMandatory = Me.BackColor
+        BackColorNoMandatory = TxText.BackColor
       End If
       _IsGreenEmptyAlways = value
       RefreshBackColor()
