@@ -25,6 +25,7 @@ Imports System.ComponentModel
 
   Private Sub vsCmDiagnosV10_HandleDestroyed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.HandleDestroyed
     'here was a problem with memory leak - sometimes the object was not released and code generates error due of open
+    If RecreatingHandle Then Exit Sub
     ArData = Nothing
     TxCode.Dispose()
     System.GC.Collect()
