@@ -859,10 +859,12 @@ Partial Public Class vsCombo
             FrMcProcCodeEdit = New FrProcCodeEdit
             If FrMcProcCodeEdit.ShowDialog = Windows.Forms.DialogResult.OK Then
                 MyId = CInt(FrMcProcCodeEdit.rwProcCode.Item("ID"))
+                FrMcProcCodeEdit.Dispose()
                 DM.LoadalProcCode(Nothing, -1, True)
                 SetData(DM.AlProcCode, True)
                 Value = MyId
             Else
+                FrMcProcCodeEdit.Dispose()
                 ' On cancel, row 0 is selected and focus stays on this control.
                 SelectRow(0)
                 Exit Sub
