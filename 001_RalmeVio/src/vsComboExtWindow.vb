@@ -94,7 +94,9 @@ Public Class vsComboExtWindow
         Me.Controls.Add(Me.BtHd2)
 
         Me.TxFind = New TextBox
+        RemoveHandler Me.TxFind.TextChanged, AddressOf TxFind_TextChanged
         Me.TxFind.Text = MyParent.FindText
+        AddHandler Me.TxFind.TextChanged, AddressOf TxFind_TextChanged
         Me.TxFind.TabIndex = 10
         Me.TxFind.TabStop = True
         Me.TxFind.Enabled = False
@@ -135,8 +137,9 @@ Public Class vsComboExtWindow
         Me.Height2 = Me.Height1 + Me.MyParent.FindHeight                   ' Высота с Find Controls
         Me.Width = Me.MyParent.DropDownWidth                              ' Ширина
 
-        ' Init always opens at the taller height, whatever FindControlsVisible holds.
+        ' Init always opens at the taller height, with the find controls shown.
         Me.Height = Me.Height2
+        Me.MyParent.FindControlsVisible = True
 
         ' V5Next
         Me.Col1DataLeft = Me.Col1Left + 3
@@ -294,6 +297,14 @@ Public Class vsComboExtWindow
                         End If
 
                     End If ' Me.MyParent.AllowAddItem = True
+
+                ElseIf Me.MyParent.AllowAddItem = True Then
+
+                    If DataIndex = 0 Then
+                        Me.MyParent.rwData = Me.MyParent.rwDataAddItem
+                    Else
+                        Me.MyParent.rwData = Me.MyParent.ArData(DataIndex - 1)
+                    End If
 
                 Else ' Me.MyParent.AllowEmptyValue = False  
                     Me.MyParent.rwData = Me.MyParent.ArData.Item(DataIndex)
@@ -657,6 +668,9 @@ Public Class vsComboExtWindow
                 Me.MyParent.SelectedIndex = Me.MyParent.ItemsCount - 1
                 ' Puts the last page fully in view: 50 items and 10 rows give top row 40.
                 Me.MyParent.TopIndex = Me.MyParent.ItemsCount - Me.MyParent.DropDownRows
+                If Me.MyParent.TopIndex < 0 Then
+                    Me.MyParent.TopIndex = 0
+                End If
                 Me.vScrBar.Value = Me.MyParent.TopIndex
                 Me.MyParent.SelectRow(Me.MyParent.SelectedIndex)
                 Me.Invalidate()
@@ -698,6 +712,9 @@ Public Class vsComboExtWindow
                 End If
                 If Me.MyParent.SelectedIndex = Me.MyParent.ItemsCount - 1 Then
                     Me.MyParent.TopIndex = Me.MyParent.ItemsCount - Me.MyParent.DropDownRows
+                End If
+                If Me.MyParent.TopIndex < 0 Then
+                    Me.MyParent.TopIndex = 0
                 End If
                 Me.vScrBar.Value = Me.MyParent.TopIndex
                 Me.MyParent.SelectRow(Me.MyParent.SelectedIndex)
@@ -743,7 +760,13 @@ Public Class vsComboExtWindow
 
         ' Continues after the current selection and wraps to the start when nothing further
         ' matches.
-        If Me.FindText(Me.MyParent.SelectedIndex + 1) = False Then
+        Dim nOffset As Integer = 0
+        If Me.MyParent.AllowEmptyValue = True And Me.MyParent.AllowAddItem = True Then
+            nOffset = 2
+        ElseIf Me.MyParent.AllowEmptyValue = True Or Me.MyParent.AllowAddItem = True Then
+            nOffset = 1
+        End If
+        If Me.FindText(Math.Max(0, Me.MyParent.SelectedIndex + 1 - nOffset)) = False Then
 
             Me.FindText(0)
 
@@ -867,6 +890,7 @@ Public Class vsComboExtWindow
 
             ' Scrolls so the match is the top visible row.
             Me.MyParent.TopIndex = Me.MyParent.SelectedIndex
+            Me.VScrBar.Value = Me.MyParent.TopIndex
             Me.MyParent.SelectRow(Me.MyParent.SelectedIndex)
             Me.Invalidate()
 
