@@ -52,6 +52,6 @@ Public Class zspBox
             e.DrawLine(Main.PN.PnControlLightLight, 0, Height - 1, Width - 1, Height - 1)
             e.DrawLine(Main.PN.PnControlLightLight, Width - 1, 0, Width - 1, Height - 1)
         End If
-        e.Dispose() : e = Nothing
+        g.Dispose() : g = Nothing
     End Sub
 End Class
