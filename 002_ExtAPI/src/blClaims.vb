@@ -155,15 +155,17 @@ Public Class blClaims
 
     Public Function RemoveById(ByVal nId As Integer) As Boolean
         Dim index As Integer
+        Dim removed As Boolean = False
         ' The loop runs backwards so that RemoveAt does not shift items that are still to be
         ' visited. Every claim with a matching Id is removed, not just the first. For example,
         ' with Ids 5, 7, 5 and nId = 5, indexes 2 and then 0 are removed, leaving 7.
         For index = Me.Count - 1 To 0 Step -1
             If (Me.Item(index).Id = nId) Then
                 Me.RemoveAt(index)
+                removed = True
             End If
         Next
-        Return True
+        Return removed
     End Function
 
 #Region "INSTANCE CODE"
@@ -2164,6 +2166,8 @@ Public Class blClaims
                 Me.Old_DiagnosQCode = _DiagnosQCode
                 Me.Old_DianosisCodesList = _DianosisCodesList
                 Me.Old_ReleaseOfInformationCode = _ReleaseOfInformationCode
+                Me.Old_CoPay = _CoPay
+                Me.Old_IdDiagnosis = _IdDiagnosis
                 Me.Old_AssignmentOfBenefitsCode = _AssignmentOfBenefitsCode
                 Me.Old_IsUB04 = _IsUB04
                 Me.Old_Diagnosis1 = _Diagnosis1
@@ -2206,8 +2210,8 @@ Public Class blClaims
             Me._OperatingProviderCode = Me.Old_OperatingProviderCode
             Me._SupervisingProviderCode = Me.Old_SupervisingProviderCode
             Me._OtherProviderCode = Me.Old_OtherProviderCode
-            Me._AdmissionHourCode = Me.Old_AdmissionHourCode
-            Me._DischargeHourCode = Me.Old_DischargeHourCode
+            Me._AdmissionDate = Me.Old_AdmissionDate
+            Me._DischargeDate = Me.Old_DischargeDate
 
             Me._AdmissionHourCode = Me.Old_AdmissionHourCode
             Me._DischargeHourCode = Me.Old_DischargeHourCode
@@ -2322,6 +2326,9 @@ Public Class blClaims
             Me._DiagnosisK = Me.Old_DiagnosisK
             Me._DiagnosisL = Me.Old_DiagnosisL
             Me._IsICD10Claim = Me.Old_IsICD10Claim
+            Me._CoPay = Me.Old_CoPay
+            Me._IdDiagnosis = Me.Old_IdDiagnosis
+            Me._ClaimFrequencyCode = Me.Old_ClaimFrequencyCode
         End Sub
 
         ''' <summary>
