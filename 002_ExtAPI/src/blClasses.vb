@@ -184,6 +184,7 @@ Public Class blServicePlaces
             _Id = Old_Id
             _Code = Old_Code
             _Name = Old_Name
+            IsEditing = False
 
         End Sub
 
@@ -703,6 +704,11 @@ Public Class blProcedureCodes
                 Old_Code = _Code
                 Old_Name = _Name
                 Old_Summary = _Summary
+                Old_ShortCut = _ShortCut
+                Old_IdModif = _IdModif
+                Old_IdModif2 = _IdModif2
+                Old_Unit = _Unit
+                Old_Dollars = _Dollars
 
             End If
 
@@ -714,6 +720,11 @@ Public Class blProcedureCodes
             _Code = Old_Code
             _Name = Old_Name
             _Summary = Old_Summary
+            _ShortCut = Old_ShortCut
+            _IdModif = Old_IdModif
+            _IdModif2 = Old_IdModif2
+            _Unit = Old_Unit
+            _Dollars = Old_Dollars
 
         End Sub
 
@@ -939,6 +950,7 @@ Public Class blRevenues
                 Old_Id = _Id
                 Old_Code = _Code
                 Old_Name = _Name
+                Old_ShortCut = _ShortCut
 
             End If
 
@@ -949,6 +961,7 @@ Public Class blRevenues
             _Id = Old_Id
             _Code = Old_Code
             _Name = Old_Name
+            _ShortCut = Old_ShortCut
 
         End Sub
 
@@ -1184,6 +1197,9 @@ Public Class blHPPS
 
                 Old_Id = _Id
                 Old_Code = _Code
+                Old_ShortCut = _ShortCut
+                Old_Units = _Units
+                Old_Fee = _Fee
 
             End If
 
@@ -1193,6 +1209,9 @@ Public Class blHPPS
             ' Without an earlier BeginEdit, Code becomes Nothing.
             _Id = Old_Id
             _Code = Old_Code
+            _ShortCut = Old_ShortCut
+            _Units = Old_Units
+            _Fee = Old_Fee
 
         End Sub
 
