@@ -197,6 +197,7 @@ Public Class blErrorCodes
             ' Puts back the values saved by BeginEdit.
             _Id = Old_Id
             _Message = Old_Message
+            IsEditing = False
         End Sub
 
         Public Sub EndEdit() Implements System.ComponentModel.IEditableObject.EndEdit
