@@ -311,6 +311,7 @@ Public Class blFacilities
                 Old_City = _City
                 Old_Facility = _Facility
                 Old_Id = _Id
+                Old_Address = _Address
                 Old_City = _City
                 Old_IdServicePlace = _IdServicePlace
                 Old_IdState = _IdState
@@ -333,6 +334,7 @@ Public Class blFacilities
             _City = Old_City
             _Facility = Old_Facility
             _Id = Old_Id
+            _Address = Old_Address
             _City = Old_City
             _IdServicePlace = Old_IdServicePlace
             _IdState = Old_IdState
