@@ -133,13 +133,15 @@ Public Class blInsurances
 
         ' A backward walk means each removal shifts only rows already checked, so every row with
         ' the Id is removed. For Ids 4, 9, 4, removing 4 takes index 2, then index 0.
+        Dim bRemoved As Boolean = False
         For nIndex As Integer = Count - 1 To 0 Step -1
             If Item(nIndex).Id = nId Then
                 RemoveAt(nIndex)
+                bRemoved = True
             End If
         Next
 
-        Return True
+        Return bRemoved
 
     End Function
 
@@ -350,6 +352,20 @@ Public Class blInsurances
                 Old_Id = _Id
                 Old_Code = _Code
                 Old_Name = _Name
+                Old_Address = _Address
+                Old_Address2 = _Address2
+                Old_Billtype = _Billtype
+                Old_City = _City
+                Old_Fax = _Fax
+                Old_Phone = _Phone
+                Old_Zip = _Zip
+                Old_ZipExt = _ZipExt
+                Old_PayorId = _PayorId
+                Old_CellPhone = _CellPhone
+                Old_Country = _Country
+                Old_Type = _Type
+                Old_IdTypeCode = _IdTypeCode
+                Old_State = _State
 
             End If
 
@@ -360,6 +376,21 @@ Public Class blInsurances
             _Id = Old_Id
             _Code = Old_Code
             _Name = Old_Name
+            _Address = Old_Address
+            _Address2 = Old_Address2
+            _Billtype = Old_Billtype
+            _City = Old_City
+            _Fax = Old_Fax
+            _Phone = Old_Phone
+            _Zip = Old_Zip
+            _ZipExt = Old_ZipExt
+            _PayorId = Old_PayorId
+            _CellPhone = Old_CellPhone
+            _Country = Old_Country
+            _Type = Old_Type
+            _IdTypeCode = Old_IdTypeCode
+            _State = Old_State
+            IsEditing = False
 
         End Sub
 
