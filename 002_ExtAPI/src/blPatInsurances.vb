@@ -346,6 +346,7 @@ Public Class blPatInsurances
         Dim Old_GrSignatureOnFile As Boolean = False
         Dim Old_GrPatientRelationshipName As String = ""
         Dim Old_GrUseZipCodeToSetStateAndCity As Boolean = False
+        Dim Old_InsuranceType As String = ""
 
         ''' <summary>
         ''' True from the first BeginEdit until EndEdit.
@@ -383,6 +384,7 @@ Public Class blPatInsurances
                 Old_GrSignatureOnFile = _GrSignatureOnFile
                 Old_GrPatientRelationshipName = _GrPatientRelationshipName
                 Old_GrUseZipCodeToSetStateAndCity = _GrUseZipCodeToSetStateAndCity
+                Old_InsuranceType = _InsuranceType
 
 
             End If
@@ -416,6 +418,7 @@ Public Class blPatInsurances
             _GrPatientRelationshipName = Old_GrPatientRelationshipName
             _GrUseZipCodeToSetStateAndCity = Old_GrUseZipCodeToSetStateAndCity
             _IsActive = Old_IsActive
+            _InsuranceType = Old_InsuranceType
 
             IsEditing = False
         End Sub
