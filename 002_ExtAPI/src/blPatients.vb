@@ -527,7 +527,7 @@ Public Class blPatients
         Dim Old_GrCountry As String = ""
 
         ''' <summary>
-        ''' True from the first BeginEdit until EndEdit.
+        ''' True from the first BeginEdit until EndEdit or CancelEdit.
         ''' </summary>
         Dim IsEditing As Boolean = False
 
@@ -561,6 +561,19 @@ Public Class blPatients
                 Old_IsRetired = _IsRetired
                 Old_Country = _Country
                 Old_GrMiddleName = _GrMiddleName
+                Old_ZipExt = _ZipExt
+                Old_WorkPhone = _WorkPhone
+                Old_CellPhone = _CellPhone
+                Old_IsGuarantor = _IsGuarantor
+                Old_GrLastName = _GrLastName
+                Old_GrFirstName = _GrFirstName
+                Old_GrAddress1 = _GrAddress1
+                Old_GrAddress2 = _GrAddress2
+                Old_GrCity = _GrCity
+                Old_GrState = _GrState
+                Old_GrZipCode = _GrZipCode
+                Old_GrZipExt = _GrZipExt
+                Old_GrCountry = _GrCountry
             End If
         End Sub
 
@@ -591,6 +604,19 @@ Public Class blPatients
             _IsRetired = Old_IsRetired
             _Country = Old_Country
             _GrMiddleName = Old_GrMiddleName
+            _ZipExt = Old_ZipExt
+            _WorkPhone = Old_WorkPhone
+            _CellPhone = Old_CellPhone
+            _IsGuarantor = Old_IsGuarantor
+            _GrLastName = Old_GrLastName
+            _GrFirstName = Old_GrFirstName
+            _GrAddress1 = Old_GrAddress1
+            _GrAddress2 = Old_GrAddress2
+            _GrCity = Old_GrCity
+            _GrState = Old_GrState
+            _GrZipCode = Old_GrZipCode
+            _GrZipExt = Old_GrZipExt
+            _GrCountry = Old_GrCountry
 
             IsEditing = False
         End Sub
