@@ -44,7 +44,7 @@ Public Class VPMToEMRConnector
     ' appointment data when there are no appointments found for the patient
     Public Function SendToEMR(ByVal oMirthConnector As MirthConnector, ByVal oEMRConnector As EMRConnector) As Integer
         ' When an input is Nothing, the result is an ErrorCode value of 4, 5 or 6 as an Integer;
-        ' otherwise it comes from the IndexOf search at the end.
+        ' otherwise it comes from the status check at the end.
         Dim iEMRStatus, appointmentIndex As Integer
 
         Dim arrEMRStatus As New ArrayList()
@@ -96,11 +96,15 @@ Public Class VPMToEMRConnector
             arrEMRStatus.Add(SendToEMRAsXMLString(strPDetailsXML, oMirthConnector, oEMRConnector))
         End If
 
-        ' ArrayList.IndexOf compares with Object.Equals, so the search value is converted with
+        ' ArrayList.Contains compares with Object.Equals, so the search value is converted with
         ' CInt to match the boxed Integers stored in the list; a boxed ErrorCode would never equal
-        ' them. The result is the position of the first SUCCESS entry, or -1 when no send
-        ' succeeded.
-        iEMRStatus = arrEMRStatus.IndexOf(CInt(EMRError.ErrorCode.SUCCESS))
+        ' them. The result is SUCCESS when any send succeeded, otherwise the status of the last
+        ' send.
+        If arrEMRStatus.Contains(CInt(EMRError.ErrorCode.SUCCESS)) Then
+            iEMRStatus = EMRError.ErrorCode.SUCCESS
+        Else
+            iEMRStatus = CInt(arrEMRStatus(arrEMRStatus.Count - 1))
+        End If
         Return iEMRStatus
     End Function
 
@@ -156,6 +160,7 @@ Public Class VPMToEMRConnector
         End Try
 
         strResult = ""
+        Dim myHttpWebResponse As HttpWebResponse = Nothing
 
         Try
             ' Write the data to the request stream.
@@ -164,7 +169,7 @@ Public Class VPMToEMRConnector
             ' Close the Stream object.
             dataStream.Close()
             ' Get the response.
-            Dim myHttpWebResponse As HttpWebResponse = Request.GetResponse()
+            myHttpWebResponse = Request.GetResponse()
 
             ' Get the stream containing content returned by the server.
             Dim responseStream As Stream = myHttpWebResponse.GetResponseStream()
@@ -193,6 +198,9 @@ Public Class VPMToEMRConnector
                 strResult = responseFromServer.ToString()
             End If
         Catch WebException As WebException
+            If WebException.Response IsNot Nothing Then
+                WebException.Response.Close()
+            End If
             oEMRError.ErrorStatus = EMRError.ErrorCode.UPLOAD_ERROR
             oEMRError.ErrorException = WebException.Message
             oEMRError.ErrorMessage = WebException.Message
@@ -202,6 +210,12 @@ Public Class VPMToEMRConnector
             oEMRError.ErrorException = Exception.Message
             oEMRError.ErrorMessage = Exception.Message
             strResult = "<?xml version='1.0' encoding='UTF-8' ?>" + "<error>" + Exception.Message + "</error>"
+        Finally
+            ' Release the request stream and the response on every path.
+            dataStream.Close()
+            If myHttpWebResponse IsNot Nothing Then
+                myHttpWebResponse.Close()
+            End If
         End Try
         Return strResult
     End Function
@@ -588,6 +602,7 @@ Public Class VPMToEMRConnector
             Return oEMRError.ErrorStatus
         End Try
         'Now that we have the stream object we can write and send our message
+        Dim myHttpWebResponse As HttpWebResponse = Nothing
 
         Try
 
@@ -597,7 +612,7 @@ Public Class VPMToEMRConnector
             ' Close the Stream object.
             dataStream.Close()
             ' Get the response.
-            Dim myHttpWebResponse As HttpWebResponse = Request.GetResponse()
+            myHttpWebResponse = Request.GetResponse()
 
             ' Get the stream containing content returned by the server.
             Dim responseStream As Stream = myHttpWebResponse.GetResponseStream()
@@ -625,6 +640,9 @@ Public Class VPMToEMRConnector
 
         Catch WebException As WebException
             Console.WriteLine("WebException occured while sending data. Exception:{0}", WebException.Message)
+            If WebException.Response IsNot Nothing Then
+                WebException.Response.Close()
+            End If
             oEMRError.ErrorStatus = EMRError.ErrorCode.UPLOAD_ERROR
             oEMRError.ErrorException = WebException.Message
             oEMRError.ErrorMessage = WebException.Message
@@ -635,6 +653,12 @@ Public Class VPMToEMRConnector
             oEMRError.ErrorException = Exception.Message
             oEMRError.ErrorMessage = Exception.Message
             Return oEMRError.ErrorStatus
+        Finally
+            ' Release the request stream and the response on every path.
+            dataStream.Close()
+            If myHttpWebResponse IsNot Nothing Then
+                myHttpWebResponse.Close()
+            End If
         End Try
 
     End Function
@@ -904,7 +928,7 @@ Public Class VPMToEMRConnector
             ' written as an empty element.
             WriteAsXML("directory", Path.GetDirectoryName(sFilePath), writerInstance)
             WriteAsXML("file_name", Path.GetFileName(sFilePath), writerInstance)
-            writerInstance.WriteStartElement("signal")
+            writerInstance.WriteEndElement()
             'End all the open tags here
             writerInstance.WriteEndDocument()
 
@@ -982,6 +1006,8 @@ Public Class VPMToEMRConnector
                     Return "Invalid input patient data"
                 Case ErrorCode.INVALID_INPUT_EMR_CONNECTION_DATA
                     Return "Invalid input EMR Connection details"
+                Case ErrorCode.INVALID_INPUT_MIRTH_CONNECTION_DATA
+                    Return "Invalid input Mirth Connection details"
                 Case Else
                     Return "Unknown error"
             End Select
