@@ -43,8 +43,12 @@ Public Class FrMigrate
             End If
 
             If System.IO.Directory.Exists(Me.LbZENTEVEL.Text.Trim & "\Documents") Then
-                CopyDirectory(Me.LbZENTEVEL.Text.Trim & "\Documents", Me.LbVertigaPM.Text.Trim & "\Documents")
-                OkDocfolder = True
+                Try
+                    CopyDirectory(Me.LbZENTEVEL.Text.Trim & "\Documents", Me.LbVertigaPM.Text.Trim & "\Documents")
+                    OkDocfolder = True
+                Catch ex As System.Exception
+                    MsgBox(ex.Message)
+                End Try
             End If
 
             ' The tool exits only when all three steps succeeded; a missing Documents folder gives
@@ -70,23 +74,28 @@ Public Class FrMigrate
             Return
         End Try
         For Each fi As System.IO.FileInfo In fiArr
-            ' Copy is called without overwrite, so a file already present in the destination
-            ' throws out of this method.
-            System.IO.File.Copy(fi.FullName, (sDestination & "\") + fi.FullName.Substring(sOriginal.Length))
+            ' Copy overwrites a file already present in the destination.
+            System.IO.File.Copy(fi.FullName, (sDestination & "\") + fi.FullName.Substring(sOriginal.Length), True)
         Next fi
 
         Dim diArr As System.IO.DirectoryInfo()
+        Dim firstError As System.Exception = Nothing
 
-        ' Any failure while listing or copying subfolders is swallowed, so the remaining sibling
-        ' folders are not copied.
+        ' A failure in one subfolder does not stop its siblings; the first failure is raised
+        ' to the caller once all of them have been tried.
         Try
             diArr = di.GetDirectories()
             For Each di2 As System.IO.DirectoryInfo In diArr
-                Me.CopyDirectory(di2.FullName, (sDestination & "\") + di2.FullName.Substring(sOriginal.Length))
+                Try
+                    Me.CopyDirectory(di2.FullName, (sDestination & "\") + di2.FullName.Substring(sOriginal.Length))
+                Catch ex2 As System.Exception
+                    If firstError Is Nothing Then firstError = ex2
+                End Try
             Next di2
         Catch ex As System.Exception
-
+            firstError = ex
         End Try
+        If firstError IsNot Nothing Then Throw firstError
 
     End Sub
 
