@@ -199,7 +199,7 @@ Partial Class AgingPaymentsReport
         '
         Me.Group1.GroupFooter = Me.GroupFooterSection1
         Me.Group1.GroupHeader = Me.GroupHeaderSection1
-        Me.Group1.Groupings.AddRange(New Telerik.Reporting.Grouping() {New Telerik.Reporting.Grouping("IDRENDPROV")})
+        Me.Group1.Groupings.AddRange(New Telerik.Reporting.Grouping() {New Telerik.Reporting.Grouping("=Fields.IDRENDPROV")})
         Me.Group1.Name = "Group1"
         '
         'GroupFooterSection1
