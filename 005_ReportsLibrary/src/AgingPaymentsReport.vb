@@ -69,8 +69,8 @@ Partial Public Class AgingPaymentsReport
             "	SELECT " &
             "IDCLAIMS, " &
             "MAX(PNBDATE)AS PAYDATE, " &
-            "AMOUNT, " &
-            "		CASE PNBTYPE2 " &
+            "SUM(AMOUNT) AS AMOUNT, " &
+            "		CASE MAX(PNBTYPE2) " &
             "	WHEN '1' THEN	'Pri'   WHEN '2' THEN	'Sec'   WHEN '3' THEN	'Pat'   WHEN '4' THEN	'Lawyer' " &
             "	WHEN '5' THEN	'Docs' " &
             "	WHEN '6' THEN	'Ter' " &
