@@ -28,17 +28,17 @@ Partial Public Class DiagnosisReport
     Private Function GetData() As DataTable
         Dim oData As New DataTable
         ' NAME and VISITS must keep these aliases, since the layout groups on Fields.NAME and sums
-        ' Fields.VISITS. Claims with no insurer fall in the 'Patient Pay' group. GROUP BY 1 gives
-        ' one row per PAN, and VISITS counts that patient's matching claims.
+        ' Fields.VISITS. Claims with no insurer fall in the 'Patient Pay' group. GROUP BY 1,5 gives
+        ' one row per PAN and insurer, and VISITS counts that patient's matching claims for that insurer.
         Dim sql As String = "SELECT P.PAN,trim(P.LASTNAME) as LASTNAME,trim(P.FIRSTNAME) as FIRSTNAME, trim(P.MIDDLENAME) as MI," &
                         "IFNULL(I.NAME,'Patient Pay') AS NAME, COUNT(PAN) AS VISITS " &
                         " FROM CLAIMS C " &
                         " INNER JOIN PATIENT1 P ON P.ID = C.IDPATIENT  " &
-                        " LEFT JOIN INSUR I ON I.ID = C.IDINSUR " & IIf(Params.IsAllInsurs = True, "", " AND C.IDINSUR = @IDINSUR") &
+                        " LEFT JOIN INSUR I ON I.ID = C.IDINSUR " &
                         " WHERE (IDDIAGNOS1 = @IDDIAGNOS Or IDDIAGNOS2 = @IDDIAGNOS Or IDDIAGNOS3 = @IDDIAGNOS " &
                         " OR IDDIAGNOS4 = @IDDIAGNOS OR IDDIAGNOS5 = @IDDIAGNOS OR IDDIAGNOS6 = @IDDIAGNOS) " &
-                        " AND C.DOS BETWEEN @FROMDATE AND @TODATE " &
-                        " GROUP BY 1 " &
+                        " AND C.DOS BETWEEN @FROMDATE AND @TODATE " & IIf(Params.IsAllInsurs = True, "", " AND C.IDINSUR = @IDINSUR") &
+                        " GROUP BY 1,5 " &
                         " ORDER BY 2,3,1"
         Dim command As New MySqlCommand(sql, Connection)
         command.Parameters.AddWithValue("IDDIAGNOS", Params.IdDiagnos)
