@@ -53,9 +53,9 @@ Partial Public Class EStatementReport
               "LEFT JOIN DIAGNOS D5 ON D5.ID = C.IDDIAGNOS5 " & _
               "LEFT JOIN DIAGNOS D6 ON D6.ID = C.IDDIAGNOS6 " & _
               "LEFT JOIN PHYS ON PHYS.ID = C.IDRENDPROV " & _
-              "WHERE C.ID > ( @IDS ) ORDER BY C.DOS DESC"
+              "WHERE FIND_IN_SET(C.ID, @IDS) ORDER BY C.DOS DESC"
         Dim cmd = New MySqlCommand(sql, Connection)
-        cmd.Parameters.AddWithValue("IDS", 1)
+        cmd.Parameters.AddWithValue("IDS", String.Join(",", Params.Ids.ToArray()))
         Dim da = New MySqlDataAdapter(cmd)
         da.Fill(dt)
         Return dt
@@ -81,7 +81,8 @@ Partial Public Class EStatementReport
         ' Runs per claim row and leaves the total in ClaimTotal for SubRepPaynadj_ItemDataBinding,
         ' which reads it. If that handler ran first for a row, it would pass on the previous
         ' claim's total.
-        ClaimTotal = dt.Compute("SUM(UNITSCHARG)", "")
+        Dim total As Object = dt.Compute("SUM(UNITSCHARG)", "")
+        ClaimTotal = If(IsDBNull(total), 0D, CDec(total))
         Me.EStatementTransactionReport1.DataSource = dt
     End Sub
 
@@ -101,7 +102,7 @@ Partial Public Class EStatementReport
         ' Drops the trailing separator, e.g. "X1, X2, " trims to "X1, X2," and then to "X1, X2".
         ' If no code is present the text stays empty.
         If diagnosis.Trim.EndsWith(",") Then diagnosis = diagnosis.Trim.Substring(0, diagnosis.Trim.Length - 1)
-        Me.TxDiagnosis.Value = diagnosis.Trim
+        CType(processingReportItem, Telerik.Reporting.Processing.TextBox).Value = diagnosis.Trim
     End Sub
 
     Private Sub SubRepPaynadj_ItemDataBinding(sender As Object, e As EventArgs) Handles SubRepPaynadj.ItemDataBinding
@@ -112,7 +113,7 @@ Partial Public Class EStatementReport
         Dim IDC As Integer = processingReportItem.DataObject.Item("ID")
         ' GROUP BY gives one summed row per PNBTYPE for the claim, with type 2 left out. Types not
         ' listed in the CASE get a NULL TYPENAME.
-        sql = "SELECT PA.PNBDATE as PDATE, " & _
+        sql = "SELECT MIN(PA.PNBDATE) as PDATE, " & _
                  "   CASE PA.PNBTYPE " & _
                  " WHEN '1' THEN " & _
                  "   'Payment' " & _
@@ -143,7 +144,7 @@ Partial Public Class EStatementReport
                  " WHERE PA.PNBTYPE <> 2 AND " & _
                  " IDCLAIMS = @IDC" & _
                  " GROUP BY PA.PNBTYPE " & _
-                 " ORDER BY PNBDATE, PA.ID"
+                 " ORDER BY PDATE, MIN(PA.ID)"
         Dim cmd = New MySqlCommand(sql, Connection)
         cmd.Parameters.AddWithValue("IDC", IDC)
         Dim da = New MySqlDataAdapter(cmd)

@@ -96,6 +96,17 @@ Namespace Telerik.Reporting.Processing
         End Property
     End Class
 
+    ''' <summary>A text item as processed for one data row: a value set here is shown as it is.</summary>
+    Public Class TextBox
+        Inherits ReportItemBase
+
+        Public Property Value As Object
+
+        Friend Sub New(definition As Telerik.Reporting.ReportItemBase, dataObject As IDataObject)
+            MyBase.New(definition, dataObject)
+        End Sub
+    End Class
+
     ''' <summary>Where an expression is evaluated: the current row and the rows aggregates run over.</summary>
     Friend Class Scope
         Friend Definition As Telerik.Reporting.Report
@@ -214,7 +225,8 @@ Namespace Telerik.Reporting.Processing
         Private Sub CollectItems(items As IEnumerable(Of Telerik.Reporting.ReportItemBase), offX As Double, offY As Double, scope As Scope, cells As List(Of Cell), subLines As List(Of String))
             For Each it As Telerik.Reporting.ReportItemBase In items
                 If it Is Nothing OrElse Not it.Visible OrElse Not it.Style.Visible Then Continue For
-                it.RaiseItemDataBinding(New ReportItemBase(it, scope.Row))
+                Dim processed = If(TypeOf it Is TextItemBase, New TextBox(it, scope.Row), New ReportItemBase(it, scope.Row))
+                it.RaiseItemDataBinding(processed)
                 Dim x As Double = offX, y As Double = offY
                 Dim ri = TryCast(it, ReportItem)
                 If ri IsNot Nothing Then
@@ -224,7 +236,7 @@ Namespace Telerik.Reporting.Processing
                 End If
                 If TypeOf it Is TextItemBase Then
                     Dim tb = CType(it, TextItemBase)
-                    Dim text As String = FormatValue(tb, scope)
+                    Dim text As String = FormatValue(tb, scope, CType(processed, TextBox).Value)
                     cells.Add(New Cell With {.X = x, .Y = y, .Text = text})
                 ElseIf TypeOf it Is Table Then
                     Dim tbl = CType(it, Table)
@@ -287,8 +299,8 @@ Namespace Telerik.Reporting.Processing
             Return text
         End Function
 
-        Private Shared Function FormatValue(tb As TextItemBase, scope As Scope) As String
-            Dim v As Object = Evaluate(tb.Value, scope, False)
+        Private Shared Function FormatValue(tb As TextItemBase, scope As Scope, value As Object) As String
+            Dim v As Object = If(value, Evaluate(tb.Value, scope, False))
             If v Is Nothing OrElse TypeOf v Is DBNull Then Return ""
             Dim s As String
             If String.IsNullOrEmpty(tb.Format) Then
