@@ -75,7 +75,7 @@ Partial Class TodoReport
         Me.TextBox2.Style.BackgroundColor = System.Drawing.Color.FromArgb(224, 224, 224)
         Me.TextBox2.Style.Font.Bold = True
         Me.TextBox2.Style.Font.Size = New Telerik.Reporting.Drawing.Unit(12.0R, Telerik.Reporting.Drawing.UnitType.Point)
-        Me.TextBox2.Value = "=Parameters.FROMDATE"
+        Me.TextBox2.Value = "=Fields.DATE"
         '
         'TextBox3
         '
