@@ -43,8 +43,15 @@ Partial Public Class TodoReport
         da.Fill(dt)
         Dim rw As DataRow
         For Each rw In dt.Rows
-            ' Only FromDate is tested here; ToDate is used only in the query.
-            If CheckRecurrencesTasks(rw, Params.FromDate) Then
+            ' A day report tests FromDate; a week report tests each day from FromDate to ToDate.
+            Dim Found As Boolean = False
+            Dim LastDay As Date = If(Params.reportType = ReportType.Week, Params.ToDate, Params.FromDate)
+            Dim CheckDay As Date = Params.FromDate
+            While CheckDay.Date <= LastDay.Date And Not Found
+                Found = CheckRecurrencesTasks(rw, CheckDay)
+                CheckDay = CheckDay.AddDays(1)
+            End While
+            If Found Then
             Else
                 ' Rows filled by the adapter are Unchanged, so Delete only marks them Deleted and
                 ' the For Each can keep going; they still sit in the returned table.
