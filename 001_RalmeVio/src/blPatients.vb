@@ -532,6 +532,7 @@ Public Class blPatients
         Private Old_GrZipCode As String = ""
         Private Old_GrZipExt As String = ""
         Private Old_Country As String = ""
+        Private Old_Status As String = ""
         Private Old_InsurPriCode As String = ""
         Private Old_InsurPriIdNo As String = ""
         Private Old_InsurPriGroupNo As String = ""
@@ -579,6 +580,26 @@ Public Class blPatients
                 Old_HomePhone = _HomePhone
                 Old_IsRetired = _IsRetired
                 Old_Country = _Country
+                Old_ZipExt = _ZipExt
+                Old_Status = _Status
+                Old_IsGuarantor = _IsGuarantor
+                Old_GrLastName = _GrLastName
+                Old_GrFirstName = _GrFirstName
+                Old_GrAddress1 = _GrAddress1
+                Old_GrAddress2 = _GrAddress2
+                Old_GrCity = _GrCity
+                Old_GrState = _GrState
+                Old_GrZipCode = _GrZipCode
+                Old_GrZipExt = _GrZipExt
+                Old_InsurPriCode = _InsurPriCode
+                Old_InsurPriIdNo = _InsurPriIdNo
+                Old_InsurPriGroupNo = _InsurPriGroupNo
+                Old_InsurSecCode = _InsurSecCode
+                Old_InsurSecIdNo = _InsurSecIdNo
+                Old_InsurSecGroupNo = _InsurSecGroupNo
+                Old_InsurTerCode = _InsurTerCode
+                Old_InsurTerIdNo = _InsurTerIdNo
+                Old_InsurTerGroupNo = _InsurTerGroupNo
             End If
         End Sub
 
@@ -609,6 +630,26 @@ Public Class blPatients
             _HomePhone = Old_HomePhone
             _IsRetired = Old_IsRetired
             _Country = Old_Country
+            _ZipExt = Old_ZipExt
+            _Status = Old_Status
+            _IsGuarantor = Old_IsGuarantor
+            _GrLastName = Old_GrLastName
+            _GrFirstName = Old_GrFirstName
+            _GrAddress1 = Old_GrAddress1
+            _GrAddress2 = Old_GrAddress2
+            _GrCity = Old_GrCity
+            _GrState = Old_GrState
+            _GrZipCode = Old_GrZipCode
+            _GrZipExt = Old_GrZipExt
+            _InsurPriCode = Old_InsurPriCode
+            _InsurPriIdNo = Old_InsurPriIdNo
+            _InsurPriGroupNo = Old_InsurPriGroupNo
+            _InsurSecCode = Old_InsurSecCode
+            _InsurSecIdNo = Old_InsurSecIdNo
+            _InsurSecGroupNo = Old_InsurSecGroupNo
+            _InsurTerCode = Old_InsurTerCode
+            _InsurTerIdNo = Old_InsurTerIdNo
+            _InsurTerGroupNo = Old_InsurTerGroupNo
             IsEditing = False
         End Sub
         
@@ -681,12 +722,14 @@ Public Class blPatients
         ' Counting down keeps the indexes of unvisited rows stable as RemoveAt shifts later
         ' items. Every matching row is removed: three unsaved rows with Id 0 all go on
         ' RemoveById(0).
+        Dim bRemoved As Boolean = False
         For idx As Integer = Me.Count - 1 To 0 Step -1
             Dim item As drPatient = Me(idx)
             If (item.Id = nId) Then
                 Me.RemoveAt(idx)
+                bRemoved = True
             End If
         Next
-        Return True
+        Return bRemoved
     End Function
 End Class
