@@ -26,6 +26,10 @@ Public Class MigrateTests
         Assert.Equal("KEY", File.ReadAllText(Path.Combine(newFolder, "License.key")))
         Assert.Equal("[DB]", File.ReadAllText(Path.Combine(newFolder, "Conf.ini")))
         Assert.Equal("doc", File.ReadAllText(Path.Combine(newFolder, "Documents", "P1", "a.txt")))
+        ' Run again into the same folder: the documents already there are copied over.
+        File.WriteAllText(Path.Combine(oldFolder, "Documents", "P1", "a.txt"), "doc2")
+        Assert.Contains("Operation completed successfully", TestEnv.RunHost("migrate", oldFolder, newFolder))
+        Assert.Equal("doc2", File.ReadAllText(Path.Combine(newFolder, "Documents", "P1", "a.txt")))
     End Sub
 
     <Fact>
