@@ -130,6 +130,9 @@ Public Class HL7Tests
             Assert.True(channel.Wait(10000))
             Assert.Equal(0, result)
             Assert.Equal(VPMToEMRConnector.EMRError.ErrorCode.SUCCESS, connector.oEMRError.ErrorStatus)
+            ' With the channel stopped, no send gets through, and the result says why.
+            listener.Stop()
+            Assert.Equal(CInt(VPMToEMRConnector.EMRError.ErrorCode.CONNECTION_ERROR), connector.SendToEMR(New MirthConnector With {.Hostname = "127.0.0.1", .Port = port}, emr))
         End Using
         Dim docs = feeds.Select(Function(f)
                                     Dim d As New XmlDocument()
