@@ -782,6 +782,31 @@ Public Class ReportTests
         setup.BtOk.PerformClick()
         setup.Close()
         HasLine(PrintPreview("Rptrecall"), "Rptrecall")
+        ' A letter with a logo, saved to the patient's documents when the preview closes.
+        Dim logo = Path.Combine(TestEnv.NewFolder("logo"), "logo.png"), letter = Path.Combine(TestEnv.NewFolder("letter"), "Recall.DOC")
+        Using bmp As New Drawing.Bitmap(40, 20)
+            bmp.Save(logo, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        App.OnForm(Function(f)
+                       Dim save = TryCast(f, FrGetNewFileName)
+                       If save Is Nothing Then Return False
+                       save.TxFile.Text = letter : save.TxType.Text = "Letter"
+                       save.BtSave.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Recall)
+        setup = App.OpenForm(Of FrRecall)()
+        setup.RbLastVisit.Checked = True : setup.RbPrintLetter.Checked = True : setup.TxLogo.Text = logo
+        setup.CmMonthFrom.SelectedIndex = 1 : setup.TxYearFrom.Value = 2029
+        setup.BtFind.PerformClick()
+        dv = DirectCast(GetType(FrRecall).GetField("dvPat", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(setup), DataView)
+        For Each r As DataRowView In dv
+            r("_SELECT") = CInt(r("IDPATIENT")) = ids(2)
+        Next
+        setup.BtOk.PerformClick()
+        setup.Close()
+        App.OpenForm(Of FrPreviewRepSys)().Close()
+        Assert.Equal(letter, CStr(App.Scalar("SELECT SAVEDPATH FROM PATDOCS WHERE IDPAT = " & ids(2))).Trim)
     End Sub
 
     <Fact>
