@@ -286,6 +286,7 @@ Public Class blSchedulePatients
         Public Sub BeginEdit() Implements System.ComponentModel.IEditableObject.BeginEdit
             If Not IsEditing Then
                 IsEditing = True
+                Old_Id = _Id
                 Old_IdPatient = _IdPatient
                 Old_PatientLastName = _PatientLastName
                 Old_PatientFirstName = _PatientFirstName
@@ -306,6 +307,7 @@ Public Class blSchedulePatients
         ''' Puts back the fields captured by the snapshotting BeginEdit.
         ''' </summary>
         Public Sub CancelEdit() Implements System.ComponentModel.IEditableObject.CancelEdit
+            _Id = Old_Id
             _IdPatient = Old_IdPatient
             _PatientLastName = Old_PatientLastName
             _PatientFirstName = Old_PatientFirstName
