@@ -416,6 +416,7 @@ Public Class blServiceTypes
             _Id = Old_Id
             _Code = Old_Code
             _Name = Old_Name
+            IsEditing = False
 
         End Sub
 
@@ -725,6 +726,7 @@ Public Class blProcedureCodes
             _IdModif2 = Old_IdModif2
             _Unit = Old_Unit
             _Dollars = Old_Dollars
+            IsEditing = False
 
         End Sub
 
@@ -962,6 +964,7 @@ Public Class blRevenues
             _Code = Old_Code
             _Name = Old_Name
             _ShortCut = Old_ShortCut
+            IsEditing = False
 
         End Sub
 
@@ -1212,6 +1215,7 @@ Public Class blHPPS
             _ShortCut = Old_ShortCut
             _Units = Old_Units
             _Fee = Old_Fee
+            IsEditing = False
 
         End Sub
 
