@@ -2048,8 +2048,8 @@ Public Class blClaims
         ''' values held before the first BeginEdit.
         ''' </summary>
         Public Sub BeginEdit() Implements IEditableObject.BeginEdit
-            ' The IsEditing guard makes repeated calls no-ops until EndEdit clears the flag. The
-            ' next BeginEdit after EndEdit then snapshots the committed values afresh.
+            ' The IsEditing guard makes repeated calls no-ops until EndEdit or CancelEdit clears the
+            ' flag. The next BeginEdit after either then snapshots the current values afresh.
             If Not IsEditing Then
                 Me.IsEditing = True
                 Me.Old_DOS = _DOS
@@ -2329,6 +2329,7 @@ Public Class blClaims
             Me._CoPay = Me.Old_CoPay
             Me._IdDiagnosis = Me.Old_IdDiagnosis
             Me._ClaimFrequencyCode = Me.Old_ClaimFrequencyCode
+            Me.IsEditing = False
         End Sub
 
         ''' <summary>
