@@ -346,6 +346,7 @@ Public Class blFacilities
             _Zip = Old_Zip
             _ZipExt = Old_ZipExt
             _CommercialId = Old_CommercialId
+            IsEditing = False
         End Sub
 
         Public Sub EndEdit() Implements System.ComponentModel.IEditableObject.EndEdit
