@@ -270,6 +270,7 @@ Public Class blExtAPIFunctions
             _Returns = Old_Returns
             _Remarks = Old_Remarks
             _ErrorCodes = Old_ErrorCodes
+            IsEditing = False
 
         End Sub
 
