@@ -170,6 +170,7 @@ Public Class arAutoCompletes : Inherits BindingList(Of arAutoCompletes.drAutoCom
         ''' Restores the values saved by the first BeginEdit of this edit.
         ''' </summary>
         Public Sub CancelEdit() Implements IEditableObject.CancelEdit
+            If Not IsEditing Then Return
             _Id = Old_Id
             _Shortcut = Old_Shortcut
             _Text = Old_Text
