@@ -190,6 +190,7 @@ Public Class UBRevs
         If UbRev.Id <> 0 Then
             Dim E = "delete from UBREVS where ID=" & UbRev.Id.ToString
             Main.DM.Execute(E)
+            Return True
         End If
     End Function
     ''' <summary>
