@@ -380,6 +380,16 @@ Public Class SetupTests
             Application.DoEvents()
             Assert.True(ed.IsDisposed OrElse Not ed.Visible)
             Assert.Equal(120D, CDec(App.Scalar("SELECT FEE FROM UBCODES WHERE TRIM(CODE)='" & code & "'")))
+            ' A copy with its own S-cut keeps the source's description.
+            SelectRow(list.Grid1, CInt(App.Scalar("SELECT ID FROM UBCODES WHERE TRIM(CODE)='" & code & "'")))
+            App.OnForm(Function(f)
+                           Dim cp = TryCast(f, FrUBCodeEdit)
+                           If cp Is Nothing Then Return False
+                           cp.TxScut.Text = "C" : cp.BtSave.PerformClick()
+                           Return True
+                       End Function)
+            list.BtCopy.PerformClick()
+            Assert.Equal("Room " & code, CStr(App.Scalar("SELECT TRIM(NAME) FROM UBCODES WHERE TRIM(CODE)='" & code & "' AND TRIM(SCUT)='C'")))
             ' Revenue codes: each saved code shows in the open list (from the second on, its grid sorts them).
             list.CmType.SelectedIndex = 1
             For Each rev In {NewCode("R"), NewCode("R")}
