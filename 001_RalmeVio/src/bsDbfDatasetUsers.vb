@@ -128,7 +128,13 @@ Public Class bsDbfDatasetUsers
         GetRowById = GetRowAddById(CurId)
         _AddFields(GetRowById)
         If CurId > 0 Then
+            Dim savedFirst As String = Main.CurrentUserFirstName
+            Dim savedLast As String = Main.CurrentUserLastName
+            Dim savedMiddle As String = Main.CurrentUserMiddleName
             DecodeUserInfoField(GetRowById)
+            Main.CurrentUserFirstName = savedFirst
+            Main.CurrentUserLastName = savedLast
+            Main.CurrentUserMiddleName = savedMiddle
         End If
 
     End Function
