@@ -79,7 +79,7 @@ Partial Public MustInherit Class bsLookUpControl
 	End Sub
 
 	Public Function getRowByIndex(ByVal index As Integer) As DataRow
-		If index >= 0 And index < data.Table.Rows.Count Then
+		If index >= 0 And index < data.Count Then
 			Return data(index).Row
 		Else
 			Return Nothing
@@ -187,7 +187,7 @@ Partial Public MustInherit Class bsLookUpControl
 			Dim t As String
 			If near Then
 				Dim minrepeat As Integer = 0
-				For i = 0 To data.Table.Rows.Count - 1
+				For i = 0 To data.Count - 1
 					t = CStr(data(i).Row(colTextIndex)).Trim
 					Dim j As Integer
 					Dim break As Boolean
@@ -207,7 +207,7 @@ Partial Public MustInherit Class bsLookUpControl
 					If break Then Exit For
 				Next
 			Else
-				For i = 0 To data.Table.Rows.Count - 1
+				For i = 0 To data.Count - 1
 					' The exact match is case-sensitive.
 					If CStr(data(i).Row(colTextIndex)).Trim = text Then
 						index = i
