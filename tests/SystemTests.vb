@@ -214,6 +214,7 @@ Public Class SystemTests
     Public Sub UserWithoutTheSuperRightDoesNotGetTheSystemOptionsAfterLogin()
         App.OpenMain()
         App.ClearAnswers()
+        Dim name = RalmeVio.Main.CurrentUserFirstName
         App.ClickMenu(Menu.Mn_Users)
         Dim fr = App.OpenForm(Of FrUsers)()
         App.OnForm(Function(f)
@@ -243,6 +244,8 @@ Public Class SystemTests
         fr.BtEdit.PerformClick()
         fr.Close()
         Try
+            ' Listing and editing other users leaves the logged-in user's name.
+            Assert.Equal(name, RalmeVio.Main.CurrentUserFirstName)
             Assert.Contains(App.Messages, Function(m) m.Contains("already exist"))
             Assert.True(RalmeVio.Main.SC.Login("S13CLERK", "PW13"))
             Using mn As New Menu(App.OpenMain(), New MenuStrip, False)
