@@ -17,7 +17,7 @@ Public Class bsComboBox
             Return _IsMandatory
         End Get
         Set(value As Boolean)
-            If value AndAlso Not _IsMandatory Then
+            If value AndAlso Not _IsMandatory AndAlso Not _IsGreenEmptyAlways Then
                 BackColorNoMandatory = BackColor
             End If
             _IsMandatory = value
