@@ -27,7 +27,7 @@ Namespace bsMask
                     ' The normal colour is saved only when mandatory mode is first switched on.
                     ' Setting it true twice would otherwise save the highlight colour as the
                     ' normal one.
-                    If Not _IsMandatory Then BackColorNoMandatory = BackColor
+                    If Not _IsMandatory And Not _IsGreenEmptyAlways Then BackColorNoMandatory = BackColor
                 End If
                 _IsMandatory = value
                 RefreshBackColor()
