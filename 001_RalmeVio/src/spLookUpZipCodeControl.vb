@@ -18,7 +18,7 @@ Public Class spLookUpZipCodeControl
     Set(ByVal value As Boolean)
       ' Saves the normal background only on the first switch to mandatory, so the highlight colour
       ' is never stored as the normal one.
-      If value = True AndAlso _IsMandatory = False Then
+      If value = True AndAlso _IsMandatory = False AndAlso _IsGreenEmptyAlways = False Then
         BackColorNoMandatory = TxText.BackColor
       End If
       _IsMandatory = value
