@@ -268,6 +268,23 @@ Public Class PatientTests
             pick.BtSave.PerformClick()
             Dim note = App.OpenForm(Of FrNoteEdit)()
             Assert.Equal("Seen " & pan, note.TxPreview.Text.Trim)
+            ' Alt+A, the shortcut's letters M and O, then Enter: the letters give way to the auto-complete text.
+            Dim auto = RalmeVio.Main.DM.AutoCompletes.GetNewAutoComplete()
+            auto.Shortcut = "MO" : auto.Text = " Monitor"
+            RalmeVio.Main.DM.AutoCompletes.SaveAutoComplete(auto)
+            RalmeVio.Main.DM.AutoCompletes.GetAutoCompletes(True)
+            note.TxPreview.Select(("Seen " & pan).Length, 0)
+            Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            Dim press = Function(k As Keys) CBool(GetType(bsRichTextBox).GetMethod("ProcessCmdKey", flags).Invoke(note.TxPreview, {New Message(), k}))
+            press(Keys.Alt Or Keys.A)
+            For Each k In {Keys.M, Keys.O}
+                If Not press(k) Then
+                    GetType(Control).GetMethod("OnKeyDown", flags).Invoke(note.TxPreview, {New KeyEventArgs(k)})
+                    note.TxPreview.SelectedText = k.ToString().ToLower()
+                End If
+            Next
+            press(Keys.Enter)
+            Assert.Equal("Seen " & pan & " Monitor", note.TxPreview.Text.Trim)
             note.BtSave.PerformClick()
             Application.DoEvents()
             Dim id = CInt(App.Scalar("SELECT ID FROM PATIENT1 WHERE TRIM(PAN)='" & pan & "'"))
