@@ -81,8 +81,10 @@ Public Class ClaimTests : Implements IDisposable
 
     <Fact>
     Public Sub NewClaimWithAServiceLineIsSavedWithTheProcedureFee()
-        Dim idPatient As Integer
-        SeedClaim(idPatient)
+        Dim idPatient, idInsur As Integer
+        Dim idOld = SeedPrimaryInsurance(SeedClaim(idPatient), idPatient, idInsur)
+        ' A primary no longer in force is not offered on a new claim.
+        App.Scalar("update INSURDETAILS set ISACTIVE=0 where ID=" & idOld)
         Dim idProc = RalmeVio.Main.PK.GetNewId()
         App.Scalar("insert into PROCCODE (ID, CODE, NAME, DOLLARS, ISDOLLARS, UNIT) values (" & idProc & ", 'T" & idProc & "', 'Visit', 80, 1, 1)")
         FillNulls("PROCCODE")
@@ -93,6 +95,8 @@ Public Class ClaimTests : Implements IDisposable
         f.Show()
         Application.DoEvents()
         Try
+            f.CmInsurancePri.Value = idOld
+            Assert.Equal(0, f.CmInsurancePri.Value)
             f.CmDiagnosA.Value = CInt(App.Scalar("select min(ID) from DIAGNOS where VER=10 and not ISINACTIVE"))
             f.CmProvider.Value = CInt(App.Scalar("select IDPHYSPROV from PATIENT2 where ID=" & idPatient))
             Dim line = CType(f.FlowLayoutPanelServices.Controls(0), CtlServiceLine)
