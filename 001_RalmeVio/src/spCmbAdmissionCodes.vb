@@ -220,6 +220,11 @@ Public Class spCmbAmbAddress : Inherits bsCombo
     ReloadData()
   End Sub
 
+  Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+    If disposing AndAlso DM IsNot Nothing Then RemoveHandler DM.AmbTransAddr.DataChanged, AddressOf AmdAddressChanged
+    MyBase.Dispose(disposing)
+  End Sub
+
   ''' <summary>
   ''' Returns the new address id after a reload, or -1 when the dialog is cancelled.
   ''' </summary>
