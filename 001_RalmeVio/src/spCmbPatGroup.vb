@@ -45,6 +45,11 @@ Public Class spCmbPatGroup
 		ReloadData()
 	End Sub
 
+	Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+		If disposing AndAlso DM IsNot Nothing Then RemoveHandler DM.PatGroup.DataChanged, AddressOf PatGroupChanged
+		MyBase.Dispose(disposing)
+	End Sub
+
 	''' <summary>
 	''' Returns the new group's ID, or -1 if the dialog is cancelled. The list is reloaded first so
 	''' that the new ID can be found in it.
