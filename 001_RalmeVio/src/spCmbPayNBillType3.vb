@@ -43,6 +43,11 @@ Public Class spCmbPayNBillType3
 		ReloadData()
 	End Sub
 
+	Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+		If disposing AndAlso DM IsNot Nothing Then RemoveHandler DM.PayType.DataChanged, AddressOf PayTypeChanged
+		MyBase.Dispose(disposing)
+	End Sub
+
 	''' <summary>
 	''' Returns the ID of the type just added, after reloading so that it is in the list. Returns -1
 	''' if the dialog is cancelled.
