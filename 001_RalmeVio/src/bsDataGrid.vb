@@ -794,7 +794,7 @@ Public Class bsDataGrid : Inherits DataGrid
                     For Row = 0 To dv.Count - 1
                         ' The comparison ignores case and leading or trailing blanks in the cell
                         ' value.
-                        If CStr(dv(Row).Row(sortColumn)).ToUpper.Trim.StartsWith(text.ToUpper) Then
+                        If Convert.ToString(dv(Row).Row(sortColumn)).ToUpper.Trim.StartsWith(text.ToUpper) Then
                             ln = Row
                             Exit For
                         End If
