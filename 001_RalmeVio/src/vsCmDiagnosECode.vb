@@ -23,6 +23,7 @@ Imports System.ComponentModel
   End Sub
 
   Private Sub vsCmDiagnosECode_HandleDestroyed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.HandleDestroyed
+    If RecreatingHandle Then Exit Sub
     'here was a problem with memory leak - sometimes the object was not released and code generates error due of open
     ArData = Nothing
     System.GC.Collect()
