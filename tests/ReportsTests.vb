@@ -82,16 +82,20 @@ Public Class ReportsTests
         Exec("INSERT INTO DIAGNOS VALUES (1,'J01'),(2,'R05')")
         Exec("INSERT INTO PHYS VALUES (1,'DR1','House','Greg')")
         Exec("INSERT INTO PROCCODE VALUES (1,'99213','Office visit'),(2,'87880','Strep test')")
-        Exec("INSERT INTO CLAIMS VALUES (2,1,'2026-03-02',1,1,NULL,2,NULL,NULL,NULL),(3,1,'2026-03-09',1,2,NULL,NULL,NULL,NULL,NULL)")
+        Exec("INSERT INTO CLAIMS VALUES (2,1,'2026-03-02',1,1,NULL,2,NULL,NULL,NULL),(3,1,'2026-03-09',1,2,NULL,NULL,NULL,NULL,NULL),(4,1,'2026-03-10',1,1,NULL,NULL,NULL,NULL,NULL)")
         Exec("INSERT INTO TRANSACT VALUES (1,2,1,'2026-03-02','2026-03-02',100),(2,2,2,'2026-03-02','2026-03-02',40),(3,3,1,'2026-03-09','2026-03-09',75)")
         Exec("INSERT INTO PAYNADJ VALUES (1,2,1,'2026-03-20',60),(2,2,3,'2026-03-20',20),(3,2,2,'2026-03-03',140)")
 
-        Dim lines = Show(New ReportsLibrary.EStatementReport(New ReportsLibrary.EStatementReport.ReportParams, Conn).RunReport())
+        Dim params As New ReportsLibrary.EStatementReport.ReportParams
+        params.Ids.AddRange({2, 3})
+        Dim lines = Show(New ReportsLibrary.EStatementReport(params, Conn).RunReport())
 
         ' Claims come newest first; each claim's lines, payments and total sit under it.
         Dim at3 = Array.FindIndex(lines, Function(l) l.Trim = "Diagnosis: R05")
         Dim at2 = Array.FindIndex(lines, Function(l) l.Trim = "Diagnosis: J01, R05")
         Assert.InRange(at3, 0, at2 - 1)
+        ' Claim 4 was not chosen.
+        Assert.DoesNotContain(lines, Function(l) l.Trim = "Diagnosis: J01")
         Dim first = lines.Take(at2).ToArray(), second = lines.Skip(at2).ToArray()
         Assert.Contains(first, Function(l) l.Contains("Claim Total:") AndAlso l.EndsWith(Money(75)))
         Assert.Contains(second, Function(l) l.Contains("Strep test") AndAlso l.EndsWith(Money(40)))
