@@ -458,6 +458,11 @@ Public Class ReportTests
         Prepare()
         Dim ids = AddClaim("Rptagingpay", #10/10/2030#, 150D, 90D)
         Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", Today.AddDays(-40), "PNBTYPE", 1, "PNBTYPE2", 1, "AMOUNT", 60D)
+        ' A second claim paid twice: one row with both payments, its charge counted once in the totals.
+        Dim idClaim2 = ids(1) + 1
+        Insert("CLAIMS", "ID", idClaim2, "IDPATIENT", ids(2), "IDRENDPROV", ids(0), "DOS", #10/20/2030#, "FILEDATE", #10/20/2030#, "TOTALCHARG", 200D, "BALANCE", 100D)
+        Insert("PAYNADJ", "ID", idClaim2, "IDCLAIMS", idClaim2, "IDPATIENT", ids(2), "PNBDATE", Today.AddDays(-40), "PNBTYPE", 1, "PNBTYPE2", 1, "AMOUNT", 70D)
+        Insert("PAYNADJ", "ID", idClaim2 + 1, "IDCLAIMS", idClaim2, "IDPATIENT", ids(2), "PNBDATE", Today.AddDays(-10), "PNBTYPE", 1, "PNBTYPE2", 1, "AMOUNT", 30D)
         App.ClickMenu(Menu.Mn_RptAgingPayments)
         Dim setup = App.OpenForm(Of FrRptAgingPayments)()
         setup.NumYear.Value = 2030 : setup.NumMonth.Value = 10
@@ -465,6 +470,8 @@ Public Class ReportTests
         setup.BtOk.PerformClick()
         Dim lines = ViewerLines()
         Assert.Contains(lines, Function(l) l.Contains("Rptagingpay, Amy") AndAlso l.Contains("60.00"))
+        Assert.Contains(lines, Function(l) l.Contains("200.00") AndAlso l.Contains("100.00"))
+        Assert.Contains(lines, Function(l) l.Contains("Totals:") AndAlso l.Contains("350.00"))
     End Sub
 
     <Fact>
