@@ -615,6 +615,17 @@ Public Class ReportTests
         setup.Close()
         Dim lines = ViewerLines()
         Assert.Contains(lines, Function(l) l.Contains("Rptdiagnos") AndAlso l.Contains(" 2"))
+        ' For one chosen insurer, only that insurer's claim counts.
+        Dim idIns = AddInsurer(ids)
+        App.Scalar("UPDATE CLAIMS SET IDINSUR = " & idIns & " WHERE ID = " & ids(1))
+        App.ClickMenu(Menu.Mn_RptDiagnosList)
+        setup = App.OpenForm(Of FrDiagnosReportSetup)()
+        setup.RbICD10.Checked = True : setup.CmDiagnos10.Value = idDiag
+        setup.CmInsurances.Value = idIns
+        setup.TxFrom.Value = #6/1/2032# : setup.TxTo.Value = #6/30/2032#
+        setup.BtPrint.PerformClick()
+        setup.Close()
+        Assert.Contains(ViewerLines(), Function(l) l.Contains("Rptdiagnos") AndAlso l.EndsWith(" 1"))
     End Sub
 
     <Fact>
