@@ -165,6 +165,7 @@ Partial Public Class ZENTEVELExtAPI
 
                     If 1 > pInsInOtherFormat.Id Then
                         SetError(E_DATANOTFOUND, " Insurance does not exist")
+                        _DeleteInsurDetails(oPatient.Id)
                         ' The patient is stored in PATIENT1 and PATIENT2 under the same Id, so one
                         ' Id removes both halves of the row just saved.
                         DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
@@ -201,6 +202,7 @@ Partial Public Class ZENTEVELExtAPI
                             drPatIns.Item("IDPATINS") = DM.PatIns.GetIdByName(pInsInOtherFormat.GrPatientRelationshipName)
                             If (CInt(drPatIns.Item("IDPATINS")) = 0) Then
                                 SetError(E_DATANOTFOUND, " Relationship Name of Guarantor in the Insurance is not valid")
+                                _DeleteInsurDetails(oPatient.Id)
                                 DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
                                 DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
                                 Return False
@@ -228,6 +230,7 @@ Partial Public Class ZENTEVELExtAPI
                                 End If
                             Else
                                 SetError(E_DATANOTFOUND, " Zip Code for Guarantor in the Insurance is not valid")
+                                _DeleteInsurDetails(oPatient.Id)
                                 DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
                                 DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
                                 Return False
@@ -243,6 +246,7 @@ Partial Public Class ZENTEVELExtAPI
                                 drPatIns.Item("IDSTATE") = DM.States.GetIdByCode(pInsInOtherFormat.GrStateCode.Trim())
                                 If (CInt(drPatIns.Item("IDSTATE")) = 0) Then
                                     SetError(E_DATANOTFOUND, "State Code for Guarantor in the Insurance is not valid")
+                                    _DeleteInsurDetails(oPatient.Id)
                                     DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
                                     DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
                                     Return False
@@ -255,6 +259,7 @@ Partial Public Class ZENTEVELExtAPI
                     ' if 0 is returned then row was not saved
                     If CInt(drPatIns.Item("ID")) <= 0 Then
                         SetError(5, " Adding Insurance to patient has failed")
+                        _DeleteInsurDetails(oPatient.Id)
                         DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
                         DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
                         Return False
