@@ -431,9 +431,9 @@ Partial Public Class ZENTEVELExtAPI
                         If (dv IsNot Nothing) AndAlso dv.Count > 0 Then
                             drPatIns.Item("ZIPCODE") = insurInOtherFormat.GrZipCode.Trim
                             drPatIns.Item("ZIPEXT") = insurInOtherFormat.GrZipCodeExt.Trim
-                            insurInOtherFormat.GrCity = If(dv(0)("CITY") IsNot Nothing, CStr(dv(0)("CITY")).Trim(), "")
+                            insurInOtherFormat.GrCity = If(dv(0)("CITY") IsNot Nothing AndAlso Not IsDBNull(dv(0)("CITY")), CStr(dv(0)("CITY")).Trim(), "")
                             drPatIns.Item("CITY") = insurInOtherFormat.GrCity.Trim()
-                            insurInOtherFormat.GrStateCode = If(dv(0)("STATE") IsNot Nothing, CStr(dv(0)("STATE")).Trim(), "")
+                            insurInOtherFormat.GrStateCode = If(dv(0)("STATE") IsNot Nothing AndAlso Not IsDBNull(dv(0)("STATE")), CStr(dv(0)("STATE")).Trim(), "")
                             If (Not insurInOtherFormat.GrStateCode.Equals("")) Then
                                 drPatIns.Item("IDSTATE") = DM.States.GetIdByCode(insurInOtherFormat.GrStateCode.Trim())
                             Else
