@@ -597,11 +597,11 @@ Partial Public Class ZENTEVELExtAPI
             ' SaveRowById returns the Id of the saved row, and a value below 1 is treated as a
             ' failed save.
             Dim n As Integer = DM.Claims.SaveRowById(oRow, oClaim.Id)
-            Main.UpdatePaynAdjAfterInsuranceChanged(n)
             If n < 1 Then
                 SetError(5)
                 Return False
             End If
+            Main.UpdatePaynAdjAfterInsuranceChanged(n)
 
             Main.GenerateClaimId(n)
 
