@@ -461,12 +461,14 @@ Public Class blClaims
         ' Walking from the end keeps RemoveAt from shifting rows not yet visited. Every row
         ' with the id is removed, so with two unsaved rows at Id 0, RemoveById(0) removes
         ' both.
+        Dim bRemoved As Boolean = False
         For idx As Integer = Me.Count - 1 To 0 Step -1
             Dim item As drClaim = Me(idx)
             If (item.Id = nId) Then
                 Me.RemoveAt(idx)
+                bRemoved = True
             End If
         Next
-        Return True
+        Return bRemoved
     End Function
 End Class
