@@ -43,6 +43,20 @@ Public Class ExtAPITests
         claim.ProcedureLines.Add(New blProcedureLines.drProcedureLine With {.ProcCode = "99213", .ServiceFrom = #11/3/2026#, .ServiceTo = #11/3/2026#,
             .UnitsCharge = 90D, .UnitsDays = 1, .IsDiagnos1 = True, .IdServicePlace = CInt(App.Scalar("SELECT MIN(ID) FROM SERVPL WHERE CODE='11'"))})
         Assert.True(api.AddClaimWithPAN(claim), api.ErrorMessage)
+        ' A patient refused at an insurance entry keeps no insurance row: an unknown second payer, then a guarantor state that is none.
+        Dim pat As New blPatients.drPatient With {.PAN = "N" & tag, .FirstName = "Ann", .LastName = "Caller", .Address1 = "1 Main St", .City = "Springfield",
+            .State = "IL", .Zip = "62701", .Sex = "F", .DOB = #3/4/1980#, .ProviderCode = "D" & tag, .PatientInsurances = New blPatInsurances From {
+            New blPatInsurances.drPatInsurance With {.Code = "I" & tag, .IsInsuredAsPatient = True}, New blPatInsurances.drPatInsurance With {.Code = "X" & tag}}}
+        Assert.False(api.AddPatient(pat))
+        Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM INSURDETAILS WHERE IDPATIENT=" & pat.Id)))
+        pat.PatientInsurances(1).Code = "I" & tag : pat.PatientInsurances(1).GrStateCode = "ZZ"
+        App.Scalar("INSERT INTO PAN_KEY (ID, GUID, P_KEY) SELECT 1, 1, 9000 FROM DUAL WHERE NOT EXISTS (SELECT * FROM PAN_KEY)") ' the next PAN, as Options sets it
+        Assert.False(api.AddPatientGetPAN(pat))
+        Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM INSURDETAILS WHERE IDPATIENT=" & pat.Id)))
+        ' A query that fails is an error, not an empty result.
+        App.StartAnswering()
+        api.GetData("SELECT * FROM NOSUCHTABLE" & tag)
+        Assert.True(api.IsError)
 
         ' Billing > Paper in the program, as its demo user: the CMS-1500 data of its form.
         Assert.True(App.Login("demo", "demo"))
