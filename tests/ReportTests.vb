@@ -458,6 +458,11 @@ Public Class ReportTests
         Prepare()
         Dim ids = AddClaim("Rptagingpay", #10/10/2030#, 150D, 90D)
         Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", Today.AddDays(-40), "PNBTYPE", 1, "PNBTYPE2", 1, "AMOUNT", 60D)
+        ' A second claim paid twice: one row with both payments, its charge counted once in the totals.
+        Dim idClaim2 = ids(1) + 1
+        Insert("CLAIMS", "ID", idClaim2, "IDPATIENT", ids(2), "IDRENDPROV", ids(0), "DOS", #10/20/2030#, "FILEDATE", #10/20/2030#, "TOTALCHARG", 200D, "BALANCE", 100D)
+        Insert("PAYNADJ", "ID", idClaim2, "IDCLAIMS", idClaim2, "IDPATIENT", ids(2), "PNBDATE", Today.AddDays(-40), "PNBTYPE", 1, "PNBTYPE2", 1, "AMOUNT", 70D)
+        Insert("PAYNADJ", "ID", idClaim2 + 1, "IDCLAIMS", idClaim2, "IDPATIENT", ids(2), "PNBDATE", Today.AddDays(-10), "PNBTYPE", 1, "PNBTYPE2", 1, "AMOUNT", 30D)
         App.ClickMenu(Menu.Mn_RptAgingPayments)
         Dim setup = App.OpenForm(Of FrRptAgingPayments)()
         setup.NumYear.Value = 2030 : setup.NumMonth.Value = 10
@@ -465,6 +470,8 @@ Public Class ReportTests
         setup.BtOk.PerformClick()
         Dim lines = ViewerLines()
         Assert.Contains(lines, Function(l) l.Contains("Rptagingpay, Amy") AndAlso l.Contains("60.00"))
+        Assert.Contains(lines, Function(l) l.Contains("200.00") AndAlso l.Contains("100.00"))
+        Assert.Contains(lines, Function(l) l.Contains("Totals:") AndAlso l.Contains("350.00"))
     End Sub
 
     <Fact>
@@ -608,6 +615,17 @@ Public Class ReportTests
         setup.Close()
         Dim lines = ViewerLines()
         Assert.Contains(lines, Function(l) l.Contains("Rptdiagnos") AndAlso l.Contains(" 2"))
+        ' For one chosen insurer, only that insurer's claim counts.
+        Dim idIns = AddInsurer(ids)
+        App.Scalar("UPDATE CLAIMS SET IDINSUR = " & idIns & " WHERE ID = " & ids(1))
+        App.ClickMenu(Menu.Mn_RptDiagnosList)
+        setup = App.OpenForm(Of FrDiagnosReportSetup)()
+        setup.RbICD10.Checked = True : setup.CmDiagnos10.Value = idDiag
+        setup.CmInsurances.Value = idIns
+        setup.TxFrom.Value = #6/1/2032# : setup.TxTo.Value = #6/30/2032#
+        setup.BtPrint.PerformClick()
+        setup.Close()
+        Assert.Contains(ViewerLines(), Function(l) l.Contains("Rptdiagnos") AndAlso l.EndsWith(" 1"))
     End Sub
 
     <Fact>
@@ -782,6 +800,31 @@ Public Class ReportTests
         setup.BtOk.PerformClick()
         setup.Close()
         HasLine(PrintPreview("Rptrecall"), "Rptrecall")
+        ' A letter with a logo, saved to the patient's documents when the preview closes.
+        Dim logo = Path.Combine(TestEnv.NewFolder("logo"), "logo.png"), letter = Path.Combine(TestEnv.NewFolder("letter"), "Recall.DOC")
+        Using bmp As New Drawing.Bitmap(40, 20)
+            bmp.Save(logo, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        App.OnForm(Function(f)
+                       Dim save = TryCast(f, FrGetNewFileName)
+                       If save Is Nothing Then Return False
+                       save.TxFile.Text = letter : save.TxType.Text = "Letter"
+                       save.BtSave.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_Recall)
+        setup = App.OpenForm(Of FrRecall)()
+        setup.RbLastVisit.Checked = True : setup.RbPrintLetter.Checked = True : setup.TxLogo.Text = logo
+        setup.CmMonthFrom.SelectedIndex = 1 : setup.TxYearFrom.Value = 2029
+        setup.BtFind.PerformClick()
+        dv = DirectCast(GetType(FrRecall).GetField("dvPat", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(setup), DataView)
+        For Each r As DataRowView In dv
+            r("_SELECT") = CInt(r("IDPATIENT")) = ids(2)
+        Next
+        setup.BtOk.PerformClick()
+        setup.Close()
+        App.OpenForm(Of FrPreviewRepSys)().Close()
+        Assert.Equal(letter, CStr(App.Scalar("SELECT SAVEDPATH FROM PATDOCS WHERE IDPAT = " & ids(2))).Trim)
     End Sub
 
     <Fact>

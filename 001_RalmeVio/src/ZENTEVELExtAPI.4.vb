@@ -30,8 +30,10 @@ Partial Public Class ZENTEVELExtAPI
                 nIdPatientExisted = dvID.Item(0).Item("ID")
                 fPatientExists = True
             End If
-            dvID.Table.Clear()
-            dvID.Dispose()
+            If dvID IsNot Nothing Then
+                dvID.Table.Clear()
+                dvID.Dispose()
+            End If
             dvID = Nothing
         End If
 
@@ -163,6 +165,7 @@ Partial Public Class ZENTEVELExtAPI
 
                     If 1 > pInsInOtherFormat.Id Then
                         SetError(E_DATANOTFOUND, " Insurance does not exist")
+                        _DeleteInsurDetails(oPatient.Id)
                         ' The patient is stored in PATIENT1 and PATIENT2 under the same Id, so one
                         ' Id removes both halves of the row just saved.
                         DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
@@ -199,6 +202,7 @@ Partial Public Class ZENTEVELExtAPI
                             drPatIns.Item("IDPATINS") = DM.PatIns.GetIdByName(pInsInOtherFormat.GrPatientRelationshipName)
                             If (CInt(drPatIns.Item("IDPATINS")) = 0) Then
                                 SetError(E_DATANOTFOUND, " Relationship Name of Guarantor in the Insurance is not valid")
+                                _DeleteInsurDetails(oPatient.Id)
                                 DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
                                 DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
                                 Return False
@@ -214,11 +218,11 @@ Partial Public Class ZENTEVELExtAPI
                             If (dv IsNot Nothing) AndAlso dv.Count > 0 Then
                                 drPatIns.Item("ZIPCODE") = pInsInOtherFormat.GrZipCode.Trim
                                 drPatIns.Item("ZIPEXT") = pInsInOtherFormat.GrZipCodeExt.Trim
-                                pInsInOtherFormat.GrCity = If(dv(0)("CITY") IsNot Nothing, CStr(dv(0)("CITY")).Trim(), "")
+                                pInsInOtherFormat.GrCity = If(dv(0)("CITY") IsNot Nothing AndAlso Not IsDBNull(dv(0)("CITY")), CStr(dv(0)("CITY")).Trim(), "")
                                 drPatIns.Item("CITY") = pInsInOtherFormat.GrCity.Trim()
                                 ' A zipcodes row with an empty STATE stores IDSTATE 0 instead of
                                 ' failing.
-                                pInsInOtherFormat.GrStateCode = If(dv(0)("STATE") IsNot Nothing, CStr(dv(0)("STATE")).Trim(), "")
+                                pInsInOtherFormat.GrStateCode = If(dv(0)("STATE") IsNot Nothing AndAlso Not IsDBNull(dv(0)("STATE")), CStr(dv(0)("STATE")).Trim(), "")
                                 If (Not pInsInOtherFormat.GrStateCode.Equals("")) Then
                                     drPatIns.Item("IDSTATE") = DM.States.GetIdByCode(pInsInOtherFormat.GrStateCode.Trim())
                                 Else
@@ -226,8 +230,10 @@ Partial Public Class ZENTEVELExtAPI
                                 End If
                             Else
                                 SetError(E_DATANOTFOUND, " Zip Code for Guarantor in the Insurance is not valid")
+                                _DeleteInsurDetails(oPatient.Id)
                                 DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
                                 DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
+                                Return False
                             End If
                         Else
                             ' Take Zipcode as it is. Take City as it is.
@@ -240,8 +246,10 @@ Partial Public Class ZENTEVELExtAPI
                                 drPatIns.Item("IDSTATE") = DM.States.GetIdByCode(pInsInOtherFormat.GrStateCode.Trim())
                                 If (CInt(drPatIns.Item("IDSTATE")) = 0) Then
                                     SetError(E_DATANOTFOUND, "State Code for Guarantor in the Insurance is not valid")
+                                    _DeleteInsurDetails(oPatient.Id)
                                     DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
                                     DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
+                                    Return False
                                 End If
                             End If
                         End If
@@ -251,6 +259,7 @@ Partial Public Class ZENTEVELExtAPI
                     ' if 0 is returned then row was not saved
                     If CInt(drPatIns.Item("ID")) <= 0 Then
                         SetError(5, " Adding Insurance to patient has failed")
+                        _DeleteInsurDetails(oPatient.Id)
                         DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
                         DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
                         Return False
@@ -422,9 +431,9 @@ Partial Public Class ZENTEVELExtAPI
                         If (dv IsNot Nothing) AndAlso dv.Count > 0 Then
                             drPatIns.Item("ZIPCODE") = insurInOtherFormat.GrZipCode.Trim
                             drPatIns.Item("ZIPEXT") = insurInOtherFormat.GrZipCodeExt.Trim
-                            insurInOtherFormat.GrCity = If(dv(0)("CITY") IsNot Nothing, CStr(dv(0)("CITY")).Trim(), "")
+                            insurInOtherFormat.GrCity = If(dv(0)("CITY") IsNot Nothing AndAlso Not IsDBNull(dv(0)("CITY")), CStr(dv(0)("CITY")).Trim(), "")
                             drPatIns.Item("CITY") = insurInOtherFormat.GrCity.Trim()
-                            insurInOtherFormat.GrStateCode = If(dv(0)("STATE") IsNot Nothing, CStr(dv(0)("STATE")).Trim(), "")
+                            insurInOtherFormat.GrStateCode = If(dv(0)("STATE") IsNot Nothing AndAlso Not IsDBNull(dv(0)("STATE")), CStr(dv(0)("STATE")).Trim(), "")
                             If (Not insurInOtherFormat.GrStateCode.Equals("")) Then
                                 drPatIns.Item("IDSTATE") = DM.States.GetIdByCode(insurInOtherFormat.GrStateCode.Trim())
                             Else
@@ -432,6 +441,7 @@ Partial Public Class ZENTEVELExtAPI
                             End If
                         Else
                             SetError(E_DATANOTFOUND, " Zip Code for Guarantor in the Insurance is not valid")
+                            Return False
                         End If
                     Else
                         ' Take Zipcode as it is. Take City as it is.
@@ -442,6 +452,7 @@ Partial Public Class ZENTEVELExtAPI
                             drPatIns.Item("IDSTATE") = DM.States.GetIdByCode(insurInOtherFormat.GrStateCode.Trim())
                             If (CInt(drPatIns.Item("IDSTATE")) = 0) Then
                                 SetError(E_DATANOTFOUND, "State Code for Guarantor in the Insurance is not valid")
+                                Return False
                             End If
                         End If
                     End If
@@ -467,7 +478,7 @@ Partial Public Class ZENTEVELExtAPI
     ''' </summary>
     Private Function _UpdateInsurance(ByVal oInsurance As ExtAPI.blInsurances.drInsurance) As Boolean
         Dim dvID As DataView
-        dvID = DM.GetData("select ID from INSUR where upper(trim(CODE))='" & Replace(Replace(oInsurance.Code, "\", "\\"), "'", "''") & "'")
+        dvID = DM.GetData("select ID from INSUR where upper(trim(CODE))='" & Replace(Replace(oInsurance.Code.Trim.ToUpper, "\", "\\"), "'", "''") & "'")
         If Not dvID Is Nothing Then
             If dvID.Count > 0 Then
                 oInsurance.Id = dvID.Item(0).Item("ID")
@@ -519,7 +530,7 @@ Partial Public Class ZENTEVELExtAPI
     ''' </summary>
     Private Function _UpdateProcedureCode(ByVal oProcCode As ExtAPI.blProcedureCodes.drProcedureCode) As Boolean
         Dim dvID As DataView
-        dvID = DM.GetData("select ID from PROCCODE where upper(trim(CODE))='" & Replace(Replace(oProcCode.Code, "\", "\\"), "'", "''") & "'")
+        dvID = DM.GetData("select ID from PROCCODE where upper(trim(CODE))='" & Replace(Replace(oProcCode.Code.Trim.ToUpper, "\", "\\"), "'", "''") & "'")
         If Not dvID Is Nothing Then
             If dvID.Count > 0 Then
                 oProcCode.Id = dvID.Item(0).Item("ID")
@@ -561,7 +572,7 @@ Partial Public Class ZENTEVELExtAPI
     ''' </summary>
     Private Function _UpdateRevenueCode(ByVal oRevenue As ExtAPI.blRevenues.drRevenue) As Boolean
         Dim dvID As DataView
-        dvID = DM.GetData("select ID from ubrevs where upper(trim(CODE))='" & Replace(Replace(oRevenue.Code, "\", "\\"), "'", "''") & "'")
+        dvID = DM.GetData("select ID from ubrevs where upper(trim(CODE))='" & Replace(Replace(oRevenue.Code.Trim.ToUpper, "\", "\\"), "'", "''") & "'")
         If Not dvID Is Nothing Then
             If dvID.Count > 0 Then
                 oRevenue.Id = dvID.Item(0).Item("ID")
@@ -640,6 +651,10 @@ Partial Public Class ZENTEVELExtAPI
 
 
         drProvider.Item("ID") = DM.Phys.SaveRowById(drProvider, oProvider.Id)
+        If CInt(drProvider.Item("ID")) < 1 Then
+            SetError(5)
+            Return False
+        End If
 
         Return True
 

@@ -79,7 +79,7 @@ Partial Public MustInherit Class bsLookUpControl
 	End Sub
 
 	Public Function getRowByIndex(ByVal index As Integer) As DataRow
-		If index >= 0 And index < data.Table.Rows.Count Then
+		If index >= 0 And index < data.Count Then
 			Return data(index).Row
 		Else
 			Return Nothing
@@ -161,7 +161,7 @@ Partial Public MustInherit Class bsLookUpControl
 	Public Function getRowIndexByValue(ByVal value As Integer) As Integer
 		If IsInitialized Then
 			Dim index As Integer = -1
-			For i As Integer = 0 To data.Table.Rows.Count - 1
+			For i As Integer = 0 To data.Count - 1
 				If CInt(data(i).Row(colValueIndex)) = value Then
 					index = i
 					Exit For
@@ -187,7 +187,7 @@ Partial Public MustInherit Class bsLookUpControl
 			Dim t As String
 			If near Then
 				Dim minrepeat As Integer = 0
-				For i = 0 To data.Table.Rows.Count - 1
+				For i = 0 To data.Count - 1
 					t = CStr(data(i).Row(colTextIndex)).Trim
 					Dim j As Integer
 					Dim break As Boolean
@@ -207,7 +207,7 @@ Partial Public MustInherit Class bsLookUpControl
 					If break Then Exit For
 				Next
 			Else
-				For i = 0 To data.Table.Rows.Count - 1
+				For i = 0 To data.Count - 1
 					' The exact match is case-sensitive.
 					If CStr(data(i).Row(colTextIndex)).Trim = text Then
 						index = i
@@ -243,7 +243,7 @@ Partial Public MustInherit Class bsLookUpControl
 		' Проверка txtext на реальность ввода 
 		' Вызов лукапа, если данная строка никаких известных значений в базе не имеет
 
-		If TxText.Text.Trim <> _text Then
+		If TxText.Text.Trim <> Trim(_text) Then
 			' Если текст не пустой, то проверяем его на предмет наличия в справочнике
 			If TxText.Text.Trim = "" Then
 				ChangeValue2(-1, True)

@@ -18,7 +18,7 @@ Public Class spLookUpZipCodeControl
     Set(ByVal value As Boolean)
       ' Saves the normal background only on the first switch to mandatory, so the highlight colour
       ' is never stored as the normal one.
-      If value = True AndAlso _IsMandatory = False Then
+      If value = True AndAlso _IsMandatory = False AndAlso _IsGreenEmptyAlways = False Then
         BackColorNoMandatory = TxText.BackColor
       End If
       _IsMandatory = value
@@ -32,9 +32,9 @@ Public Class spLookUpZipCodeControl
       Return _IsGreenEmptyAlways
     End Get
     Set(ByVal value As Boolean)
-      ' Here the control's own BackColor is saved, not TxText.BackColor.
+      ' Here the text box's own BackColor is saved, as in IsMandatory.
       If value = True AndAlso _IsMandatory = False And _IsGreenEmptyAlways = False Then
-        BackColorNoMandatory = Me.BackColor
+        BackColorNoMandatory = TxText.BackColor
       End If
       _IsGreenEmptyAlways = value
       RefreshBackColor()

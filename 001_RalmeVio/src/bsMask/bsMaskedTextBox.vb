@@ -286,6 +286,7 @@ Public Class bsMaskedTextBox : Inherits System.Windows.Forms.TextBox
 
         End If
 
+        MyBase.OnValidating(e)
     End Sub
 
     ''' <summary>
@@ -300,6 +301,13 @@ Public Class bsMaskedTextBox : Inherits System.Windows.Forms.TextBox
         ElseIf TypeOf frmParent Is bsFormOkCancel Then
             CType(frmParent, bsFormOkCancel).IsDataChanged = True
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Raises Validating without the mask's value update, for boxes that keep their own value.
+    ''' </summary>
+    Protected Sub RaiseEvent_Validating(ByVal e As System.ComponentModel.CancelEventArgs)
+        MyBase.OnValidating(e)
     End Sub
 
 	Private Sub bsMaskedTextBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
