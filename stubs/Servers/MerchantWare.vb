@@ -9,7 +9,7 @@ Public Module MerchantWare
 
     Public ReadOnly Ns As XNamespace = "http://merchantwarehouse.com/MerchantWARE/Client/TransactionRetail"
 
-    ' The operations of the TXRetail contract (001_RalmeVio/src/MerchantWARE/TXRetail.vb).
+    ' The operations of the TXRetail contract (RalmeVio/MerchantWARE/TXRetail.vb).
     Private ReadOnly Operations As String() = {"IssueSwipedSale", "IssueEncryptedSale", "IssueKeyedSale",
         "IssueSwipedRefund", "IssueEncryptedRefund", "IssueKeyedRefund", "IssueVoid", "IssueBatch", "IssueKeyedForce",
         "IssueSwipedLevel2Sale", "IssueEncryptedLevel2Sale", "IssueKeyedLevel2Sale", "ApplyTip", "IssueDebitSale",

@@ -1,4 +1,4 @@
-' Stands in for the outside web services that 001_RalmeVio reaches through its own SOAP proxies,
+' Stands in for the outside web services that RalmeVio reaches through its own SOAP proxies,
 ' none of which can be had here. One HttpListener on 127.0.0.1 answers each service under the path
 ' of its address in 001's My.Settings:
 '   /MerchantWARE/ws/RetailTransaction/TXRetail.asmx  card payments (MerchantWARE TXRetail): a
