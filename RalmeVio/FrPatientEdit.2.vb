@@ -1,5 +1,0 @@
-Partial Public Class FrPatientEdit
-    Inherits bsFormRf
-
-
-End Class
