@@ -466,7 +466,7 @@ Partial Public Class FrSchProviderEdit
     Private Sub BtSmPatient_Click(sender As Object, e As EventArgs) Handles BtSmPatient.Click
         If TxPAN.ID <= 0 Then Exit Sub
         ' The patient form opens only if the patient record lock is obtained.
-        If Not DM.RecordLock(TxPAN.ID, 1) Then Exit Sub
+        If Not DM.RecordLock(TxPAN.ID, Tables.PATIENTS) Then Exit Sub
         Dim frPatient As New FrPatientEdit(C_EDIT, TxPAN.ID)
         RF.Run(frPatient)
         frPatient = Nothing
@@ -490,7 +490,7 @@ Partial Public Class FrSchProviderEdit
 
         Dim frSch As New FrSchRecurrence(lsData, SchProvDay)
         RF.Run(frSch)
-        DM.RecordUnLock(Cell.Id, 2)
+        DM.RecordUnLock(Cell.Id, Tables.SCHEDULES)
         ' Leaving for the recurrence editor ends this dialog the same way Cancel does. The
         ' schedule lock is released and a new, unsaved cell is deleted.
         If Mode = C_NEW Then
