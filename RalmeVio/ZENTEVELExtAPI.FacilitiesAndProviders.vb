@@ -58,7 +58,7 @@ Partial Public Class ZENTEVELExtAPI
             Return False
         End If
         If DM.Facility.SaveRowById(o, oFacility.Id) < 1 Then
-            SetError(5)
+            SetError(E_SAVINGDATA)
             Return False
         End If
         Return True

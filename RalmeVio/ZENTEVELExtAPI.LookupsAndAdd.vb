@@ -273,7 +273,7 @@ Partial Public Class ZENTEVELExtAPI
             Return False
         Else
             If DV Is Nothing Then
-                SetError(7)
+                SetError(E_SYSTEMERROR)
                 Return False
             End If
             DV.Table.Clear()
@@ -526,7 +526,7 @@ Partial Public Class ZENTEVELExtAPI
             Return False
         Else
             If DV Is Nothing Then
-                SetError(7)
+                SetError(E_SYSTEMERROR)
                 Return False
             End If
             DV.Table.Clear()
@@ -591,7 +591,7 @@ Partial Public Class ZENTEVELExtAPI
             Return False
         Else
             If DV Is Nothing Then
-                SetError(7)
+                SetError(E_SYSTEMERROR)
                 Return False
             End If
             DV.Table.Clear()
@@ -636,7 +636,7 @@ Partial Public Class ZENTEVELExtAPI
             Return False
         Else
             If DV Is Nothing Then
-                SetError(7)
+                SetError(E_SYSTEMERROR)
                 Return False
             End If
             DV.Table.Clear()
@@ -681,7 +681,7 @@ Partial Public Class ZENTEVELExtAPI
             Return False
         Else
             If DV Is Nothing Then
-                SetError(7)
+                SetError(E_SYSTEMERROR)
                 Return False
             End If
             DV.Table.Clear()

@@ -652,7 +652,7 @@ Partial Public Class ZENTEVELExtAPI
 
         drProvider.Item("ID") = DM.Phys.SaveRowById(drProvider, oProvider.Id)
         If CInt(drProvider.Item("ID")) < 1 Then
-            SetError(5)
+            SetError(E_SAVINGDATA)
             Return False
         End If
 
