@@ -244,7 +244,7 @@ Partial Public Class FrPatPaynAdj
         If (Me.IsPressedSaveAdj) AndAlso CmTransaction.Value = Main.CN_PAYMENT_1 AndAlso
             CmPayer.Value = Main.CN_PRIMARY_1 Then
             Dim dueBefore As Decimal = Val(Me.TxAmountDue.Text)
-            Dim paidBefore As Decimal = Val(Me.TxAmount.Value)
+            Dim paidBefore As Decimal = Me.TxAmount.Value
             Dim respBefore As Decimal = Val(Me.TxPatientResponsibility.Text)
             If (dueBefore - paidBefore - respBefore) < 0 Then
                 MessageBox.Show(If(respBefore > 0, "Patient Responsibility exceeds remaining balance.", "Payment amount exceeds remaining balance."), "Invalid Amount", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
