@@ -1,4 +1,0 @@
-Partial Class FrRevenueCycle
-    Inherits bsFormRf
-
-End Class
