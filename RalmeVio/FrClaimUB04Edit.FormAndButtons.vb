@@ -660,17 +660,17 @@ Partial Public Class FrClaimUB04Edit
         If rwTransact Is Nothing Then Exit Sub
 
         Dim IdCode As Integer
-        Dim Unitdwn As Decimal
-        Dim Unitdwn1 As Decimal
-        Dim AL89Ex As Decimal
+        Dim UnitsDays As Decimal
+        Dim UnitsCharge As Decimal
+        Dim NonCoveredCharge As Decimal
         Dim IdModifier1, IdModifier2, IdModifier3 As Integer
         Dim sApplData As Date
 
         Idrev = rw.Item("IDUBREV")
         IdCode = rw.Item("IDUBCODE")
-        Unitdwn1 = rw.Item("UNITSCHARG")
-        Unitdwn = rw.Item("UNITSDAYS")
-        AL89Ex = rw.Item("NONCVRCHRG")
+        UnitsCharge = rw.Item("UNITSCHARG")
+        UnitsDays = rw.Item("UNITSDAYS")
+        NonCoveredCharge = rw.Item("NONCVRCHRG")
         IdModifier1 = rw.Item("IDMODIF1")
         IdModifier2 = rw.Item("IDMODIF2")
         IdModifier3 = rw.Item("IDMODIF3")
@@ -693,9 +693,9 @@ Partial Public Class FrClaimUB04Edit
         rwTransact.Item("SERVFROM") = sApplData
         rwTransact.Item("SERVTO") = sApplData
         rwTransact.Item("IDSERVPL") = 0
-        rwTransact.Item("UNITSCHARG") = Unitdwn1
-        rwTransact.Item("UNITSDAYS") = Unitdwn
-        rwTransact.Item("NONCVRCHRG") = AL89Ex
+        rwTransact.Item("UNITSCHARG") = UnitsCharge
+        rwTransact.Item("UNITSDAYS") = UnitsDays
+        rwTransact.Item("NONCVRCHRG") = NonCoveredCharge
         ' Every line takes the claim-level principal procedure from CmPrincProcDiagnosV3. Changing
         ' that combo and saving lines again rewrites the procedure on all of them.
         rwTransact.Item("IDPROCCODE") = CmPrincProcDiagnosV3.Value
@@ -724,17 +724,17 @@ Partial Public Class FrClaimUB04Edit
 
 
         Dim IdCode As Integer
-        Dim Unitdwn As Decimal
-        Dim Unitdwn1 As Decimal
-        Dim AL89Ex As Decimal
+        Dim UnitsDays As Decimal
+        Dim UnitsCharge As Decimal
+        Dim NonCoveredCharge As Decimal
         Dim IdModifier1, IdModifier2, IdModifier3 As Integer
         Dim sApplData As Date
 
         Idrev = rw.Item("IDUBREV")
         IdCode = rw.Item("IDUBCODE")
-        Unitdwn1 = rw.Item("UNITSCHARG")
-        Unitdwn = rw.Item("UNITSDAYS")
-        AL89Ex = rw.Item("NONCVRCHRG")
+        UnitsCharge = rw.Item("UNITSCHARG")
+        UnitsDays = rw.Item("UNITSDAYS")
+        NonCoveredCharge = rw.Item("NONCVRCHRG")
         IdModifier1 = rw.Item("IDMODIF1")
         IdModifier2 = rw.Item("IDMODIF2")
         IdModifier3 = rw.Item("IDMODIF3")
@@ -754,9 +754,9 @@ Partial Public Class FrClaimUB04Edit
         rwTransact.Item("SERVFROM") = sApplData
         rwTransact.Item("SERVTO") = sApplData
         rwTransact.Item("IDSERVPL") = 0
-        rwTransact.Item("UNITSCHARG") = Unitdwn1
-        rwTransact.Item("UNITSDAYS") = Unitdwn
-        rwTransact.Item("NONCVRCHRG") = AL89Ex
+        rwTransact.Item("UNITSCHARG") = UnitsCharge
+        rwTransact.Item("UNITSDAYS") = UnitsDays
+        rwTransact.Item("NONCVRCHRG") = NonCoveredCharge
         rwTransact.Item("IDPROCCODE") = CmPrincProcDiagnosV3.Value
         rwTransact.Item("ISUB04") = True
         rwTransact.Item("NDCUNITS") = ""
