@@ -458,7 +458,7 @@ Partial Public Class FrRevenueCycle
     ''' This handles CellClick, so it fires for any cell click, including header clicks with a
     ''' RowIndex of -1.
     ''' </summary>
-    Private Sub GridBilledClaims_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles GridClaims.CellClick
+    Private Sub GridClaims_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles GridClaims.CellClick
         If IsClaimResponseQueue() Then
             ' In the rejected and rebill queues, only the follow-action cell of the REBUILD queue
             ' starts a rebuild. Any other click just refreshes the claim context.
