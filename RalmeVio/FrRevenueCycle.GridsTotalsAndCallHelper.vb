@@ -186,7 +186,7 @@ Partial Public Class FrRevenueCycle
     Private Function GetAgingDaysFromPaynAdj(dvp As DataView, claimDOS As Date, nBalance As Decimal) As ArrayList
         Dim data As New ArrayList
         Dim nDays As Integer = 0
-        Dim dPayment As Date = #1/1/1900#
+        Dim dPayment As Date = CDATE_EMPTY
         Dim bPaymentExists As Boolean = False
         Dim nLast As Integer = -1
         Dim bDataClear As Boolean = False
@@ -198,7 +198,7 @@ Partial Public Class FrRevenueCycle
                 Select Case type
                     Case "11", "31", "12", "13"
                         bDataClear = False
-                        bPaymentExists = False : dPayment = #1/1/1900# : nLast = 0
+                        bPaymentExists = False : dPayment = CDATE_EMPTY : nLast = 0
                     Case "21", "22"
                         bDataClear = False
                         If Not bPaymentExists Then bPaymentExists = True : dPayment = dt
@@ -206,7 +206,7 @@ Partial Public Class FrRevenueCycle
                     Case "23"
                         bDataClear = True
                         If nLast = -1 Then nLast = 1
-                        If dPayment = #1/1/1900# Then dPayment = dt
+                        If dPayment = CDATE_EMPTY Then dPayment = dt
                     Case Else
                         bDataClear = False
                         nLast = 0
@@ -218,7 +218,7 @@ Partial Public Class FrRevenueCycle
                 bDataClear = False
             End If
 
-            If bPaymentExists AndAlso dPayment > #1/1/1900# Then
+            If bPaymentExists AndAlso dPayment > CDATE_EMPTY Then
                 nDays = Math.Max(0, Date.Today.Subtract(dPayment).Days)
             End If
             If bDataClear Then nDays = Math.Max(0, Date.Today.Subtract(dPayment).Days)
