@@ -655,7 +655,7 @@ Public Class PrintRptCMS1500
             For i = 0 To data.oServices.Length - 1
                 ' Stops at the first service dated at least 100 years after birth. Only the
                 ' secondary Medi-Cal branch below uses the result.
-                If data.dDOB <> #1/1/1900# AndAlso Main.GetYearsBetweenDates(data.dDOB, data.oServices(i).dServFrom) >= 100 Then
+                If data.dDOB <> CDATE_EMPTY AndAlso Main.GetYearsBetweenDates(data.dDOB, data.oServices(i).dServFrom) >= 100 Then
                     bOver100 = True
                     Exit For
                 End If

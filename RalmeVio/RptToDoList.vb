@@ -248,7 +248,7 @@ Public Class RptToDoList
         RepSys.AddText(DnX2, DnX2 + 50, CurY, IIf(CBool(rwTodo("HIGH")), "High", "Low").ToString, "L", "5")
         RepSys.AddText(DnX3 - 2, DnX3 + 60, CurY, IIf(CBool(rwTodo("DONE")), "Done", "Not Done").ToString, "L", "5")
         ' DATEDONE is read only when DONE is set.
-        RepSys.AddText(DnX4, DnX4 + 80, CurY, If(CBool(rwTodo("DONE")), GetDateAsString224(CDate(rwTodo("DATEDONE"))), "").ToString, "L", "5")
+        RepSys.AddText(DnX4, DnX4 + 80, CurY, If(CBool(rwTodo("DONE")), GetDateAsString224(CDate(rwTodo("DATEDONE"))), ""), "L", "5")
         While Text.IndexOf(vbNewLine, m) <> -1
             CurY += Line
             ' The continuation line has no bottom border yet, so passing True makes a page break
@@ -298,7 +298,7 @@ Public Class RptToDoList
         RepSys.AddText(DnX1, DnX1 + 70, CurY, GetDateAsString224(CDate(rwTodo("DATE"))).ToString, "L", "5")
         RepSys.AddText(DnX3, DnX3 + 50, CurY, IIf(CBool(rwTodo("HIGH")), "High", "Low").ToString, "L", "5")
         RepSys.AddText(DnX4 - 2, DnX4 + 60, CurY, IIf(CBool(rwTodo("DONE")), "Done", "Not Done").ToString, "L", "5")
-        RepSys.AddText(DnX5, DnX5 + 80, CurY, If(CBool(rwTodo("DONE")), GetDateAsString224(CDate(rwTodo("DATEDONE"))), "").ToString, "L", "5")
+        RepSys.AddText(DnX5, DnX5 + 80, CurY, If(CBool(rwTodo("DONE")), GetDateAsString224(CDate(rwTodo("DATEDONE"))), ""), "L", "5")
         While Text.IndexOf(vbNewLine, m) <> -1
             CurY += Line
             CheckNewPage(True)
