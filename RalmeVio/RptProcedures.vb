@@ -572,7 +572,7 @@ Public Class RptProcedures
 	''' <summary>
 	''' Orders rows by procedure code, ignoring case; used in insurance mode.
 	''' </summary>
-	Public Class myReverserClass
+	Public Class ProcedureCodeComparer
 		Implements IComparer
 		Function Compare(ByVal x As Object, ByVal y As Object) As Integer _
 		Implements IComparer.Compare
@@ -580,11 +580,11 @@ Public Class RptProcedures
 			Dim B As String = CType(y, rwProcData).ProcedureCode
 			Return (New CaseInsensitiveComparer()).Compare(A, B)
 		End Function 'IComparer.Compare
-	End Class 'myReverserClass
+	End Class 'ProcedureCodeComparer
 	''' <summary>
 	''' Orders rows by insurer code, ignoring case; used in procedure mode.
 	''' </summary>
-	Public Class myReverserClass2
+	Public Class InsurCodeComparer
 		Implements IComparer
 		Function Compare(ByVal x As Object, ByVal y As Object) As Integer _
 		Implements IComparer.Compare
@@ -598,12 +598,12 @@ Public Class RptProcedures
 	''' </summary>
 	Private Sub SortData()
 		If Params.IsInsurance Then
-			Dim oReverseComparer As New myReverserClass()
-			arData.Sort(oReverseComparer)
+			Dim oComparer As New ProcedureCodeComparer()
+			arData.Sort(oComparer)
 		End If
 		If Params.IsProcedure Then
-			Dim oReverseComparer As New myReverserClass2()
-			arData.Sort(oReverseComparer)
+			Dim oComparer As New InsurCodeComparer()
+			arData.Sort(oComparer)
 		End If
 	End Sub
 	Private Sub CreateEmptyData()
