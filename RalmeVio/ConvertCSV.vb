@@ -898,7 +898,7 @@ Public Class ConvertCSV
 		If dvPriorAut.Count > 0 Then
 			nId = dvPriorAut.Item(0).Item("ID")
 		Else
-			nId = CInt(PK.GetNewId())
+			nId = PK.GetNewId()
 			Dim sSQL As String = "insert into PRIORAUT " &
 			  "(ID, IDPATIENT, CODE,MAXVISITS, MAXDATE, VISITED, ISDISABLED , DESCRP) " &
 			  "values (?,?,?,?,?,?,?,?)"
@@ -1014,7 +1014,7 @@ Public Class ConvertCSV
 		If dvDiag.Count > 0 Then
 			nId = dvDiag.Item(0).Item("ID")
 		Else
-			nId = CInt(PK.GetNewId())
+			nId = PK.GetNewId()
 			Dim sSQL As String = "insert into DIAGNOS " &
 			  "(ID, CODE, INFORMAL,NAME,CSTATUS, SCUT, ISINACTIVE) " &
 			  "values (?,?,?,?,?,?,?)"
@@ -1100,7 +1100,7 @@ Public Class ConvertCSV
 		If dvModif.Count > 0 Then
 			nId = dvModif.Item(0).Item("ID")
 		Else
-			nId = CInt(PK.GetNewId())
+			nId = PK.GetNewId()
 			Dim sSQL As String = "insert into MODIFIER " &
 			  "(ID,CODE,NAME,UNITADJ,UNITADJPER) " &
 			  "values (?,?,?,?,?)"

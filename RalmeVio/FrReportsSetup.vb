@@ -89,7 +89,7 @@ End Sub
 Private Sub BtClose_Click(sender As Object, e As EventArgs) Handles BtClose.Click
    Dim FileIni1 As FileIni = New FileIni
    Dim WPage As Integer = CmPaper.SelectedIndex
-   If Not PaperLoaded Then WPage = CInt(Main.SI.DefPrinterPage)
+   If Not PaperLoaded Then WPage = Main.SI.DefPrinterPage
    ' Unchecked clears DEFPRINT and PAGPRINT in the INI file and in ApplicationDm. PAGPRINT holds
    ' the paper's list index as text, not a paper size name.
    If ChDefPrinter.Checked 
