@@ -15,7 +15,7 @@ Partial Public Class FrCheckEdit
 
     Private Sub FormNew()
         CmPMType.ReloadData()
-        If Check.Id = 0 Then
+        If Check.Id = CommonConst.EmptyNewId Then
             Text = "New Check"
         Else
             Text = "Edit Check"
@@ -47,7 +47,7 @@ Partial Public Class FrCheckEdit
             TxName.Focus()
             Return False
         End If
-        If TxDate.Value = #1/1/1900# Then
+        If TxDate.Value = CDATE_EMPTY Then
             TxDate.Focus()
             Return False
         End If
@@ -66,10 +66,10 @@ Partial Public Class FrCheckEdit
     Private Sub BtSave_Click(sender As Object, e As EventArgs) Handles BtSave.Click
         If Not isValid() Then Exit Sub
 
-        Dim IsNew As Boolean = (Check.Id = 0)
+        Dim IsNew As Boolean = (Check.Id = CommonConst.EmptyNewId)
         Check.Name = TxName.Text.Trim
         Check.Datex = TxDate.Value
-        Check.IdPayType = CInt(CmPMType.Value)
+        Check.IdPayType = CmPMType.Value
         Check.PayType = CmPMType.Text
         Check.Amount = TxAmount.Value
         ' A new check has no linked payments yet, so its whole amount is left to apply.

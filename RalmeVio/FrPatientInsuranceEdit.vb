@@ -46,10 +46,10 @@ Partial Public Class FrPatientInsuranceEdit
             ChAsSame.Checked = True
             ChSign.Checked = True
             CmLabel.SelectedIndex = 0
-            TxStDate.Value = #1/1/1900#
-            TxExpDate.Value = #1/1/1900#
-            TxDob.Value = #1/1/1900#
-            TxWcDateInjury.Value = #1/1/1900#
+            TxStDate.Value = CDATE_EMPTY
+            TxExpDate.Value = CDATE_EMPTY
+            TxDob.Value = CDATE_EMPTY
+            TxWcDateInjury.Value = CDATE_EMPTY
         Else
             Text = "Edit Patient Insurance"
             CmLabel.SelectedItem = RowStr("_LABEL")
@@ -187,7 +187,7 @@ Partial Public Class FrPatientInsuranceEdit
         rwIns("WCCLAIMNO") = TxWcClaimNo.Text.Trim
         rwIns("WCEMPLOYER") = TxWcEmployer.Text.Trim
         rwIns("WCADJUSTER") = TxWcAdjuster.Text.Trim
-        If TxWcDateInjury.Value = #1/1/1900# Then
+        If TxWcDateInjury.Value = CDATE_EMPTY Then
             rwIns("WCDATEINJURY") = DBNull.Value
         Else
             rwIns("WCDATEINJURY") = TxWcDateInjury.Value
@@ -225,7 +225,7 @@ Partial Public Class FrPatientInsuranceEdit
     End Function
     Private Function RowDate(ByVal Col As String) As Date
         Dim s As String = RowStr(Col)
-        If Not IsDate(s) Then Return #1/1/1900#
+        If Not IsDate(s) Then Return CDATE_EMPTY
         Return CDate(s)
     End Function
 End Class

@@ -14,7 +14,7 @@ Partial Public Class FrRoomEdit
     End Sub
 
     Private Sub FormNew()
-        If Room.Id = 0 Then
+        If Room.Id = CommonConst.EmptyNewId Then
             Text = "New Room"
         Else
             Text = "Edit Room"

@@ -107,7 +107,7 @@ Namespace bsMask
                 __dOldValue = value
                 ' The empty-date sentinel (12/30/1899) and the windows' empty date 1/1/1900 are
                 ' written as the blank mask instead of being formatted.
-                If _Value = New Date(599264352000000000L) OrElse _Value = #1/1/1900# Then
+                If _Value = New Date(599264352000000000L) OrElse _Value = CDATE_EMPTY Then
                     Me.Text = "  /  /    "
                 Else
                     Me.Text = value.ToString("MM/dd/yyyy")
@@ -156,7 +156,7 @@ Namespace bsMask
             ' holding the empty date 1/1/1900 keeps it.
             If sText = "/  /" Then
                 e.Cancel = False
-                If _Value <> #1/1/1900# Then Me.Value = New Date(599264352000000000L)
+                If _Value <> CDATE_EMPTY Then Me.Value = New Date(599264352000000000L)
                 Exit Sub
             End If
             Try
