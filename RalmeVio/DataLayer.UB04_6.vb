@@ -359,25 +359,25 @@ Partial Public Class UB04
             Dim MinutesAnsthesia As Integer = 0
 
             Dim ci As CultureInfo = CultureInfo.CurrentCulture
-            Dim qwe As Date
-            Dim qwe2 As Date
+            Dim AnesFrom As Date
+            Dim AnesTo As Date
 
             If rwClaim("ANESFROM").Trim <> "" Then
                 Try
                     ' A value that does not match the two-digit 24-hour "HH:mm" pattern falls back
                     ' to the 12/30/1899 sentinel. That skips the minute calculation, and
                     ' MinutesAnsthesia stays 0.
-                    qwe = Date.ParseExact(rwClaim("ANESFROM"), "HH:mm", ci)
+                    AnesFrom = Date.ParseExact(rwClaim("ANESFROM"), "HH:mm", ci)
                 Catch ex As Exception
-                    qwe = #12/30/1899#
+                    AnesFrom = #12/30/1899#
                 End Try
                 Try
-                    qwe2 = Date.ParseExact(rwClaim("ANESTO"), "HH:mm", ci)
+                    AnesTo = Date.ParseExact(rwClaim("ANESTO"), "HH:mm", ci)
                 Catch ex As Exception
-                    qwe2 = #12/30/1899#
+                    AnesTo = #12/30/1899#
                 End Try
-                If qwe <> #12/30/1899# And qwe2 <> #12/30/1899# Then
-                    Dim d3 As TimeSpan = qwe2.Subtract(qwe)
+                If AnesFrom <> #12/30/1899# And AnesTo <> #12/30/1899# Then
+                    Dim d3 As TimeSpan = AnesTo.Subtract(AnesFrom)
                     ' A negative span means the end time is past midnight, so one day is added.
                     ' For example, 23:30 to 00:45 gives -22:45, plus 24:00, which is 75 minutes.
                     If d3.Ticks < 0 Then
@@ -1304,17 +1304,17 @@ Partial Public Class UB04
             ' Anesthesia Minutes
             If LC_AnesthesiaMinutes AndAlso typeIndex = PRIMARY AndAlso rwClaim("ANESFROM") <> "" Then
                 Try
-                    qwe = DateTime.ParseExact(rwClaim("ANESFROM"), "HH:mm", ci)
+                    AnesFrom = DateTime.ParseExact(rwClaim("ANESFROM"), "HH:mm", ci)
                 Catch ex As Exception
-                    qwe = #12/30/1899#
+                    AnesFrom = #12/30/1899#
                 End Try
                 Try
-                    qwe2 = DateTime.ParseExact(rwClaim("ANESTO"), "HH:mm", ci)
+                    AnesTo = DateTime.ParseExact(rwClaim("ANESTO"), "HH:mm", ci)
                 Catch ex As Exception
-                    qwe2 = #12/30/1899#
+                    AnesTo = #12/30/1899#
                 End Try
-                If qwe <> #12/30/1899# And qwe2 <> #12/30/1899# Then
-                    Dim d3 As TimeSpan = qwe2.Subtract(qwe)
+                If AnesFrom <> #12/30/1899# And AnesTo <> #12/30/1899# Then
+                    Dim d3 As TimeSpan = AnesTo.Subtract(AnesFrom)
                     If d3.Ticks < 0 Then
                         d3 = d3.Add(New TimeSpan(1, 0, 0, 0))
                     End If

@@ -127,10 +127,10 @@ Public Class FrDiagnosFix : Inherits bsForm
 
     Private Sub RunICD10Fix()
         ' The ICD-10 refresh runs only when some code with CSTATUS 'C' appears more than once.
-        Dim aav As DataView = DM.GetData("SELECT CODE, COUNT(CODE) FROM DIAGNOS WHERE VER = 10 AND CSTATUS = 'C'" & _
+        Dim dvDupCodes As DataView = DM.GetData("SELECT CODE, COUNT(CODE) FROM DIAGNOS WHERE VER = 10 AND CSTATUS = 'C'" & _
                     "GROUP BY CODE HAVING COUNT(CODE) > 1")
 
-        If aav Is Nothing OrElse aav.Count = 0 Then
+        If dvDupCodes Is Nothing OrElse dvDupCodes.Count = 0 Then
             OnUI(Sub() ProgressBar2.Value = ProgressBar2.Maximum)
             IsICD10Done = True
         Else

@@ -5,7 +5,7 @@ Public Class FrHolidays
     Private YearCur As Integer = 0
     Private DateCur As Date
     Private IsEditing As Boolean = False
-    Private MouDonw As Boolean
+    Private IsMouseDown As Boolean
 
     Public Sub New()
         InitializeComponent()
