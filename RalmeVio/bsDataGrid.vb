@@ -1076,11 +1076,6 @@ Public Class bsDataGrid : Inherits DataGrid
 
     End Function
 
-    ''' <summary>
-    ''' This only records Shift and Alt for OnMouseDown, SelectShiftRows and ProcessDialogChar.
-    ''' MyBase.OnKeyDown is not called, so KeyDown subscribers and the base grid's key handling do
-    ''' not run here.
-    ''' </summary>
     ' Mono's DataGrid.OnLeave ends the edit on its list manager without asking whether one is bound,
     ' and a check column's Abort there takes the current cell's bounds, row 0, which an empty list lacks.
     Protected Overrides Sub OnLeave(ByVal e As System.EventArgs)
@@ -1092,6 +1087,11 @@ Public Class bsDataGrid : Inherits DataGrid
         If Me.ListManager Is Nothing OrElse Me.ListManager.Count > 0 Then MyBase.OnEnter(e)
     End Sub
 
+    ''' <summary>
+    ''' This only records Shift and Alt for OnMouseDown, SelectShiftRows and ProcessDialogChar.
+    ''' MyBase.OnKeyDown is not called, so KeyDown subscribers and the base grid's key handling do
+    ''' not run here.
+    ''' </summary>
     Protected Overrides Sub OnKeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.Shift Then
             Me.IsPressedShift = True
