@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports RalmeVio
 Imports Xunit
 
-''' <summary>Jobs C5-C7: electronic billing and its SFTP upload, remittance, statements, labels.</summary>
+''' <summary>Electronic billing and its SFTP upload, remittance, statements, labels.</summary>
 Public Class BillingTests
 
     ''' <summary>Main opened, with the practice's paper set to Letter as a user picks it in FrReportsSetup.</summary>

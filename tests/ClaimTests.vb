@@ -1,7 +1,7 @@
 Imports RalmeVio
 Imports Xunit
 
-''' <summary>Jobs C1-C4: claims, payments and adjustments, rapid bulk posting, transactions.</summary>
+''' <summary>Claims, payments and adjustments, rapid bulk posting, transactions.</summary>
 Public Class ClaimTests : Implements IDisposable
 
     Private ReadOnly seeded As New List(Of String)

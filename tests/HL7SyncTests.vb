@@ -3,7 +3,7 @@ Imports RalmeVio
 Imports Renci.SshNet
 Imports Xunit
 
-''' <summary>Job I2: HL7 synchronization with the EMR (FrHL7Sync): ADT and SIU out, DFT in, through the local OpenSSH.</summary>
+''' <summary>HL7 synchronization with the EMR (FrHL7Sync): ADT and SIU out, DFT in, through the local OpenSSH.</summary>
 Public Class HL7SyncTests
 
     <Fact>

@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports RalmeVio
 Imports Xunit
 
-''' <summary>Job H: Help menu (About, online support and manual, setup wizard), support form, trial registration.</summary>
+''' <summary>The Help menu (About, online support and manual, setup wizard), support form, trial registration.</summary>
 Public Class HelpTests
 
     <Fact>

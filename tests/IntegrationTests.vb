@@ -2,7 +2,7 @@ Imports System.IO
 Imports RalmeVio
 Imports Xunit
 
-''' <summary>Job I: an outside ExtAPI caller; card payments, e-prescribing and claim scrubbing against stubs/Servers.</summary>
+''' <summary>An outside ExtAPI caller; card payments, e-prescribing and claim scrubbing against stubs/Servers.</summary>
 Public Class IntegrationTests
     Implements IClassFixture(Of IntegrationTests.LocalServers)
 

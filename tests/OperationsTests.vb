@@ -1,7 +1,7 @@
 Imports RalmeVio
 Imports Xunit
 
-''' <summary>Jobs C8 (action center), C9 (dashboard), B1 (schedules) and B2 (tasks).</summary>
+''' <summary>The action center and the tasks (the dashboard and the action center's alert banner run in classes of their own below, the schedules in ScheduleTests).</summary>
 Public Class OperationsTests
 
     ''' <summary>Adds a row under the program's own next id (PrimaryKeys) and returns that id.</summary>
@@ -253,7 +253,7 @@ Public Class OperationsTests
 
 End Class
 
-''' <summary>Job C9 (dashboard), in a process of its own: after it, Mono's finalizer of the main window loops at exit once the task list was shown again.</summary>
+''' <summary>The dashboard, in a process of its own: after it, Mono's finalizer of the main window loops at exit once the task list was shown again.</summary>
 Public Class DashboardTests
 
     <Fact>
@@ -283,7 +283,7 @@ Public Class DashboardTests
 
 End Class
 
-''' <summary>Job C8's alert banner, in a process of its own: it logs in another user and opens a main window of that user.</summary>
+''' <summary>The action center's alert banner, in a process of its own: it logs in another user and opens a main window of that user.</summary>
 Public Class RcmAlertTests
 
     ''' <summary>The main window's own (private) member of this name: a field, or a WithEvents control.</summary>

@@ -1,7 +1,7 @@
 Imports RalmeVio
 Imports Xunit
 
-''' <summary>Job D1: the patients list (FrPatient) and the patient's edit window (FrPatientEdit).</summary>
+''' <summary>The patients list (FrPatient) and the patient's edit window (FrPatientEdit).</summary>
 Public Class PatientTests
 
     ''' <summary>The Save button FrPatientEdit shows (tag SAVE) over the designer's hidden one.</summary>

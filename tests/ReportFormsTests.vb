@@ -2,7 +2,7 @@ Imports System.IO
 Imports RalmeVio
 Imports Xunit
 
-''' <summary>Jobs F: the reports with forms of their own (Super Bill, DWC Form RFA, UB-04 report), run from their menu items.</summary>
+''' <summary>The reports with forms of their own (Super Bill, DWC Form RFA, UB-04 report), run from their menu items.</summary>
 Public Class ReportFormsTests
 
     <Fact>

@@ -2,7 +2,7 @@ Imports System.IO
 Imports RalmeVio
 Imports Xunit
 
-''' <summary>Jobs F: the Reports menu's reports, printed (RepSys to the CUPS PDF printer) or shown (Telerik stand-in viewer).</summary>
+''' <summary>The Reports menu's reports, printed (RepSys to the CUPS PDF printer) or shown (Telerik stand-in viewer).</summary>
 Public Class ReportTests
 
     Friend Shared ReadOnly PdfFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")

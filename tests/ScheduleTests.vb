@@ -1,7 +1,7 @@
 Imports RalmeVio
 Imports Xunit
 
-''' <summary>Job B1: schedules (FrSchedules, GridSchedules, FrSchProviderEdit).</summary>
+''' <summary>Schedules (FrSchedules, GridSchedules, FrSchProviderEdit).</summary>
 Public Class ScheduleTests
 
     ''' <summary>Opens the appointment editor on the row of the day's grid, as Enter on the grid does.</summary>

@@ -1,7 +1,7 @@
 Imports RalmeVio
 Imports Xunit
 
-''' <summary>Jobs E1–E15: the set-up lists, opened from the main menu, their add/edit/delete and field checks.</summary>
+''' <summary>The set-up lists, opened from the main menu, their add/edit/delete and field checks.</summary>
 Public Class SetupTests
 
     Private Shared ReadOnly Rnd As New Random()
@@ -73,7 +73,7 @@ Public Class SetupTests
                    End Function)
     End Sub
 
-    ''' <summary>A new provider through Set Up / Providers (E6), the Code given; returns its PHYS id.</summary>
+    ''' <summary>A new provider through Set Up / Providers, the Code given; returns its PHYS id.</summary>
     Friend Shared Function AddProvider(ByVal code As String) As Integer
         App.OpenMain()
         App.ClickMenu(Menu.Mn_Providers)
@@ -109,7 +109,7 @@ Public Class SetupTests
         Assert.Empty(App.Messages)
     End Sub
 
-    ''' <summary>E10, E13: patient groups, admission and billing types each add a row through their own dialog.</summary>
+    ''' <summary>Patient groups, admission and billing types each add a row through their own dialog.</summary>
     <Fact>
     Public Sub CodeListsAddTheirRowThroughTheirDialog()
         App.OpenMain() : App.ClearAnswers()
@@ -139,7 +139,7 @@ Public Class SetupTests
         Assert.True(failed.Count = 0, String.Join(" | ", failed) & " || " & String.Join(" | ", App.Messages))
     End Sub
 
-    ''' <summary>E11: the pay groups' list shows an added, an edited and a deleted group at once.</summary>
+    ''' <summary>The pay groups' list shows an added, an edited and a deleted group at once.</summary>
     <Fact>
     Public Sub PayGroupListShowsEachChangeAtOnce()
         App.OpenMain() : App.ClearAnswers()
@@ -166,7 +166,7 @@ Public Class SetupTests
         End Try
     End Sub
 
-    ''' <summary>A new paper-billed insurance through Set Up / Insurance (E2); returns its INSUR id.</summary>
+    ''' <summary>A new paper-billed insurance through Set Up / Insurance; returns its INSUR id.</summary>
     Friend Shared Function AddInsurance(ByVal code As String) As Integer
         App.OpenMain()
         App.ClickMenu(Menu.Mn_Insur)
@@ -323,7 +323,7 @@ Public Class SetupTests
         End Try
     End Sub
 
-    ''' <summary>E15: a new diagnosis group and procedure group through their combo's add item.</summary>
+    ''' <summary>A new diagnosis group and procedure group through their combo's add item.</summary>
     <Fact>
     Public Sub DiagnosisAndProcedureGroupsAddedFromTheirCombo()
         App.OpenMain() : App.ClearAnswers()

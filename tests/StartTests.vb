@@ -2,7 +2,7 @@ Imports System.IO
 Imports RalmeVio
 Imports Xunit
 
-''' <summary>Jobs A1 and A2: the start up to the licence check, the login and the main window.</summary>
+''' <summary>The start up to the licence check, the login and the main window.</summary>
 Public Class StartTests
 
     <Fact>

@@ -2,7 +2,7 @@ Imports System.IO
 Imports RalmeVio
 Imports Xunit
 
-''' <summary>Jobs G1-G3 and A3: security, system, import/export and the command line.</summary>
+''' <summary>Security, system, import/export and the command line.</summary>
 Public Class SystemTests
 
     Private Shared Function ExeFolder() As String
