@@ -603,8 +603,8 @@ Public Class ClaimTests : Implements IDisposable
             f.Dispose()
         End Try
         Assert.Contains(App.Messages, Function(m) m.Contains("posted successfully"))
-        Assert.Equal(120D, CDec(App.Scalar("select AMOUNT from PAYNADJ where PNBTYPE=1 and IDINSURDET=" & idDet & " and IDCLAIMS=" & idClaim)))
-        Assert.Equal(80D, CDec(App.Scalar("select AMOUNT from PAYNADJ where PNBTYPE=3 and IDCLAIMS=" & idClaim &
+        Assert.Equal(120D, CDec(App.Scalar("select AMOUNT from PAYNADJ where PNBTYPE=" & RalmeVio.Main.CN_PAYMENT_1 & " and IDINSURDET=" & idDet & " and IDCLAIMS=" & idClaim)))
+        Assert.Equal(80D, CDec(App.Scalar("select AMOUNT from PAYNADJ where PNBTYPE=" & RalmeVio.Main.CN_ADJUSTMENTS_3 & " and IDCLAIMS=" & idClaim &
                                           " and IDPAYTYPE=(select ID from PAYTYPE where NAME='Contractual Write Off')")))
         Assert.Equal(0D, CDec(App.Scalar("select BALANCE from CLAIMS where ID=" & idClaim)))
         Assert.Equal(1, CInt(App.Scalar("select PAID from CLAIMS where ID=" & idClaim)))

@@ -87,7 +87,7 @@ Public Class ReportFormsTests
         App.Scalar("DELETE FROM PAYNADJDETAILS WHERE ID = 990303")
         ReportTests.Insert("CLAIMS", "ID", 990303, "IDPATIENT", idPat, "ISUB04", 1, "DOS", #6/6/2032#, "FILEDATE", #6/6/2032#, "TOTALCHARG", 200D, "BALANCE", 150D)
         ReportTests.Insert("TRANSACT", "ID", 990303, "IDCLAIMS", 990303, "IDPATIENT", idPat, "SERVFROM", #6/6/2032#, "SERVTO", #6/6/2032#, "UNITSDAYS", 1D, "UNITSCHARG", 200D, "CHARGES", 200D)
-        ReportTests.Insert("PAYNADJ", "ID", 990303, "IDCLAIMS", 990303, "IDPATIENT", idPat, "PNBDATE", #6/10/2032#, "PNBTYPE", 1, "AMOUNT", 50D)
+        ReportTests.Insert("PAYNADJ", "ID", 990303, "IDCLAIMS", 990303, "IDPATIENT", idPat, "PNBDATE", #6/10/2032#, "PNBTYPE", RalmeVio.Main.CN_PAYMENT_1, "AMOUNT", 50D)
         ReportTests.Insert("PAYNADJDETAILS", "ID", 990303, "IDPAYNADJ", 990303, "IDTRANSACT", 990303, "AMOUNT", 50D)
         Dim dir = Path.Combine(Path.GetTempPath(), "r2ub04")
         If Directory.Exists(dir) Then Directory.Delete(dir, True)

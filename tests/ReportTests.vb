@@ -213,10 +213,10 @@ Public Class ReportTests
         Dim day = #5/5/2031#
         App.Scalar("DELETE FROM PAYNADJ WHERE PNBDATE IN ('2031-05-05', '2031-05-06')")
         Insert("CLAIMS", "ID", idClaim, "IDPATIENT", idPat, "DOS", day, "FILEDATE", day, "TOTALCHARG", 150D, "BALANCE", 100D)
-        Insert("PAYNADJ", "ID", idClaim, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", day, "PNBTYPE", 1, "IDPMTYPE", 1, "AMOUNT", 40D)
-        Insert("PAYNADJ", "ID", idClaim + 1, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", day, "PNBTYPE", 3, "AMOUNT", 10D)
+        Insert("PAYNADJ", "ID", idClaim, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", day, "PNBTYPE", RalmeVio.Main.CN_PAYMENT_1, "IDPMTYPE", RalmeVio.Main.CN_CASH_1, "AMOUNT", 40D)
+        Insert("PAYNADJ", "ID", idClaim + 1, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", day, "PNBTYPE", RalmeVio.Main.CN_ADJUSTMENTS_3, "AMOUNT", 10D)
         ' The claim's billed row comes after its payment: its charge still counts once.
-        Insert("PAYNADJ", "ID", idClaim + 2, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", day.AddDays(1), "PNBTYPE", 2, "AMOUNT", 150D)
+        Insert("PAYNADJ", "ID", idClaim + 2, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", day.AddDays(1), "PNBTYPE", RalmeVio.Main.CN_BILLED_2, "AMOUNT", 150D)
         App.ClickMenu(Menu.Mn_RptTransact)
         Dim setup = App.OpenForm(Of FrRptTransact)()
         setup.RbFileDate.PerformClick()
@@ -239,7 +239,7 @@ Public Class ReportTests
         Dim idClaim = NewId()
         Insert("CLAIMS", "ID", idClaim, "IDPATIENT", idPat, "DOS", #4/4/2031#, "FILEDATE", #4/4/2031#, "TOTALCHARG", 150D, "BALANCE", 110D)
         Insert("TRANSACT", "ID", idClaim, "IDCLAIMS", idClaim, "SERVFROM", #4/4/2031#, "SERVTO", #4/4/2031#, "UNITSDAYS", 1D, "UNITSCHARG", 150D, "CHARGES", 150D)
-        Insert("PAYNADJ", "ID", idClaim, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", #4/10/2031#, "PNBTYPE", 1, "IDPMTYPE", 1, "AMOUNT", 40D)
+        Insert("PAYNADJ", "ID", idClaim, "IDCLAIMS", idClaim, "IDPATIENT", idPat, "PNBDATE", #4/10/2031#, "PNBTYPE", RalmeVio.Main.CN_PAYMENT_1, "IDPMTYPE", RalmeVio.Main.CN_CASH_1, "AMOUNT", 40D)
         App.ClickMenu(Menu.Mn_RptPatLedger)
         Dim setup = App.OpenForm(Of FrRptPatientLedger)()
         setup.TxFrom.Value = #4/1/2031# : setup.TxTo.Value = #4/30/2031#
@@ -289,7 +289,7 @@ Public Class ReportTests
     Public Sub ClaimsStatusPrintsAProvidersClaimsWithTheirPayments()
         Prepare()
         Dim ids = AddClaim("Rptstatus", #6/6/2031#, 150D, 110D)
-        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #6/10/2031#, "PNBTYPE", 1, "IDPMTYPE", 1, "AMOUNT", 40D)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #6/10/2031#, "PNBTYPE", RalmeVio.Main.CN_PAYMENT_1, "IDPMTYPE", RalmeVio.Main.CN_CASH_1, "AMOUNT", 40D)
         App.ClickMenu(Menu.Mn_RptClaimsStatus)
         Dim setup = App.OpenForm(Of FrRptClaimsStatus)()
         setup.RbProvider.Checked = True : setup.RbAllClaims.Checked = True
@@ -305,8 +305,8 @@ Public Class ReportTests
     Public Sub PaymentsAndAdjustmentsPrintAProvidersPostings()
         Prepare()
         Dim ids = AddClaim("Rptpayments", #7/7/2031#, 150D, 100D)
-        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #7/8/2031#, "PNBTYPE", 1, "PNBTYPE2", 3, "IDPMTYPE", 1, "AMOUNT", 40D)
-        Insert("PAYNADJ", "ID", ids(1) + 1, "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #7/8/2031#, "PNBTYPE", 3, "PNBTYPE2", 3, "AMOUNT", 10D)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #7/8/2031#, "PNBTYPE", RalmeVio.Main.CN_PAYMENT_1, "PNBTYPE2", RalmeVio.Main.CN_PATIENT_3, "IDPMTYPE", RalmeVio.Main.CN_CASH_1, "AMOUNT", 40D)
+        Insert("PAYNADJ", "ID", ids(1) + 1, "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #7/8/2031#, "PNBTYPE", RalmeVio.Main.CN_ADJUSTMENTS_3, "PNBTYPE2", RalmeVio.Main.CN_PATIENT_3, "AMOUNT", 10D)
         App.OnForm(Function(f)
                        Dim setup = TryCast(f, FrRptPayments)
                        If setup Is Nothing Then Return False
@@ -422,7 +422,7 @@ Public Class ReportTests
         Prepare()
         Dim ids = AddClaim("Rptadjust", #9/9/2031#, 150D, 130D)
         Dim idIns = AddInsurer(ids)
-        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #9/10/2031#, "PNBTYPE", 3, "PNBTYPE2", 1, "AMOUNT", 20D)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #9/10/2031#, "PNBTYPE", RalmeVio.Main.CN_ADJUSTMENTS_3, "PNBTYPE2", RalmeVio.Main.CN_PRIMARY_1, "AMOUNT", 20D)
         App.ClickMenu(Menu.Mn_RptAdjust)
         Dim setup = App.OpenForm(Of FrRptAdjustments)()
         setup.CmProvider.Value = ids(0) : setup.CmInsurance.Value = idIns
@@ -434,8 +434,8 @@ Public Class ReportTests
         ' A second claim's adjustment sorts between two of the first claim's: each charge counts once.
         Dim idClaim2 = NewId()
         Insert("CLAIMS", "ID", idClaim2, "IDPATIENT", ids(2), "IDRENDPROV", ids(0), "DOS", #9/9/2031#, "FILEDATE", #9/9/2031#, "TOTALCHARG", 70D, "BALANCE", 70D, "IDINSURPRI", idIns, "IDINSURDET", idIns)
-        Insert("PAYNADJ", "ID", idClaim2, "IDCLAIMS", idClaim2, "IDPATIENT", ids(2), "PNBDATE", #9/11/2031#, "PNBTYPE", 3, "PNBTYPE2", 1, "AMOUNT", 5D)
-        Insert("PAYNADJ", "ID", NewId(), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #9/12/2031#, "PNBTYPE", 3, "PNBTYPE2", 1, "AMOUNT", 5D)
+        Insert("PAYNADJ", "ID", idClaim2, "IDCLAIMS", idClaim2, "IDPATIENT", ids(2), "PNBDATE", #9/11/2031#, "PNBTYPE", RalmeVio.Main.CN_ADJUSTMENTS_3, "PNBTYPE2", RalmeVio.Main.CN_PRIMARY_1, "AMOUNT", 5D)
+        Insert("PAYNADJ", "ID", NewId(), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #9/12/2031#, "PNBTYPE", RalmeVio.Main.CN_ADJUSTMENTS_3, "PNBTYPE2", RalmeVio.Main.CN_PRIMARY_1, "AMOUNT", 5D)
         App.ClickMenu(Menu.Mn_RptAdjust)
         setup = App.OpenForm(Of FrRptAdjustments)()
         setup.CmProvider.Value = ids(0) : setup.CmInsurance.Value = idIns
@@ -457,12 +457,12 @@ Public Class ReportTests
     Public Sub AgingPaymentsShowTheMonthsClaimsPaymentsInTheViewer()
         Prepare()
         Dim ids = AddClaim("Rptagingpay", #10/10/2030#, 150D, 90D)
-        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", Today.AddDays(-40), "PNBTYPE", 1, "PNBTYPE2", 1, "AMOUNT", 60D)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", Today.AddDays(-40), "PNBTYPE", RalmeVio.Main.CN_PAYMENT_1, "PNBTYPE2", RalmeVio.Main.CN_PRIMARY_1, "AMOUNT", 60D)
         ' A second claim paid twice: one row with both payments, its charge counted once in the totals.
         Dim idClaim2 = ids(1) + 1
         Insert("CLAIMS", "ID", idClaim2, "IDPATIENT", ids(2), "IDRENDPROV", ids(0), "DOS", #10/20/2030#, "FILEDATE", #10/20/2030#, "TOTALCHARG", 200D, "BALANCE", 100D)
-        Insert("PAYNADJ", "ID", idClaim2, "IDCLAIMS", idClaim2, "IDPATIENT", ids(2), "PNBDATE", Today.AddDays(-40), "PNBTYPE", 1, "PNBTYPE2", 1, "AMOUNT", 70D)
-        Insert("PAYNADJ", "ID", idClaim2 + 1, "IDCLAIMS", idClaim2, "IDPATIENT", ids(2), "PNBDATE", Today.AddDays(-10), "PNBTYPE", 1, "PNBTYPE2", 1, "AMOUNT", 30D)
+        Insert("PAYNADJ", "ID", idClaim2, "IDCLAIMS", idClaim2, "IDPATIENT", ids(2), "PNBDATE", Today.AddDays(-40), "PNBTYPE", RalmeVio.Main.CN_PAYMENT_1, "PNBTYPE2", RalmeVio.Main.CN_PRIMARY_1, "AMOUNT", 70D)
+        Insert("PAYNADJ", "ID", idClaim2 + 1, "IDCLAIMS", idClaim2, "IDPATIENT", ids(2), "PNBDATE", Today.AddDays(-10), "PNBTYPE", RalmeVio.Main.CN_PAYMENT_1, "PNBTYPE2", RalmeVio.Main.CN_PRIMARY_1, "AMOUNT", 30D)
         App.ClickMenu(Menu.Mn_RptAgingPayments)
         Dim setup = App.OpenForm(Of FrRptAgingPayments)()
         setup.NumYear.Value = 2030 : setup.NumMonth.Value = 10
@@ -479,8 +479,8 @@ Public Class ReportTests
         Prepare()
         Dim ids = AddClaim("Rptinspay", #11/11/2031#, 150D, 70D)
         Dim idIns = AddInsurer(ids)
-        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "IDINSURDET", idIns, "PNBDATE", #11/12/2031#, "PNBTYPE", 1, "PNBTYPE2", 1, "AMOUNT", 50D)
-        Insert("PAYNADJ", "ID", ids(1) + 1, "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "IDINSURDET", idIns, "PNBDATE", #11/13/2031#, "PNBTYPE", 1, "PNBTYPE2", 1, "AMOUNT", 30D)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "IDINSURDET", idIns, "PNBDATE", #11/12/2031#, "PNBTYPE", RalmeVio.Main.CN_PAYMENT_1, "PNBTYPE2", RalmeVio.Main.CN_PRIMARY_1, "AMOUNT", 50D)
+        Insert("PAYNADJ", "ID", ids(1) + 1, "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "IDINSURDET", idIns, "PNBDATE", #11/13/2031#, "PNBTYPE", RalmeVio.Main.CN_PAYMENT_1, "PNBTYPE2", RalmeVio.Main.CN_PRIMARY_1, "AMOUNT", 30D)
         App.ClickMenu(Menu.Mn_InsurancePayment)
         Dim setup = App.OpenForm(Of FrInsurancePaymentReport)()
         setup.RbFileDate.Checked = True
@@ -498,7 +498,7 @@ Public Class ReportTests
         Dim ids = AddClaim("Rptprocpay", #12/12/2031#, 150D, 100D)
         Dim idProc = AddProc("Q" & ids(1))
         Insert("TRANSACT", "ID", ids(1), "IDCLAIMS", ids(1), "IDPROCCODE", idProc, "SERVFROM", #12/12/2031#, "SERVTO", #12/12/2031#, "UNITSDAYS", 1D, "UNITSCHARG", 150D, "CHARGES", 150D)
-        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDTRANSACT", ids(1), "IDPATIENT", ids(2), "PNBDATE", #12/13/2031#, "PNBTYPE", 1, "PNBTYPE2", 3, "IDPMTYPE", 1, "AMOUNT", 50D)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDTRANSACT", ids(1), "IDPATIENT", ids(2), "PNBDATE", #12/13/2031#, "PNBTYPE", RalmeVio.Main.CN_PAYMENT_1, "PNBTYPE2", RalmeVio.Main.CN_PATIENT_3, "IDPMTYPE", RalmeVio.Main.CN_CASH_1, "AMOUNT", 50D)
         App.ClickMenu(Menu.Mn_RptProceduresPayAdj)
         Dim setup = App.OpenForm(Of FrRptProcedures)()
         setup.TxFrom.Value = #12/1/2031# : setup.TxTo.Value = #12/31/2031#
@@ -513,7 +513,7 @@ Public Class ReportTests
         Prepare()
         Dim ids = AddClaim("Rptmonthly", #3/3/2032#, 150D, 110D)
         Insert("TRANSACT", "ID", ids(1), "IDCLAIMS", ids(1), "IDPROCCODE", AddProc("M" & ids(1)), "SERVFROM", #3/3/2032#, "SERVTO", #3/3/2032#, "UNITSDAYS", 1D, "UNITSCHARG", 150D, "CHARGES", 150D)
-        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #3/4/2032#, "PNBTYPE", 1, "PNBTYPE2", 3, "IDPMTYPE", 1, "AMOUNT", 40D)
+        Insert("PAYNADJ", "ID", ids(1), "IDCLAIMS", ids(1), "IDPATIENT", ids(2), "PNBDATE", #3/4/2032#, "PNBTYPE", RalmeVio.Main.CN_PAYMENT_1, "PNBTYPE2", RalmeVio.Main.CN_PATIENT_3, "IDPMTYPE", RalmeVio.Main.CN_CASH_1, "AMOUNT", 40D)
         App.ClickMenu(Menu.Mn_RptMonthlySummary)
         Dim setup = App.OpenForm(Of FrMonthlySum)()
         setup.RbProvider.Checked = True : setup.CmProvider.Value = ids(0)
