@@ -17,7 +17,7 @@ Public Class HL7SyncTests
         BillingTests.AddRow("PROCCODE", "CODE", "P" & tag.Substring(1), "NAME", "Visit", "DOLLARS", 40, "ISDOLLARS", 1, "UNIT", 1)
         BillingTests.AddRow("SCHEDPAT", "IDPAT", idPat, "IDPROV", idPhys, "DATE", New Date(2026, 12, 20), "SCHEDFR", 600, "ISHL7", 1)
         ' The EMR's SFTP folders: it reads from .../incoming and leaves its DFT messages in .../outgoing.
-        Dim remote = "/home/ralmevio-sftp/s14-" & tag
+        Dim remote = "/home/ralmevio-sftp/sync-" & tag
         Using sftp As New SftpClient("127.0.0.1", "ralmevio-sftp", "ralmevio")
             sftp.Connect()
             sftp.CreateDirectory(remote) : sftp.CreateDirectory(remote & "/incoming") : sftp.CreateDirectory(remote & "/outgoing")
@@ -71,7 +71,7 @@ Public Class HL7SyncTests
             Dim idPat = BillingTests.AddRow("PATIENT1", "LASTNAME", "Hl7" & tag, "FIRSTNAME", "Eve", "PAN", tag & i, "ISHL7", 1)
             BillingTests.AddRow("PATIENT2", "ID", idPat, "DOB", New Date(1970, 1, 2), "SEX", "F")
         Next
-        Dim remote = "/home/ralmevio-sftp/s20-" & tag
+        Dim remote = "/home/ralmevio-sftp/window-" & tag
         Using sftp As New SftpClient("127.0.0.1", "ralmevio-sftp", "ralmevio")
             sftp.Connect()
             sftp.CreateDirectory(remote) : sftp.CreateDirectory(remote & "/incoming") : sftp.CreateDirectory(remote & "/outgoing")

@@ -100,7 +100,7 @@ Public Class HelpTests
     Public Sub SupportFormRunsTheStatementOnTheDatabase()
         App.OpenMain()
         App.ClearAnswers()
-        Dim table = "j14_support_" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim table = "support_" & Guid.NewGuid().ToString("N").Substring(0, 6)
         App.OnForm(Function(f)
                        Dim fr = TryCast(f, FrSupport)
                        If fr Is Nothing Then Return False

@@ -865,7 +865,7 @@ Public Class ReportTests
         Insert("INSUR", "ID", idIns, "CODE", "P" & idIns, "NAME", "Posinsur")
         Insert("INSURDETAILS", "ID", idIns, "IDPATIENT", idPat, "IDINSUR", idIns, "INSTYPE", "Primary", "ISACTIVE", 0, "IDNO", "OLD" & idIns)
         Insert("INSURDETAILS", "ID", idIns + 1, "IDPATIENT", idPat, "IDINSUR", idIns, "INSTYPE", "Primary", "ISACTIVE", 1, "IDNO", "NEW" & idIns)
-        Dim folder = Path.Combine(Path.GetTempPath(), "s12pos" & idPat)
+        Dim folder = Path.Combine(Path.GetTempPath(), "pos" & idPat)
         Directory.CreateDirectory(folder)
         App.ClickMenu(Menu.Mn_PrOfSer)
         Dim setup = App.OpenForm(Of FrProofOfService)()

@@ -221,7 +221,7 @@ Public Class SystemTests
                        Dim ed = TryCast(f, FrUserEdit)
                        If ed Is Nothing Then Return False
                        ed.TxLastName.Text = "Norights" : ed.TxFirstName.Text = "Sam"
-                       ed.TxLoginId.Text = "s13clerk" : ed.TxPassword.Text = "pw13"
+                       ed.TxLoginId.Text = "sysclerk" : ed.TxPassword.Text = "pw13"
                        ed.ChSuperUser.Checked = False : ed.ChClaim.Checked = True
                        f.BeginInvoke(New Action(AddressOf ed.BtSave.PerformClick))
                        Return True
@@ -247,7 +247,7 @@ Public Class SystemTests
             ' Listing and editing other users leaves the logged-in user's name.
             Assert.Equal(name, RalmeVio.Main.CurrentUserFirstName)
             Assert.Contains(App.Messages, Function(m) m.Contains("already exist"))
-            Assert.True(RalmeVio.Main.SC.Login("S13CLERK", "PW13"))
+            Assert.True(RalmeVio.Main.SC.Login("SYSCLERK", "PW13"))
             Using mn As New Menu(App.OpenMain(), New MenuStrip, False)
                 Dim names = MenuNames(mn.MnMain.Items).ToList()
                 Assert.Contains("MN" & Menu.Mn_Claim, names)
@@ -361,21 +361,21 @@ Public Class SystemTests
         fr.TxName.Text = ""
         fr.BtSave.PerformClick()
         Assert.Contains("Company Name", App.Messages.Single())
-        fr.TxName.Text = "S13 Practice" : fr.TxContact.Text = "Ann Lee" : fr.TxEmail.Text = "ann@example.org"
+        fr.TxName.Text = "SYS Practice" : fr.TxContact.Text = "Ann Lee" : fr.TxEmail.Text = "ann@example.org"
         fr.TxPhone.Value = "(555)123-4567" : fr.TxZip.Text = "10001" : fr.TxCity.Text = "New York"
         fr.CmState.Value = CInt(App.Scalar("SELECT ID FROM STATES WHERE ID > 0 ORDER BY ID LIMIT 1"))
         fr.BtSave.PerformClick()
 
         Assert.True(fr.IsDisposed)
-        Assert.Equal("S13 Practice", CStr(App.Scalar("SELECT NAME FROM SYSINFO")).Trim())
+        Assert.Equal("SYS Practice", CStr(App.Scalar("SELECT NAME FROM SYSINFO")).Trim())
     End Sub
 
     <Fact>
     Public Sub CodesImportAddsTheProcedureCodesOfAFile()
         App.OpenMain()
         App.ClearAnswers()
-        Dim csv = Path.Combine(Path.GetTempPath(), "s13codes.csv")
-        File.WriteAllLines(csv, {"PROCEDURE CODES", "S13A1|S13 first code", "S13A2|S13 second code", "s13a1|S13 repeated code"})
+        Dim csv = Path.Combine(Path.GetTempPath(), "syscodes.csv")
+        File.WriteAllLines(csv, {"PROCEDURE CODES", "SYSA1|SYS first code", "SYSA2|SYS second code", "sysa1|SYS repeated code"})
         Using fr As New FrProcCodeImport
             fr.Show()
             fr.cmImportDataTypes.Value = RalmeVio.Main.CN_IMPORT_PROCEDURE_CODES_1
@@ -391,16 +391,16 @@ Public Class SystemTests
         File.Delete(csv)
 
         Assert.Empty(App.Messages)
-        Assert.Equal("S13 first code", CStr(App.Scalar("SELECT NAME FROM PROCCODE WHERE CODE='S13A1'")).Trim())
-        Assert.Equal(2L, CLng(App.Scalar("SELECT COUNT(*) FROM PROCCODE WHERE CODE LIKE 'S13A%'")))
+        Assert.Equal("SYS first code", CStr(App.Scalar("SELECT NAME FROM PROCCODE WHERE CODE='SYSA1'")).Trim())
+        Assert.Equal(2L, CLng(App.Scalar("SELECT COUNT(*) FROM PROCCODE WHERE CODE LIKE 'SYSA%'")))
     End Sub
 
     <Fact>
     Public Sub FixIcdCodesMergesADuplicatedCodeIntoTheLowerId()
         App.OpenMain()
         App.ClearAnswers()
-        App.Scalar("DELETE FROM DIAGNOS WHERE CODE='S13D9'")
-        App.Scalar("INSERT INTO DIAGNOS (ID,CODE,NAME,VER,ISUSERDIAG,CSTATUS,INFORMAL,ISINACTIVE,SCUT) VALUES (990001,'S13D9','Dup one',9,1,'C',0,0,''),(990002,'S13D9','Dup two',9,1,'C',0,0,''),(990003,'S13D9','Dup three',9,1,'C',0,0,'')")
+        App.Scalar("DELETE FROM DIAGNOS WHERE CODE='SYSD9'")
+        App.Scalar("INSERT INTO DIAGNOS (ID,CODE,NAME,VER,ISUSERDIAG,CSTATUS,INFORMAL,ISINACTIVE,SCUT) VALUES (990001,'SYSD9','Dup one',9,1,'C',0,0,''),(990002,'SYSD9','Dup two',9,1,'C',0,0,''),(990003,'SYSD9','Dup three',9,1,'C',0,0,'')")
         App.Scalar("INSERT INTO TRANSACT (ID,IDCLAIMS,UNITSDAYS,IDDIAGNOS) VALUES (990011,0,1,990003)")
         Using fr As New FrDiagnosFix
             fr.Show()
@@ -412,7 +412,7 @@ Public Class SystemTests
         End Using
 
         Assert.Contains("Operation Completed", App.Messages.Single())
-        Assert.Equal("990001", App.Scalar("SELECT GROUP_CONCAT(ID) FROM DIAGNOS WHERE CODE='S13D9'").ToString())
+        Assert.Equal("990001", App.Scalar("SELECT GROUP_CONCAT(ID) FROM DIAGNOS WHERE CODE='SYSD9'").ToString())
         Assert.Equal(990001, CInt(App.Scalar("SELECT IDDIAGNOS FROM TRANSACT WHERE ID=990011")))
     End Sub
 
@@ -456,13 +456,13 @@ Public Class SystemTests
     Public Sub ImportAddsThePatientsOfAFile()
         App.OpenMain()
         App.ClearAnswers()
-        Dim txt = Path.Combine(Path.GetTempPath(), "s13patients.txt")
-        File.WriteAllLines(txt, {"PAN|FIRSTNAME|LASTNAME|DOB|SEX|CITY", "S13P1|Ann|Importer|01/02/1970|F|Boston"})
+        Dim txt = Path.Combine(Path.GetTempPath(), "syspatients.txt")
+        File.WriteAllLines(txt, {"PAN|FIRSTNAME|LASTNAME|DOB|SEX|CITY", "SYSP1|Ann|Importer|01/02/1970|F|Boston"})
         ' Then a claim of that patient: one service line (21 fields) of 2 units at 50.00.
         Dim line(20) As String
         line(0) = "03/01/2032" : line(1) = "03/01/2032" : line(17) = "2" : line(18) = "50"
-        Dim claims = Path.Combine(Path.GetTempPath(), "s13claims.txt")
-        File.WriteAllLines(claims, {"PAN|RENDERINGPROVIDERCODE|DIAGNOSIS1|TRANSACTION", "S13P1\S13C1|R1|250.00|" & String.Join(";", line)})
+        Dim claims = Path.Combine(Path.GetTempPath(), "sysclaims.txt")
+        File.WriteAllLines(claims, {"PAN|RENDERINGPROVIDERCODE|DIAGNOSIS1|TRANSACTION", "SYSP1\SYSC1|R1|250.00|" & String.Join(";", line)})
         For Each f In {txt, claims}
             Using fr As New FrImport
                 fr.Show()
@@ -479,20 +479,20 @@ Public Class SystemTests
         Next
 
         Assert.Empty(App.Messages)
-        Dim id = App.Scalar("SELECT ID FROM PATIENT1 WHERE PAN='S13P1' AND LASTNAME='Importer'").ToString()
+        Dim id = App.Scalar("SELECT ID FROM PATIENT1 WHERE PAN='SYSP1' AND LASTNAME='Importer'").ToString()
         Assert.Equal("Boston", CStr(App.Scalar("SELECT CITY FROM PATIENT2 WHERE ID=" & id)).Trim())
         Assert.Equal(New Date(1970, 1, 2), CDate(App.Scalar("SELECT DOB FROM PATIENT2 WHERE ID=" & id)))
-        Assert.Equal(100D, CDec(App.Scalar("SELECT TOTALCHARG FROM CLAIMS WHERE REFID='S13C1' AND IDPATIENT=" & id)))
+        Assert.Equal(100D, CDec(App.Scalar("SELECT TOTALCHARG FROM CLAIMS WHERE REFID='SYSC1' AND IDPATIENT=" & id)))
     End Sub
 
     <Fact>
     Public Sub ConverterAddsThePatientsOfACsvFile()
         App.OpenMain()
         App.ClearAnswers()
-        Dim csv = Path.Combine(Path.GetTempPath(), "s13convert.csv")
+        Dim csv = Path.Combine(Path.GetTempPath(), "sysconvert.csv")
         ' A blank line, and no line end after the last row.
-        File.WriteAllText(csv, "PAN,FIRSTNAME,CITY,SEX,HOMEPHONE,WORKPHONE,LASTNAME" & vbCrLf & "S13C1,Ann,Boston,F,,,Convert" & vbCrLf & vbCrLf &
-                          "S13C2,Bob,Boston,M,,,Convert")
+        File.WriteAllText(csv, "PAN,FIRSTNAME,CITY,SEX,HOMEPHONE,WORKPHONE,LASTNAME" & vbCrLf & "SYSC1,Ann,Boston,F,,,Convert" & vbCrLf & vbCrLf &
+                          "SYSC2,Bob,Boston,M,,,Convert")
         Using fr As New FrConverter
             fr.Show()
             fr.RbCSV.Checked = True : fr.ChIsImportPatients.Checked = True
@@ -503,15 +503,15 @@ Public Class SystemTests
         File.Delete(csv)
 
         Assert.Equal({"Import completed"}, App.Messages)
-        Assert.Equal(2L, CLng(App.Scalar("SELECT COUNT(*) FROM PATIENT1 WHERE PAN IN ('S13C1','S13C2') AND LASTNAME='Convert'")))
+        Assert.Equal(2L, CLng(App.Scalar("SELECT COUNT(*) FROM PATIENT1 WHERE PAN IN ('SYSC1','SYSC2') AND LASTNAME='Convert'")))
     End Sub
 
     <Fact>
     Public Sub ExportWritesTheSelectedInsuranceColumnsToACsvFile()
         App.OpenMain()
         App.ClearAnswers()
-        App.Scalar("INSERT INTO INSUR (ID,CODE,NAME) VALUES (990201,'S13IN','S13 Payer Inc')")
-        Dim dir = Path.Combine(Path.GetTempPath(), "s13export")
+        App.Scalar("INSERT INTO INSUR (ID,CODE,NAME) VALUES (990201,'SYSIN','SYS Payer Inc')")
+        Dim dir = Path.Combine(Path.GetTempPath(), "sysexport")
         If Directory.Exists(dir) Then Directory.Delete(dir, True)
         Directory.CreateDirectory(dir)
         App.OnForm(Function(f)
@@ -545,7 +545,7 @@ Public Class SystemTests
         Dim lines = File.ReadAllLines(Directory.GetFiles(dir, "MELVENIAExport_Insurances_*.csv").Single())
         Directory.Delete(dir, True)
         Assert.Equal("CODE,PAYER", lines(0))
-        Assert.Contains("""S13IN"",""S13 Payer Inc""", lines)
+        Assert.Contains("""SYSIN"",""SYS Payer Inc""", lines)
     End Sub
 
     <Fact>
@@ -556,7 +556,7 @@ Public Class SystemTests
         RalmeVio.Main.SI.LoadData()
         App.ClickMenu(Menu.Mn_Options)
         Dim fr = App.OpenForm(Of FrOptions)()
-        fr.TxWebSite.Text = "https://edi.example.org/s13"
+        fr.TxWebSite.Text = "https://edi.example.org/sys"
         fr.TxNextPAN.Value = 5013
         fr.TxEHRWebsite.Text = "no address"
         fr.BtSave.PerformClick()
@@ -565,7 +565,7 @@ Public Class SystemTests
         fr.BtSave.PerformClick()
 
         Assert.True(fr.IsDisposed)
-        Assert.Equal("https://edi.example.org/s13", CStr(App.Scalar("SELECT EDIWEBSITE FROM SYSINFO")).Trim())
+        Assert.Equal("https://edi.example.org/sys", CStr(App.Scalar("SELECT EDIWEBSITE FROM SYSINFO")).Trim())
         Assert.Equal(5013, CInt(App.Scalar("SELECT P_KEY FROM PAN_KEY")))
         ' Settings the user did not touch keep their stored values.
         Assert.Equal("1 41", CStr(App.Scalar("SELECT CONCAT_WS(' ', ISHLPARENT, TRIM(MDTBACCOUNTID)) FROM SYSINFO")))
