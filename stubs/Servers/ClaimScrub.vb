@@ -1,4 +1,4 @@
-' Stands in for the claim scrubbing service (cciCheck.jws) that 001's ClaimScrubbing.cciCheckService
+' Stands in for the claim scrubbing service (cciCheck.jws) that RalmeVio's ClaimScrubbing.cciCheckService
 ' proxy calls with validate(username, password, serializedClaim, physicianOrHospital). It reads the
 ' claim XML that Main.GenerateClaimScrubXML writes, checks it, and answers the XML that
 ' Main.ScrubClaim reads: one <message> with CODE, TOKEN and DESCRIPTION per fault found, none for a
@@ -17,10 +17,9 @@ Public Module ClaimScrub
         If op Is Nothing OrElse op.Name.LocalName <> "validate" Then Return Soap.Fault("Client", "Unknown operation.")
         Dim result As String = Validate(Soap.Child(op, "username"), Soap.Child(op, "password"),
                                         Soap.Child(op, "serializedClaim"), Soap.Child(op, "physicianOrHospital"))
-        Dim r As Soap.Reply = Soap.Ok(New XElement(Ns + "validateResponse",
+        Return Soap.Ok(New XElement(Ns + "validateResponse",
             New XAttribute(Soap.Env + "encodingStyle", Enc.NamespaceName),
             New XElement("validateReturn", New XAttribute(Soap.Xsi + "type", "xsd:string"), result)))
-        Return r
     End Function
 
     ''' <summary>The scrub of one claim: the reply document, with a message per fault.</summary>

@@ -1,4 +1,4 @@
-' Stands in for the MDToolbox e-prescribing service (rx.asmx) that 001's MDToolbox.rx proxy calls.
+' Stands in for the MDToolbox e-prescribing service (rx.asmx) that RalmeVio's MDToolbox.rx proxy calls.
 ' The program calls only UpdateDataForScreens (Main.RunMDToolbox), which hands the service a
 ' patient for its prescribing screens: this replacement checks the account and the patient and
 ' keeps the patient, per account and practice, for as long as it runs. Other operations of the

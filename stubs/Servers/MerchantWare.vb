@@ -1,4 +1,4 @@
-' Stands in for the MerchantWARE retail card service (TXRetail.asmx) that 001's
+' Stands in for the MerchantWARE retail card service (TXRetail.asmx) that RalmeVio's
 ' MerchantWARE.TXRetail proxy calls. It is a billing service: this stand-in never charges a card.
 ' It answers every operation of the proxy's contract with a declined status, so nothing is ever
 ' approved, and keeps no record.

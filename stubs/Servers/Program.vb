@@ -1,6 +1,6 @@
 ' Stands in for the outside web services that RalmeVio reaches through its own SOAP proxies,
 ' none of which can be had here. One HttpListener on 127.0.0.1 answers each service under the path
-' of its address in 001's My.Settings:
+' of its address in RalmeVio's My.Settings:
 '   /MerchantWARE/ws/RetailTransaction/TXRetail.asmx  card payments (MerchantWARE TXRetail): a
 '                                                     billing service, so a plain stand-in that
 '                                                     declines every transaction

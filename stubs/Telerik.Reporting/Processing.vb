@@ -601,8 +601,7 @@ Namespace Telerik.Reporting.Processing
                 End If
                 Return String.Equals(Convert.ToString(a, CultureInfo.InvariantCulture), sb)
             End If
-            Dim na = Normal(a), nb = Normal(b)
-            Return Object.Equals(na, nb)
+            Return Object.Equals(Normal(a), Normal(b))
         End Function
     End Class
 
