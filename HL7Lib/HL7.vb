@@ -159,8 +159,7 @@ Public Class HL7
 
     'XCN: id^last^given^middle
     Private Function GetDoctor(ByVal oDoctor As PatientData.DoctorData) As String
-        Dim sName As String = GetName(oDoctor.Name)
-        Return JoinComponents({Escape(oDoctor.ID), sName})
+        Return JoinComponents({Escape(oDoctor.ID), GetName(oDoctor.Name)})
     End Function
 
     'XAD: street^other^city^state^zip^country; the postal code, else the zip and its extension
