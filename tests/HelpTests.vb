@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports RalmeVio
 Imports Xunit
 
-''' <summary>Job H: Help menu (About, online support and manual, setup wizard), support form, trial registration.</summary>
+''' <summary>The Help menu (About, online support and manual, setup wizard), support form, trial registration.</summary>
 Public Class HelpTests
 
     <Fact>
@@ -100,7 +100,7 @@ Public Class HelpTests
     Public Sub SupportFormRunsTheStatementOnTheDatabase()
         App.OpenMain()
         App.ClearAnswers()
-        Dim table = "j14_support_" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim table = "support_" & Guid.NewGuid().ToString("N").Substring(0, 6)
         App.OnForm(Function(f)
                        Dim fr = TryCast(f, FrSupport)
                        If fr Is Nothing Then Return False

@@ -2,7 +2,7 @@ Imports System.IO
 Imports RalmeVio
 Imports Xunit
 
-''' <summary>Jobs F: the reports with forms of their own (Super Bill, DWC Form RFA, UB-04 report), run from their menu items.</summary>
+''' <summary>The reports with forms of their own (Super Bill, DWC Form RFA, UB-04 report), run from their menu items.</summary>
 Public Class ReportFormsTests
 
     <Fact>
@@ -57,7 +57,7 @@ Public Class ReportFormsTests
         App.OpenMain() : App.ClearAnswers()
         App.Scalar("DELETE FROM PHYS WHERE ID = 990302")
         ReportTests.Insert("PHYS", "ID", 990302, "CODE", "RRFA1", "LASTNAME", "Docrfa", "FIRSTNAME", "Bo", "PROVIDER", 1, "PROVNPI", "1234567893")
-        Dim file = Path.Combine(Path.GetTempPath(), "r2_rfa.pdf")
+        Dim file = Path.Combine(Path.GetTempPath(), "rfa.pdf")
         IO.File.Delete(file)
         App.OnForm(Function(f) AcceptFileDialog(f, file))
         App.ClickMenu(Menu.Mn_RFA)
@@ -87,9 +87,9 @@ Public Class ReportFormsTests
         App.Scalar("DELETE FROM PAYNADJDETAILS WHERE ID = 990303")
         ReportTests.Insert("CLAIMS", "ID", 990303, "IDPATIENT", idPat, "ISUB04", 1, "DOS", #6/6/2032#, "FILEDATE", #6/6/2032#, "TOTALCHARG", 200D, "BALANCE", 150D)
         ReportTests.Insert("TRANSACT", "ID", 990303, "IDCLAIMS", 990303, "IDPATIENT", idPat, "SERVFROM", #6/6/2032#, "SERVTO", #6/6/2032#, "UNITSDAYS", 1D, "UNITSCHARG", 200D, "CHARGES", 200D)
-        ReportTests.Insert("PAYNADJ", "ID", 990303, "IDCLAIMS", 990303, "IDPATIENT", idPat, "PNBDATE", #6/10/2032#, "PNBTYPE", 1, "AMOUNT", 50D)
+        ReportTests.Insert("PAYNADJ", "ID", 990303, "IDCLAIMS", 990303, "IDPATIENT", idPat, "PNBDATE", #6/10/2032#, "PNBTYPE", RalmeVio.Main.CN_PAYMENT_1, "AMOUNT", 50D)
         ReportTests.Insert("PAYNADJDETAILS", "ID", 990303, "IDPAYNADJ", 990303, "IDTRANSACT", 990303, "AMOUNT", 50D)
-        Dim dir = Path.Combine(Path.GetTempPath(), "r2ub04")
+        Dim dir = Path.Combine(Path.GetTempPath(), "ub04report")
         If Directory.Exists(dir) Then Directory.Delete(dir, True)
         Directory.CreateDirectory(dir)
         App.OnForm(Function(f)
