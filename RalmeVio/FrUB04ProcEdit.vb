@@ -41,7 +41,7 @@ Public Class FrUB04ProcEdit
                     Text = Text & " -- " & rwEdit("ID").ToString
                 End If
         End Select
-        TxTransDate.Value = CDate(CDATE_EMPTY)
+        TxTransDate.Value = CDATE_EMPTY
         CmHPPS.ReloadData()
         CmUBRev.ReloadData()
         CmModif1A.ReloadData()
@@ -63,7 +63,7 @@ Public Class FrUB04ProcEdit
     End Sub
     Private Sub TxTransDate_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxTransDate.LostFocus
         ' A date left empty defaults to today.
-        If TxTransDate.Value = CDate(CDATE_EMPTY) Then
+        If TxTransDate.Value = CDATE_EMPTY Then
             TxTransDate.Value = Date.Today
         End If
     End Sub
@@ -111,7 +111,7 @@ Public Class FrUB04ProcEdit
 
     Private Sub ResetForm()
 
-        TxTransDate.Value = CDate(CDATE_EMPTY)
+        TxTransDate.Value = CDATE_EMPTY
         CmHPPS.Value = C_ID_EMPTY
         CmUBRev.Value = C_ID_EMPTY
         CmModif1A.Value = C_ID_EMPTY
@@ -129,7 +129,7 @@ Public Class FrUB04ProcEdit
     Private Sub AddItem(ByVal AddMore As Boolean)
 
 
-        If TxTransDate.Value = CDate(CDATE_EMPTY) Then
+        If TxTransDate.Value = CDATE_EMPTY Then
             TxTransDate.Focus()
             Return
         End If
