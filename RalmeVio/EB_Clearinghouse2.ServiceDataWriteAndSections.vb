@@ -584,19 +584,19 @@ Partial Public Class EB_Clearinghouse2
             ' the X-ray flag in CR212. An unlisted nCondIndex leaves CR208 empty.
             EW.Write("CR2********")
             Select Case nCondIndex
-                Case Main.ACUTE_COND_A_1
+                Case Main.C_ID_Spinal_Manipulation_A_1
                     EW.Write("A")
-                Case Main.CHRONIC_COND_C_2
+                Case Main.C_ID_Spinal_Manipulation_C_2
                     EW.Write("C")
-                Case Main.NON_ACUTE_D_3
+                Case Main.C_ID_Spinal_Manipulation_D_3
                     EW.Write("D")
-                Case Main.NON_LIFE_THREATENING_E_4
+                Case Main.C_ID_Spinal_Manipulation_E_4
                     EW.Write("E")
-                Case Main.ROUTINE_F_5
+                Case Main.C_ID_Spinal_Manipulation_F_5
                     EW.Write("F")
-                Case Main.SYMPTOMATIC_G_6
+                Case Main.C_ID_Spinal_Manipulation_G_6
                     EW.Write("G")
-                Case Main.ACUTE_MANIFEST_M_7
+                Case Main.C_ID_Spinal_Manipulation_M_7
                     EW.Write("M")
             End Select
 
