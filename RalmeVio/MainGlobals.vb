@@ -338,15 +338,6 @@ Partial Module Main
     Friend Const CN_TRNSREASONCODE_SPECIALIST_OF_SPECL_EQUIP_4 As Integer = 4
     Friend Const CN_TRNSREASONCODE_REHABILITATION_FAC_5 As Integer = 5
 
-    ' Nature of condition (chiropractic)
-    Friend Const ACUTE_COND_A_1 As Integer = 1
-    Friend Const CHRONIC_COND_C_2 As Integer = 2
-    Friend Const NON_ACUTE_D_3 As Integer = 3
-    Friend Const NON_LIFE_THREATENING_E_4 As Integer = 4
-    Friend Const ROUTINE_F_5 As Integer = 5
-    Friend Const SYMPTOMATIC_G_6 As Integer = 6
-    Friend Const ACUTE_MANIFEST_M_7 As Integer = 7
-
     ' Code list ids (the number is the code)
     Friend Const C_ID_CLAIM_FREQ_ORIGINAL_1 As Integer = 1
     Friend Const C_ID_CLAIM_FREQ_REPLACEMENT_7 As Integer = 7
