@@ -1285,7 +1285,7 @@ Partial Public Class EB5010
                 If index = 0 Then
                     ' The claim-level minute charge is added to the first line only, so it is
                     ' counted once per claim whatever the number of lines.
-                    aServiceData(index).ServiceData_SV1.dCharged = CDec(aServiceData(index).ServiceData_SV1.dCharged) + Claim_CLM.dMinutCharg 'bm5 06 001 a
+                    aServiceData(index).ServiceData_SV1.dCharged = aServiceData(index).ServiceData_SV1.dCharged + Claim_CLM.dMinutCharg 'bm5 06 001 a
                 End If
                 'CS 85 restored earlier statement end
                 index += 1

@@ -605,7 +605,7 @@ Partial Public Class EB_Clearinghouse2
 
                 'PROVIDER INFO
 
-                CType(oP, BillingProvider).Write(EW)
+                oP.Write(EW)
 
 
                 '*********************************************

@@ -61,7 +61,7 @@ Public Class EP_Clearinghouse
                 ' Line breaks are stripped before splitting, so a segment wrapped across lines is
                 ' rejoined. Segments end with "~" and their fields are split on "*".
                 wSegments = s.Replace(vbCrLf, "").Replace(vbLf, "").Split("~")
-                For i = 0 To CInt(wSegments.Length - 1)
+                For i = 0 To wSegments.Length - 1
                     wFields = wSegments(i).Trim().Split("*")
                     If wFields.Length = 0 Then
                         Continue For
@@ -579,7 +579,7 @@ Public Class EP_Clearinghouse
             If Not reader Is Nothing Then
                 Dim s As String = reader.ReadToEnd()
                 Dim wSegments As String() = s.Replace(vbCrLf, "").Replace(vbLf, "").Split("~")
-                For j As Integer = 0 To CInt(wSegments.Length - 1)
+                For j As Integer = 0 To wSegments.Length - 1
                     Dim wFields As String() = wSegments(j).Trim().Split("*")
                     Dim Code As String = wFields(0)
                     Select Case Code
@@ -599,7 +599,7 @@ Public Class EP_Clearinghouse
                 Case 1
                     Return "=" + DtoC(CDate(sDOS(0)))
                 Case Else
-                    For j As Integer = 0 To CInt(sDOS.Count - 1)       'service date 
+                    For j As Integer = 0 To sDOS.Count - 1       'service date 
                         If j = 0 Then
                             out = "in (" + DtoC(CDate(sDOS(j)))
                         ElseIf j = sDOS.Count - 1 Then
