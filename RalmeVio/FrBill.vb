@@ -2154,7 +2154,7 @@ Public Class FrBill
         ' Only a Yes result records anything; any other result leaves the claims as they were.
         If Main.RF.RunModal(fr) = DialogResult.Yes Then
             If bRecordTransaction Then
-                Select Case CInt(typeIndex)
+                Select Case typeIndex
                     Case Main.PRIMARY
                         Main.DM.AddBillSent(arPats, Now, Main.CN_PRIMARY_1)
                     Case Main.SECONDARY

@@ -659,10 +659,10 @@ Partial Public Class FrClaimEdit
             If Not rwIdet.Item("WCSTATE").ToString().Trim() = "" Then
                 CmState.Text = rwIdet.Item("WCSTATE").ToString().Trim()
             Else
-                CmState.Value = CInt(C_ID_EMPTY)
+                CmState.Value = C_ID_EMPTY
             End If
         Else
-            CmState.Value = CInt(C_ID_EMPTY)
+            CmState.Value = C_ID_EMPTY
         End If
 
         ' For workers' comp, the claim condition is forced to employment and the current illness

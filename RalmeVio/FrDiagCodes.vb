@@ -74,7 +74,7 @@ Public Class FrDiagCodes
 
         If zSt.Trim.Length Then
             ' At most 250 rows are shown, so a short search term can leave matches out.
-            dv = CType(Main.DM.GetData("SELECT ID,TRIM(NAME) as NAME,CODE, ISINACTIVE FROM DIAGNOS WHERE " & zSt & " LIMIT 250 "), DataView)
+            dv = Main.DM.GetData("SELECT ID,TRIM(NAME) as NAME,CODE, ISINACTIVE FROM DIAGNOS WHERE " & zSt & " LIMIT 250 ")
             Grid1.DataSource = dv
         End If
 

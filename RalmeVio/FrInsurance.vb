@@ -169,9 +169,9 @@ Public Class FrInsurance
         Params.IdProvider = CmProvider.Value
 
         ' Month indexes 0 to 11 map back to months 1 to 12, so "03" at index 2 is saved as 3.
-        Params.FromMonth = CInt(CmMonthFrom.SelectedIndex + 1)
+        Params.FromMonth = CmMonthFrom.SelectedIndex + 1
         Params.FromYear = Convert.ToInt32(TxYearFrom.Value)
-        Params.ToMonth = CInt(CmMonthTo.SelectedIndex + 1)
+        Params.ToMonth = CmMonthTo.SelectedIndex + 1
         Params.ToYear = Convert.ToInt32(TxYearTo.Value)
 
         ' The choices are stored as the next defaults before the report is built from Params.
