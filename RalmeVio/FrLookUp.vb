@@ -50,8 +50,8 @@ Partial Public Class FrLookUp
         Me.SuspendLayout()
 
         Me.MinimumSize = New System.Drawing.Size(290, 138)
-        Me.Left = CInt(Me.Left + Main.GetRandPos)
-        Me.Top = CInt(Me.Top + Main.GetRandPos)
+        Me.Left = Me.Left + Main.GetRandPos
+        Me.Top = Me.Top + Main.GetRandPos
 
         PcUgol.Image = Main.IC.Ugol
 

@@ -579,7 +579,7 @@ Public Class FrMigrate
                         If CDate(drv(iCol)) < New DateTime(1900, 1, 1) Or CDate(drv(iCol)) > Today.AddYears(10) Then
                             Dim dtOld As DateTime
                             dtOld = CDate(drv(iCol))
-                            Dim year As String = CStr(dtOld.Year.ToString("0000"))
+                            Dim year As String = dtOld.Year.ToString("0000")
                             ' Only the last two digits of the year are kept. 10 or below maps to
                             ' the 2000s and anything above to the 1900s. For example, year 0215
                             ' becomes 15 and then 1915, year 0008 becomes 2008, and year 2156

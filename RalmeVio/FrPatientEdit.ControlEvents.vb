@@ -761,7 +761,7 @@ Partial Public Class FrPatientEdit
 
         ' The name is built as "Last, First Middle". It ends with a trailing space when there is
         ' no middle name.
-        Dim Rp As New RptPatientNotes(nt, TxPan.Text.Trim, TxLastName.Text.Trim + ", " + TxFirstName.Text.Trim + " " + TxMiddleName.Text.Trim, CDate(TxDOB.Value))
+        Dim Rp As New RptPatientNotes(nt, TxPan.Text.Trim, TxLastName.Text.Trim + ", " + TxFirstName.Text.Trim + " " + TxMiddleName.Text.Trim, TxDOB.Value)
         Dim rptForm As New FrReportsViewer(Rp)
         rptForm.MdiParent = oFrMain
         rptForm.Show()
@@ -769,10 +769,10 @@ Partial Public Class FrPatientEdit
 
     Private Sub BtPatScheduleSearch_Click(sender As Object, e As EventArgs) Handles BtPatScheduleSearch.Click
         'schedule tab
-        Dim lWhere As String = String.Format(" AND (date BETWEEN {0} AND {1}) ", Main.DtoC(CDate(TxScheduleFrom.Value)), Main.DtoC(CDate(TxScheduleTo.Value)))
+        Dim lWhere As String = String.Format(" AND (date BETWEEN {0} AND {1}) ", Main.DtoC(TxScheduleFrom.Value), Main.DtoC(TxScheduleTo.Value))
         ' If either bound is the empty date, all of the patient's appointments are listed
         ' unfiltered.
-        If CDate(TxScheduleFrom.Value) = #12/30/1899# Or CDate(TxScheduleTo.Value) = #12/30/1899# Then
+        If TxScheduleFrom.Value = #12/30/1899# Or TxScheduleTo.Value = #12/30/1899# Then
             lWhere = String.Empty
         End If
 

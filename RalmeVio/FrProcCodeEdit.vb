@@ -328,7 +328,7 @@ Public Class FrProcCodeEdit
 
     Private Function ValidateData() As Boolean
         ' The masked field's blank text is five spaces, so Trim catches an untouched code.
-        If CStr(Trim(TxCode.Text)) = "" Then
+        If Trim(TxCode.Text) = "" Then
             TxCode.Focus()
             Return False
         End If
@@ -342,12 +342,12 @@ Public Class FrProcCodeEdit
         ' Descriptions are stored in two 250-character columns. A 300-character text saves 250
         ' characters to NAME and 50 to NAME2. A text of exactly 250 goes to the else branch, where
         ' Substring(250) leaves NAME2 empty.
-        If CStr(Trim(TxName.Text)).Length < 250 Then
-            rwProcCode("NAME") = CStr(Trim(TxName.Text))
+        If Trim(TxName.Text).Length < 250 Then
+            rwProcCode("NAME") = Trim(TxName.Text)
             rwProcCode("NAME2") = ""
         Else
-            rwProcCode("NAME") = CStr(Trim(TxName.Text)).Substring(0, 250)
-            rwProcCode("NAME2") = CStr(Trim(TxName.Text)).Substring(250)
+            rwProcCode("NAME") = Trim(TxName.Text).Substring(0, 250)
+            rwProcCode("NAME2") = Trim(TxName.Text).Substring(250)
         End If
         ' When per-unit dollars is off, price and cost are saved as 0 whatever the fields hold.
         If ChDollars.Checked Then
