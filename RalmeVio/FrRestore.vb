@@ -318,7 +318,7 @@ Public Class FrRestore
     End Sub
     Protected Sub GridInit()
         ' The table style applies only while its MappingName equals the table name, ARCLIST.
-        Grid1.TableStyles(0).MappingName = CStr(dvData.Table.TableName)
+        Grid1.TableStyles(0).MappingName = dvData.Table.TableName
 
         Grid1.AddTextColumn("FILENAME", "Archive File", 100)
         Grid1.AddTextColumn("SCHEMA", "Schema", 100)

@@ -175,16 +175,16 @@ Partial Public Class FrRevenueCycle
             ' straight to the billing step, past the owner logic.
             If ps.Is_REASSIGN_8 Then
                 Select Case True
-                    Case CBool(ps.IsLast_REASSING_PRIMARY_81)
+                    Case ps.IsLast_REASSING_PRIMARY_81
                         dv.Item(i).Item("OWNER") = "UnBilled (P)"
                         GoTo 1
-                    Case CBool(ps.IsLast_REASSING_SECONDARY_82)
+                    Case ps.IsLast_REASSING_SECONDARY_82
                         dv.Item(i).Item("OWNER") = "UnBilled (S)"
                         GoTo 1
-                    Case CBool(ps.IsLast_REASSING_TERTIARY_86)
+                    Case ps.IsLast_REASSING_TERTIARY_86
                         dv.Item(i).Item("OWNER") = "UnBilled (T)"
                         GoTo 1
-                    Case CBool(ps.IsLast_REASSING_PATIENT_83)
+                    Case ps.IsLast_REASSING_PATIENT_83
                         dv.Item(i).Item("OWNER") = "UnBilled (Pt)"
                         GoTo 1
                 End Select

@@ -209,13 +209,13 @@ Public Class FrStatementsSetup
         rwSI.Item("STMNTFTR60") = Tx60days.Text
         rwSI.Item("STMNTFTR90") = Tx90days.Text
         rwSI.Item("STMRETADDR") = TxReturnAddress.Text.Trim
-        rwSI.Item("IS30DAYS") = CBool(Ch30days.Checked)
-        rwSI.Item("IS60DAYS") = CBool(Ch60days.Checked)
-        rwSI.Item("IS90DAYS") = CBool(Ch90days.Checked)
-        rwSI.Item("ISCREDIT") = CBool(ChCreditCard.Checked)
-        rwSI.Item("COMPHEAD") = CBool(RbCompanyInfo.Checked)
-        rwSI.Item("DETMESS") = CBool(ChDetMess.Checked)
-        rwSI.Item("ISPRINTOLDTONEW") = CBool(ChPrintFromOldToNew.Checked)
+        rwSI.Item("IS30DAYS") = Ch30days.Checked
+        rwSI.Item("IS60DAYS") = Ch60days.Checked
+        rwSI.Item("IS90DAYS") = Ch90days.Checked
+        rwSI.Item("ISCREDIT") = ChCreditCard.Checked
+        rwSI.Item("COMPHEAD") = RbCompanyInfo.Checked
+        rwSI.Item("DETMESS") = ChDetMess.Checked
+        rwSI.Item("ISPRINTOLDTONEW") = ChPrintFromOldToNew.Checked
 
         rwSI.Item("LOGOPATH") = str
         rwSI.Item("BILLCYCLES") = NumBillingCycles.Value
@@ -226,8 +226,8 @@ Public Class FrStatementsSetup
 
         SI.CompHead = RbCompanyInfo.Checked
 
-        SI.DetMess = CBool(ChDetMess.Checked)
-        SI.IsPrintOldToNew = CBool(ChPrintFromOldToNew.Checked)
+        SI.DetMess = ChDetMess.Checked
+        SI.IsPrintOldToNew = ChPrintFromOldToNew.Checked
 
         ' SI.LoadData runs after the save so SI reflects the stored row, including the values set
         ' on SI just above.
