@@ -965,30 +965,30 @@ Public Class GetDataUB04
             ' GetRowInt is used here because the UBPROCS columns come from a left join and are not
             ' covered by the defaulting above. A missing row yields 0, and the code lookup is
             ' skipped.
-            If GetRowInt(rw1, "IDADMITDX") > 0 Then rep.cAdmitDX = CType(Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDADMITDX")).Trim, String)
-            If GetRowInt(rw1, "IDPATRSN1") > 0 Then rep.cPatReason1 = CType(Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDPATRSN1")).Trim, String)
-            If GetRowInt(rw1, "IDPATRSN2") > 0 Then rep.cPatReason2 = CType(Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDPATRSN2")).Trim, String)
-            If GetRowInt(rw1, "IDPATRSN3") > 0 Then rep.cPatReason3 = CType(Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDPATRSN3")).Trim, String)
+            If GetRowInt(rw1, "IDADMITDX") > 0 Then rep.cAdmitDX = Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDADMITDX")).Trim
+            If GetRowInt(rw1, "IDPATRSN1") > 0 Then rep.cPatReason1 = Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDPATRSN1")).Trim
+            If GetRowInt(rw1, "IDPATRSN2") > 0 Then rep.cPatReason2 = Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDPATRSN2")).Trim
+            If GetRowInt(rw1, "IDPATRSN3") > 0 Then rep.cPatReason3 = Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDPATRSN3")).Trim
 
 
-            If GetRowInt(rw1, "IDPRINPROC") > 0 Then rep.cPrincipalProc = CType(Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDPRINPROC")).Trim, String)
+            If GetRowInt(rw1, "IDPRINPROC") > 0 Then rep.cPrincipalProc = Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDPRINPROC")).Trim
             ' Procedure dates are copied only when present. Otherwise the report keeps its default
             ' date.
             If Not TypeOf rw1("PRINDATE") Is DBNull Then rep.dPrincipalDate = CType(rw1("PRINDATE"), Date)
 
-            If GetRowInt(rw1, "IDOTHPROC1") > 0 Then rep.cOtherProc1 = CType(Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDOTHPROC1")).Trim, String)
+            If GetRowInt(rw1, "IDOTHPROC1") > 0 Then rep.cOtherProc1 = Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDOTHPROC1")).Trim
             If Not TypeOf rw1("PROC1DATE") Is DBNull Then rep.dOtherProcDate1 = CType(rw1("PROC1DATE"), Date)
 
-            If GetRowInt(rw1, "IDOTHPROC2") > 0 Then rep.cOtherProc2 = CType(Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDOTHPROC2")).Trim, String)
+            If GetRowInt(rw1, "IDOTHPROC2") > 0 Then rep.cOtherProc2 = Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDOTHPROC2")).Trim
             If Not TypeOf rw1("PROC2DATE") Is DBNull Then rep.dOtherProcDate2 = CType(rw1("PROC2DATE"), Date)
 
-            If GetRowInt(rw1, "IDOTHPROC3") > 0 Then rep.cOtherProc3 = CType(Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDOTHPROC3")).Trim, String)
+            If GetRowInt(rw1, "IDOTHPROC3") > 0 Then rep.cOtherProc3 = Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDOTHPROC3")).Trim
             If Not TypeOf rw1("PROC3DATE") Is DBNull Then rep.dOtherProcDate3 = CType(rw1("PROC3DATE"), Date)
 
-            If GetRowInt(rw1, "IDOTHPROC4") > 0 Then rep.cOtherProc4 = CType(Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDOTHPROC4")).Trim, String)
+            If GetRowInt(rw1, "IDOTHPROC4") > 0 Then rep.cOtherProc4 = Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDOTHPROC4")).Trim
             If Not TypeOf rw1("PROC4DATE") Is DBNull Then rep.dOtherProcDate4 = CType(rw1("PROC4DATE"), Date)
 
-            If GetRowInt(rw1, "IDOTHPROC5") > 0 Then rep.cOtherProc5 = CType(Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDOTHPROC5")).Trim, String)
+            If GetRowInt(rw1, "IDOTHPROC5") > 0 Then rep.cOtherProc5 = Main.DM.Diagnos.GetCodeById(GetRowInt(rw1, "IDOTHPROC5")).Trim
             If Not TypeOf rw1("PROC5DATE") Is DBNull Then rep.dOtherProcDate5 = CType(rw1("PROC5DATE"), Date)
 
 

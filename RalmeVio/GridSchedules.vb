@@ -814,7 +814,7 @@ Imports System.Drawing.Drawing2D
             '
             row = idx + MyParentTbProv.GridTopIndex
             If row < GridCol.Count Then
-                GridCell = CType(GridCol.Item(row), SchProvDay.Cell)
+                GridCell = GridCol.Item(row)
                 If GridCell.IsAssigned Then
                     If GridCell.PatLastName.Trim.Length > 0 Then
                         If GridCell.PatFirstName.Trim.Length > 0 Then
@@ -977,7 +977,7 @@ Imports System.Drawing.Drawing2D
             '
             row = idx + MyParentTbProv.GridTopIndex
             If row < GridCol.Count Then
-                GridCell = CType(GridCol.Item(row), SchProvDay.Cell)
+                GridCell = GridCol.Item(row)
                 If GridCell.IsAssigned Then
                     If GridCell.PatLastName.Trim.Length > 0 Then
                         If GridCell.PatFirstName.Trim.Length > 0 Then

@@ -235,7 +235,7 @@ Public Class bsDataGrid : Inherits DataGrid
         Dim c As iBsGridColumn
 
         For ln = 0 To bi.ColumnCount - 1
-            c = CType(bi(ln), iBsGridColumn)
+            c = bi(ln)
             ts.GridColumnStyles.Add(c.DataGridColumn)
         Next
     End Sub

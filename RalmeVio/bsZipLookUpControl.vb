@@ -37,7 +37,7 @@ Public MustInherit Class bsZipLookUpControl
     Protected Property data As DataView
         Get
             If _data Is Nothing Then
-                _data = CType(GetDataForLookup(), DataView)
+                _data = GetDataForLookup()
                 colValueIndex = _data.Table.Columns.IndexOf(colValue)
                 colTextIndex = _data.Table.Columns.IndexOf(colText)
 

@@ -1379,7 +1379,7 @@ _continue:
             Try
                 ' A value that fails to convert, or that the row rejects, is swallowed, and the
                 ' cell keeps its old value.
-                Dim newValue As Integer = CInt(cmCombo.Value)
+                Dim newValue As Integer = cmCombo.Value
                 SetColumnValueAtRow(dataSource, rowNum, newValue)
             Catch
 
@@ -1462,7 +1462,7 @@ _continue:
 
         Private Sub ComboValueChanged()
 
-            Dim newValue As Integer = CInt(cmCombo.Value)
+            Dim newValue As Integer = cmCombo.Value
             Dim col As Integer = 0
             Dim cs As DataGridColumnStyle
             For Each cs In Me.DataGridTableStyle.GridColumnStyles
