@@ -241,7 +241,7 @@ Partial Module Main
                 reindex.ShowDialog()
                 reindex.Dispose()
             Catch ex As Exception
-                MsgBox(C_MED & " cannot reindex data" & vbCr & vbCr & "Error: " & CStr(ex.ToString), MsgBoxStyle.Critical, C_ZENTEVEL)
+                MsgBox(C_MED & " cannot reindex data" & vbCr & vbCr & "Error: " & ex.ToString, MsgBoxStyle.Critical, C_ZENTEVEL)
                 Return False
             End Try
 

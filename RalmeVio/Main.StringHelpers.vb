@@ -740,7 +740,7 @@ RepeatRemove13:
         ' Replace works in one pass, so "\r\r\n" becomes "\r\n"; the jump back repeats until no
         ' CR+LF is left, and then any lone CR is dropped.
         If Str1.IndexOf(Chr(13) & Chr(10)) > -1 Then
-            Str1 = Str1.Replace(CStr(Chr(13) & Chr(10)), CStr(Chr(10)))
+            Str1 = Str1.Replace(Chr(13) & Chr(10), CStr(Chr(10)))
             GoTo RepeatRemove13
         Else
             Do While Str1.IndexOf(Chr(13)) > -1

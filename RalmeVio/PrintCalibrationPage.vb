@@ -145,7 +145,7 @@ Public Class PrintCalibrationPage
         iVM = 0
         Do
             ' iVM is always even, so iVM / 2 * 25 is a whole number and CInt does no rounding.
-            PrintOneVM(CInt(Y + iVM / 2 * 25), CInt(X + iVM), CStr(iVM - smVM).Trim)
+            PrintOneVM(CInt(Y + iVM / 2 * 25), X + iVM, CStr(iVM - smVM).Trim)
             iVM = iVM + 2
         Loop While iVM <= 60
     End Sub
@@ -158,7 +158,7 @@ Public Class PrintCalibrationPage
         Dim iHM As Integer
         iHM = 0
         Do
-            PrintOneHM(CInt(Y + iHM), CInt(X + iHM / 2 * 25), CStr(iHM - smHM).Trim)
+            PrintOneHM(Y + iHM, CInt(X + iHM / 2 * 25), CStr(iHM - smHM).Trim)
             iHM = iHM + 2
         Loop While iHM <= 60
     End Sub

@@ -458,7 +458,7 @@ Friend Class Statements
         ' empty grid. The message says "opened" in closed mode too.
         If ldvClaims.Table.Rows.Count = 0 Then
             Main.WaitDelete()
-            MsgBox("There are no opened claims.", CType(MsgBoxStyle.Exclamation, MsgBoxStyle), C_MED)
+            MsgBox("There are no opened claims.", MsgBoxStyle.Exclamation, C_MED)
             Main.WaitShow()
         End If
 
