@@ -283,23 +283,23 @@ Partial Public Class ZENTEVELExtAPI
             rwPat1 = Main.DM.Patient.GetRowById1(0)
             rwPat2 = Main.DM.Patient.GetRowById2(0)
 
-            rwPat1("LASTNAME") = CType(oPatient.LastName.Trim, String)
-            rwPat1("MIDDLENAME") = CType(oPatient.MiddleName.Trim, String)
-            rwPat1("FIRSTNAME") = CType(oPatient.FirstName.Trim, String)
-            rwPat2("DOB") = CType(oPatient.DOB, Date)
-            rwPat1("PAN") = CType(oPatient.PAN.Trim, String)
-            rwPat2("DATE") = CType(Date.Today, Date)
-            rwPat1("PATRECNUM") = CType(oPatient.MedicalRecordNo.Trim, String)
+            rwPat1("LASTNAME") = oPatient.LastName.Trim
+            rwPat1("MIDDLENAME") = oPatient.MiddleName.Trim
+            rwPat1("FIRSTNAME") = oPatient.FirstName.Trim
+            rwPat2("DOB") = oPatient.DOB
+            rwPat1("PAN") = oPatient.PAN.Trim
+            rwPat2("DATE") = Date.Today
+            rwPat1("PATRECNUM") = oPatient.MedicalRecordNo.Trim
 
-            rwPat2("ADDRESS1") = CType(oPatient.Address1.Trim, String)
-            rwPat2("ADDRESS2") = CType(oPatient.Address2.Trim, String)
-            rwPat2("CITY") = CType(oPatient.City.Trim, String)
-            rwPat2("IDSTATE") = CType(_GetIdState(oPatient.State), Integer)
-            rwPat2("ZIPCODE") = CType(oPatient.Zip.Trim, String)
-            rwPat2("ZIPEXT") = CType(oPatient.ZipExt.Trim, String)
+            rwPat2("ADDRESS1") = oPatient.Address1.Trim
+            rwPat2("ADDRESS2") = oPatient.Address2.Trim
+            rwPat2("CITY") = oPatient.City.Trim
+            rwPat2("IDSTATE") = _GetIdState(oPatient.State)
+            rwPat2("ZIPCODE") = oPatient.Zip.Trim
+            rwPat2("ZIPEXT") = oPatient.ZipExt.Trim
             ' New patients are always saved with the signature flag set, whatever the caller
             ' sends.
-            rwPat2("ISSIGN") = CType(True, Boolean)
+            rwPat2("ISSIGN") = True
             rwPat2("SSN") = oPatient.SSN.Trim()
             rwPat2("IDMARITAL") = Main.DM.Patient.GetMaritalStatusIdByName(oPatient.Marital.ToString.Trim())
             rwPat2("HOMEPHONE") = oPatient.HomePhone.ToString.Trim()
@@ -345,7 +345,7 @@ Partial Public Class ZENTEVELExtAPI
 
             ' All checks up to here run before anything is written, so a failure returns without
             ' any cleanup.
-            rwPat2("IDPHYSPROV") = CType(_GetIdProvider(oPatient.ProviderCode), Integer)
+            rwPat2("IDPHYSPROV") = _GetIdProvider(oPatient.ProviderCode)
             If CType(rwPat2("IDPHYSPROV"), Integer) = 0 Then
                 SetError(E_PROVIDERNOTFOUND, oPatient.ProviderCode)
                 Return False

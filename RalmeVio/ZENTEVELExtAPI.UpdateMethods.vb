@@ -97,7 +97,7 @@ Partial Public Class ZENTEVELExtAPI
 
         End If
         ' DATE is stamped with today on every add, not only on the first one.
-        drPatient2.Item("DATE") = CDate(Date.Today)
+        drPatient2.Item("DATE") = Date.Today
 
         drPatient2.Item("ADDRESS1") = oPatient.Address1.Trim
         drPatient2.Item("ADDRESS2") = oPatient.Address2.Trim
@@ -307,7 +307,7 @@ Partial Public Class ZENTEVELExtAPI
         drPatient2.Item("DOB") = oPatient.DOB
         drPatient1.Item("PAN") = oPatient.PAN.Trim
 
-        drPatient2.Item("DATE") = CDate(Date.Today)
+        drPatient2.Item("DATE") = Date.Today
         drPatient2.Item("SSN") = oPatient.SSN
         drPatient2.Item("IDMARITAL") = DM.Patient.GetMaritalStatusIdByName(oPatient.Marital.ToString.Trim)
         drPatient2.Item("HOMEPHONE") = oPatient.HomePhone.ToString.Trim
