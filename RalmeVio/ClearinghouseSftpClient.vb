@@ -215,7 +215,28 @@ Public Class ClearinghouseSftpClient
         Dim authenticationMethod As New PasswordAuthenticationMethod(UserName, Password)
         Dim connectionInfo As New ConnectionInfo(Host, Port, UserName, authenticationMethod)
         connectionInfo.Timeout = TimeSpan.FromSeconds(TimeoutSeconds)
-        Return New SftpClient(connectionInfo)
+        Return WithHostKeyCheck(New SftpClient(connectionInfo))
+    End Function
+
+    ''' <summary>
+    ''' Trusts a server's host key on first use: the key is kept in sftp_known_hosts.txt in the
+    ''' program's folder, and a later connection to the same host and port that is offered another
+    ''' key fails before the login is sent.
+    ''' </summary>
+    Public Shared Function WithHostKeyCheck(client As SftpClient) As SftpClient
+        Dim hostPort As String = client.ConnectionInfo.Host.Trim().ToLowerInvariant() & ":" & client.ConnectionInfo.Port.ToString() & " "
+        AddHandler client.HostKeyReceived,
+            Sub(sender As Object, e As Renci.SshNet.Common.HostKeyEventArgs)
+                Dim storePath As String = Path.Combine(Application.StartupPath, "sftp_known_hosts.txt")
+                Dim line As String = hostPort & e.HostKeyName & " " & Convert.ToBase64String(e.HostKey)
+                Dim known As String = If(File.Exists(storePath), File.ReadAllLines(storePath).FirstOrDefault(Function(l) l.StartsWith(hostPort)), Nothing)
+                If known Is Nothing Then
+                    File.AppendAllText(storePath, line & Environment.NewLine)
+                ElseIf known <> line Then
+                    Throw New Renci.SshNet.Common.SshConnectionException("The host key of the SFTP server " & hostPort.Trim() & " is not the one trusted before: the server may not be the one it claims to be. If its key was changed, remove its line from " & storePath & ".")
+                End If
+            End Sub
+        Return client
     End Function
 
     Private Shared Function IsFileLocked(filePath As String) As Boolean

@@ -498,6 +498,14 @@ Public Class BillingTests
         fr.Close()
 
         Assert.Equal("ISA*00*~", File.ReadAllText(Path.Combine(remote, Path.GetFileName(local))))
+        ' A server that offers another host key than the one trusted before gets no login.
+        Dim known = Path.Combine(Application.StartupPath, "sftp_known_hosts.txt")
+        File.WriteAllText(known, "127.0.0.1:22 ssh-rsa " & Convert.ToBase64String(New Byte(99) {}) & vbLf)
+        Dim message = ""
+        Dim connected = New ClearinghouseSftpClient("127.0.0.1", 22, "ralmevio-sftp", "ralmevio").TestConnection(message, Nothing)
+        File.Delete(known)
+        Assert.False(connected)
+        Assert.Contains("host key", message)
     End Sub
 
     <Fact>
