@@ -256,7 +256,7 @@ Public Class FrHL7Sync
         Dim lstSuccessFiles As New ArrayList
         Dim lstRemoteFilesPath = GetFTPFilesList(SFTPServerName, SFTPUserName, SFTPPassword, RemoteFolderPath)
         Dim strRemoteFilePath As String
-        Dim oClient = New SftpClient(SFTPServerName, SFTPUserName, SFTPPassword)
+        Dim oClient = ClearinghouseSftpClient.WithHostKeyCheck(New SftpClient(SFTPServerName, SFTPUserName, SFTPPassword))
         Try
             oClient.Connect()
         Catch oEx As SshConnectionException
@@ -326,7 +326,7 @@ Public Class FrHL7Sync
             Return New ArrayList()
         End If
 
-        Dim oClient = New SftpClient(SFTPServerName, SFTPUserName, SFTPPassword)
+        Dim oClient = ClearinghouseSftpClient.WithHostKeyCheck(New SftpClient(SFTPServerName, SFTPUserName, SFTPPassword))
         oClient.Connect()
 
         Dim lstRemoteFilesPath As New ArrayList
@@ -614,7 +614,7 @@ Public Class FrHL7Sync
             Return False
         End If
         Dim fileToBeDeleted As String
-        Dim SFTPClient = New SftpClient(SFTPServerName, SFTPUserName, SFTPPassword)
+        Dim SFTPClient = ClearinghouseSftpClient.WithHostKeyCheck(New SftpClient(SFTPServerName, SFTPUserName, SFTPPassword))
 
         Try
             SFTPClient.Connect()

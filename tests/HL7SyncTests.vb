@@ -121,10 +121,17 @@ Public Class HL7SyncTests
         Dim fr = App.OpenForm(Of FrHL7Sync)()
         fr.ChUpload.Checked = True
         fr.RunBatch()
+        ' The right password, to a server that offers another host key than the one trusted before.
+        Dim known = Path.Combine(Application.StartupPath, "sftp_known_hosts.txt")
+        File.WriteAllText(known, "127.0.0.1:22 ssh-rsa " & Convert.ToBase64String(New Byte(99) {}) & vbLf)
+        si.HL7_FTPPwd = "ralmevio"
+        fr.RunBatch()
+        File.Delete(known)
         Dim log = fr.lbLog.Items.Cast(Of String)().ToList()
         fr.Close()
 
         Assert.Contains(log, Function(l) l.StartsWith("Failed to authenticate to SFTP Server"))
+        Assert.Contains(log, Function(l) l.StartsWith("Failed to connect to SFTP Server ERROR:The host key"))
         Assert.Contains("|" & tag & "|", File.ReadAllText(Directory.GetFiles(si.HL7_OUTGOING).Single()))
         Assert.Equal(0L, CLng(App.Scalar("SELECT ISHL7 FROM PATIENT1 WHERE ID=" & idPat)))
     End Sub
