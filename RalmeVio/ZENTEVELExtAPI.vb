@@ -449,7 +449,7 @@ Partial Public Class ZENTEVELExtAPI
             Return New DataTable("NODATA")
         End If
 
-        If sSQLCommand.ToUpper.IndexOf("SELECT") = (-1) Then
+        If Not sSQLCommand.ToUpper.StartsWith("SELECT") OrElse sSQLCommand.TrimEnd(";"c).IndexOf(";") > (-1) Then
             SetError(E_INVALIDCOMMAND, sSQLCommand)
             Return New DataTable("NODATA")
         End If

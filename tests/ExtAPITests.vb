@@ -57,6 +57,10 @@ Public Class ExtAPITests
         App.StartAnswering()
         api.GetData("SELECT * FROM NOSUCHTABLE" & tag)
         Assert.True(api.IsError)
+        ' A call runs one select: a statement after it is refused with it, and does not run.
+        api.GetData("SELECT ID FROM CLAIMS WHERE ID=" & claim.Id & "; DELETE FROM CLAIMS WHERE ID=" & claim.Id)
+        Assert.True(api.IsError)
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM CLAIMS WHERE ID=" & claim.Id)))
 
         ' Billing > Paper in the program, as its demo user: the CMS-1500 data of its form.
         Assert.True(App.Login("demo", "demo"))
