@@ -486,12 +486,12 @@ Partial Public Class ZENTEVELExtAPI
                 dr1("IDDIAGNOS4") = IIf(oClaim.ProcedureLines(i).IsDiagnos4 AndAlso Not oClaim.Diagnosis4.Trim = "", Main.DM.Diagnos.GetIdByCode(oClaim.Diagnosis4), 0)
                 dr1("IDDIAGNOS5") = IIf(oClaim.ProcedureLines(i).IsDiagnos5 AndAlso Not oClaim.Diagnosis5.Trim = "", Main.DM.Diagnos.GetIdByCode(oClaim.Diagnosis5), 0)
                 dr1("IDDIAGNOS6") = IIf(oClaim.ProcedureLines(i).IsDiagnos6 AndAlso Not oClaim.Diagnosis6.Trim = "", Main.DM.Diagnos.GetIdByCode(oClaim.Diagnosis6), 0)
-                dr1("IDDIAGNOSG") = IIf(oClaim.ProcedureLines(i).IsDiagnos6 AndAlso Not oClaim.DiagnosisG.Trim = "", Main.DM.Diagnos.GetIdByCode(oClaim.DiagnosisG), 0)
-                dr1("IDDIAGNOSH") = IIf(oClaim.ProcedureLines(i).IsDiagnos6 AndAlso Not oClaim.DiagnosisH.Trim = "", Main.DM.Diagnos.GetIdByCode(oClaim.DiagnosisH), 0)
-                dr1("IDDIAGNOSI") = IIf(oClaim.ProcedureLines(i).IsDiagnos6 AndAlso Not oClaim.DiagnosisI.Trim = "", Main.DM.Diagnos.GetIdByCode(oClaim.DiagnosisI), 0)
-                dr1("IDDIAGNOSJ") = IIf(oClaim.ProcedureLines(i).IsDiagnos6 AndAlso Not oClaim.DiagnosisJ.Trim = "", Main.DM.Diagnos.GetIdByCode(oClaim.DiagnosisJ), 0)
-                dr1("IDDIAGNOSK") = IIf(oClaim.ProcedureLines(i).IsDiagnos6 AndAlso Not oClaim.DiagnosisK.Trim = "", Main.DM.Diagnos.GetIdByCode(oClaim.DiagnosisK), 0)
-                dr1("IDDIAGNOSL") = IIf(oClaim.ProcedureLines(i).IsDiagnos6 AndAlso Not oClaim.DiagnosisL.Trim = "", Main.DM.Diagnos.GetIdByCode(oClaim.DiagnosisL), 0)
+                dr1("IDDIAGNOSG") = IIf(oClaim.ProcedureLines(i).IsDiagnosG AndAlso Not oClaim.DiagnosisG.Trim = "", Main.DM.Diagnos.GetIdByCode(oClaim.DiagnosisG), 0)
+                dr1("IDDIAGNOSH") = IIf(oClaim.ProcedureLines(i).IsDiagnosH AndAlso Not oClaim.DiagnosisH.Trim = "", Main.DM.Diagnos.GetIdByCode(oClaim.DiagnosisH), 0)
+                dr1("IDDIAGNOSI") = IIf(oClaim.ProcedureLines(i).IsDiagnosI AndAlso Not oClaim.DiagnosisI.Trim = "", Main.DM.Diagnos.GetIdByCode(oClaim.DiagnosisI), 0)
+                dr1("IDDIAGNOSJ") = IIf(oClaim.ProcedureLines(i).IsDiagnosJ AndAlso Not oClaim.DiagnosisJ.Trim = "", Main.DM.Diagnos.GetIdByCode(oClaim.DiagnosisJ), 0)
+                dr1("IDDIAGNOSK") = IIf(oClaim.ProcedureLines(i).IsDiagnosK AndAlso Not oClaim.DiagnosisK.Trim = "", Main.DM.Diagnos.GetIdByCode(oClaim.DiagnosisK), 0)
+                dr1("IDDIAGNOSL") = IIf(oClaim.ProcedureLines(i).IsDiagnosL AndAlso Not oClaim.DiagnosisL.Trim = "", Main.DM.Diagnos.GetIdByCode(oClaim.DiagnosisL), 0)
             End If
             dr1("SERVFROM") = oClaim.ProcedureLines(i).ServiceFrom
             dr1("SERVTO") = oClaim.ProcedureLines(i).ServiceTo

@@ -39,10 +39,12 @@ Public Class ExtAPITests
         Assert.True(api.Login("demo", "demo"), api.ErrorMessage)
         File.Delete(Path.Combine(Directory.GetCurrentDirectory(), "conf.ini"))
         Dim claim As New blClaims.drClaim With {.PAN = tag, .DOS = #11/3/2026#, .RenderingProviderCode = "D" & tag, .InsurCode = "I" & tag,
-            .FacilityCode = "F" & tag, .Diagnosis1 = "J10.1", .IsICD10Claim = True}
+            .FacilityCode = "F" & tag, .Diagnosis1 = "J10.1", .DiagnosisG = "J10.1", .IsICD10Claim = True}
         claim.ProcedureLines.Add(New blProcedureLines.drProcedureLine With {.ProcCode = "99213", .ServiceFrom = #11/3/2026#, .ServiceTo = #11/3/2026#,
-            .UnitsCharge = 90D, .UnitsDays = 1, .IsDiagnos1 = True, .IdServicePlace = CInt(App.Scalar("SELECT MIN(ID) FROM SERVPL WHERE CODE='11'"))})
+            .UnitsCharge = 90D, .UnitsDays = 1, .IsDiagnos1 = True, .IsDiagnos6 = False, .IdServicePlace = CInt(App.Scalar("SELECT MIN(ID) FROM SERVPL WHERE CODE='11'"))})
         Assert.True(api.AddClaimWithPAN(claim), api.ErrorMessage)
+        ' The line points to diagnosis G by its own flag, not by diagnosis 6's.
+        Assert.NotEqual(0L, CLng(App.Scalar("SELECT IDDIAGNOSG FROM TRANSACT WHERE IDCLAIMS=" & claim.Id)))
         ' A patient refused at an insurance entry keeps no insurance row: an unknown second payer, then a guarantor state that is none.
         Dim pat As New blPatients.drPatient With {.PAN = "N" & tag, .FirstName = "Ann", .LastName = "Caller", .Address1 = "1 Main St", .City = "Springfield",
             .State = "IL", .Zip = "62701", .Sex = "F", .DOB = #3/4/1980#, .ProviderCode = "D" & tag, .PatientInsurances = New blPatInsurances From {
