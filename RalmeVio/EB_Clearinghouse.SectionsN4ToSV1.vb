@@ -488,6 +488,7 @@ Partial Public Class EB_Clearinghouse
         End Sub
         Public Sub Write(ByRef EW As ExportDataWriter)
             If nType = REF_Type.NoValue Then Exit Sub
+            If nType = REF_Type.ClaimId_6R AndAlso Not (IsUseIdStartLetter = True And ProvCodeId.Trim <> "") Then Exit Sub
             MyParent.SectionCount = MyParent.SectionCount + 1
             EW.WriteSec("--- " & MyParent.SectionCount.ToString() & ". Section REF: " & NameObj & " ---")
             EW.Write("REF*")

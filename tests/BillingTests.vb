@@ -114,6 +114,18 @@ Public Class BillingTests
         Assert.DoesNotContain(segs, Function(x) x.StartsWith("DTP*") AndAlso (x.EndsWith("18991230") OrElse x.EndsWith("19000101")))
     End Sub
 
+    <Fact>
+    Public Sub ClearinghouseClaimIdRefOfABlankProviderCodeWritesNoSegment()
+        Dim file837 = Path.GetTempFileName()
+        Dim writer As New EB_Clearinghouse.ExportDataWriter(file837)
+        ' A payer that uses the start letter, for a claim whose provider code id is blank.
+        Dim ref As New EB_Clearinghouse.Section_REF(New EB_Clearinghouse.ElectronicFileData(), "oProvCodeId") With {
+            .nType = EB_Clearinghouse.REF_Type.ClaimId_6R, .IsUseIdStartLetter = True, .ProvCodeId = ""}
+        ref.Write(writer)
+        writer.Close()
+        Assert.Equal("", File.ReadAllText(file837))
+    End Sub
+
     ''' <summary>The 837 that FrBill ELECTRONIC's EB5010 writes for all the claims it lists for this clearinghouse, as segments.</summary>
     Friend Shared Function Export837(ByVal idMed As Integer, ByVal claims As Integer) As List(Of String)
         Dim fr As New FrBill(FrBill.BillTypeEnum.ELECTRONIC)
