@@ -78,7 +78,7 @@ Public Class GetDataUB04
                    "FACILITY.PHONE as FPHONE, FACILITY.FAX as FFAX, FACILITY.FACNPI, FACILITY.PNAME as FPNAME, " & _
                    "FACILITY.PADDRESS as FPADDRESS, FACILITY.PCITY as FPCITY, FACILITY.PIDSTATE as FPIDSTATE, " & _
                    "FACILITY.PZIP as FPZIPCODE, FACILITY.PZIPEXT as FPZIPEXT, FACILITY.COMMERCID as FCOMMERCID, " & _
-                   "FACILITY.PPHONE AS FPPHONE, FACILITY.PNPI as FPNPI, FACILITY.PTAXID as FPTAXID, " & _
+                   "FACILITY.PPHONE AS FPPHONE, FACILITY.PFAX as FPFAX, FACILITY.PNPI as FPNPI, FACILITY.PTAXID as FPTAXID, " & _
                    "PHYS.ID as PHYSID, PHYS.FIRSTNAME as PROVFNAME, PHYS.LASTNAME as PROVLNAME, " & _
                    "PHYS.MIDDLENAME as PROVMNAME, PHYS.TITLE as PROVTITLE, PHYS.ADDRESS1 as PROVADDR," & _
                    "PHYS.ADDRESS2 as PROVADDR2, " & _
@@ -206,7 +206,7 @@ Public Class GetDataUB04
                 rep.FacFax = rw1("FFAX").ToString.Trim
                 rep.FacPAddress = rw1("FPADDRESS").ToString.Trim
                 rep.FacPCity = rw1("FPCITY").ToString.Trim
-                rep.FacPFax = rw1("FPCITY").ToString.Trim
+                rep.FacPFax = rw1("FPFAX").ToString.Trim
                 rep.FacPName = rw1("FPNAME").ToString.Trim
                 rep.FacPPhone = rw1("FPPHONE").ToString.Trim
                 rep.FacPState = Main._GetStateByID(CType(rw1("FPIDSTATE"), Integer), dvState)

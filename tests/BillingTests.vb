@@ -536,6 +536,37 @@ Public Class BillingTests
     End Sub
 
     <Fact>
+    Public Sub PaperBillingFillsTheUb04PayToFaxOfTheFacility()
+        OpenMainOnLetter()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idClaim = AddClaim(AddClearinghouse("PF" & tag, ""), tag & "F", "99213", 64D)
+        App.Scalar("UPDATE CLAIMS SET ISUB04=1 WHERE ID=" & idClaim)
+        App.Scalar("UPDATE TRANSACT SET ISUB04=1, IDUBREV=" & AddRow("UBREVS", "CODE", "0450", "NAME", "Emergency") & " WHERE IDCLAIMS=" & idClaim)
+        App.Scalar("UPDATE INSUR SET BILLTYPE='PAPER' WHERE CODE='I" & tag & "F'")
+        App.Scalar("UPDATE FACILITY SET PCITY='Payton', PFAX='2055550188' WHERE ID=(SELECT IDFACILITY FROM CLAIMS WHERE ID=" & idClaim & ")")
+        Dim data As RptUB04Data = Nothing
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrRpt1500 Then Return False
+                       data = CType(GetType(FrRpt1500).GetField("aClaimsDataUB04", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), RptUB04Data())(0)
+                       f.BeginInvoke(New Action(Sub() CType(f, FrRpt1500).BtClose.PerformClick()))
+                       Return True
+                   End Function)
+        Dim fr As New FrBill(FrBill.BillTypeEnum.PAPER)
+        fr.Show()
+        fr.CmType.SelectedItem = "UB-04"
+        fr.CmProvider.SelectedIndex = 0
+        fr.BtSearch.PerformClick()
+        For Each r As DataRowView In CType(fr.GridClaims.DataSource, DataView)
+            r.Row("_SELECT") = idClaim.Equals(r("ID"))
+        Next
+        fr.BtPrint.PerformClick()
+        fr.Close()
+
+        Assert.NotNull(data)
+        Assert.Equal("2055550188", data.FacPFax)
+    End Sub
+
+    <Fact>
     Public Sub PaperBillingTicksAndClearsTheFirstRowOfAFreshListByClicksOnItsCheckBox()
         OpenMainOnLetter()
         Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
