@@ -114,6 +114,18 @@ Public Class BillingTests
         Assert.DoesNotContain(segs, Function(x) x.StartsWith("DTP*") AndAlso (x.EndsWith("18991230") OrElse x.EndsWith("19000101")))
     End Sub
 
+    <Fact>
+    Public Sub ClearinghouseClaimIdRefOfABlankProviderCodeWritesNoSegment()
+        Dim file837 = Path.GetTempFileName()
+        Dim writer As New EB_Clearinghouse.ExportDataWriter(file837)
+        ' A payer that uses the start letter, for a claim whose provider code id is blank.
+        Dim ref As New EB_Clearinghouse.Section_REF(New EB_Clearinghouse.ElectronicFileData(), "oProvCodeId") With {
+            .nType = EB_Clearinghouse.REF_Type.ClaimId_6R, .IsUseIdStartLetter = True, .ProvCodeId = ""}
+        ref.Write(writer)
+        writer.Close()
+        Assert.Equal("", File.ReadAllText(file837))
+    End Sub
+
     ''' <summary>The 837 that FrBill ELECTRONIC's EB5010 writes for all the claims it lists for this clearinghouse, as segments.</summary>
     Friend Shared Function Export837(ByVal idMed As Integer, ByVal claims As Integer) As List(Of String)
         Dim fr As New FrBill(FrBill.BillTypeEnum.ELECTRONIC)
@@ -529,6 +541,37 @@ Public Class BillingTests
         Assert.Contains("PAT" & tag & "P, BILL", pdf)
         Assert.Contains("88 40", pdf)
         Assert.Equal(1, CInt(App.Scalar("SELECT PROCESSED FROM CLAIMS WHERE ID=" & idClaim)))
+    End Sub
+
+    <Fact>
+    Public Sub PaperBillingFillsTheUb04PayToFaxOfTheFacility()
+        OpenMainOnLetter()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper()
+        Dim idClaim = AddClaim(AddClearinghouse("PF" & tag, ""), tag & "F", "99213", 64D)
+        App.Scalar("UPDATE CLAIMS SET ISUB04=1 WHERE ID=" & idClaim)
+        App.Scalar("UPDATE TRANSACT SET ISUB04=1, IDUBREV=" & AddRow("UBREVS", "CODE", "0450", "NAME", "Emergency") & " WHERE IDCLAIMS=" & idClaim)
+        App.Scalar("UPDATE INSUR SET BILLTYPE='PAPER' WHERE CODE='I" & tag & "F'")
+        App.Scalar("UPDATE FACILITY SET PCITY='Payton', PFAX='2055550188' WHERE ID=(SELECT IDFACILITY FROM CLAIMS WHERE ID=" & idClaim & ")")
+        Dim data As RptUB04Data = Nothing
+        App.OnForm(Function(f)
+                       If TypeOf f IsNot FrRpt1500 Then Return False
+                       data = CType(GetType(FrRpt1500).GetField("aClaimsDataUB04", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), RptUB04Data())(0)
+                       f.BeginInvoke(New Action(Sub() CType(f, FrRpt1500).BtClose.PerformClick()))
+                       Return True
+                   End Function)
+        Dim fr As New FrBill(FrBill.BillTypeEnum.PAPER)
+        fr.Show()
+        fr.CmType.SelectedItem = "UB-04"
+        fr.CmProvider.SelectedIndex = 0
+        fr.BtSearch.PerformClick()
+        For Each r As DataRowView In CType(fr.GridClaims.DataSource, DataView)
+            r.Row("_SELECT") = idClaim.Equals(r("ID"))
+        Next
+        fr.BtPrint.PerformClick()
+        fr.Close()
+
+        Assert.NotNull(data)
+        Assert.Equal("2055550188", data.FacPFax)
     End Sub
 
     <Fact>
