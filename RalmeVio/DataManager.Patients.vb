@@ -96,15 +96,15 @@ Partial Friend Class DataManager
     Friend Sub UpdatePatientNewPan(nNewPan As Integer)
 
         If nNewPan < 1 Then
-            Dim dv As DataView = DM.GetData("select max(PAN) as MAXPAN from PATIENT1")
+            Dim dv As DataView = DM.GetData("select max(cast(PAN as signed)) as MAXPAN from PATIENT1")
             If dv.Count = 0 Then
                 nNewPan = 1
             Else
                 If TypeOf dv(0)("MAXPAN") Is DBNull Then
                     nNewPan = 1
                 Else
-                    ' Val reads the leading digits of the stored text, so a maximum of "0042"
-                    ' gives 43.
+                    ' PAN is text: the cast compares each PAN's leading digits as a number, so
+                    ' "0042" counts as 42 and "10" outranks "9"; the next PAN is one more.
                     nNewPan = CInt(Val(CStr(dv(0)("MAXPAN")))) + 1
                 End If
             End If

@@ -210,6 +210,22 @@ Public Class PatientTests
         End Try
     End Sub
 
+    ''' <summary>The next PAN derived from those on file follows the highest number, not the highest text.</summary>
+    <Fact>
+    Public Sub NextPanDerivedFromThePansOnFileFollowsTheHighestNumber()
+        App.OpenMain()
+        App.Scalar("INSERT INTO PAN_KEY (ID, GUID, P_KEY) SELECT 1, 1, 1 FROM DUAL WHERE NOT EXISTS (SELECT * FROM PAN_KEY)") ' as Options saves it
+        Dim key = App.Scalar("SELECT P_KEY FROM PAN_KEY ORDER BY ID LIMIT 1")
+        Dim ids = {"999998", "999999", "1000000"}.Select(Function(p) OperationsTests.AddRow("PATIENT1", "PAN", "'" & p & "'")).ToList()
+        Try
+            RalmeVio.Main.DM.UpdatePatientNewPan(0)
+            Assert.Equal(1000001, CInt(App.Scalar("SELECT P_KEY FROM PAN_KEY ORDER BY ID LIMIT 1")))
+        Finally
+            App.Scalar("DELETE FROM PATIENT1 WHERE ID IN (" & String.Join(",", ids) & ")")
+            App.Scalar("UPDATE PAN_KEY SET P_KEY=" & key.ToString())
+        End Try
+    End Sub
+
     Private Shared Function Close(ByVal f As Form) As Boolean
         f.Close()
         Return True
