@@ -891,7 +891,8 @@ Partial Public Class FrOnboarding
             rw("FACILITY") = TxFacilityName.Text.Trim()
             ' Example: "Main Street Clinic" gives "MAINS". An empty name gives "NEW".
             rw("CODE") = MakeCode(TxFacilityName.Text.Trim(), 5)
-            rw("ADDRESS") = TxFacilityAddr.Text.Trim()
+            ' The facility has one address line, so Address 2 follows Address 1 on it.
+            rw("ADDRESS") = (TxFacilityAddr.Text.Trim() & " " & TxFacilityAddr2.Text.Trim()).Trim()
             rw("CITY") = TxFacilityCity.Text.Trim()
             rw("IDSTATE") = GetStateId(TxFacilityState.Text.Trim())
             rw("IDSERVPL") = GetFacilityServPlId()
@@ -899,7 +900,7 @@ Partial Public Class FrOnboarding
             rw("PHONE") = PhoneValue(TxFacilityPhone)
             ' The P-prefixed columns always receive the same values as the main address columns.
             rw("PNAME") = TxFacilityName.Text.Trim()
-            rw("PADDRESS") = TxFacilityAddr.Text.Trim()
+            rw("PADDRESS") = (TxFacilityAddr.Text.Trim() & " " & TxFacilityAddr2.Text.Trim()).Trim()
             rw("PCITY") = TxFacilityCity.Text.Trim()
             rw("PIDSTATE") = GetStateId(TxFacilityState.Text.Trim())
             rw("PZIP") = TxFacilityZip.Text.Trim()

@@ -15,12 +15,15 @@ Public Class HelpTests
                            box("TxPracticeName").Text = "Practice " & tag
                            box("TxPracticeState").Text = "IL"
                            box("TxFacilityName").Text = "Clinic " & tag
+                           box("TxFacilityAddr").Text = "1 Main St" : box("TxFacilityAddr2").Text = "Suite 2"
                            box("TxProvFirst").Text = "Ann" : box("TxProvLast").Text = "Wiz" & tag : box("TxProvNPI").Text = "1234567893"
                        End Sub)
 
         Assert.Empty(App.Messages)
         Assert.Equal("Practice " & tag, CStr(App.Scalar("SELECT TRIM(NAME) FROM SYSINFO")))
         Dim idFacility = CInt(App.Scalar("SELECT ID FROM FACILITY WHERE FACILITY='Clinic " & tag & "'"))
+        ' The facility keeps one address line, which takes both boxes.
+        Assert.Equal("1 Main St Suite 2", CStr(App.Scalar("SELECT TRIM(ADDRESS) FROM FACILITY WHERE ID=" & idFacility)))
         Assert.Equal(idFacility, CInt(App.Scalar("SELECT IDFACILITY FROM PHYS WHERE LASTNAME='Wiz" & tag & "' AND PROVIDER")))
         Assert.Equal("1234567893", CStr(App.Scalar("SELECT TRIM(BILLNPI) FROM PHYS WHERE LASTNAME='Wiz" & tag & "'")))
         Assert.True(RalmeVio.Main.IsFirstRunCompleted())
