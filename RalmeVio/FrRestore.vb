@@ -415,8 +415,8 @@ Public Class FrRestore
             Do
             Loop Until Proc.HasExited
 
-            ' Without C:\MySQL\BIN the database steps are skipped, but the INI and DbName below
-            ' are still switched to sDbName.
+            ' Without C:\MySQL\BIN, or without the dump, nothing is restored: the Catch below
+            ' returns False and the INI and DbName stay as they are.
             If Directory.Exists(MysqlPath & "BIN") Then
 
                 DM.Execute(String.Format("CREATE DATABASE IF NOT EXISTS {0}", sDbName))
@@ -458,7 +458,11 @@ Public Class FrRestore
                         Loop Until Proc_.HasExited
                     End If
 
+                Else
+                    Throw New FileNotFoundException("No data dump in the archive", ExePath & "ARC\" & sDbName & ".dat")
                 End If
+            Else
+                Throw New DirectoryNotFoundException(MysqlPath & "BIN")
             End If
         Catch ex As Exception
             ' On any failure the temp folder is removed and False is returned before the INI and
