@@ -17,6 +17,13 @@ Public Class FrInventoryCategoryEdit : Inherits bsFormEdit
 
     Private Id As Integer = 0
 
+    ''' <summary>
+    ''' The category's ID, which a save of a new category sets to the new row's ID.
+    ''' </summary>
+    Public Function GetCategoryId() As Integer
+        Return Id
+    End Function
+
 #End Region
 
     Private Sub FormNew()

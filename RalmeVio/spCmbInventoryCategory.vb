@@ -33,11 +33,11 @@ Public Class spCmbInventoryCategory
     ''' cancel it returns -1.
     ''' </summary>
     Protected Overrides Function OnAddItemSelected() As Integer
-        Dim fr As FrFacilityEdit
+        Dim fr As FrInventoryCategoryEdit
         Dim fid As Integer
-        fr = New FrFacilityEdit(C_NEW, 0)
+        fr = New FrInventoryCategoryEdit(0)
         If fr.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            fid = fr.GetFacilityID()
+            fid = fr.GetCategoryId()
             ReloadData()
         Else
             fid = -1
