@@ -442,9 +442,9 @@ Public Class RptChargesData
 		Dim dvCharges As DataView
 		If oParams.OtherProvidersType = Reports.OtherProvidersType.Referring Then
 			strProvider = "CLAIMS.IDREFPROV =" & idOtherProvider.ToString
-		ElseIf oParams.OtherProvidersType = Reports.OtherProvidersType.Referring Then
+		ElseIf oParams.OtherProvidersType = Reports.OtherProvidersType.Ordering Then
 			strProvider = "CLAIMS.IDORDPROV =" & idOtherProvider.ToString
-		ElseIf oParams.OtherProvidersType = Reports.OtherProvidersType.Referring Then
+		ElseIf oParams.OtherProvidersType = Reports.OtherProvidersType.Supervising Then
 			strProvider = "CLAIMS.IDSVPROV =" & idOtherProvider.ToString
 		Else
 			' The fallback matches a claim where the provider holds any of the three roles. A

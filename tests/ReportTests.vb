@@ -403,6 +403,15 @@ Public Class ReportTests
         setup.RbOtherProvider.PerformClick() : setup.RbOtherProviderReferring.PerformClick() : setup.RbDOS.PerformClick()
         setup.BtOK.PerformClick()
         HasLine(PrintPreview(), "08/08/31", "Rptcharges, Amy", "08/08/31")
+        ' Of the Ordering type, only under the provider who ordered it.
+        Dim idOrd = NewId()
+        Insert("PHYS", "ID", idOrd, "CODE", "O" & idOrd, "LASTNAME", "Ord" & ids(1), "FIRSTNAME", "Cy", "PROVIDER", 0)
+        App.Scalar("UPDATE CLAIMS SET IDORDPROV = " & idOrd & " WHERE ID = " & ids(1))
+        App.ClickMenu(Menu.Mn_RptCharges)
+        setup = App.OpenForm(Of FrRptCharges)()
+        setup.RbOtherProvider.PerformClick() : setup.RbOtherProviderOrdering.PerformClick() : setup.RbDOS.PerformClick()
+        setup.BtOK.PerformClick()
+        Assert.Single(System.Text.RegularExpressions.Regex.Matches(PrintPreview(), "Rptcharges, Amy"))
         ' By patient groups, a UB-04 claim lists its revenue and HCPCS codes in place of the procedures.
         Dim idGroup = NewId()
         Insert("PATGROUP", "ID", idGroup, "CODE", "G" & idGroup, "NAME", "Rpt group " & idGroup)
