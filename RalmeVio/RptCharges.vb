@@ -945,7 +945,7 @@ Imports System.ComponentModel
 
           Me.RepSys.AddText(55, 135, CurY + 2, Params.Procedures.Item(i).Code, "L", "5")
           Me.RepSys.AddText(145, 195, CurY + 2, Params.Procedures.Item(i).Units, "R", "5")
-          Me.RepSys.AddText(205, 255, CurY + 2, Params.Procedures.Item(i).SumDollars, "R", "5")
+          Me.RepSys.AddText(205, 255, CurY + 2, Params.Procedures.Item(i).Dollars, "R", "5")
 
           CurY += 20
 

@@ -43,7 +43,7 @@ Public Class RptChargesData
 
 		Dim strWhere As String = ""
 		' Builds an IN list of the selected procedure ids; ids 12, 15 and 40 give "(12,15,40)".
-		' Units and IsUsed restart at each call. SumUnits, SumDollars and IsUsedSum are not reset
+		' Units, Dollars and IsUsed restart at each call. SumUnits, SumDollars and IsUsedSum are not reset
 		' here and keep growing across calls on the same parameters.
 		If oParams.IsProcedures Then
 			strWhere = "("
@@ -51,6 +51,7 @@ Public Class RptChargesData
 			For col = 0 To oParams.Procedures.Count - 1
 				'set counter for procedures
 				oParams.Procedures(col).Units = 0
+				oParams.Procedures(col).Dollars = 0
 				oParams.Procedures(col).IsUsed = False
 
 				If col = oParams.Procedures.Count - 1 Then
@@ -203,6 +204,7 @@ Public Class RptChargesData
 								oParams.Procedures(q).IsUsedSum = True
 
 								oParams.Procedures(q).Units += CDec(rowProcData("UNITSDAYS"))
+								oParams.Procedures(q).Dollars += CDec(rowProcData("UNITSCHARG"))
 
 								oParams.Procedures(q).SumUnits += CDec(rowProcData("UNITSDAYS"))
 								oParams.Procedures(q).SumDollars += CDec(rowProcData("UNITSCHARG"))
@@ -422,6 +424,7 @@ Public Class RptChargesData
 			For col = 0 To oParams.Procedures.Count - 1
 				'set counter for procedures
 				oParams.Procedures(col).Units = 0
+				oParams.Procedures(col).Dollars = 0
 				oParams.Procedures(col).IsUsed = False
 
 				If col = oParams.Procedures.Count - 1 Then
@@ -551,6 +554,7 @@ Public Class RptChargesData
 								oParams.Procedures(q).IsUsedSum = True
 
 								oParams.Procedures(q).Units += CDec(rowProcData("UNITSDAYS"))
+								oParams.Procedures(q).Dollars += CDec(rowProcData("UNITSCHARG"))
 
 								oParams.Procedures(q).SumUnits += CDec(rowProcData("UNITSDAYS"))
 								oParams.Procedures(q).SumDollars += CDec(rowProcData("UNITSCHARG"))
@@ -723,6 +727,7 @@ Public Class RptChargesData
 			For col = 0 To oParams.Procedures.Count - 1
 				'set counter for procedures
 				oParams.Procedures(col).Units = 0
+				oParams.Procedures(col).Dollars = 0
 				oParams.Procedures(col).IsUsed = False
 
 				If col = oParams.Procedures.Count - 1 Then
@@ -846,6 +851,7 @@ Public Class RptChargesData
 								oParams.Procedures(q).IsUsedSum = True
 
 								oParams.Procedures(q).Units += CDec(rowProcData("UNITSDAYS"))
+								oParams.Procedures(q).Dollars += CDec(rowProcData("UNITSCHARG"))
 
 								oParams.Procedures(q).SumUnits += CDec(rowProcData("UNITSDAYS"))
 								oParams.Procedures(q).SumDollars += CDec(rowProcData("UNITSCHARG"))
@@ -1034,6 +1040,7 @@ Public Class RptChargesData
 			For col = 0 To oParams.Procedures.Count - 1
 				'set counter for procedures
 				oParams.Procedures(col).Units = 0
+				oParams.Procedures(col).Dollars = 0
 				oParams.Procedures(col).IsUsed = False
 
 				If col = oParams.Procedures.Count - 1 Then
@@ -1146,6 +1153,7 @@ Public Class RptChargesData
 								oParams.Procedures(q).IsUsedSum = True
 
 								oParams.Procedures(q).Units += CDec(rowProcData("UNITSDAYS"))
+								oParams.Procedures(q).Dollars += CDec(rowProcData("UNITSCHARG"))
 
 								oParams.Procedures(q).SumUnits += CDec(rowProcData("UNITSDAYS"))
 								oParams.Procedures(q).SumDollars += CDec(rowProcData("UNITSCHARG"))

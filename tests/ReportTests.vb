@@ -412,6 +412,22 @@ Public Class ReportTests
         setup.RbOtherProvider.PerformClick() : setup.RbOtherProviderOrdering.PerformClick() : setup.RbDOS.PerformClick()
         setup.BtOK.PerformClick()
         Assert.Single(System.Text.RegularExpressions.Regex.Matches(PrintPreview(), "Rptcharges, Amy"))
+        ' By procedures for all providers, each provider's procedure table shows its own dollars.
+        Dim ids2 = AddClaim("Rptcharges2", #8/8/2031#, 60D, 60D)
+        Dim idProc = CInt(App.Scalar("SELECT ID FROM PROCCODE WHERE CODE = 'C" & ids(1) & "'"))
+        Insert("TRANSACT", "ID", ids2(1), "IDCLAIMS", ids2(1), "IDPROCCODE", idProc, "SERVFROM", #8/8/2031#, "SERVTO", #8/8/2031#, "UNITSDAYS", 1D, "UNITSCHARG", 60D, "CHARGES", 60D)
+        App.OnForm(Function(f)
+                       If Not TypeOf f Is FrRpChargesSelectProc Then Return False
+                       SelectRows(f, "dvProcedures", idProc)
+                       DirectCast(f, FrRpChargesSelectProc).BtOk.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_RptCharges)
+        setup = App.OpenForm(Of FrRptCharges)()
+        setup.RbProvider.PerformClick() : setup.CmProvider.Value = RalmeVio.Main.C_ID_ALLPROVIDERS : setup.ChProcedures.Checked = True
+        setup.BtOK.PerformClick()
+        text = PrintPreview()
+        HasLine(text, "C" & ids(1), "1.00", "60.00")
         ' By patient groups, a UB-04 claim lists its revenue and HCPCS codes in place of the procedures.
         Dim idGroup = NewId()
         Insert("PATGROUP", "ID", idGroup, "CODE", "G" & idGroup, "NAME", "Rpt group " & idGroup)
@@ -419,6 +435,7 @@ Public Class ReportTests
         App.Scalar("UPDATE CLAIMS SET ISUB04 = 1 WHERE ID = " & ids(1))
         App.ClickMenu(Menu.Mn_RptCharges)
         setup = App.OpenForm(Of FrRptCharges)()
+        setup.ChProcedures.Checked = False
         setup.RbPatGroup.PerformClick() : setup.RbDOS.PerformClick()
         setup.CmPatGroup.Value = RalmeVio.Main.C_ID_ALLPROVIDERS
         setup.TxFrom.Value = #8/1/2031# : setup.TxTo.Value = #8/31/2031#
