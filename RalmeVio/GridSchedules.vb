@@ -1553,7 +1553,7 @@ Imports System.Drawing.Drawing2D
                             Try
                                 If Not TrySelectGridCell(Idx, IdxColumn) Then Exit Sub
                                 CellId = GridCell.Id
-                                If CellId > 0 Then
+                                If CellId > 0 OrElse HasTypedEmptySlot(GridCell) Then
                                     Dim cmdr As Integer = GridCell.Details.Trim.Length
                                     If GridCell.IsAssigned And cmdr > 0 Then
                                         Dim t As String
@@ -1595,7 +1595,7 @@ Imports System.Drawing.Drawing2D
                             Try
                                 If Not TrySelectGridCell(Idx, IdxColumn) Then Exit Sub
                                 CellId = GridCell.Id
-                                If CellId > 0 Then
+                                If CellId > 0 OrElse HasTypedEmptySlot(GridCell) Then
                                     Dim cmdr As Integer = GridCell.Details.Trim.Length
                                     If GridCell.IsAssigned And cmdr > 0 Then
                                         Dim t As String

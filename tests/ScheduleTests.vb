@@ -87,6 +87,17 @@ Public Class ScheduleTests
             ' Week view opens on the provider that Day view showed (another comes first by code).
             GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(fr.BtWeek, {EventArgs.Empty})
             Assert.Equal(prov, CInt(fr.TbProv.SelectedTab.Tag))
+            ' There, hovering an open slot of a slot type shows the type's name.
+            Dim week = CType(fr.TbProv.SelectedTab, SchTabPage).Grid1
+            Dim col = Enumerable.Range(0, week.GridColsCount).First(Function(c) week.GridDays(c).Day.Count > fr.TbProv.GridTopIndex + 1)
+            Dim left = CInt(GetType(GridSchedules).GetMethod("GetScheduleLeftOffset", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(week, Nothing))
+            Cursor.Position = week.PointToScreen(New Point(left + col * week.GridColWidth + 5, week.GetColumnHeaderHeight() + week.GridRowHeight + 5))
+            Dim hover = Sub() GetType(GridSchedules).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(week, {New MouseEventArgs(MouseButtons.None, 0, 0, 0, 0)})
+            hover()
+            week.GridCell.SlotTypeID = 1 : week.GridCell.SlotTypeName = "Walk-in"
+            hover()
+            Dim tip = GetType(GridSchedules).GetField("ToolTip", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(week)
+            Assert.Equal("Walk-in", CType(GetType(ToolTip).GetField("tooltip_window", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(tip), Control).Text)
         Finally
             App.OpenForm(Of FrSchProviderEdit)()?.Close()
             fr.Close()
