@@ -2053,7 +2053,7 @@ Public Class bsDataGrid : Inherits DataGrid
         ''' </summary>
         Protected Overrides Function Commit(ByVal dataSource As System.Windows.Forms.CurrencyManager, ByVal rowNum As Integer) As Boolean
             Me.timePicker.Bounds = Rectangle.Empty
-            AddHandler Me.timePicker.ValueChanged, AddressOf Me.TimePickerValueChanged
+            RemoveHandler Me.timePicker.ValueChanged, AddressOf Me.TimePickerValueChanged
             If Not Me.isEditing Then
                 Return True
             End If
@@ -2077,6 +2077,7 @@ Public Class bsDataGrid : Inherits DataGrid
 
             Dim showNewTime As DateTime
             showNewTime = CDate(Me.GetColumnValueAtRow(source, rowNum))
+            RemoveHandler Me.timePicker.ValueChanged, AddressOf Me.TimePickerValueChanged
 
             If cellIsVisible Then
                 ' The 2-pixel inset on each side matches the extra 4 pixels in the preferred and

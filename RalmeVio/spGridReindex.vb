@@ -1172,7 +1172,7 @@ _continue:
         Protected Overrides Function Commit(ByVal dataSource As CurrencyManager, ByVal rowNum As Integer) As Boolean
             ' Hide the timePicker
             timePicker.Bounds = Rectangle.Empty
-            AddHandler timePicker.ValueChanged, AddressOf TimePickerValueChanged
+            RemoveHandler timePicker.ValueChanged, AddressOf TimePickerValueChanged
             If Not isEditing Then
                 Return True
             End If
@@ -1200,6 +1200,7 @@ _continue:
             ' A null cell opens the picker on today's date. Today is written only if the user
             ' changes the value.
             Dim currentValue As DateTime = If(IsDBNull(cellValue), DateTime.Today, CType(cellValue, DateTime))
+            RemoveHandler timePicker.ValueChanged, AddressOf TimePickerValueChanged
 
             If cellIsVisible Then
                 ' The picker is inset 2 pixels on each side, which matches the extra 4 pixels in

@@ -425,6 +425,34 @@ Public Class SetupTests
     End Sub
 
     <Fact>
+    Public Sub DateColumnWritesOnlyARowWhoseDateWasChanged()
+        App.OpenMain() : App.ClearAnswers()
+        For Each grid As Object In {New bsDataGrid, New spGridReindex}
+            Dim tb As New DataTable("DATES")
+            tb.Columns.Add("DOS", GetType(Date))
+            tb.Rows.Add(#1/2/2030#) : tb.Rows.Add(#3/4/2031#)
+            tb.AcceptChanges()
+            Using fr As New Form
+                fr.Controls.Add(grid)
+                grid.ReadOnly = False
+                DirectCast(grid, DataGrid).TableStyles(0).MappingName = tb.TableName
+                grid.AddTimePickerColumn("DOS", "Date", 100, 100, False)
+                grid.DataSource = tb
+                fr.Show()
+                ' Through the first row's date to the second's and back, changing nothing.
+                grid.CurrentCell = New DataGridCell(0, 0)
+                grid.CurrentCell = New DataGridCell(1, 0)
+                grid.CurrentCell = New DataGridCell(0, 0)
+                Assert.Null(tb.GetChanges())
+                ' A date the user picks is written.
+                DirectCast(grid, DataGrid).Controls.OfType(Of DateTimePicker)().Single().Value = #5/6/2032#
+                grid.CurrentCell = New DataGridCell(1, 0)
+                Assert.Equal(#5/6/2032#, tb.Rows(0)("DOS"))
+            End Using
+        Next
+    End Sub
+
+    <Fact>
     Public Sub ScheduleOptionsNeedAWorkingDayThenSaveTheWeek()
         App.OpenMain() : App.ClearAnswers()
         App.ClickMenu(Menu.Mn_SchedOptions)
