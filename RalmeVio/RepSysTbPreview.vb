@@ -79,8 +79,8 @@ Public Class RepSysTbPreview
     End Sub
 
     Public Sub SetCurrentPageNumber(ByVal lnNewCurPageNumber As Integer)
-        ' If the number differs from the box, SetControls changes TxCurPage.Value, so
-        ' OnPreviewCurrentPageNumberChanged is raised here too, through TxCurPageChanged.
+        ' If the number differs from the box, SetControls changes TxCurPage.Value, and
+        ' TxCurPageChanged finds that page already current, so nothing is raised here.
         oRepSysInfo.CurrentPageNumber = lnNewCurPageNumber
         SetControls()
     End Sub
@@ -244,7 +244,7 @@ Public Class RepSysTbPreview
             oRepSysInfo.CurrentPageNumber = oRepSysInfo.FirstPageNumber
             SetControls()
             RaiseEvent OnPreviewCurrentPageNumberChanged()
-        Else
+        ElseIf TxCurPage.Value <> oRepSysInfo.CurrentPageNumber Then
             oRepSysInfo.CurrentPageNumber = CType(TxCurPage.Value, System.Int32)
             SetControls()
             RaiseEvent OnPreviewCurrentPageNumberChanged()

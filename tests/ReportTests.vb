@@ -270,6 +270,11 @@ Public Class ReportTests
         setup.RbIsInsurance.Checked = True : setup.ChIsDOS.Checked = False
         setup.CmProvider.Value = ids(0)
         setup.BtOk.PerformClick()
+        ' The preview's next and first page buttons: it hears of each new page once.
+        Dim bar = App.OpenForm(Of FrPreviewRepSys)().TbPreview, heard = 0
+        AddHandler bar.OnPreviewCurrentPageNumberChanged, Sub() heard += 1
+        bar.BtNextClick(Nothing, EventArgs.Empty) : bar.BtFirstClick(Nothing, EventArgs.Empty)
+        Assert.Equal(2, heard)
         Dim pdf = PrintPreview(Nothing, "-bbox")
         Dim words = String.Join(" ", Text.RegularExpressions.Regex.Matches(pdf, ">([^<>]*)</word>").Cast(Of Text.RegularExpressions.Match)().Select(Function(m) m.Groups(1).Value))
         ' The balance, then the same amount in the 30-59 days column (the 1-29 days one stays empty).
