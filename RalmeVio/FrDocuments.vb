@@ -427,8 +427,8 @@ Public Class FrDocuments
     End Sub
 
     ''' <summary>
-    ''' Watcher events can arrive on a worker thread. RefreshData sends the grid update through
-    ''' SetDataGridSource.
+    ''' Watcher events can arrive on a worker thread. RefreshData runs LoadData on the window's
+    ''' thread and sends the grid update through SetDataGridSource.
     ''' </summary>
     Private Sub FileWatcherTickCreated(ByVal sender As Object, ByVal e As IO.FileSystemEventArgs)
         RefreshData()
@@ -445,7 +445,7 @@ Public Class FrDocuments
     Public Sub RefreshData()
         IsGridFilled = False
 
-        LoadData()
+        If Me.InvokeRequired Then Me.Invoke(New MethodInvoker(AddressOf LoadData)) Else LoadData()
 
         SetDataGridSource(dvTemplates)
 

@@ -224,4 +224,30 @@ Public Class ReportFormsTests
         Assert.Equal({"Letter", "referral"}, listed)
         Assert.Empty(App.Messages)
     End Sub
+
+    <Fact>
+    Public Sub DocumentCreatorListsATemplateSavedIntoItsFolderWhileOpen()
+        App.OpenMain() : App.ClearAnswers()
+        ' The folder as typed in the path box, with no trailing "\" (Mono's watcher would not see into it).
+        Dim dir = TestEnv.NewFolder("tplwatch")
+        File.WriteAllText(Path.Combine(dir, "Letter.DOC"), "")
+        RalmeVio.Main.US.LsPathFileWordTemplates = dir
+        Dim listed As String() = Nothing, offThread = False
+        App.OnForm(Function(f)
+                       Dim docs = TryCast(f, FrDocuments)
+                       If docs Is Nothing Then Return False
+                       Dim names = Function() DirectCast(docs.GrTemplates.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CStr(r("NAME"))).ToArray
+                       ' The list is refreshed on the window's thread.
+                       AddHandler DirectCast(docs.GrTemplates.DataSource, DataView).ListChanged, Sub() offThread = offThread OrElse docs.InvokeRequired
+                       File.WriteAllText(Path.Combine(dir, "memo.docx"), "")
+                       Dim till = Now.AddSeconds(20)
+                       While names().Length < 2 AndAlso Now < till : Application.DoEvents() : End While
+                       listed = names()
+                       docs.BtClose.PerformClick()
+                       Return True
+                   End Function)
+        App.ClickMenu(Menu.Mn_TemplateDocument)
+        Assert.Equal({"Letter", "memo"}, listed)
+        Assert.False(offThread)
+    End Sub
 End Class
