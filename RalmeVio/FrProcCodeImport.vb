@@ -71,19 +71,19 @@ Partial Public Class FrProcCodeImport
         Dim sTr As String
         Dim Index As Integer = -1
         Try
-            Disableform()
+            Me.Invoke(New MethodInvoker(AddressOf Disableform))
             mStream = New System.IO.StreamReader(Me.TxFilePath.Text)
 
             Dim SelVal As Integer = cmImportDataTypes.Value
             If SelVal = 0 Then
                 MsgBox("Plese select Data Type")
-                cmImportDataTypes.Focus()
+                Me.Invoke(New MethodInvoker(Sub() cmImportDataTypes.Focus()))
                 Return False
             End If
 
             If TxFilePath.Text.Trim.Length = 0 Then
                 MsgBox("Please select file to be imported")
-                TxFilePath.Focus()
+                Me.Invoke(New MethodInvoker(Sub() TxFilePath.Focus()))
                 Return False
             End If
 
@@ -99,11 +99,11 @@ Partial Public Class FrProcCodeImport
                     End If
                 End If
                 Index += 1
-                LbStatus.Text = Index.ToString & " code(s) analyzed."
+                Me.Invoke(New MethodInvoker(Sub() LbStatus.Text = Index.ToString & " code(s) analyzed."))
             End While
             ' Maximum is the number of data lines, excluding the header.
-            ProgressBar1.Minimum = 0
-            ProgressBar1.Maximum = Index
+            Me.Invoke(New MethodInvoker(Sub() ProgressBar1.Minimum = 0))
+            Me.Invoke(New MethodInvoker(Sub() ProgressBar1.Maximum = Index))
 
             mStream.Close()
             mStream.Dispose()
@@ -114,13 +114,13 @@ Partial Public Class FrProcCodeImport
 
             Index = -1
 
-            LbStatus.Text = "Adding Codes, please wait ..."
+            Me.Invoke(New MethodInvoker(Sub() LbStatus.Text = "Adding Codes, please wait ..."))
 
             While Not mStream.EndOfStream
                 ' Cancellation is checked once per line, before reading. Codes already saved stay
                 ' in the database.
                 If bw.CancellationPending Then
-                    LbStatus.Text = "Operation cancelled."
+                    Me.Invoke(New MethodInvoker(Sub() LbStatus.Text = "Operation cancelled."))
                     Exit While
                 Else
                     sTr = mStream.ReadLine()
@@ -136,7 +136,7 @@ Partial Public Class FrProcCodeImport
                                 ' trimmed and upper-cased.
                                 Dim code As String = sTr.Split("|")(0).Trim.ToUpper
 
-                                LbStatus.Text = "Code : " & code & " added successfully."
+                                Me.Invoke(New MethodInvoker(Sub() LbStatus.Text = "Code : " & code & " added successfully."))
                                 ' Only successful saves are counted. Duplicates and empty codes
                                 ' return False, so the final total can be lower than the number of
                                 ' lines.
@@ -145,59 +145,59 @@ Partial Public Class FrProcCodeImport
                         ElseIf SelVal = Main.CN_IMPORT_MODIFIER_CODES_2 Then
                             If SaveModifier(sTr) Then
                                 Dim code As String = sTr.Split("|")(0).Trim.ToUpper
-                                LbStatus.Text = "Code : " & code & " added successfully."
+                                Me.Invoke(New MethodInvoker(Sub() LbStatus.Text = "Code : " & code & " added successfully."))
                                 Index += 1
                             End If
                         ElseIf SelVal = Main.CN_IMPORT_UB_REVS_3 Then
                             If SaveUBRevs(sTr) Then
                                 Dim code As String = sTr.Split("|")(0).Trim.ToUpper
-                                LbStatus.Text = "Code : " & code & " added successfully."
+                                Me.Invoke(New MethodInvoker(Sub() LbStatus.Text = "Code : " & code & " added successfully."))
                                 Index += 1
                             End If
                         ElseIf SelVal = Main.CN_IMPORT_HPPS_CODES_4 Then
                             If SaveUBCodes(sTr) Then
                                 Dim code As String = sTr.Split("|")(0).Trim.ToUpper
-                                LbStatus.Text = "Code : " & code & " added successfully."
+                                Me.Invoke(New MethodInvoker(Sub() LbStatus.Text = "Code : " & code & " added successfully."))
                                 Index += 1
                             End If
                         ElseIf SelVal = Main.CN_IMPORT_OCCUR_5 Then
                             If SaveOccur(sTr) Then
                                 Dim code As String = sTr.Split("|")(0).Trim.ToUpper
-                                LbStatus.Text = "Code : " & code & " added successfully."
+                                Me.Invoke(New MethodInvoker(Sub() LbStatus.Text = "Code : " & code & " added successfully."))
                                 Index += 1
                             End If
                         ElseIf SelVal = Main.CN_IMPORT_PATCOND_6 Then
                             If SavePatCond(sTr) Then
                                 Dim code As String = sTr.Split("|")(0).Trim.ToUpper
-                                LbStatus.Text = "Code : " & code & " added successfully."
+                                Me.Invoke(New MethodInvoker(Sub() LbStatus.Text = "Code : " & code & " added successfully."))
                                 Index += 1
                             End If
                         ElseIf SelVal = Main.CN_IMPORT_PROCEDURE_CODES2_7 Then
                             If SaveProcCode2(sTr) Then
                                 Dim code As String = sTr.Split("|")(0).Trim.ToUpper
-                                LbStatus.Text = "Code : " & code & " added successfully."
+                                Me.Invoke(New MethodInvoker(Sub() LbStatus.Text = "Code : " & code & " added successfully."))
                                 Index += 1
                             End If
                         End If
                         ' Advances for every data line, whether saved or skipped, so after the
                         ' last line Value equals the Maximum from the first pass.
-                        ProgressBar1.Value += 1
+                        Me.Invoke(New MethodInvoker(Sub() ProgressBar1.Value += 1))
                     End If
                 End If
             End While
             mStream.Close()
             ' Reset after the loop ends, including after a cancel.
-            ProgressBar1.Value = 0
-            If Not bw.CancellationPending Then LbStatus.Text = Index.ToString & " code(s) added successfully."
+            Me.Invoke(New MethodInvoker(Sub() ProgressBar1.Value = 0))
+            If Not bw.CancellationPending Then Me.Invoke(New MethodInvoker(Sub() LbStatus.Text = Index.ToString & " code(s) added successfully."))
         Catch ex As Exception
-            Enableform()
+            Me.Invoke(New MethodInvoker(AddressOf Enableform))
             MsgBox(ex.Message)
         Finally
             If mStream IsNot Nothing Then mStream.Close()
-            Enableform()
+            Me.Invoke(New MethodInvoker(AddressOf Enableform))
         End Try
 
-        Enableform()
+        Me.Invoke(New MethodInvoker(AddressOf Enableform))
     End Function
 
     Private Function SaveProcCode(ByVal line As String) As Boolean

@@ -380,12 +380,16 @@ Public Class SystemTests
             fr.Show()
             fr.cmImportDataTypes.Value = RalmeVio.Main.CN_IMPORT_PROCEDURE_CODES_1
             fr.TxFilePath.Text = csv : fr.BtStartImport.Enabled = True
+            ' The import runs on a worker; what it shows is set on the window's thread.
+            Dim offThread = False
+            AddHandler fr.LbStatus.TextChanged, Sub() offThread = offThread OrElse fr.InvokeRequired
             fr.BtStartImport.PerformClick()
             Dim till = Now.AddSeconds(20)
             While Not fr.LbStatus.Text.EndsWith("code(s) added successfully.") AndAlso Now < till
                 Application.DoEvents()
             End While
             Assert.Equal("2 code(s) added successfully.", fr.LbStatus.Text)
+            Assert.False(offThread)
             fr.Close()
         End Using
         File.Delete(csv)
