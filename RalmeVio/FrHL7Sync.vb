@@ -79,6 +79,17 @@ Public Class FrHL7Sync
         End If
     End Sub
 
+    ''' <summary>
+    ''' The worker's progress and counts are handed to the window's thread, as AddLog does.
+    ''' </summary>
+    Private Sub OnUi(ByVal a As Action)
+        If Me.InvokeRequired Then
+            Me.Invoke(a)
+        Else
+            a()
+        End If
+    End Sub
+
     Private Sub BtStartSync_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtStartSync.Click
 
         ' This check runs before any work, and each SFTP method repeats it, so direct callers are
@@ -105,28 +116,28 @@ Public Class FrHL7Sync
     ''' starts, and every step increments Value as it goes.
     ''' </summary>
     Private Sub Run()
-        ProgressBar1.Minimum = 0
+        OnUi(Sub() ProgressBar1.Minimum = 0)
 
         If ChGenerateADT.Checked Then
-            ProgressBar1.Maximum = nADTCount
-            ProgressBar1.Value = 0
+            OnUi(Sub() ProgressBar1.Maximum = nADTCount)
+            OnUi(Sub() ProgressBar1.Value = 0)
 
             If Me.GenerateADTMessages() Then Me.AddLog("Patients Data Generation Completed.")
         End If
 
         If ChGenerateSIU.Checked Then
-            ProgressBar1.Maximum = nSIUCount
-            ProgressBar1.Value = 0
+            OnUi(Sub() ProgressBar1.Maximum = nSIUCount)
+            OnUi(Sub() ProgressBar1.Value = 0)
 
             ' The three SIU passes share one maximum, nSIUCount, so Value is reset to zero before
             ' each pass.
             If Me.GenerateSIUMessages(PatientData.SIUAction.Scheduling) Then Me.AddLog("Schedules Data Generation Completed(12).")
 
-            ProgressBar1.Value = 0
+            OnUi(Sub() ProgressBar1.Value = 0)
 
             If Me.GenerateSIUMessages(PatientData.SIUAction.PendingEvent) Then Me.AddLog("Schedules Data Generation Completed(15).")
 
-            ProgressBar1.Value = 0
+            OnUi(Sub() ProgressBar1.Value = 0)
 
             If Me.GenerateSIUMessages(PatientData.SIUAction.Update) Then Me.AddLog("Schedules Data Generation Completed(14).")
         End If
@@ -139,8 +150,8 @@ Public Class FrHL7Sync
                 ' "outgoing", for example "/hl7/incoming" becomes "/hl7/outgoing". Uploads use the
                 ' configured folder unchanged.
                 nDFTServer = Me.GetFTPFilesList(Main.SI.HL7_FTPServer, Main.SI.HL7_FTPUserName, Main.SI.HL7_FTPPwd, Main.SI.HL7_FTPFolder.Replace("incoming", "outgoing")).Count
-                ProgressBar1.Maximum = nDFTServer
-                ProgressBar1.Value = 0
+                OnUi(Sub() ProgressBar1.Maximum = nDFTServer)
+                OnUi(Sub() ProgressBar1.Value = 0)
                 Me.GetFilesFromFTP()
             Catch ex As Exception
                 Main.tr("Failed to download files from FTP")
@@ -149,14 +160,14 @@ Public Class FrHL7Sync
             ' Counts are refreshed after downloading so the DFT maximum includes the newly
             ' downloaded files.
             Chech4HL7Messages()
-            ProgressBar1.Maximum = nDFTCount
-            ProgressBar1.Value = 0
+            OnUi(Sub() ProgressBar1.Maximum = nDFTCount)
+            OnUi(Sub() ProgressBar1.Value = 0)
 
             If Me.GetDFTMessages() Then Me.AddLog("Financial Data Import Completed.")
         End If
 
         If ChUpload.Checked AndAlso Directory.GetFiles(Main.SI.HL7_OUTGOING).Length > 0 Then
-            ProgressBar1.Maximum = Directory.GetFiles(Main.SI.HL7_OUTGOING).Length
+            OnUi(Sub() ProgressBar1.Maximum = Directory.GetFiles(Main.SI.HL7_OUTGOING).Length)
             UploadToSFTP()
         End If
 
@@ -216,7 +227,7 @@ Public Class FrHL7Sync
             ' fails is not retried on a later run.
             If DecodeDFTMessage(alFiles(nCount).ToString) Then
                 If Not Main.IsHL7 Then
-                    ProgressBar1.Value += 1
+                    OnUi(Sub() ProgressBar1.Value += 1)
                     AddLog("File " & alFiles(nCount).ToString.Substring(alFiles(nCount).ToString.LastIndexOf("\"c) + 1) & " read successfully.")
                 End If
                 File.Delete(alFiles(nCount).ToString)
@@ -283,7 +294,7 @@ Public Class FrHL7Sync
                     Return 0
                 End If
                 oClient.DownloadFile(strRemoteFilePath, strFileStream)
-                ProgressBar1.Value += 1
+                OnUi(Sub() ProgressBar1.Value += 1)
                 AddLog("File " & strRemoteFilePath.ToString & " downloaded successfully.")
             Catch ex As Exception
                 strFileStream.Close()
@@ -522,7 +533,7 @@ Public Class FrHL7Sync
                     Case PatientData.SIUAction.Scheduling
                         If Main.GenerateSIU(CInt(dv.Item(nCount)("IDPAT")), PatientData.SIUAction.Scheduling) Then
                             If Not Main.IsHL7 Then
-                                ProgressBar1.Value += 1
+                                OnUi(Sub() ProgressBar1.Value += 1)
                             End If
                             ' This clears the flag on every SCHEDPAT row for the patient, not just
                             ' one appointment.
@@ -565,7 +576,7 @@ Public Class FrHL7Sync
 
                 If Main.GenerateADT(CInt(dv.Item(nCount)("ID"))) Then
                     If Not Main.IsHL7 Then
-                        ProgressBar1.Value += 1
+                        OnUi(Sub() ProgressBar1.Value += 1)
                     End If
                     Main.DM.Execute("UPDATE PATIENT1 SET ISHL7 = 0 WHERE ID = " & dv.Item(nCount)("ID").ToString)
                     AddLog("ADT Message generated for PAN : " & dv.Item(nCount)("PAN").ToString.Trim)
@@ -607,7 +618,7 @@ Public Class FrHL7Sync
 
         Dim fileCopied As New ArrayList()
         Dim filesInLocalFolder As ArrayList = GetLocalFilesList(LocalFilePath)
-        ProgressBar1.Value = 0
+        OnUi(Sub() ProgressBar1.Value = 0)
         ' All four connection values must be non-empty before any connection is tried.
         If SFTPServerName.Trim.Length = 0 Or SFTPUserName.Trim.Length = 0 Or SFTPPassword.Trim.Length = 0 Or RemoteFolderPath.Trim.Length = 0 Then
             AddLog("FTP Credentials are missing or incorrect")
@@ -645,7 +656,7 @@ Public Class FrHL7Sync
                     SFTPClient.UploadFile(fs, remoteFileName)
                     AddLog(String.Format("File : {0} uploaded successfully.", remoteFileName.Trim))
                     fs.Close()
-                    ProgressBar1.Value += 1
+                    OnUi(Sub() ProgressBar1.Value += 1)
                 Catch ex As SftpPermissionDeniedException
                     AddLog("Permission denied to upload the file " + remoteFileName)
                     Continue For
@@ -729,10 +740,10 @@ Public Class FrHL7Sync
         End If
 
         If Not Main.IsHL7 Then
-            ChGenerateADT.Text = "ADT Messages" & " (" & nADTCount.ToString & ")"
-            ChGenerateSIU.Text = "SIU Messages" & " (" & nSIUCount.ToString & ")"
-            ChReadDFT.Text = "DFT Messages" & " (" & nDFTCount.ToString & ")"
-            ChUpload.Text = "Pending Uploads" & " (" & nFilesUpload.ToString & ")"
+            OnUi(Sub() ChGenerateADT.Text = "ADT Messages" & " (" & nADTCount.ToString & ")")
+            OnUi(Sub() ChGenerateSIU.Text = "SIU Messages" & " (" & nSIUCount.ToString & ")")
+            OnUi(Sub() ChReadDFT.Text = "DFT Messages" & " (" & nDFTCount.ToString & ")")
+            OnUi(Sub() ChUpload.Text = "Pending Uploads" & " (" & nFilesUpload.ToString & ")")
         End If
 
     End Sub

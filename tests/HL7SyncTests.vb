@@ -84,6 +84,12 @@ Public Class HL7SyncTests
         App.ClickMenu(Menu.Mn_HL7Sync)
         Dim fr = App.OpenForm(Of FrHL7Sync)()
         fr.ChUpload.Checked = True
+        Application.DoEvents()
+        ' One more patient flagged while the window is open: the sync counts again, shown from the window's thread.
+        Dim idLate = BillingTests.AddRow("PATIENT1", "LASTNAME", "Hl7" & tag, "FIRSTNAME", "Eve", "PAN", tag & 16, "ISHL7", 1)
+        BillingTests.AddRow("PATIENT2", "ID", idLate, "DOB", New Date(1970, 1, 2), "SEX", "F")
+        Dim offThread = False
+        AddHandler fr.ChGenerateADT.TextChanged, Sub() offThread = offThread OrElse fr.InvokeRequired
         ' The sync runs on the window's worker while the program waits in its message loop (here a
         ' modal loop), until the run's end turns Cancel back into Close.
         fr.BtStartSync.PerformClick()
@@ -97,11 +103,12 @@ Public Class HL7SyncTests
         fr.Close()
 
         Assert.True(fr.BtClose.Text = "Close", "the sync did not end: " & String.Join(" / ", log))
+        Assert.False(offThread)
         Assert.Contains("Connection to server has been closed.", log)
         Assert.Empty(Directory.GetFiles(si.HL7_OUTGOING))
         Using sftp As New SftpClient("127.0.0.1", "ralmevio-sftp", "ralmevio")
             sftp.Connect()
-            Assert.Equal(15, sftp.ListDirectory(remote & "/incoming").Count(Function(f) f.IsRegularFile AndAlso sftp.ReadAllText(f.FullName).Contains("|" & tag)))
+            Assert.Equal(16, sftp.ListDirectory(remote & "/incoming").Count(Function(f) f.IsRegularFile AndAlso sftp.ReadAllText(f.FullName).Contains("|" & tag)))
         End Using
     End Sub
 
