@@ -9,8 +9,8 @@ Partial Public Class ZENTEVELExtAPI
 
     ''' <summary>
     ''' Adds a new patient or updates the one matching oPatient.PAN, then adds each coded insurance.
-    ''' Returns False after calling SetError. On an insurance failure the patient rows are deleted
-    ''' before returning.
+    ''' Returns False after calling SetError. On an insurance failure a patient added here is deleted
+    ''' with its insurance rows before returning; a matched patient keeps its rows, as in _UpdatePatient.
     ''' </summary>
     Private Function _AddPatientGetPAN(ByVal oPatient As ExtAPI.blPatients.drPatient) As Boolean
         Dim sPAN As String = ""
@@ -165,11 +165,13 @@ Partial Public Class ZENTEVELExtAPI
 
                     If 1 > pInsInOtherFormat.Id Then
                         SetError(E_DATANOTFOUND, " Insurance does not exist")
-                        _DeleteInsurDetails(oPatient.Id)
-                        ' The patient is stored in PATIENT1 and PATIENT2 under the same Id, so one
-                        ' Id removes both halves of the row just saved.
-                        DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
-                        DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
+                        If Not fPatientExists Then
+                            _DeleteInsurDetails(oPatient.Id)
+                            ' The patient is stored in PATIENT1 and PATIENT2 under the same Id, so one
+                            ' Id removes both halves of the row just saved.
+                            DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
+                            DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
+                        End If
                         Return False
                     End If
                     drPatIns.Item("IDINSUR") = pInsInOtherFormat.Id
@@ -202,9 +204,11 @@ Partial Public Class ZENTEVELExtAPI
                             drPatIns.Item("IDPATINS") = DM.PatIns.GetIdByName(pInsInOtherFormat.GrPatientRelationshipName)
                             If (CInt(drPatIns.Item("IDPATINS")) = 0) Then
                                 SetError(E_DATANOTFOUND, " Relationship Name of Guarantor in the Insurance is not valid")
-                                _DeleteInsurDetails(oPatient.Id)
-                                DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
-                                DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
+                                If Not fPatientExists Then
+                                    _DeleteInsurDetails(oPatient.Id)
+                                    DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
+                                    DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
+                                End If
                                 Return False
                             End If
                         End If
@@ -230,9 +234,11 @@ Partial Public Class ZENTEVELExtAPI
                                 End If
                             Else
                                 SetError(E_DATANOTFOUND, " Zip Code for Guarantor in the Insurance is not valid")
-                                _DeleteInsurDetails(oPatient.Id)
-                                DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
-                                DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
+                                If Not fPatientExists Then
+                                    _DeleteInsurDetails(oPatient.Id)
+                                    DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
+                                    DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
+                                End If
                                 Return False
                             End If
                         Else
@@ -246,9 +252,11 @@ Partial Public Class ZENTEVELExtAPI
                                 drPatIns.Item("IDSTATE") = DM.States.GetIdByCode(pInsInOtherFormat.GrStateCode.Trim())
                                 If (CInt(drPatIns.Item("IDSTATE")) = 0) Then
                                     SetError(E_DATANOTFOUND, "State Code for Guarantor in the Insurance is not valid")
-                                    _DeleteInsurDetails(oPatient.Id)
-                                    DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
-                                    DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
+                                    If Not fPatientExists Then
+                                        _DeleteInsurDetails(oPatient.Id)
+                                        DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
+                                        DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
+                                    End If
                                     Return False
                                 End If
                             End If
@@ -259,9 +267,11 @@ Partial Public Class ZENTEVELExtAPI
                     ' if 0 is returned then row was not saved
                     If CInt(drPatIns.Item("ID")) <= 0 Then
                         SetError(5, " Adding Insurance to patient has failed")
-                        _DeleteInsurDetails(oPatient.Id)
-                        DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
-                        DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
+                        If Not fPatientExists Then
+                            _DeleteInsurDetails(oPatient.Id)
+                            DM.Execute("Delete from Patient1 Where Id = " & oPatient.Id)
+                            DM.Execute("Delete from Patient2 Where Id = " & oPatient.Id)
+                        End If
                         Return False
                     End If
                 End If

@@ -92,6 +92,10 @@ Public Class ExtAPITests
         Dim segs = BillingTests.Export837(idMed, 1)
         Assert.Contains(segs, Function(x) x.StartsWith("CLM*"))
         Assert.DoesNotContain(segs, Function(x) x.StartsWith("DTP*") AndAlso (x.EndsWith("18991230") OrElse x.EndsWith("19000101")))
+        ' A PAN that matches a patient refused at an unknown payer keeps that patient and its insurance.
+        pat.PAN = tag : pat.PatientInsurances(1).Code = "X" & tag
+        Assert.False(api.AddPatientGetPAN(pat))
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM PATIENT2 P JOIN INSURDETAILS D ON D.IDPATIENT=P.ID WHERE D.IDNO='M" & tag & "'")))
     End Sub
 
 End Class
