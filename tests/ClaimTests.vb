@@ -99,6 +99,9 @@ Public Class ClaimTests : Implements IDisposable
             Assert.Equal(0, f.CmInsurancePri.Value)
             f.CmDiagnosA.Value = CInt(App.Scalar("select min(ID) from DIAGNOS where VER=10 and not ISINACTIVE"))
             f.CmProvider.Value = CInt(App.Scalar("select IDPHYSPROV from PATIENT2 where ID=" & idPatient))
+            ' A visit's auto-code line on an ICD-10 claim takes its diagnoses from boxes A to L.
+            Dim t As New DataTable : t.Columns.Add("IDDIAGNOS", GetType(Integer)) : t.Rows.Add(1)
+            Assert.Equal(f.CmDiagnosA.Value, f.GetOneLineAutoCode(t.DefaultView(0), Today, Today).IdDiagnos1)
             Dim line = CType(f.FlowLayoutPanelServices.Controls(0), CtlServiceLine)
             line.TxDateFrom.Value = Today
             line.TxDateTo.Value = Today
