@@ -47,6 +47,7 @@ Public Class RptTransactionSummary : Implements IDisposable
     Main.WaitDelete()
 
     Frm = New FrRptTransactionSummary
+    Frm.params = Params
     If Frm.ShowDialog() = DialogResult.OK Then
       Frm.Dispose()
       Frm = Nothing

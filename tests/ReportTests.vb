@@ -233,6 +233,24 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub TransactionSummaryRunsOnTheDatesAndSelectionChosenInItsDialog()
+        Prepare()
+        Dim params As New RptTransactionSummary.RptParams
+        App.OnForm(Function(f)
+                       Dim setup = TryCast(f, FrRptTransactionSummary)
+                       If setup Is Nothing Then Return False
+                       setup.RbInsurance.Checked = True
+                       setup.TxFrom.Value = #9/1/2031# : setup.TxTo.Value = #9/30/2031#
+                       setup.BtOK.PerformClick()
+                       Return True
+                   End Function)
+        Using report As New RptTransactionSummary(params) : report.RunReport() : End Using
+        Assert.Equal(#9/1/2031#, params.ReportFrom)
+        Assert.Equal(#9/30/2031#, params.ReportTo)
+        Assert.Equal(Reports.ReportSelectBy.Insurances, params.ReportSelectBy)
+    End Sub
+
+    <Fact>
     Public Sub PatientLedgerPrintsTheClaimsChargesPaymentsAndBalance()
         Prepare()
         Dim idPat = AddPatient("Rptledger", "Lea", #1/5/1970#)
