@@ -83,9 +83,19 @@ Partial Friend Class DataManager
         Return 0
 
     End Function
-    Friend Function GetCoPayRefund(IdProvider As Integer, dFrom As Date, dTo As Date) As Decimal
-        ' A provider ID of zero or less skips the query and counts as no refunds.
-        If IdProvider <= 0 Then Return 0
+    Friend Function GetCoPayRefund(IdProvider As Integer, dFrom As Date, dTo As Date, Optional IdGroup As Integer = 0, Optional IdFacility As Integer = 0) As Decimal
+        ' Without a provider ID, a patient group's refunds are those of its patients' co-pays and a
+        ' facility's those of the co-pays of patients with a claim there; with none of the three, none.
+        If IdProvider <= 0 AndAlso IdGroup <= 0 AndAlso IdFacility <= 0 Then Return 0
+        If IdProvider <= 0 Then
+            Dim cmd As New MySql.Data.MySqlClient.MySqlCommand("SELECT SUM(REFUND) FROM COPAYREFUND JOIN COPAY ON COPAY.ID = COPAYREFUND.IDCOPAY WHERE COPAY.IDPATIENT IN (" &
+                If(IdGroup > 0, "SELECT ID FROM PATIENT2 WHERE IDPATGROUP = @ID", "SELECT IDPATIENT FROM CLAIMS WHERE IDFACILITY = @ID") & ") AND DATEREFUND BETWEEN @FROM AND @TO", GetConnection())
+            cmd.Parameters.AddWithValue("@ID", If(IdGroup > 0, IdGroup, IdFacility))
+            cmd.Parameters.AddWithValue("@FROM", dFrom.Date) : cmd.Parameters.AddWithValue("@TO", dTo.Date)
+            If cmd.Connection.State <> ConnectionState.Open Then cmd.Connection.Open()
+            Dim oSum As Object = cmd.ExecuteScalar()
+            Return If(IsDBNull(oSum), 0D, CDec(oSum))
+        End If
         Return DM.GetDataFieldDec("SELECT SUM(REFUND) FROM COPAYREFUND LEFT JOIN COPAY ON COPAY.ID = COPAYREFUND.IDCOPAY WHERE IDPROVIDER = " + IdProvider.ToString + " AND DATEREFUND BETWEEN " + DtoC(dFrom) + " AND " + DtoC(dTo))
     End Function
 

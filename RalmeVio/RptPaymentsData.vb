@@ -1706,7 +1706,7 @@ Public Class RptPaymentsData
         dvCopay.Dispose()
         dvCopay = Nothing
 
-        dTot.Refund = dTot.Refund + Main.DM.GetCoPayRefund(IdProvider, dFrom, dTo)
+        dTot.Refund = dTot.Refund + Main.DM.GetCoPayRefund(IdProvider, dFrom, dTo, IdGroup, IdFacility)
         dTot.Paid = dTot.Paid
         dTot.PaidCredit = CoPayRcvd
         ' PaidCoPay and CreditAppliedPayments both hold the co-pay type total, and PaidCredit and

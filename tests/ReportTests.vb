@@ -350,6 +350,9 @@ Public Class ReportTests
         Insert("FACILITY", "ID", idFac, "CODE", "F" & idFac, "FACILITY", "Clinic " & idFac)
         Insert("FACILITY", "ID", idOther, "CODE", "F" & idOther, "FACILITY", "Clinic " & idOther)
         App.Scalar("UPDATE CLAIMS SET IDFACILITY = " & idFac & " WHERE ID = " & ids(1))
+        ' A co-pay of the facility's patient, 15.00 of it refunded: the refund counts against its total.
+        Insert("COPAY", "ID", idFac, "IDPATIENT", ids(2), "DATE", #7/8/2031#, "AMOUNT", 20D, "BALANCE", 20D)
+        Insert("COPAYREFUND", "ID", idFac, "IDCOPAY", idFac, "DATEREFUND", #7/9/2031#, "REFUND", 15D)
         Dim shown = 0
         App.OnForm(Function(f)
                        Dim setup = TryCast(f, FrRptPayments)
@@ -360,7 +363,9 @@ Public Class ReportTests
                        Return True
                    End Function)
         App.ClickMenu(Menu.Mn_RptPayments)
-        App.OpenForm(Of FrPreviewRepSys)()?.Close()
+        text = PrintPreview()
+        HasLine(text, "Refund", "15.00")
+        HasLine(text, "Grand Total", "45.00")
         App.OnForm(Function(f)
                        Dim setup = TryCast(f, FrRptPayments)
                        If setup Is Nothing Then Return False
