@@ -492,6 +492,15 @@ Inherits bsDataGrid
                     g.DrawLine(Main.PN.PnChLine4, nPrintX, nPrintY + 12, nPrintX + 12, nPrintY + 12)
                     g.DrawLine(Main.PN.PnChLine4, nPrintX + 12, nPrintY, nPrintX + 12, nPrintY + 12)
                 End If
+                ' A true value gets its check mark, in the colour the text columns write in.
+                If Object.Equals(GetColumnValueAtRow(source, rowNum), TrueValue) Then
+                    Using oPen As Pen = If(DataGridTableStyle.DataGrid.CurrentRowIndex = rowNum, New Pen(DataGridTableStyle.SelectionForeColor), New Pen(foreBrush))
+                        For i As Integer = 0 To 2
+                            g.DrawLine(oPen, nPrintX + 3, nPrintY + 5 + i, nPrintX + 5, nPrintY + 7 + i)
+                            g.DrawLine(oPen, nPrintX + 5, nPrintY + 7 + i, nPrintX + 9, nPrintY + 3 + i)
+                        Next
+                    End Using
+                End If
             ElseIf DataGridTableStyle.DataGrid.IsSelected(rowNum) Then
                 If bFirstCol Then
                     g.DrawLine(Main.PN.PnDataGridTableStyleSelectionBackColor, bounds.Left, bounds.Top, bounds.Left, bounds.Bottom)

@@ -453,6 +453,40 @@ Public Class SetupTests
     End Sub
 
     <Fact>
+    Public Sub MultilineGridChecksTheBoxOfATrueValue()
+        App.OpenMain()
+        Dim tb As New DataTable("LINES")
+        For Each c As String In {"ID", "_LAST", "_FIRST", "IDCLAIMS", "DONE"}
+            tb.Columns.Add(c, If(c.StartsWith("_") Or c = "DONE", GetType(Boolean), GetType(Integer)))
+        Next
+        tb.Rows.Add(1, True, True, 1, False) : tb.Rows.Add(2, True, True, 2, True) : tb.Rows.Add(3, True, True, 3, False)
+        Using fr As New Form, grid As New bsMultilineDataGrid With {.Size = New Size(200, 150)}
+            fr.Controls.Add(grid)
+            grid.TableStyles(0).MappingName = tb.TableName
+            grid.AddTextColumn("ID", "", 0) : grid.AddColumnLastRowInGroup("_LAST")
+            grid.AddColumnFirstRowInGroup("_FIRST") : grid.AddGroupColumn("IDCLAIMS")
+            grid.AddBoolColumn("DONE", "Done", 40, True)
+            grid.DataSource = tb.DefaultView
+            fr.Show()
+            Using bm As New Bitmap(grid.Width, grid.Height)
+                grid.DrawToBitmap(bm, New Rectangle(0, 0, bm.Width, bm.Height))
+                ' Rows 1 (true) and 2 (false) are not current: only the true one shows a mark in its box.
+                Dim marks = Function(row As Integer)
+                                Dim r As Rectangle = grid.GetCellBounds(row, 4)
+                                Dim x As Integer = r.X + (r.Width - 12) \ 2, n As Integer = 0
+                                For px As Integer = x + 3 To x + 9
+                                    For py As Integer = r.Y + 4 To r.Y + 10
+                                        If bm.GetPixel(px, py) <> bm.GetPixel(r.X + 1, r.Y + 4) Then n += 1
+                                    Next
+                                Next
+                                Return n
+                            End Function
+                Assert.True(marks(1) > 0) : Assert.Equal(0, marks(2))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ScheduleOptionsNeedAWorkingDayThenSaveTheWeek()
         App.OpenMain() : App.ClearAnswers()
         App.ClickMenu(Menu.Mn_SchedOptions)
