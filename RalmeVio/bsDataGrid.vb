@@ -1404,6 +1404,8 @@ Public Class bsDataGrid : Inherits DataGrid
                 Else
                     MyBase.HeaderText = value
                 End If
+                ' Kept as set, so Visible can put it back after hiding.
+                Me._headertext = MyBase.HeaderText
             End Set
         End Property
 
@@ -1524,6 +1526,8 @@ Public Class bsDataGrid : Inherits DataGrid
                 Else
                     MyBase.HeaderText = value
                 End If
+                ' Kept as set, so Visible can put it back after hiding.
+                Me._HeaderText = MyBase.HeaderText
             End Set
         End Property
 
@@ -1638,6 +1642,8 @@ Public Class bsDataGrid : Inherits DataGrid
                 Else
                     MyBase.HeaderText = value
                 End If
+                ' Kept as set, so Visible can put it back after hiding.
+                Me._headertext = MyBase.HeaderText
             End Set
         End Property
 

@@ -808,6 +808,8 @@ _continue:
                 Else
                     MyBase.HeaderText = Value
                 End If
+                ' Kept as set, so Visible can put it back after hiding.
+                _headertext = MyBase.HeaderText
             End Set
         End Property
         Public Property MaxWidth() As Integer Implements iBsGridColumn.MaxWidth

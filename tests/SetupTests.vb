@@ -453,6 +453,23 @@ Public Class SetupTests
     End Sub
 
     <Fact>
+    Public Sub HiddenColumnShowsItsCaptionAgain()
+        App.OpenMain()
+        For Each grid As Object In {New bsDataGrid, New spGridReindex}
+            grid.AddTextColumn("NAME", "Name", 80, 80, False)
+            If TypeOf grid Is bsDataGrid Then
+                grid.AddTextColumn("AMT", "Amount", 80, 80, HorizontalAlignment.Right)
+                grid.AddDateColumn("DOS", "Date", 80) : grid.AddIntegerColumn("UNITS", "Units", 80)
+            End If
+            For Each col As DataGridColumnStyle In DirectCast(grid, DataGrid).TableStyles(0).GridColumnStyles
+                Dim caption As String = col.HeaderText, c As Object = col
+                c.Visible = False : c.Visible = True
+                Assert.Equal(caption, col.HeaderText)
+            Next
+        Next
+    End Sub
+
+    <Fact>
     Public Sub MultilineGridChecksTheBoxOfATrueValue()
         App.OpenMain()
         Dim tb As New DataTable("LINES")
