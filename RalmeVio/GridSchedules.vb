@@ -46,6 +46,7 @@ Imports System.Drawing.Drawing2D
     Private SlotMenuProviderId As Integer = 0
     Private SlotMenuDate As Date = #12/30/1899#
     Private SlotMenuTimeFr As Integer = 0
+    Private SlotMenuDay As SchProvDay = Nothing
     Private RowTextTop As Integer = 2
     Private RowPatientHeight As Integer = 12
     Private RowNotesTop As Integer = 15
@@ -139,11 +140,12 @@ Imports System.Drawing.Drawing2D
         ' Slot types can only be set or cleared on empty, non-break slots.
         If GridCell Is Nothing OrElse GridCell.IsAssigned OrElse GridCell.IsBreak Then Return False
 
-        ' The menu handlers read these captured values rather than GridCell. A repaint, such as
-        ' the Invalidate before the menu opens, reassigns GridCell.
+        ' The menu handlers read these captured values rather than GridCol and GridCell. A
+        ' repaint, such as the Invalidate before the menu opens, reassigns both.
         SlotMenuProviderId = GridCell.IdProv
         SlotMenuDate = GridCell.DayDate
         SlotMenuTimeFr = GridCell.TimeFr
+        SlotMenuDay = GridCol
         ' #12/30/1899# is the value SlotMenuDate starts with. A cell still carrying it, or one
         ' with no provider, gets no menu.
         Return SlotMenuProviderId > 0 AndAlso SlotMenuDate <> #12/30/1899#
@@ -330,7 +332,7 @@ Imports System.Drawing.Drawing2D
         Dim timeTo As Integer
         If Not PromptRangeTimes(timeFrom, timeTo) Then Return
         ' This clears only on the single date of the clicked slot, between the typed times.
-        Main.SH.ClearSlotTypeAssignmentRange(SlotMenuProviderId, SlotMenuDate, timeFrom, timeTo, GridCol)
+        Main.SH.ClearSlotTypeAssignmentRange(SlotMenuProviderId, SlotMenuDate, timeFrom, timeTo, SlotMenuDay)
         MyParentForm.ReLoadData()
     End Sub
 

@@ -91,13 +91,26 @@ Public Class ScheduleTests
             Dim week = CType(fr.TbProv.SelectedTab, SchTabPage).Grid1
             Dim col = Enumerable.Range(0, week.GridColsCount).First(Function(c) week.GridDays(c).Day.Count > fr.TbProv.GridTopIndex + 1)
             Dim left = CInt(GetType(GridSchedules).GetMethod("GetScheduleLeftOffset", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(week, Nothing))
-            Cursor.Position = week.PointToScreen(New Point(left + col * week.GridColWidth + 5, week.GetColumnHeaderHeight() + week.GridRowHeight + 5))
+            Dim at As New Point(left + col * week.GridColWidth + 5, week.GetColumnHeaderHeight() + week.GridRowHeight + 5)
+            Cursor.Position = week.PointToScreen(at)
             Dim hover = Sub() GetType(GridSchedules).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(week, {New MouseEventArgs(MouseButtons.None, 0, 0, 0, 0)})
             hover()
             week.GridCell.SlotTypeID = 1 : week.GridCell.SlotTypeName = "Walk-in"
             hover()
             Dim tip = GetType(GridSchedules).GetField("ToolTip", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(week)
             Assert.Equal("Walk-in", CType(GetType(ToolTip).GetField("tooltip_window", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(tip), Control).Text)
+            ' A slot's type is cleared by its menu's range clear (the times offered: that slot), though the menu's repaint ends on another day.
+            RalmeVio.Main.SH.SetSlotTypeAssignment(prov, week.GridCell.DayDate, week.GridCell.TimeFr, 1)
+            Dim ok = Function(f As Form)
+                         If f.Text <> "Slot Type Range" Then Return False
+                         CType(f.AcceptButton, Button).PerformClick()
+                         Return True
+                     End Function
+            App.OnForm(ok) : App.OnForm(ok)
+            GetType(GridSchedules).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(week, {New MouseEventArgs(MouseButtons.Right, 1, at.X, at.Y, 0)})
+            Application.DoEvents()
+            CType(GetType(GridSchedules).GetField("MiClearSlotTypeRange", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(week), ToolStripMenuItem).PerformClick()
+            Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM SCHEDULESLOTASSIGN WHERE PROVIDERID = " & prov)))
         Finally
             App.OpenForm(Of FrSchProviderEdit)()?.Close()
             fr.Close()
