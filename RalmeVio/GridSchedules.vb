@@ -317,7 +317,7 @@ Imports System.Drawing.Drawing2D
 
         ' The dialog opens pre-filled with the clicked slot's date and a one-block window starting
         ' at that slot.
-        Using form As New FrSchRecurrence(MenuItem.Text, SlotMenuDate, SlotMenuTimeFr, SlotMenuTimeFr + Main.SH.TimeBlockMinutes, GridCol)
+        Using form As New FrSchRecurrence(MenuItem.Text, SlotMenuDate, SlotMenuTimeFr, SlotMenuTimeFr + Main.SH.TimeBlockMinutes, SlotMenuDay)
             ' A cancelled dialog returns here, so the data is reloaded only after a range was
             ' applied.
             If form.ShowDialog <> Windows.Forms.DialogResult.OK Then Return
