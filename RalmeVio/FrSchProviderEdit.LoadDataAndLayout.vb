@@ -786,15 +786,15 @@ Partial Public Class FrSchProviderEdit
         ' unchanged.
         If FrChildNew.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-            Dim drPAT As DataRow = Main.DM.Patient.GetRowById1(IdPatient)
-            Dim drAIL As DataRow = Main.DM.Patient.GetRowById2(IdPatient)
+            Dim drPAT As DataRow = Main.DM.Patient.GetRowById1(FrChildNew.IdPatient)
+            Dim drAIL As DataRow = Main.DM.Patient.GetRowById2(FrChildNew.IdPatient)
 
             TxPatPhone.Value = drAIL.Item("HOMEPHONE")
             TxPatWorkPhone.Value = drAIL.Item("WORKPHONE")
             TxPatCoPay.Text = drPAT.Item("_COPAYPRI")
 
-            TxBalance.Text = "$ " & Main.DM.GetPatientPortionByPatient(IdPatient).ToString("###,##0.00")
-            TxDeductible.Text = Main.DM.GetDeductibleString(IdPatient)
+            TxBalance.Text = "$ " & Main.DM.GetPatientPortionByPatient(FrChildNew.IdPatient).ToString("###,##0.00")
+            TxDeductible.Text = Main.DM.GetDeductibleString(FrChildNew.IdPatient)
             TxDOB.Value = drAIL.Item("DOB")
 
             SetControls()

@@ -5,7 +5,7 @@ Imports Xunit
 Public Class PatientTests
 
     ''' <summary>The Save button FrPatientEdit shows (tag SAVE) over the designer's hidden one.</summary>
-    Private Shared Sub Save(ByVal ed As Control)
+    Friend Shared Sub Save(ByVal ed As Control)
         Dim all As New List(Of Control) From {ed}
         For i = 0 To Integer.MaxValue
             If i >= all.Count Then Throw New InvalidOperationException("no Save button")
@@ -19,7 +19,7 @@ Public Class PatientTests
 
     Private Shared ReadOnly Provider As Integer = SetupTests.AddProvider(SetupTests.NewCode("D"))
 
-    Private Shared Sub FillRequired(ByVal ed As FrPatientEdit, ByVal pan As String, Optional ByVal withDob As Boolean = True)
+    Friend Shared Sub FillRequired(ByVal ed As FrPatientEdit, ByVal pan As String, Optional ByVal withDob As Boolean = True)
         ed.TxLastName.Text = "Last" & pan : ed.TxFirstName.Text = "First"
         ed.TxAddress1.Text = "1 Main St" : ed.TxCity.Text = "Mobile" : ed.TxZipCode.Text = "36601"
         ed.CmState.Value = CInt(App.Scalar("SELECT ID FROM STATES WHERE CODE='AL'"))

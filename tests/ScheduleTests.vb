@@ -84,6 +84,19 @@ Public Class ScheduleTests
             Assert.Null(rowOf("ID"))
             ' The audit trail names the action.
             Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM AUDITTRAIL WHERE MODULE = 'Schedules' AND ACTION = 'Delete' AND IDPATIENT = " & pat)))
+            ' A patient typed in as new is added from the editor, whose fields then show that patient.
+            ed = EditRow(fr, 5)
+            ed.RbNewPatient.Checked = True : ed.TxLastName.Text = "New" & tag
+            App.OnForm(Function(f)
+                           Dim pe = TryCast(f, FrPatientEdit)
+                           If pe Is Nothing Then Return False
+                           pe.CmProvider.Value = prov : PatientTests.FillRequired(pe, "N" & tag)
+                           pe.BeginInvoke(Sub() PatientTests.Save(pe)) ' once this answer ends, so that its messages are answered
+                           Return True
+                       End Function)
+            ed.BtAddNewPatient.PerformClick()
+            Assert.Equal(#1/2/1980#, ed.TxDOB.Value)
+            ed.Close()
             ' Week view opens on the provider that Day view showed (another comes first by code).
             GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(fr.BtWeek, {EventArgs.Empty})
             Assert.Equal(prov, CInt(fr.TbProv.SelectedTab.Tag))
