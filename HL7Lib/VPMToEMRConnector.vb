@@ -135,13 +135,12 @@ Public Class VPMToEMRConnector
         Request.Proxy = System.Net.WebRequest.DefaultWebProxy
         ' Set Method to POST 
         Request.Method = "POST"
-        Dim encoding As New ASCIIEncoding()
-        ' ASCIIEncoding gives one byte per character, so ContentLength equals the string length,
-        ' and any character above U+007F is sent as "?". For example, "Café" goes out as the 4
-        ' bytes "Caf?".
-        Dim byteArray As Byte() = encoding.GetBytes(strReceiveSignalXML)
+        Dim encoding As New UnicodeEncoding()
+        ' The writer declares the signal UTF-16, so it goes out in UTF-16 behind its byte order
+        ' mark, two bytes per character; "Café" keeps its "é".
+        Dim byteArray As Byte() = encoding.GetBytes(ChrW(&HFEFF) & strReceiveSignalXML)
         ' Set ContentType property of the WebRequest.
-        Request.ContentType = "application/xml"
+        Request.ContentType = "application/xml; charset=utf-16"
         ' Set ContentLength property of the WebRequest.
         Request.ContentLength = byteArray.Length
         ' oEMRError is replaced here, so it reflects only this conversion.
@@ -579,12 +578,11 @@ Public Class VPMToEMRConnector
         Request.Proxy = System.Net.WebRequest.DefaultWebProxy
         ' Set Method to POST 
         Request.Method = "POST"
-        Dim encoding As New ASCIIEncoding()
-        ' Same ASCII rule as the receive call: one byte per character, and non-ASCII characters
-        ' become "?".
-        byteArray = encoding.GetBytes(PDetailsXML)
+        Dim encoding As New UnicodeEncoding()
+        ' Same UTF-16 rule as the receive call, as the writer declares the feed.
+        byteArray = encoding.GetBytes(ChrW(&HFEFF) & PDetailsXML)
         ' Set ContentType property of the WebRequest.
-        Request.ContentType = "application/xml"
+        Request.ContentType = "application/xml; charset=utf-16"
         ' Set ContentLength property of the WebRequest.
         Request.ContentLength = byteArray.Length
         ' oEMRError is replaced on every send, so after SendToEMR loops over several appointments

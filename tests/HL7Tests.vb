@@ -105,10 +105,10 @@ Public Class HL7Tests
         Using listener As New HttpListener()
             listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
             listener.Start()
-            ' The Mirth channel's HTTP listener: takes two feeds and answers 200
+            ' The Mirth channel's HTTP listener: takes two feeds and a receive signal, and answers 200
             Dim channel = Threading.Tasks.Task.Run(
                 Sub()
-                    For i = 1 To 2
+                    For i = 1 To 3
                         Dim ctx = listener.GetContext()
                         Using r As New StreamReader(ctx.Request.InputStream)
                             feeds.Add(r.ReadToEnd())
@@ -118,6 +118,7 @@ Public Class HL7Tests
                     Next
                 End Sub)
             Dim p = NewPatient()
+            p.Name.GivenName = "Zoë"
             p.arrayOfAppointments = New ArrayList From {
                 New PatientData.AppointmentData With {.Id = "A1", .DateTime = #2/1/2024 10:15:00 AM#, .Action = PatientData.SIUAction.SIU_S12},
                 New PatientData.AppointmentData With {.Id = "A2", .DateTime = #2/2/2024 8:00:00 AM#, .Action = PatientData.SIUAction.SIU_S12}}
@@ -126,6 +127,7 @@ Public Class HL7Tests
             Dim connector As New VPMToEMRConnector(p)
 
             Dim result = connector.SendToEMR(New MirthConnector With {.Hostname = "127.0.0.1", .Port = port}, emr)
+            Call New VPMToEMRConnector().ConvertHL7ToXML("/hl7/Café/dft1.hl7", New MirthConnector With {.Hostname = "127.0.0.1", .ReceivePort = port})
 
             Assert.True(channel.Wait(10000))
             Assert.Equal(0, result)
@@ -139,11 +141,14 @@ Public Class HL7Tests
                                     d.LoadXml(f)
                                     Return d
                                 End Function).ToList()
+        Dim signal = docs(2) : docs.RemoveAt(2)
         Assert.All(docs, Sub(d) Assert.Equal("SFTP", d.SelectSingleNode("/emr_feed/connection/protocol").InnerText))
         Assert.All(docs, Sub(d) Assert.Equal("/hl7/incoming", d.SelectSingleNode("/emr_feed/connection/sftp/stage").InnerText))
         Assert.All(docs, Sub(d) Assert.Equal("22", d.SelectSingleNode("/emr_feed/connection/sftp/port").InnerText))
         Assert.Equal({"A1", "A2"}, docs.Select(Function(d) d.SelectSingleNode("/emr_feed/patient/appointment/id").InnerText).ToArray())
         Assert.Equal("S12", docs(0).SelectSingleNode("/emr_feed/patient/appointment/action").InnerText)
+        Assert.Equal("Zoë", docs(0).SelectSingleNode("/emr_feed/patient/name/given_name").InnerText)
+        Assert.Equal("/hl7/Café", signal.SelectSingleNode("/signal/directory").InnerText)
     End Sub
 
     <Fact>
