@@ -62,7 +62,7 @@ Public Class FrRestore
         Me.ResumeLayout(False)
     End Sub
     Private Sub Form_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
-        Grid1.CurrentCell = New DataGridCell(Grid1.CurrentRowIndex, 1)
+        If Grid1.CurrentRowIndex > -1 Then Grid1.CurrentCell = New DataGridCell(Grid1.CurrentRowIndex, 1)
         Me.Cursor = Cursors.Default
         TxArchivesPath.Focus()
     End Sub

@@ -457,6 +457,18 @@ Public Class SystemTests
     End Sub
 
     <Fact>
+    Public Sub RestoreArchiveWithNoArchiveListedOpensAndAsksForOne()
+        App.OpenMain()
+        App.ClearAnswers()
+        Using fr As New FrRestore
+            fr.Show()
+            fr.BtRestore.PerformClick()
+        End Using
+
+        Assert.Equal({"Please select archive file!"}, App.Messages)
+    End Sub
+
+    <Fact>
     Public Sub ImportAddsThePatientsOfAFile()
         App.OpenMain()
         App.ClearAnswers()
