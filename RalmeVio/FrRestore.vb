@@ -80,7 +80,8 @@ Public Class FrRestore
                 If Not (MsgBox("Current " & Main.C_MED & " data will be destroyed! Are you sure you want to restore old data?", MsgBoxStyle.Critical Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2 Or MsgBoxStyle.Question, "Restore " & Main.C_MED) = MsgBoxResult.No) Then
                     ' File is appended straight to the folder text, which relies on the trailing
                     ' backslash added on focus loss, Enter or folder pick.
-                    If RestoreFile(TxArchivesPath.Text & File, CStr(dvData.Item(Grid1.CurrentRowIndex).Item("SCHEMA"))) Then
+                    ' A row whose INFO.TXT could not be read has no schema, which RestoreFile refuses.
+                    If RestoreFile(TxArchivesPath.Text & File, dvData.Item(Grid1.CurrentRowIndex).Item("SCHEMA").ToString) Then
                         Main.WaitDelete()
                         Me.Close()
                         IsNeedReRun = True
