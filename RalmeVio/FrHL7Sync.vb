@@ -352,6 +352,7 @@ Public Class FrHL7Sync
                 lstRemoteFilesPath.Add(SftpFileDetails.FullName)
             End If
         Next
+        oClient.Disconnect()
 
         Return lstRemoteFilesPath
     End Function

@@ -6,6 +6,14 @@ Imports Xunit
 ''' <summary>HL7 synchronization with the EMR (FrHL7Sync): ADT and SIU out, DFT in, through the local OpenSSH.</summary>
 Public Class HL7SyncTests
 
+    ''' <summary>This process's open connections to the SSH port, as ss lists them.</summary>
+    Private Shared Function OpenSsh() As String()
+        Dim ss = Process.Start(New ProcessStartInfo("ss", "-tnpH state established ( dport = :22 )") With {.RedirectStandardOutput = True, .UseShellExecute = False})
+        Dim lines = ss.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        ss.WaitForExit()
+        Return lines.Where(Function(l) l.Contains("pid=" & Process.GetCurrentProcess().Id & ",")).ToArray()
+    End Function
+
     <Fact>
     Public Sub SyncSendsTheFlaggedPatientAndImportsTheEMRsCharges()
         App.OpenMain()
@@ -42,6 +50,7 @@ Public Class HL7SyncTests
         fr.RunBatch()
         fr.Close()
 
+        Assert.Empty(OpenSsh()) ' each SFTP session of the sync, listings too, is closed
         Assert.Empty(App.Messages)
         Assert.Equal(0L, CLng(App.Scalar("SELECT ISHL7 FROM PATIENT1 WHERE ID=" & idPat)))
         Assert.Equal(0L, CLng(App.Scalar("SELECT ISHL7 FROM SCHEDPAT WHERE IDPAT=" & idPat)))
