@@ -609,8 +609,8 @@ Partial Class FrMain
 
     End Sub
     ''' <summary>
-    ''' Maintenance state is cleared after Run returns, and the sample banner and caption are
-    ''' refreshed.
+    ''' Maintenance state is cleared after Run returns, an alert load asked for meanwhile starts,
+    ''' and the sample banner and caption are refreshed.
     ''' </summary>
     Private Sub RunReindexForm()
 
@@ -628,6 +628,7 @@ Partial Class FrMain
         IsDatabaseMaintenanceRunning = False
         If LbRcmAlertSpinner IsNot Nothing Then LbRcmAlertSpinner.Visible = False
         StopWorkSpinnerIfIdle()
+        If IsRcmAlertLoadPending Then StartRcmFollowUpAlertBannerLoad()
         EnsureSamplePracticeBanner()
         UpdateSamplePracticeBanner()
 

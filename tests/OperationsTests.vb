@@ -338,8 +338,12 @@ Public Class RcmAlertTests
             click("BtRcmAlertOpen")
             Dim ac = OperationsTests.WaitLoaded(App.OpenForm(Of FrRevenueCycle)())
             ac.Close()
+            ' A reindex opened before that reload runs: the reload waits for the maintenance, then runs.
+            fr.RunFormExtAPI(ExtAPI.ZENTEVEL.IExtAPI.ModuleCode.Reindex)
+            App.OpenForm(Of FrReindex)().Close()
             OperationsTests.WaitUntil(Function() Not CBool(Member(fr, "IsRcmAlertLoadRunning")) AndAlso text().Contains("needing follow-up"))
             Assert.True(banner.Visible)
+            Assert.Contains("needing follow-up", text())
             ' Snooze hides it for 30 minutes.
             click("BtRcmAlertSnooze")
             Assert.False(banner.Visible)
