@@ -2116,6 +2116,7 @@ Partial Class FrMain
             TbPanelTop.Dispose()
             TbPanelTop = Nothing
         End If
+        MnMain.Dispose()
 
         ToolbarMenuInit(False)
 

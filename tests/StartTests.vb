@@ -52,6 +52,9 @@ Public Class StartTests
     <Fact>
     Public Sub MainWindowHasTheMenuAndAMenuItemOpensItsForm()
         Dim frMain = App.OpenMain()
+        ' The toolbar rebuilt: its menu bar replaces the one shown.
+        frMain.ToolbarReLoad()
+        Assert.Single(frMain.Controls.OfType(Of MenuStrip)())
         Dim items = App.MenuOf(frMain).Items.Cast(Of ToolStripMenuItem)().Select(Function(i) i.Text.Replace("&", "")).ToList()
         Assert.Contains("File", items)
         Assert.Contains("Reports", items)
