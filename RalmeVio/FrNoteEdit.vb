@@ -11,6 +11,8 @@ Public Class FrNoteEdit
 
     Public Sub New()
         MyBase.New()
+        ' A new note, as FrNotes adds one, for FormNew to read.
+        Note = New arNotes.drNote()
 
         'This call is required by the Windows Form Designer.
         InitializeComponent()
