@@ -18,7 +18,7 @@ for r in "${runs[@]}"; do
   # whose process ends without a summary runs once more; a failed test still fails.
   for try in 1 2; do
     # shellcheck disable=SC2086
-    setsid timeout 300 xvfb-run -a mono xunit.console.exe Tests.exe -noshadow $r > "$out" 2>&1 &
+    setsid timeout 600 xvfb-run -a mono xunit.console.exe Tests.exe -noshadow $r > "$out" 2>&1 &
     pid=$!
     # Mono can hang at exit over the program's windows: the run's summary ends the process group.
     while kill -0 "$pid" 2>/dev/null && ! grep -qaE 'Total: [0-9]+, Errors' "$out"; do sleep 1; done

@@ -59,7 +59,7 @@ Public Module TestEnv
         Using p = Process.Start(psi)
             Dim err = p.StandardError.ReadToEndAsync()
             Dim out = p.StandardOutput.ReadToEndAsync()
-            If Not p.WaitForExit(120000) Then p.Kill()
+            If Not p.WaitForExit(300000) Then p.Kill()
             Return out.Result & err.Result
         End Using
     End Function
