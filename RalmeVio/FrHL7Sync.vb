@@ -709,6 +709,7 @@ Public Class FrHL7Sync
     End Sub
 
     Private Sub oWorker_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles oWorker.RunWorkerCompleted
+        If e.Error IsNot Nothing Then AddLog("Sync stopped: " & e.Error.Message)
         BtStartSync.Enabled = True
         GroupBox2.Enabled = True
         BtClose.Text = "Close"

@@ -122,6 +122,42 @@ Public Class HL7SyncTests
     End Sub
 
     <Fact>
+    Public Sub StartSyncTellsWhyItStoppedAtAChargeWithNoDate()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim tag = "D" & Guid.NewGuid().ToString("N").Substring(0, 6).ToUpper()
+        BillingTests.AddRow("PATIENT1", "LASTNAME", "Hl7" & tag, "FIRSTNAME", "Eve", "PAN", tag)
+        Dim remote = "/home/ralmevio-sftp/nodate-" & tag
+        Using sftp As New SftpClient("127.0.0.1", "ralmevio-sftp", "ralmevio")
+            sftp.Connect()
+            sftp.CreateDirectory(remote) : sftp.CreateDirectory(remote & "/incoming") : sftp.CreateDirectory(remote & "/outgoing")
+        End Using
+        Dim si = RalmeVio.Main.SI
+        si.HL7_IsADT = False : si.HL7_IsSIU = False : si.HL7_IsDFT = True
+        si.HL7_OUTGOING = TestEnv.NewFolder("hl7-out") : si.HL7_INCOMING = TestEnv.NewFolder("hl7-in")
+        si.HL7_FTPServer = "127.0.0.1" : si.HL7_FTPUserName = "ralmevio-sftp" : si.HL7_FTPPwd = "ralmevio" : si.HL7_FTPFolder = remote & "/incoming"
+        ' FT1-4, the date of service, is empty.
+        File.WriteAllText(Path.Combine(si.HL7_INCOMING, "nodate.hl7"), "MSH|^~\&|EMR|Clinic||C1|20240105120000||DFT^P03|3|P|2.3" & vbCr &
+            "PID|1||" & tag & "||Hl7" & tag & "^Eve" & vbCr & "FT1|1|||||||||1" & vbCr)
+
+        App.ClickMenu(Menu.Mn_HL7Sync)
+        Dim fr = App.OpenForm(Of FrHL7Sync)()
+        fr.ChUpload.Checked = False
+        fr.BtStartSync.PerformClick()
+        Dim until = Now.AddSeconds(60)
+        Using waiting As New Form With {.Size = New Size(1, 1)}, tick As New Timer With {.Interval = 200}
+            AddHandler tick.Tick, Sub() If fr.BtClose.Text = "Close" OrElse Now > until Then waiting.Close()
+            tick.Start()
+            waiting.ShowDialog()
+        End Using
+        Dim log = fr.lbLog.Items.Cast(Of String)().ToList()
+        fr.Close()
+
+        Assert.True(fr.BtClose.Text = "Close", "the sync did not end: " & String.Join(" / ", log))
+        Assert.Contains(log, Function(l) l.StartsWith("Sync stopped: "))
+    End Sub
+
+    <Fact>
     Public Sub AFailedSFTPLoginKeepsTheMessagesForTheNextRun()
         App.OpenMain()
         App.ClearAnswers()
