@@ -251,7 +251,7 @@ Public Class ClaimTests : Implements IDisposable
     End Sub
 
     ''' <summary>Types into a claim window's date box and leaves it, as a user does: blanks clear it.</summary>
-    Private Shared Sub TypeDate(ByVal box As bsMask.bsDateTextBox, ByVal text As String)
+    Friend Shared Sub TypeDate(ByVal box As bsMask.bsDateTextBox, ByVal text As String)
         box.Text = text
         GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New ComponentModel.CancelEventArgs()})
     End Sub

@@ -39,6 +39,17 @@ Public Class PatientTests
             list.BtAdd.PerformClick()
             Dim ed = App.OpenForm(Of FrPatientEdit)()
             FillRequired(ed, pan)
+            ' Under a culture whose date separator is not a slash, the birth date still shows with slashes and validates to itself.
+            Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+            Try
+                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                ed.TxDOB.Value = #1/2/1980#
+                Assert.Equal("01/02/1980", ed.TxDOB.Text)
+                ClaimTests.TypeDate(ed.TxDOB, ed.TxDOB.Text)
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = culture
+            End Try
+            Assert.Equal(#1/2/1980#, ed.TxDOB.Value)
             ' The Sex list's rows fit their text, and a pick sets the mandatory colour.
             Assert.True(ed.CmSex.ItemHeight >= TextRenderer.MeasureText("F", ed.CmSex.Font).Height)
             Assert.NotEqual(RalmeVio.Main.ColorMandatoriField, ed.CmSex.BackColor)
@@ -56,6 +67,7 @@ Public Class PatientTests
             g.DrawToBitmap(bmp, g.ClientRectangle)
             Assert.True(Enumerable.Range(0, g.Width * g.Height).Select(Function(i) bmp.GetPixel(i Mod g.Width, i \ g.Width)).Distinct().Count() > 2)
             Assert.Equal("M", CStr(App.Scalar("SELECT SEX FROM PATIENT2 WHERE ID=" & id)))
+            Assert.Equal(#1/2/1980#, CDate(App.Scalar("SELECT DOB FROM PATIENT2 WHERE ID=" & id)))
 
             list.TxPAN.Text = pan
             list.BtFind.PerformClick()

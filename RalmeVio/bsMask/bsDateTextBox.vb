@@ -110,7 +110,7 @@ Namespace bsMask
                 If _Value = New Date(599264352000000000L) OrElse _Value = CDATE_EMPTY Then
                     Me.Text = "  /  /    "
                 Else
-                    Me.Text = value.ToString("MM/dd/yyyy")
+                    Me.Text = value.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture)
                 End If
                 If (Me.IsMandatory Or Me.IsGreenEmptyAlways) Then _
                     Me.RefreshBackColor()
