@@ -1188,17 +1188,20 @@ Imports System.Drawing.Drawing2D
         Return Nothing
     End Function
 
-    Private Function TrySelectGridCell(ByVal nRow As Integer, ByVal nCol As Integer) As Boolean
+    Private Function TrySelectGridCell(ByVal nRow As Integer, ByVal nCol As Integer, Optional ByVal bSelect As Boolean = True) As Boolean
         ' The column, the visible row and the row within that column are all checked before the
-        ' selection changes. It returns False if the column has no cell object at that row.
+        ' selection changes. It returns False if the column has no cell object at that row. With
+        ' bSelect False (hovering) only GridCol and GridCell are set; the selection stays.
         If nCol < 0 OrElse nCol >= GridColsCount Then Return False
         If nRow < 0 Then Return False
         Dim rowIndex As Integer = nRow + MyParentTbProv.GridTopIndex
         If rowIndex < 0 OrElse rowIndex >= DataRowsMaxCount Then Return False
         Dim dayColumn As SchProvDay = GetColumnDay(nCol)
         If dayColumn Is Nothing OrElse rowIndex >= dayColumn.Count Then Return False
-        MyParentTbProv.GridSelectedIndex = rowIndex
-        MyParentTbProv.GridSelectedColumn = nCol
+        If bSelect Then
+            MyParentTbProv.GridSelectedIndex = rowIndex
+            MyParentTbProv.GridSelectedColumn = nCol
+        End If
         GridCol = dayColumn
         GridCell = dayColumn.Item(rowIndex)
         Return Not GridCell Is Nothing
@@ -1513,10 +1516,9 @@ Imports System.Drawing.Drawing2D
                     '
                     If IsMouseInScheduleColumns(ptMouseCurr.X) Then
                         If Idx > -1 And Idx + MyParentTbProv.GridTopIndex < DataRowsMaxCount Then
-                            ' Hovering calls TrySelectGridCell, which moves the stored selection
-                            ' to the cell under the pointer without requesting a repaint. The
-                            ' highlight follows on the next paint.
-                            If Not TrySelectGridCell(Idx, IdxColumn) Then Exit Sub
+                            ' Hovering only looks up the cell under the pointer for its tooltip; the
+                            ' stored selection, which Enter acts on, stays on the clicked cell.
+                            If Not TrySelectGridCell(Idx, IdxColumn, False) Then Exit Sub
                             cmdr = GridCell.Details.Trim.Length
 
                             If GridCell.IsAssigned And cmdr > 0 Then
@@ -1525,7 +1527,7 @@ Imports System.Drawing.Drawing2D
                                 Dim y As Integer = GetColumnHeaderHeight() + Idx * GridRowHeight
                                 '
                                 If ptMouseCurr.Y >= y AndAlso ptMouseCurr.Y <= y + GridRowHeight AndAlso _
-                                    ptMouseCurr.X > (((MyParentTbProv.GridSelectedColumn + 1) * GridColWidth) - 16) + (ptMouseCurr.Y - y) Then
+                                    ptMouseCurr.X > (((IdxColumn + 1) * GridColWidth) - 16) + (ptMouseCurr.Y - y) Then
 
                                     t = SplitString(GridCell.Details.Trim, 50)
                                     If cmdr > 20 Then
@@ -1553,7 +1555,7 @@ Imports System.Drawing.Drawing2D
                     If IsMouseInScheduleColumns(ptMouseCurr.X) Then
                         If Idx > -1 And Idx + MyParentTbProv.GridTopIndex < DataRowsMaxCount Then
                             Try
-                                If Not TrySelectGridCell(Idx, IdxColumn) Then Exit Sub
+                                If Not TrySelectGridCell(Idx, IdxColumn, False) Then Exit Sub
                                 CellId = GridCell.Id
                                 If CellId > 0 OrElse HasTypedEmptySlot(GridCell) Then
                                     Dim cmdr As Integer = GridCell.Details.Trim.Length
@@ -1563,7 +1565,7 @@ Imports System.Drawing.Drawing2D
                                         Dim y As Integer = GetColumnHeaderHeight() + Idx * GridRowHeight
                                         '
                                         If ptMouseCurr.Y >= y AndAlso ptMouseCurr.Y <= y + GridRowHeight AndAlso _
-                                            ptMouseCurr.X > (((MyParentTbProv.GridSelectedColumn + 1) * GridColWidth) - 40) + (ptMouseCurr.Y - y) Then
+                                            ptMouseCurr.X > (((IdxColumn + 1) * GridColWidth) - 40) + (ptMouseCurr.Y - y) Then
 
                                             t = SplitString(GridCell.Details.Trim, 50)
                                             If cmdr > 20 Then
@@ -1595,7 +1597,7 @@ Imports System.Drawing.Drawing2D
                     If IsMouseInScheduleColumns(ptMouseCurr.X) Then
                         If Idx > -1 And Idx + MyParentTbProv.GridTopIndex < DataRowsMaxCount Then
                             Try
-                                If Not TrySelectGridCell(Idx, IdxColumn) Then Exit Sub
+                                If Not TrySelectGridCell(Idx, IdxColumn, False) Then Exit Sub
                                 CellId = GridCell.Id
                                 If CellId > 0 OrElse HasTypedEmptySlot(GridCell) Then
                                     Dim cmdr As Integer = GridCell.Details.Trim.Length
@@ -1605,7 +1607,7 @@ Imports System.Drawing.Drawing2D
                                         Dim y As Integer = GetColumnHeaderHeight() + Idx * GridRowHeight
                                         '
                                         If ptMouseCurr.Y >= y AndAlso ptMouseCurr.Y <= y + GridRowHeight AndAlso _
-                                            ptMouseCurr.X > (((MyParentTbProv.GridSelectedColumn + 1) * GridColWidth) - 40) + (ptMouseCurr.Y - y) Then
+                                            ptMouseCurr.X > (((IdxColumn + 1) * GridColWidth) - 40) + (ptMouseCurr.Y - y) Then
 
                                             t = SplitString(GridCell.Details.Trim, 50)
                                             If cmdr > 20 Then

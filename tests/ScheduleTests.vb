@@ -78,8 +78,15 @@ Public Class ScheduleTests
             ed.BtSave.PerformClick() : Application.DoEvents()
             Assert.Equal(first + 2 * RalmeVio.Main.SH.TimeBlockMinutes, CInt(rowOf("SCHEDFR")))
             Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM SCHEDPAT WHERE IDPAT = " & pat)))
-            ' Delete, confirmed.
-            ed = EditRow(fr, 3)
+            ' Delete, confirmed: the appointment's slot clicked, the pointer then over another slot, Enter (it opens the clicked one).
+            grid = CType(fr.TbProv.SelectedTab, SchTabPage).Grid1
+            Dim slot = Function(row As Integer) grid.PointToScreen(New Point(5, grid.GetColumnHeaderHeight() + (row - fr.TbProv.GridTopIndex) * grid.GridRowHeight + 5))
+            Dim gridDo = Function(name As String, args As Object()) GetType(GridSchedules).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, args)
+            Cursor.Position = slot(3)
+            For Each m In {"OnMouseDown", "OnMouseUp"} : gridDo(m, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)}) : Next
+            Cursor.Position = slot(1) : gridDo("OnMouseMove", {New MouseEventArgs(MouseButtons.None, 0, 0, 0, 0)})
+            gridDo("ProcessCmdKey", {New Message(), Keys.Enter}) : Application.DoEvents()
+            ed = App.OpenForm(Of FrSchProviderEdit)()
             AnsweringYes(Sub() ed.BtDelete.PerformClick())
             Assert.Null(rowOf("ID"))
             ' The audit trail names the action.
