@@ -2,8 +2,9 @@ Imports System.IO
 Imports ExtAPI
 
 ''' <summary>
-''' Imports insurers and patients from delimited text files whose first line names the columns. The
-''' delimiter flags choose which characters split fields, and more than one may be on at a time.
+''' Imports insurers and patients, with a patient row's claim, from delimited text files whose first
+''' line names the columns. The delimiter flags choose which characters split fields, and more than
+''' one may be on at a time.
 ''' </summary>
 Public Class ConvertCSV
 
@@ -38,8 +39,9 @@ Public Class ConvertCSV
 	End Sub
 
 	''' <summary>
-	''' Parses the enabled files into tables, saves insurers first and then patients. Returns False
-	''' when a file cannot be opened or an insurer or patient fails to save, after showing an error.
+	''' Parses the enabled files into tables, saves insurers first and then patients with their
+	''' claims. Returns False when a file cannot be opened or an insurer or patient fails to save,
+	''' after showing an error.
 	''' </summary>
 	Public Function Run() As Boolean
 		Dim stram As FileStream = Nothing
@@ -532,10 +534,11 @@ Public Class ConvertCSV
 							' again by code.
 							drClaim.PriorAutorizationCode = sValue
 						Case "PROCEDURE1"
-							' Only the first PROCEDURE1 column starts the primary line; a repeated
-							' one is skipped.
-							If Not drlPrim Is Nothing Then Continue For
-							drlPrim = New blProcedureLines.drProcedureLine
+							' PROCEDURE1 gives the primary line its procedure code.
+							If drlPrim Is Nothing Then
+								drlPrim = New blProcedureLines.drProcedureLine
+							End If
+							drlPrim.ProcCode = sValue
 						Case "MODIFIER1"
 							' Modifier, unit and dollar columns create the line on demand, so they
 							' may come before PROCEDURE1 in the file.
@@ -556,8 +559,10 @@ Public Class ConvertCSV
 							End If
 							drlPrim.UnitsDays = GetDecimal(sValue)
 						Case "PROCEDURE2"
-							If Not drlSec Is Nothing Then Continue For
-							drlSec = New blProcedureLines.drProcedureLine
+							If drlSec Is Nothing Then
+								drlSec = New blProcedureLines.drProcedureLine
+							End If
+							drlSec.ProcCode = sValue
 						' MODIFIER3 sets the secondary line's first modifier, while MODIFIER2
 						' below sets the primary line's second one.
 						Case "MODIFIER3"
@@ -603,6 +608,15 @@ Public Class ConvertCSV
 					Main.ShowError(arPat.ItemLast.FirstName)
 					Return False
 				End If
+				' The row's authorization is linked to the patient. A row with a service date or a
+				' procedure line also gives a claim for the patient, with each line on it.
+				CheckPriorAut(arPat.ItemLast)
+				CheckPatDef(arPat.ItemLast)
+				If drClaim.DOS <> New Date(599264352000000000) OrElse Not drlPrim Is Nothing OrElse Not drlSec Is Nothing Then
+					SaveClaim(drClaim, arPat.ItemLast)
+					If Not drlPrim Is Nothing Then SaveTransact(drClaim, drlPrim)
+					If Not drlSec Is Nothing Then SaveTransact(drClaim, drlSec)
+				End If
 
 			Next
 			' Balances are recalculated once, after all patients, not once per row.
@@ -622,7 +636,8 @@ Public Class ConvertCSV
 
 	''' <summary>
 	''' Finds a patient by PAN, trimmed and case-insensitive, or creates one. An existing patient is
-	''' left unchanged and only its ID is copied to Pat. Returns True in both cases.
+	''' left unchanged and only its ID is copied to Pat; a new one's ID is copied too. Returns True
+	''' in both cases.
 	''' </summary>
 	Public Function SavePatient(ByVal Pat As arPatients.drPatient) As Boolean
 		Dim dvPat As DataView = DM.GetData("select * from PATIENT1 where trim(upper(PAN))='" & MySql.Data.MySqlClient.MySqlHelper.EscapeString(Pat.PAN.Trim.ToUpper) & "'")
@@ -662,7 +677,7 @@ Public Class ConvertCSV
 			drPat2.Item("ZIPCODE") = Pat.Zip
 			drPat2.Item("ZIPEXT") = Pat.ZipExt
 
-			DM.Patient.SaveRowById(drPat1, drPat2, 0)
+			Pat.Id = DM.Patient.SaveRowById(drPat1, drPat2, 0)
 
 			Return True
 		End If
@@ -676,11 +691,13 @@ Public Class ConvertCSV
 		Dim nId As Integer
 		Dim sSQL As String
 		Dim dvClaim As DataView
+		oClaim.IdPatient = Pat.Id
 		dvClaim = DM.GetData(String.Format("SELECT * FROM CLAIMS WHERE IDPATIENT = {0} AND DOS = {1} AND IDPRIORAUT={2}", Pat.Id, Main.DtoC(oClaim.DOS), DM.PriorAut.GetIdByCode(oClaim.PriorAutorizationCode)))
 		If dvClaim.Count > 0 Then
 			oClaim.Id = dvClaim.Item(0).Item("ID")
 			Return oClaim.Id
 		Else
+			oClaim.Id = PK.GetNewId()
 			' Parameters below are added in the same order as this column list and fill the ?
 			' markers by position. Adding or moving a column means moving its parameter to the
 			' same place.
@@ -760,7 +777,7 @@ Public Class ConvertCSV
 			cmd.Parameters.Add("@isteradj", MySql.Data.MySqlClient.MySqlDbType.Bit).Value = False																	'isteradj, 
 			cmd.Parameters.Add("@isindadj", MySql.Data.MySqlClient.MySqlDbType.Bit).Value = False																	'isindadj, 
 			cmd.Parameters.Add("@notbillpat", MySql.Data.MySqlClient.MySqlDbType.Bit).Value = False																 'notbillpat, 
-			cmd.Parameters.Add("@iddiagnos1", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = 0																	  'iddiagnos1, 
+			cmd.Parameters.Add("@iddiagnos1", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = oClaim.IdDiagnosis																	  'iddiagnos1, 
 			cmd.Parameters.Add("@iddiagnos2", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = 0																	  'iddiagnos2, 
 			cmd.Parameters.Add("@iddiagnos3", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = 0																	  'iddiagnos3, 
 			cmd.Parameters.Add("@iddiagnos4", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = 0																	  'iddiagnos4, 
@@ -772,8 +789,8 @@ Public Class ConvertCSV
 			cmd.Parameters.Add("@box10d", MySql.Data.MySqlClient.MySqlDbType.VarChar).Value = ""																	   'box10d, 
 			cmd.Parameters.Add("@box19", MySql.Data.MySqlClient.MySqlDbType.VarChar).Value = ""																	'box19, 
 			cmd.Parameters.Add("@isxrays", MySql.Data.MySqlClient.MySqlDbType.Bit).Value = False																  'isxrays, 
-			' The rendering provider is the PHYS row with the lowest ID.
-			cmd.Parameters.Add("@IDRENDPROV", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = CInt(DM.GetDataRow("SELECT ID FROM PHYS ORDER BY 1 LIMIT 1").Item(0))		'idrendprov
+			' The rendering provider is the provider chosen for the import, as on the patient.
+			cmd.Parameters.Add("@IDRENDPROV", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = Pat.IdProvider		'idrendprov
 			Try
 				cmd.ExecuteNonQuery()
 			Catch ex As Exception
@@ -793,11 +810,14 @@ Public Class ConvertCSV
 	''' of the service period.
 	''' </summary>
 	Private Function SaveTransact(ByVal oClaim As ExtAPI.blClaims.drClaim, ByVal Line As blProcedureLines.drProcedureLine) As Integer
+		' Both are had before the command is made, as each may close the shared connection.
+		Line.Id = PK.GetNewId()
+		Dim IdProcCode As Integer = GetProc(Line.ProcCode)
 		Dim sSQL As String = "insert into TRANSACT " &
 		"(EMG,FAMILYPLAN,ID,IDCLAIMS,IDPATIENT,IDDIAGNOS,IDDIAGNOS2,IDDIAGNOS3,IDDIAGNOS4,IDDIAGNOS5,IDDIAGNOS6, " &
-		"IDMODIF1,IDMODIF2,IDMODIF3,IDMODIF4,IDPROCCODE,IDSERVPL,IDSERVTP, " &
+		"IDMODIF1,IDMODIF2,IDMODIF3,IDMODIF4,IDPROCCODE,IDSERVPL, " &
 		"SERVFROM,SERVTO,UNITSCHARG,UNITSDAYS,IDUBREV,IDUBCODE,ISUB04) " &
-		"values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
+		"values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
 		Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(sSQL, DM.GetConnection)
 
 		cmd.Parameters.Add("@EMG", MySql.Data.MySqlClient.MySqlDbType.VarChar).Value = ""			  'EMG, 
@@ -805,19 +825,18 @@ Public Class ConvertCSV
 		cmd.Parameters.Add("@ID", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = Line.Id			'ID, 
 		cmd.Parameters.Add("@IDCLAIMS", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = oClaim.Id			'IDCLAIMS, 
 		cmd.Parameters.Add("@IDPATIENT", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = oClaim.IdPatient			'IDPATIENT, 
-		cmd.Parameters.Add("@IDDIAGNOS", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = 0		'IDDIAGNOS, 
+		cmd.Parameters.Add("@IDDIAGNOS", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = oClaim.IdDiagnosis		'IDDIAGNOS, 
 		cmd.Parameters.Add("@IDDIAGNOS2", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = 0		  'IDDIAGNOS2, 
 		cmd.Parameters.Add("@IDDIAGNOS3", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = 0		  'IDDIAGNOS3, 
 		cmd.Parameters.Add("@IDDIAGNOS4", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = 0		  'IDDIAGNOS4, 
 		cmd.Parameters.Add("@IDDIAGNOS5", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = 0		  'IDDIAGNOS5, 
 		cmd.Parameters.Add("@IDDIAGNOS6", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = 0		  'IDDIAGNOS6, 
 		cmd.Parameters.Add("@IDMODIF1", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = Line.IdModif1	 'IDMODIF1, 
-		cmd.Parameters.Add("@IDMODIF2", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = 0		  'IDMODIF2, 
+		cmd.Parameters.Add("@IDMODIF2", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = Line.IdModif2		  'IDMODIF2, 
 		cmd.Parameters.Add("@IDMODIF3", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = 0		  'IDMODIF3, 
 		cmd.Parameters.Add("@IDMODIF4", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = 0		  'IDMODIF4, 
-		cmd.Parameters.Add("@IDPROCCODE", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = 0		'IDPROCCODE, 
+		cmd.Parameters.Add("@IDPROCCODE", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = IdProcCode		'IDPROCCODE, 
 		cmd.Parameters.Add("@IDSERVPL", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = 0			'IDSERVPL, 
-		cmd.Parameters.Add("@IDSERVTP", MySql.Data.MySqlClient.MySqlDbType.Int32).Value = 0			'IDSERVTP, 
 		cmd.Parameters.Add("@SERVFROM", MySql.Data.MySqlClient.MySqlDbType.Date).Value = oClaim.DOS		 'SERVFROM, 
 		cmd.Parameters.Add("@SERVTO", MySql.Data.MySqlClient.MySqlDbType.Date).Value = oClaim.DOS			'SERVTO, 
 		cmd.Parameters.Add("@UNITSCHARG", MySql.Data.MySqlClient.MySqlDbType.Decimal).Value = Line.UnitsDays		 'UNITSCHARG, 
@@ -1049,6 +1068,7 @@ Public Class ConvertCSV
 		If dvProc.Count > 0 Then
 			nId = dvProc.Item(0).Item("ID")
 		Else
+			nId = PK.GetNewId()
 			Dim sSQL As String = "insert into PROCCODE " &
 			  "(ID,CODE,COST,DOLLARS,FLATRATE,INFORMAL,ISDOLLARS," &
 			 "NAME,NAME2,PERCOM,TYPE,UNIT,UNITTYPE,SCUT,ISNOTBILL,ISTAX," &

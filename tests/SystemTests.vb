@@ -523,6 +523,29 @@ Public Class SystemTests
     End Sub
 
     <Fact>
+    Public Sub ConverterAddsTheClaimAndLineOfAPatientRowWithAServiceDate()
+        App.OpenMain()
+        App.ClearAnswers()
+        Dim csv = Path.Combine(Path.GetTempPath(), "sysconvertclaim.csv")
+        File.WriteAllText(csv, "PAN,LASTNAME,HOMEPHONE,WORKPHONE,DATEOFSERVICE,DIAGNOSIS,AUTHORIZATIONNUMBER,MODIFIER1,PROCEDURE1,UNIT1,DOLLAR1" & vbCrLf &
+                          "SYSCC1,Claimrow,,,03/05/2024,SYSD1,SYSAUTH1,SM1,SYSPR1,2,75")
+        Using fr As New FrConverter
+            fr.Show()
+            fr.RbCSV.Checked = True : fr.ChIsImportPatients.Checked = True
+            fr.TxFilePatients.Text = csv
+            fr.BtImport.PerformClick()
+            fr.Close()
+        End Using
+        File.Delete(csv)
+
+        Assert.Equal({"Import completed"}, App.Messages)
+        Dim pat = App.Scalar("SELECT ID FROM PATIENT1 WHERE PAN='SYSCC1'").ToString()
+        Dim claim = App.Scalar("SELECT ID FROM CLAIMS WHERE DOS='2024-03-05' AND IDDIAGNOS1=(SELECT ID FROM DIAGNOS WHERE CODE='SYSD1') AND IDPRIORAUT=(SELECT ID FROM PRIORAUT WHERE CODE='SYSAUTH1') AND IDPATIENT=" & pat).ToString()
+        Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM TRANSACT t JOIN PROCCODE p ON p.ID=t.IDPROCCODE JOIN MODIFIER m ON m.ID=t.IDMODIF1 WHERE p.CODE='SYSPR1' AND m.CODE='SM1' AND t.UNITSCHARG=75 AND t.UNITSDAYS=2 AND t.SERVFROM='2024-03-05' AND t.ID>0 AND t.IDPATIENT=" & pat & " AND t.IDCLAIMS=" & claim)))
+        Assert.Equal(pat, App.Scalar("SELECT IDPATIENT FROM PRIORAUT WHERE CODE='SYSAUTH1'").ToString())
+    End Sub
+
+    <Fact>
     Public Sub ExportWritesTheSelectedInsuranceColumnsToACsvFile()
         App.OpenMain()
         App.ClearAnswers()
