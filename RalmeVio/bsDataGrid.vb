@@ -2290,7 +2290,9 @@ Public Class bsDataGrid : Inherits DataGrid
             End If
 
             Dim showChecked As Integer
-            showChecked = CInt(Me.GetColumnValueAtRow(source, rowNum))
+            Dim cellValue As Object = Me.GetColumnValueAtRow(source, rowNum)
+            ' A null cell shows and edits as the combo's empty id, as a new row's 0 does.
+            showChecked = If(IsDBNull(cellValue), Main.C_ID_EMPTY, CInt(cellValue))
 
             If cellIsVisible Then
                 Me.cmCombo.Bounds = New Rectangle(bounds.X + 0, bounds.Y + 0, bounds.Width - 0, bounds.Height - 0)
@@ -2339,7 +2341,8 @@ Public Class bsDataGrid : Inherits DataGrid
         Protected Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal bounds As System.Drawing.Rectangle, ByVal source As System.Windows.Forms.CurrencyManager, ByVal rowNum As Integer, ByVal backBrush As System.Drawing.Brush, ByVal foreBrush As System.Drawing.Brush, ByVal alignToRight As Boolean)
 
             Dim showChecked As Integer
-            showChecked = CInt(Me.GetColumnValueAtRow(source, rowNum))
+            Dim cellValue As Object = Me.GetColumnValueAtRow(source, rowNum)
+            showChecked = If(IsDBNull(cellValue), Main.C_ID_EMPTY, CInt(cellValue))
 
             Dim rect As Rectangle = bounds
             g.FillRectangle(backBrush, rect)

@@ -1397,7 +1397,9 @@ _continue:
                 Exit Sub
             End If
 
-            Dim checkValue As Integer = CInt(GetColumnValueAtRow(source, rowNum))
+            Dim cellValue As Object = GetColumnValueAtRow(source, rowNum)
+            ' A null cell shows and edits as the combo's empty id, as a new row's 0 does.
+            Dim checkValue As Integer = If(IsDBNull(cellValue), Main.C_ID_EMPTY, CInt(cellValue))
             If cellIsVisible Then
                 cmCombo.Bounds = New Rectangle(bounds.X + 0, bounds.Y + 0, bounds.Width - 0, bounds.Height - 0)
                 cmCombo.Value = checkValue
@@ -1437,7 +1439,8 @@ _continue:
 
         Protected Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal bounds As System.Drawing.Rectangle, ByVal source As System.Windows.Forms.CurrencyManager, ByVal rowNum As Integer, ByVal backBrush As System.Drawing.Brush, ByVal foreBrush As System.Drawing.Brush, ByVal alignToRight As Boolean)
             ' Get the current value
-            Dim checkValue As Integer = CInt(GetColumnValueAtRow(source, rowNum))
+            Dim cellValue As Object = GetColumnValueAtRow(source, rowNum)
+            Dim checkValue As Integer = If(IsDBNull(cellValue), Main.C_ID_EMPTY, CInt(cellValue))
 
             Dim r As Rectangle = bounds
 

@@ -453,6 +453,29 @@ Public Class SetupTests
     End Sub
 
     <Fact>
+    Public Sub ComboColumnShowsAndEditsANullIdAsEmpty()
+        App.OpenMain()
+        For Each grid As Object In {New bsDataGrid, New spGridReindex}
+            Dim tb As New DataTable("FEES")
+            tb.Columns.Add("IDMODIF1", GetType(Integer))
+            tb.Rows.Add(0) : tb.Rows.Add(DBNull.Value)
+            Using fr As New Form, combo As New spCmbModifier
+                fr.Controls.Add(grid)
+                combo.ReloadData()
+                grid.ReadOnly = False
+                DirectCast(grid, DataGrid).TableStyles(0).MappingName = tb.TableName
+                grid.AddComboColumn(combo, "IDMODIF1", "Modifier 1", 100, 100, False)
+                grid.DataSource = tb
+                fr.Show() : grid.Refresh()
+                grid.CurrentCell = New DataGridCell(0, 0)
+                Dim empty As Integer = combo.Value
+                grid.CurrentCell = New DataGridCell(1, 0)
+                Assert.Equal(empty, combo.Value)
+            End Using
+        Next
+    End Sub
+
+    <Fact>
     Public Sub HiddenColumnShowsItsCaptionAgain()
         App.OpenMain()
         For Each grid As Object In {New bsDataGrid, New spGridReindex}
