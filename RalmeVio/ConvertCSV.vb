@@ -608,11 +608,11 @@ Public Class ConvertCSV
 					Main.ShowError(arPat.ItemLast.FirstName)
 					Return False
 				End If
-				' The row's authorization is linked to the patient. A row with a service date or a
-				' procedure line also gives a claim for the patient, with each line on it.
+				' The row's authorization is linked to the patient. A row with a service date also
+				' gives a claim for the patient, with each line on it.
 				CheckPriorAut(arPat.ItemLast)
 				CheckPatDef(arPat.ItemLast)
-				If drClaim.DOS <> New Date(599264352000000000) OrElse Not drlPrim Is Nothing OrElse Not drlSec Is Nothing Then
+				If drClaim.DOS <> New Date(599264352000000000) Then
 					SaveClaim(drClaim, arPat.ItemLast)
 					If Not drlPrim Is Nothing Then SaveTransact(drClaim, drlPrim)
 					If Not drlSec Is Nothing Then SaveTransact(drClaim, drlSec)

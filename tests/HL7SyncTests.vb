@@ -101,15 +101,7 @@ Public Class HL7SyncTests
         AddHandler fr.ChGenerateADT.TextChanged, Sub() offThread = offThread OrElse fr.InvokeRequired
         ' The sync runs on the window's worker while the program waits in its message loop (here a
         ' modal loop), until the run's end turns Cancel back into Close.
-        fr.BtStartSync.PerformClick()
-        Dim until = Now.AddSeconds(60)
-        Using waiting As New Form With {.Size = New Size(1, 1)}, tick As New Timer With {.Interval = 200}
-            AddHandler tick.Tick, Sub() If fr.BtClose.Text = "Close" OrElse Now > until Then waiting.Close()
-            tick.Start()
-            waiting.ShowDialog()
-        End Using
-        Dim log = fr.lbLog.Items.Cast(Of String)().ToList()
-        fr.Close()
+        Dim log = RunSync(fr)
 
         Assert.True(fr.BtClose.Text = "Close", "the sync did not end: " & String.Join(" / ", log))
         Assert.False(offThread)
@@ -143,15 +135,7 @@ Public Class HL7SyncTests
         App.ClickMenu(Menu.Mn_HL7Sync)
         Dim fr = App.OpenForm(Of FrHL7Sync)()
         fr.ChUpload.Checked = False
-        fr.BtStartSync.PerformClick()
-        Dim until = Now.AddSeconds(60)
-        Using waiting As New Form With {.Size = New Size(1, 1)}, tick As New Timer With {.Interval = 200}
-            AddHandler tick.Tick, Sub() If fr.BtClose.Text = "Close" OrElse Now > until Then waiting.Close()
-            tick.Start()
-            waiting.ShowDialog()
-        End Using
-        Dim log = fr.lbLog.Items.Cast(Of String)().ToList()
-        fr.Close()
+        Dim log = RunSync(fr)
 
         Assert.True(fr.BtClose.Text = "Close", "the sync did not end: " & String.Join(" / ", log))
         Assert.Contains(log, Function(l) l.StartsWith("Sync stopped: "))
@@ -188,4 +172,17 @@ Public Class HL7SyncTests
         Assert.Equal(0L, CLng(App.Scalar("SELECT ISHL7 FROM PATIENT1 WHERE ID=" & idPat)))
     End Sub
 
+    ''' <summary>Starts the sync as the Start button does and returns the window's log once the run has ended.</summary>
+    Private Shared Function RunSync(ByVal fr As FrHL7Sync) As List(Of String)
+        fr.BtStartSync.PerformClick()
+        Dim until = Now.AddSeconds(60)
+        Using waiting As New Form With {.Size = New Size(1, 1)}, tick As New Timer With {.Interval = 200}
+            AddHandler tick.Tick, Sub() If fr.BtClose.Text = "Close" OrElse Now > until Then waiting.Close()
+            tick.Start()
+            waiting.ShowDialog()
+        End Using
+        Dim log = fr.lbLog.Items.Cast(Of String)().ToList()
+        fr.Close()
+        Return log
+    End Function
 End Class

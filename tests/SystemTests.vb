@@ -506,9 +506,9 @@ Public Class SystemTests
         App.OpenMain()
         App.ClearAnswers()
         Dim csv = Path.Combine(Path.GetTempPath(), "sysconvert.csv")
-        ' A blank line, and no line end after the last row.
-        File.WriteAllText(csv, "PAN,FIRSTNAME,CITY,SEX,HOMEPHONE,WORKPHONE,LASTNAME" & vbCrLf & "SYSC1,Ann,Boston,F,,,Convert" & vbCrLf & vbCrLf &
-                          "SYSC2,Bob,Boston,M,,,Convert")
+        ' A blank line, and no line end after the last row. The first row's claim columns give a claim with its line.
+        File.WriteAllText(csv, "PAN,FIRSTNAME,CITY,SEX,HOMEPHONE,WORKPHONE,LASTNAME,DATEOFSERVICE,DIAGNOSIS,AUTHORIZATIONNUMBER,MODIFIER1,PROCEDURE1,UNIT1,DOLLAR1" & vbCrLf &
+                          "SYSC1,Ann,Boston,F,,,Convert,03/05/2024,SYSD1,SYSAUTH1,SM1,SYSPR1,2,75" & vbCrLf & vbCrLf & "SYSC2,Bob,Boston,M,,,Convert,,,,,,,")
         Using fr As New FrConverter
             fr.Show()
             fr.RbCSV.Checked = True : fr.ChIsImportPatients.Checked = True
@@ -520,29 +520,13 @@ Public Class SystemTests
 
         Assert.Equal({"Import completed"}, App.Messages)
         Assert.Equal(2L, CLng(App.Scalar("SELECT COUNT(*) FROM PATIENT1 WHERE PAN IN ('SYSC1','SYSC2') AND LASTNAME='Convert'")))
-    End Sub
-
-    <Fact>
-    Public Sub ConverterAddsTheClaimAndLineOfAPatientRowWithAServiceDate()
-        App.OpenMain()
-        App.ClearAnswers()
-        Dim csv = Path.Combine(Path.GetTempPath(), "sysconvertclaim.csv")
-        File.WriteAllText(csv, "PAN,LASTNAME,HOMEPHONE,WORKPHONE,DATEOFSERVICE,DIAGNOSIS,AUTHORIZATIONNUMBER,MODIFIER1,PROCEDURE1,UNIT1,DOLLAR1" & vbCrLf &
-                          "SYSCC1,Claimrow,,,03/05/2024,SYSD1,SYSAUTH1,SM1,SYSPR1,2,75")
-        Using fr As New FrConverter
-            fr.Show()
-            fr.RbCSV.Checked = True : fr.ChIsImportPatients.Checked = True
-            fr.TxFilePatients.Text = csv
-            fr.BtImport.PerformClick()
-            fr.Close()
-        End Using
-        File.Delete(csv)
-
-        Assert.Equal({"Import completed"}, App.Messages)
-        Dim pat = App.Scalar("SELECT ID FROM PATIENT1 WHERE PAN='SYSCC1'").ToString()
+        Dim pat = App.Scalar("SELECT ID FROM PATIENT1 WHERE PAN='SYSC1'").ToString()
         Dim claim = App.Scalar("SELECT ID FROM CLAIMS WHERE DOS='2024-03-05' AND IDDIAGNOS1=(SELECT ID FROM DIAGNOS WHERE CODE='SYSD1') AND IDPRIORAUT=(SELECT ID FROM PRIORAUT WHERE CODE='SYSAUTH1') AND IDPATIENT=" & pat).ToString()
         Assert.Equal(1L, CLng(App.Scalar("SELECT COUNT(*) FROM TRANSACT t JOIN PROCCODE p ON p.ID=t.IDPROCCODE JOIN MODIFIER m ON m.ID=t.IDMODIF1 WHERE p.CODE='SYSPR1' AND m.CODE='SM1' AND t.UNITSCHARG=75 AND t.UNITSDAYS=2 AND t.SERVFROM='2024-03-05' AND t.ID>0 AND t.IDPATIENT=" & pat & " AND t.IDCLAIMS=" & claim)))
         Assert.Equal(pat, App.Scalar("SELECT IDPATIENT FROM PRIORAUT WHERE CODE='SYSAUTH1'").ToString())
+        Assert.Equal(0L, CLng(App.Scalar("SELECT COUNT(*) FROM CLAIMS c JOIN PATIENT1 p ON p.ID=c.IDPATIENT WHERE p.PAN='SYSC2'")))
+        ' The claim goes again, so that the class's later tests see the practice as before.
+        App.Scalar("DELETE FROM TRANSACT WHERE IDCLAIMS=" & claim) : App.Scalar("DELETE FROM CLAIMS WHERE ID=" & claim)
     End Sub
 
     <Fact>
