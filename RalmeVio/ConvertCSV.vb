@@ -810,7 +810,7 @@ Public Class ConvertCSV
 	''' of the service period.
 	''' </summary>
 	Private Function SaveTransact(ByVal oClaim As ExtAPI.blClaims.drClaim, ByVal Line As blProcedureLines.drProcedureLine) As Integer
-		' Both are had before the command is made, as each may close the shared connection.
+		' Both are looked up before the command is made, as each lookup may close the shared connection.
 		Line.Id = PK.GetNewId()
 		Dim IdProcCode As Integer = GetProc(Line.ProcCode)
 		Dim sSQL As String = "insert into TRANSACT " &
